@@ -1,0 +1,64 @@
+Partial Class frmGen2_Setup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tlpConfiguration As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblBuzzerLevel As System.Windows.Forms.Label
+    Friend WithEvents lblBLEPower As System.Windows.Forms.Label
+    Friend WithEvents lbl125KHz As System.Windows.Forms.Label
+    Friend WithEvents lbl13MHz As System.Windows.Forms.Label
+    Friend WithEvents lblChangeReaderConfigPassword As System.Windows.Forms.Label
+    Friend WithEvents tlpChangePassword As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents CheckChangePassword As MaterialSkin.Controls.MaterialCheckbox
+    Friend WithEvents btnHideOldPassword As System.Windows.Forms.Button
+    Friend WithEvents txtNewPassword As System.Windows.Forms.TextBox
+    Friend WithEvents txtConfirmPassword As System.Windows.Forms.TextBox
+    Friend WithEvents lblPasswordHelp As System.Windows.Forms.Label
+    Friend WithEvents lblBuzerEnable As System.Windows.Forms.Label
+    Friend WithEvents lblBuzzer As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents flp125KHz As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ComboBox125KHz As System.Windows.Forms.ComboBox
+    Friend WithEvents lblBaseFrequency As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents ComboBoxEM400 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label37 As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents flpMifare As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ComboBoxMifare As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboMifareMode As System.Windows.Forms.ComboBox
+    Friend WithEvents SliderBuzzer As MaterialSkin.Controls.MaterialSlider
+    Friend WithEvents TrackBarGreen As MaterialSkin.Controls.MaterialSlider
+    Friend WithEvents TrackBarRed As MaterialSkin.Controls.MaterialSlider
+    Friend WithEvents lblGreen As System.Windows.Forms.Label
+    Friend WithEvents lblRed As System.Windows.Forms.Label
+    Friend WithEvents lblBackColor As System.Windows.Forms.Label
+    Friend WithEvents lblBacklight As System.Windows.Forms.Label
+    Friend WithEvents lblGreenText As System.Windows.Forms.Label
+    Friend WithEvents lblRedText As System.Windows.Forms.Label
+
+    Friend WithEvents comPort As System.IO.Ports.SerialPort
+    Friend WithEvents TabPassword As System.Windows.Forms.TabPage
+    Friend WithEvents LabelChangePassword As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents LabelNewPassword As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents lblConfirmPassword As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents TextBoxNewPassword As TextBox
+    Friend WithEvents TextBoxConfirmNewPassword As TextBox
+    Friend WithEvents ButtonChangePassword As MaterialSkin.Controls.MaterialButton
+    Friend WithEvents lblCurrentPassword As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents TextBoxOldPassword As TextBox
+    Friend WithEvents LabelResetPassword As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents ButtonCreateSnFile As MaterialSkin.Controls.MaterialButton
+    Friend WithEvents ButtonSendResetKey As MaterialSkin.Controls.MaterialButton
+    Friend WithEvents tabFirmwareUpdate As System.Windows.Forms.TabPage
+    Friend WithEvents txtManual As System.Windows.Forms.RichTextBox
+    Friend WithEvents txtHistory As System.Windows.Forms.RichTextBox
+    Friend WithEvents lblFirmwareUpdateManual As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents lblRevisionHistory As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents lblCounter As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents ProgressBar1 As MaterialSkin.Controls.MaterialProgressBar
+    Friend WithEvents comboFirmware As System.Windows.Forms.ComboBox
+    Friend WithEvents btnUpdateFirmware As MaterialSkin.Controls.MaterialButton
+    Friend WithEvents lblFirmwareVersions As MaterialSkin.Controls.MaterialLabel
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents tmrFirmwareUpdate As System.Windows.Forms.Timer
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents btnReadFromReader As MaterialSkin.Controls.MaterialButton
+    Friend WithEvents lblUSBReader As Label
+End Class

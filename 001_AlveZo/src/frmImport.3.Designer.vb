@@ -1,0 +1,4 @@
+Partial Class frmImport
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,5 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Portal As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,24 @@
+Imports MaterialSkin
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        ' Errors are skipped so a failed map save or send never stops the settings save or the
+        ' close.
+        On Error Resume Next
+
+        gblnDisconnect = True
+        subZapisiMapi()
+
+        ' An enabled Disconnect item means a connection is open.
+        If tsmiDisconnect.Enabled Then
+            glistMessageForServer.Clear()
+            glistMessageForServer.Add(0)
+            glistMessageForServer.Add(56)
+            frmKomunikacija.fnSendCommandToServer()
+        End If
+        My.Settings.Save()
+        gblnKRAJ = True
+    End Sub
+End Class

@@ -1,0 +1,29 @@
+Imports System.ComponentModel
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend frmMainLoading As frmLoading
+    ''' <summary>
+    ''' ReadOnly fixes the list reference, not its contents. It can only be assigned in its
+    ''' declaration or in a constructor. After that, items may still be added or removed, but the
+    ''' field can never point to a different list.
+    ''' </summary>
+    Private ReadOnly listEventDetails As List(Of stEventDetails)
+    Private intDisplayedEvent As Integer
+    Private ItemClickedRedBr As Integer
+    Private ItemClickedType As Integer
+    ''' <summary>
+    ''' This field is not declared WithEvents, so no Handles clause can bind to it. Handlers for
+    ''' these buttons, and for any other plain field here, must be attached with AddHandler.
+    ''' </summary>
+    Friend listToolstripButtonsHardware As List(Of ToolStripButtonHardware)
+    Private autoHeight As Integer
+    ''' <summary>
+    ''' Like listEventDetails, this field can only be assigned in a declaration or constructor. Code
+    ''' elsewhere may change the options object's properties, but never replace it.
+    ''' </summary>
+    Private ReadOnly autoFitOptions As Syncfusion.WinForms.DataGrid.RowAutoFitOptions
+    Private MouseMoved As Boolean
+
+End Class

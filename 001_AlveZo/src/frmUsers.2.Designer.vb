@@ -1,0 +1,54 @@
+Partial Class frmUsers
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmiEnroll As ToolStripMenuItem
+    Friend WithEvents tsmiDelete As ToolStripMenuItem
+    Friend WithEvents tsmiDelete_All As ToolStripMenuItem
+    Friend WithEvents tsmiWriteF1 As ToolStripMenuItem
+    Friend WithEvents tsmiWriteF2 As ToolStripMenuItem
+    Friend WithEvents rb240 As RadioButton
+    Friend WithEvents rb47 As RadioButton
+    Friend WithEvents rb43 As RadioButton
+    Friend WithEvents rb42 As RadioButton
+    Friend WithEvents rb41 As RadioButton
+    Friend WithEvents rb40 As RadioButton
+    Friend WithEvents rb45 As RadioButton
+    Friend WithEvents rb46 As RadioButton
+    Friend WithEvents tmrEnroll As Timer
+    Friend WithEvents cboxSearchByID As ComboBox
+    Friend WithEvents lblFindByID As Label
+    Friend WithEvents lblFindByName As Label
+    Friend WithEvents tabTextLog As TabPage
+    Friend WithEvents txtTextLog As TextBox
+    Friend WithEvents btnAddToTextLog As Button
+    Friend WithEvents btnLoadTextLog As Button
+    Friend WithEvents txtAddToLog As TextBox
+    Friend WithEvents pbLoading As PictureBox
+    Friend WithEvents btnRenewAccess As Button
+    Friend WithEvents lblLogIDNumber As Label
+    Friend WithEvents lblLogID As Label
+    Friend WithEvents btnReadCardDetails As Button
+    Friend WithEvents tooltipX As ToolTip
+    Friend WithEvents tabID As TabPage
+    Friend WithEvents cbIDType As ComboBox
+    Friend WithEvents lblWiegand26 As Label
+    Friend WithEvents txtSiteCode As TextBox
+    Friend WithEvents btnReadCardID As Button
+    Friend WithEvents lblUserCode26 As Label
+    Friend WithEvents lblID26 As Label
+    Friend WithEvents lblID As Label
+    Friend WithEvents lblSiteCode As Label
+    Friend WithEvents txtID As TextBox
+    Friend WithEvents lblUserCode As Label
+    Friend WithEvents lblSiteCode26 As Label
+    Friend WithEvents txtUserCode As TextBox
+    Friend WithEvents cbIDType3 As ComboBox
+    Friend WithEvents cbIDType2 As ComboBox
+    Friend WithEvents txtSiteCode3 As TextBox
+    Friend WithEvents btnReadCardID_3 As Button
+    Friend WithEvents lblUserCode26_3 As Label
+    Friend WithEvents lblID26_3 As Label
+    Friend WithEvents txtID3 As TextBox
+    Friend WithEvents lblSiteCode26_3 As Label
+    Friend WithEvents txtUserCode3 As TextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmUsers
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSiteCode2 As System.Windows.Forms.TextBox
+    Friend WithEvents btnReadCardID_2 As System.Windows.Forms.Button
+    Friend WithEvents lblUserCode26_2 As System.Windows.Forms.Label
+    Friend WithEvents lblID26_2 As System.Windows.Forms.Label
+    Friend WithEvents txtID2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblSiteCode26_2 As System.Windows.Forms.Label
+    Friend WithEvents txtUserCode2 As System.Windows.Forms.TextBox
+    Friend WithEvents cbIDType1 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSiteCode1 As System.Windows.Forms.TextBox
+    Friend WithEvents btnReadCardID_1 As System.Windows.Forms.Button
+    Friend WithEvents lblUserCode26_1 As System.Windows.Forms.Label
+    Friend WithEvents lblID26_1 As System.Windows.Forms.Label
+    Friend WithEvents txtID1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblSiteCode26_1 As System.Windows.Forms.Label
+    Friend WithEvents txtUserCode1 As System.Windows.Forms.TextBox
+    Friend WithEvents pbType3 As PictureBox
+    Friend WithEvents pbType2 As PictureBox
+    Friend WithEvents pbType1 As PictureBox
+    Friend WithEvents pbType As PictureBox
+    Friend WithEvents pbDesktopReader As PictureBox
+    Friend WithEvents lblHourSeparator2 As Label
+    Friend WithEvents lblHourSeparator1 As Label
+    Friend WithEvents cboxValidToMinute As ComboBox
+    Friend WithEvents cboxValidFromMinute As ComboBox
+    Friend WithEvents cboxValidToHour As ComboBox
+    Friend WithEvents cboxValidFromHour As ComboBox
+    Friend WithEvents lblSeconds2 As Label
+    Friend WithEvents lblSeconds1 As Label
+    Friend WithEvents cmsImage As ContextMenuStrip
+    Friend WithEvents tsmiCopyImage As ToolStripMenuItem
+    Friend WithEvents tsmiPasteImage As ToolStripMenuItem
+    Friend WithEvents tsmiSaveImageToFile As ToolStripMenuItem
+    Friend WithEvents sfdSaveImage As SaveFileDialog
+    Friend WithEvents btnEditDetailsDescription As Button
+    Friend WithEvents lblDetail1 As Label
+    Friend WithEvents lblDetail5 As Label
+    Friend WithEvents lblDetail4 As Label
+    Friend WithEvents lblDetail3 As Label
+    Friend WithEvents lblDetail2 As Label
+    Friend WithEvents btnFilter As Button
+    Friend WithEvents btnClearFilters As Button
+    Friend WithEvents rb202 As RadioButton
+    Friend WithEvents btnHelp As Button
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents FlowLayoutPanel2 As FlowLayoutPanel
+    Friend WithEvents btnDelete As Button
+    Friend WithEvents btnResetRollingCode As Button
+    Friend WithEvents tlpBasic As TableLayoutPanel
+    Friend WithEvents FlowLayoutPanel3 As FlowLayoutPanel
+    Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel
+    Friend WithEvents flpFunction As FlowLayoutPanel
+    Friend WithEvents flpTA As FlowLayoutPanel
+    Friend WithEvents rb96 As RadioButton
+End Class

@@ -1,0 +1,33 @@
+Imports AlveZo.modDatabase
+Imports AlveZo.modFunkcii
+Imports AlveZo.modVarijabli
+
+Module modLicensing
+    Friend Enum LicenseTypes
+        Free
+        Full
+    End Enum
+    ''' <summary>
+    ''' Zero means no dongle was detected.
+    ''' </summary>
+    Friend HID_Rockey As Integer = 0
+    Friend MELNEZOLicense As Integer = LicenseTypes.Free
+
+    Sub DefineLicense()
+        Try
+            ' This compares against Free, whose value is 0, so any nonzero dongle value gives a
+            ' Full licence.
+            If HID_Rockey <> LicenseTypes.Free Then
+                MELNEZOLicense = LicenseTypes.Full
+                ' Hex shows the dongle value, for example 255 is shown as "FF".
+                frmMain.tsslLicense.Text = My.Resources.LicenseFull & ": " & Hex(HID_Rockey)
+            Else
+                MELNEZOLicense = LicenseTypes.Free
+                frmMain.tsslLicense.Text = My.Resources.LicenseFree
+            End If
+        Catch ex As Exception
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, "", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+        End Try
+    End Sub
+
+End Module

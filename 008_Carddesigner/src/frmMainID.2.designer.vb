@@ -1,0 +1,55 @@
+Partial Class frmMainID
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents tabControlCard As System.Windows.Forms.TabControl
+    Friend WithEvents tabFront As System.Windows.Forms.TabPage
+    Friend WithEvents tabBack As System.Windows.Forms.TabPage
+    Friend WithEvents spanelFront As Card_designer.ShapedPanel
+    Friend WithEvents spanelBack As Card_designer.ShapedPanel
+    Friend WithEvents dialogSaveFile As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents dialogOpenFile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents toolstripFont As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscomboboxFontName As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscomboboxFontSize As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsButtonBold As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbuttonItalic As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsButtonUnderline As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsButtonAlignLeft As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbuttonAlignCenter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbuttonAlignRight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsButtonFontColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstextLabelText As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents dialogFontColor As System.Windows.Forms.ColorDialog
+    Friend WithEvents toolstripControl As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsLabelControlName As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents toolstripImage As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbuttonLoadPic As System.Windows.Forms.ToolStripButton
+    Friend WithEvents dialogOpenPicture As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents tsbuttonBackgroundColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripBasic As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbuttonDeleteItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbuttonBringToFront As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsButtonSendToBack As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolstripPrinter As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscomboPrinters As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsbuttonLandscape As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents tscomboSides As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents tsbuttonRemoveImage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbuttonRemoveBackgroundColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolstripAddItems As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsdropbuttonAddUserItem As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsmiUserName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWorkgroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmidepartment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiStart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEnd As System.Windows.Forms.ToolStripMenuItem
+End Class
