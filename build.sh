@@ -1,0 +1,34 @@
+#!/usr/bin/env bash
+# Builds every part into one install folder, out/ (see README). "./build.sh test" also runs the tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+
+# What the build and the programs need from Debian, installed when missing.
+need=()
+for p in mono-complete xvfb xauth libgdiplus nginx-light mono-fastcgi-server4; do
+  dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
+done
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
+fi
+
+dotnet build All.slnx -nologo -v q -clp:ErrorsOnly
+# Data files the programs read beside themselves.
+cp Info.txt out/
+
+[ "${1:-}" = "test" ] || exit 0
+
+dotnet build tests/Tests.slnx -nologo -v q -clp:ErrorsOnly
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
+export MONO_IOMAP=all
+passed=0; failed=0; rc=0
+for dll in tests/*/bin/*.Tests.dll; do
+  xml=$(mktemp)
+  mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
+  p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
+  rm -f "$xml"
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$rc" -eq 0 ]

@@ -1,0 +1,21 @@
+#!/usr/bin/env bash
+# Starts one program from the install folder: ./run.sh server|client|setup|cards|webmanager|startserver|removeserver|clearcache [args]
+set -euo pipefail
+cd "$(dirname "$0")/out"
+name=${1:?name: server client setup cards webmanager startserver removeserver clearcache}; shift
+case "$name" in
+  server) exe="MELNEZO Server.exe" ;;
+  client) exe="AlveZo.exe" ;;
+  setup) exe="ServerSetup.exe" ;;
+  cards) exe="Card designer.exe" ;;
+  webmanager) exe="WebServerManager.exe" ;;
+  startserver) exe="StartServer.exe" ;;
+  removeserver) exe="RemoveServer.exe" ;;
+  clearcache) exe="ClearClientCache.exe" ;;
+  *) echo "unknown program: $name" >&2; exit 2 ;;
+esac
+export MONO_IOMAP=all
+if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then
+  exec xvfb-run -a mono "$exe" "$@"
+fi
+exec mono "$exe" "$@"
