@@ -16,10 +16,16 @@ fi
 dotnet build All.slnx -nologo -v q -clp:ErrorsOnly
 # Data files the programs read beside themselves.
 cp Info.txt out/
+# Each part or stand-in that makes more of the install folder (databases, native libraries, ...) has a make.sh.
+for s in */make.sh stubs/*/make.sh; do
+  [ -f "$s" ] && bash "$s" "$PWD/out"
+done
 
 [ "${1:-}" = "test" ] || exit 0
 
-dotnet build tests/Tests.slnx -nologo -v q -clp:ErrorsOnly
+for p in tests/*/*.*proj; do
+  dotnet build "$p" -nologo -v q -clp:ErrorsOnly
+done
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
 export MONO_IOMAP=all
 passed=0; failed=0; rc=0
