@@ -59,4 +59,14 @@ Module modDBSetupVariables
 
     End Structure
 
+    ''' <summary>
+    ''' The file licence state the server reports to clients and ServerSetup shows.
+    ''' </summary>
+    Friend Structure stLicense
+        Dim HasLicense As Boolean
+        Dim DateIsValid As Boolean
+        Dim RegistrationDate As Date
+        Dim SerialNumber As Integer
+    End Structure
+
 End Module
