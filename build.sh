@@ -28,10 +28,12 @@ for p in tests/*/*.*proj; do
 done
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
 export MONO_IOMAP=all
+# Tests that create forms need a display: under Xvfb when there is none.
+xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a)
 passed=0; failed=0; rc=0
 for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)
-  mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
+  "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
   rm -f "$xml"
