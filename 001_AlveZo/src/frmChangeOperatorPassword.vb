@@ -28,18 +28,18 @@ Public Class frmChangeOperatorPassword
         On Error Resume Next
 
         If txtCurrentPassword.Text <> gstrLoginPassword Then
-            Dim frm = New frmNotification(NotificationForm.mType.err, My.Resources.poraka107, NotificationForm.mBtn.btnOK, False, Nothing)
+            Dim frm = New frmNotification(NotificationType.error, My.Resources.poraka107, NotificationDialogType.OK, False, Nothing)
             frm.Show()
             txtCurrentPassword.Clear()
             Me.ActiveControl = txtCurrentPassword
         ElseIf txtNewPassword.Text <> txtPasswordConfirm.Text Then
-            Dim frm = New frmNotification(NotificationForm.mType.err, My.Resources.poraka107, NotificationForm.mBtn.btnOK, False, Nothing)
+            Dim frm = New frmNotification(NotificationType.error, My.Resources.poraka107, NotificationDialogType.OK, False, Nothing)
             frm.Show()
             txtPasswordConfirm.Clear()
             txtNewPassword.Clear()
             Me.ActiveControl = txtNewPassword
         ElseIf Not ValidatePassword(txtNewPassword.Text, rowOperator("Name").ToString, 8, 1, 1, 1, 1) Then
-            Dim frm = New frmNotification(NotificationForm.mType.err, My.Resources.poraka107, NotificationForm.mBtn.btnOK, False, Nothing)
+            Dim frm = New frmNotification(NotificationType.error, My.Resources.poraka107, NotificationDialogType.OK, False, Nothing)
             frm.Show()
             txtPasswordConfirm.Clear()
             txtNewPassword.Clear()
@@ -60,14 +60,14 @@ Public Class frmChangeOperatorPassword
                     glistMessageForServer.Add((byData.Count >> 8) And 255)
                     glistMessageForServer.AddRange(byData)
                     If frmKomunikacija.fnSendCommandToServer() = False Then
-                        Dim frmMsg As New frmNotification(NotificationForm.mType.err, My.Resources.ServerConnection_DisconectedFromServer, NotificationForm.mBtn.btnOK, False, Nothing)
+                        Dim frmMsg As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmMsg.Show()
                         Exit Sub
                     End If
                 End If
 
             Else
-                Dim frmMsg As New frmNotification(NotificationForm.mType.info, My.Resources.NoChangesDone, NotificationForm.mBtn.none, True, Nothing)
+                Dim frmMsg As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                 frmMsg.Show(Me)
             End If
 

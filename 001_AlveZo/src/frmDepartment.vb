@@ -43,7 +43,7 @@ Public Class frmDepartment
         If gblnNew Then
 
             If Not IsNothing((From row As DataRow In gdtDepartments.Select("Name = '" & txtName.Text.Replace("'", "''") & "'")).FirstOrDefault) Then
-                Dim frmNotif As New frmNotification(0, My.Resources.poraka124, AlertStyles.Danger)
+                Dim frmNotif As New frmNotification(0, My.Resources.poraka124, NotificationDialogType.OK)
                 frmNotif.Show()
                 ActiveControl = txtName
                 Exit Sub
@@ -68,7 +68,7 @@ Public Class frmDepartment
 
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, AlertStyles.Danger)
+                    Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                     frmNotif.Show()
                     Exit Sub
                 End If
@@ -78,7 +78,7 @@ Public Class frmDepartment
 
             ' The edited row is excluded by its RedBr, so keeping its own name is not a duplicate.
             If Not IsNothing((From row As DataRow In gdtDepartments.Select("Name = '" & txtName.Text.Replace("'", "''") & "' and RedBr <> " & rowDepartment("RedBr").ToString)).FirstOrDefault) Then
-                Dim frmNotif As New frmNotification(0, My.Resources.DuplicateName, AlertStyles.Danger)
+                Dim frmNotif As New frmNotification(0, My.Resources.DuplicateName, NotificationDialogType.OK)
                 frmNotif.Show()
                 ActiveControl = txtName
                 Exit Sub
@@ -103,14 +103,14 @@ Public Class frmDepartment
                     glistMessageForServer.AddRange(bytes)
 
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, AlertStyles.Danger)
+                        Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                         frmNotif.Show()
                         Exit Sub
                     End If
                 End If
 
             Else
-                Dim frmNotif As New frmNotification(0, My.Resources.NoChangesDone, AlertStyles.Danger)
+                Dim frmNotif As New frmNotification(0, My.Resources.NoChangesDone, NotificationDialogType.OK)
                 frmNotif.Show()
             End If
         End If

@@ -587,7 +587,7 @@ L0:
 
         If Now.Ticks > lngBeaconTimer Then
             gblnDisconnect = True
-            Dim frmNotification As New frmNotification(0, My.Resources.DisconnectByBeacon, BunifuAnimatorNS.AnimationType.VertSlide, False, Nothing)
+            Dim frmNotification As New frmNotification(0, My.Resources.DisconnectByBeacon, NotificationDialogType.OK, False, Nothing)
         End If
 
         Application.DoEvents()

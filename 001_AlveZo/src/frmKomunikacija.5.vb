@@ -122,7 +122,7 @@ Partial Public Class frmKomunikacija
 
                     Dim frmNotification As frmNotification
 
-                    frmNotification = New frmNotification(enumMessageType.Error, My.Resources.DatatableFailure, 3, False, Nothing)
+                    frmNotification = New frmNotification(NotificationType.error, My.Resources.DatatableFailure, 3, False, Nothing)
 
                     frmNotification.Show()
 

@@ -94,15 +94,15 @@ Public Class frmMailSettings
 
             ' On failure the form stays open so the user can retry. On success it also stays open.
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmMsgboxConnectionLost As New frmNotification(enumFormType.ErrorNotification,
+                Dim frmMsgboxConnectionLost As New frmNotification(NotificationType.error,
                                                           My.Resources.ServerConnection_DisconectedFromServer,
-                                                          enumTimerTimeToClose.Seconds3,
+                                                          NotificationDialogType.OK,
                                                           False,
                                                           Nothing)
                 frmMsgboxConnectionLost.Show()
                 Exit Sub
             Else
-                Dim frmNotificationAbs As New frmNotification(enumFormType.InformationNotification,
+                Dim frmNotificationAbs As New frmNotification(NotificationType.information,
                 My.Resources.TestMailRequestSent, 0, True, Nothing)
                 frmNotificationAbs.Show()
             End If
@@ -277,9 +277,9 @@ Public Class frmMailSettings
         glistMessageForServer.Add(chbSSL.Checked)
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmMsgboxConnectionLost As New frmNotification(enumFormType.ErrorNotification,
+            Dim frmMsgboxConnectionLost As New frmNotification(NotificationType.error,
                                                        My.Resources.ServerConnection_DisconectedFromServer,
-                                                       enumTimerTimeToClose.Seconds3,
+                                                       NotificationDialogType.OK,
                                                        False,
                                                        Nothing)
             frmMsgboxConnectionLost.Show()

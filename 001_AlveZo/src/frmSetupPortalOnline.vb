@@ -128,7 +128,7 @@ Public Class frmSetupPortalOnline
         On Error Resume Next
         For Each tekst As TextBox In Me.Controls.OfType(Of TextBox)
             If tekst.Text.Length = 0 Then
-                Dim f As New frmNotification(imeNastan.Greska, My.Resources.BadValue, imeIkonata.Warning, False, Nothing)
+                Dim f As New frmNotification(NotificationType.error, My.Resources.BadValue, NotificationDialogType.OK, False, Nothing)
                 f.Show()
                 Me.ActiveControl = tekst
                 Exit Sub
@@ -138,7 +138,7 @@ Public Class frmSetupPortalOnline
                 Select Case CInt(tekst.Tag)
                     Case 255, 65535
                         If CInt(tekst.Text) > CInt(tekst.Tag) Then
-                            Dim f As New frmNotification(imeNastan.Greska, My.Resources.BadValue, imeIkonata.Warning, False, Nothing)
+                            Dim f As New frmNotification(NotificationType.error, My.Resources.BadValue, NotificationDialogType.OK, False, Nothing)
                             f.Show()
                             tekst.SelectionLength = 3
                             Me.ActiveControl = tekst
@@ -248,7 +248,7 @@ Public Class frmSetupPortalOnline
             glistMessageForServer.AddRange(arrData)
         End If
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim f As New frmNotification(imeNastan.Greska, My.Resources.ServerConnection_DisconectedFromServer, imeIkonata.Warning, False, Nothing)
+            Dim f As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             f.Show()
         Else
             ' The form closes only after a successful send. On failure it stays open with the

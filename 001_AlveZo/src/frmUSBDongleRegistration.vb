@@ -74,12 +74,12 @@ Public Class frmUSBDongleRegistration
                             For Each objRow As DataGridViewRow In dgvClients.Rows
                                 If intHID = CInt(objRow.Tag) Then
                                     postoi = True
-                                    Call New frmNotification(stgError, My.Resources.Rockey_AlreadyExists, stgOk, False).Show()
+                                    Call New frmNotification(NotificationType.error, My.Resources.Rockey_AlreadyExists, NotificationDialogType.OK, False).Show()
                                     Exit For
                                 End If
                                 If txtOwner.Text = CStr(objRow.Cells.Item("colOwner").Value) Then
                                     postoi = True
-                                    Call New frmNotification(stgError, My.Resources.DuplicateOwner, stgOk, False).Show()
+                                    Call New frmNotification(NotificationType.error, My.Resources.DuplicateOwner, NotificationDialogType.OK, False).Show()
                                     Exit For
                                 End If
                             Next
@@ -96,9 +96,9 @@ Public Class frmUSBDongleRegistration
                                 glistMessageForServer.AddRange(BitConverter.GetBytes(arrOwner.Length))
                                 glistMessageForServer.AddRange(arrOwner)
                                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                                    Call New frmNotification(stgError, My.Resources.ServerConnection_DisconectedFromServer, stgOk, False).Show()
+                                    Call New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False).Show()
                                 Else
-                                    Call New frmNotification(stgNormal, My.Resources.RequestSent, stgNone, True).Show()
+                                    Call New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True).Show()
                                     ' Edit mode ends only after a successful send, so a failed
                                     ' send keeps the typed owner.
                                     subEnableControls(True)
@@ -108,7 +108,7 @@ Public Class frmUSBDongleRegistration
                         End If
                     Else
                         'Pove od eden dongle vo PCto ... krajno neobichno
-                        Call New frmNotification(stgError, My.Resources.Rockey_MoreThanOneFound, stgOk, False).Show()
+                        Call New frmNotification(NotificationType.error, My.Resources.Rockey_MoreThanOneFound, NotificationDialogType.OK, False).Show()
                     End If
                 End If
             End If
@@ -141,7 +141,7 @@ Public Class frmUSBDongleRegistration
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' A red first cell marks a row already sent for deletion, so it cannot be sent twice.
         If dgvClients.RowCount > 0 AndAlso dgvClients.CurrentRow.Cells(0).Style.BackColor <> Color.Red Then
-            Dim msgTextQ As New frmNotification(stgError, My.Resources.q101, stgBinary)
+            Dim msgTextQ As New frmNotification(NotificationType.error, My.Resources.q101, NotificationDialogType.Yes_No)
             If msgTextQ.ShowDialog() = Windows.Forms.DialogResult.Yes Then
                 glistMessageForServer.Clear()
                 glistMessageForServer.Add(225)
@@ -151,7 +151,7 @@ Public Class frmUSBDongleRegistration
                 HIDX = dgvClients.CurrentRow.Tag
                 glistMessageForServer.AddRange(BitConverter.GetBytes(HIDX))
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Call New frmNotification(stgError, My.Resources.ServerConnection_DisconectedFromServer, stgOk, False).Show()
+                    Call New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False).Show()
                 Else
                     ' The row is marked only after the request went out. On failure it stays
                     ' deletable.
@@ -196,14 +196,14 @@ Public Class frmUSBDongleRegistration
                             End If
                         Next
                         If OwnerExists Then
-                            Call New frmNotification(stgNormal, My.Resources.Rockey_BelongsTo & OwnerName, stgOk, False).Show()
+                            Call New frmNotification(NotificationType.information, My.Resources.Rockey_BelongsTo & OwnerName, NotificationDialogType.OK, False).Show()
                         Else
-                            Call New frmNotification(stgNormal, My.Resources.Rockey_NotRegistered, stgOk, False).Show()
+                            Call New frmNotification(NotificationType.information, My.Resources.Rockey_NotRegistered, NotificationDialogType.OK, False).Show()
                         End If
                     End If
                 Else
                     'Pove od eden dongle vo PCto ... krajno neobichno
-                    Call New frmNotification(stgError, My.Resources.Rockey_MoreThanOneFound, stgOk, False).Show()
+                    Call New frmNotification(NotificationType.error, My.Resources.Rockey_MoreThanOneFound, NotificationDialogType.OK, False).Show()
                 End If
             End If
         End If
@@ -220,7 +220,7 @@ Public Class frmUSBDongleRegistration
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "usbdongleregistration.html")
         Catch ex As Exception
-            Dim helpNotification As New frmNotification(stgNormal, ex.Message, stgOk, True)
+            Dim helpNotification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True)
         End Try
     End Sub
 End Class

@@ -24,7 +24,7 @@ Module modRockey
         ' Any result below 1, zero or an error code, raises the same notice. The caller still
         ' receives the raw value.
         If showNotifications AndAlso retCode < 1 Then
-            Dim mNotification As New frmNotification(stgError, My.Resources.Rockey_NoRockeyAttachedToPC, stgOk, False)
+            Dim mNotification As New frmNotification(NotificationType.error, My.Resources.Rockey_NoRockeyAttachedToPC, NotificationDialogType.OK, False)
             mNotification.ShowDialog()
         End If
         Return retCode
@@ -36,7 +36,7 @@ Module modRockey
         retCode = RY2_Open(1, UID, HID)
         If retCode < 0 Then
             If showNotifications Then
-                Dim mNotification As New frmNotification(stgError, My.Resources.Rockey_NoRockeyAttachedToPC, stgOk, False)
+                Dim mNotification As New frmNotification(NotificationType.error, My.Resources.Rockey_NoRockeyAttachedToPC, NotificationDialogType.OK, False)
                 mNotification.ShowDialog()
             End If
             Return 0
