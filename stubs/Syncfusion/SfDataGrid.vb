@@ -23,6 +23,7 @@ Namespace Syncfusion.WinForms.DataGrid
         Private WithEvents dgvGrid As New DataGridView
         Private ReadOnly bsData As New BindingSource
         Private ReadOnly cwtImages As New ConditionalWeakTable(Of Byte(), Image)
+        Private Shared ReadOnly imgNone As New Bitmap(1, 1)
         Private menmAutoSize As AutoSizeColumnsMode
         Private menmSortClick As SortClickAction
 
@@ -236,7 +237,7 @@ Namespace Syncfusion.WinForms.DataGrid
                 If TypeOf e.Value Is Byte() Then
                     e.Value = cwtImages.GetValue(DirectCast(e.Value, Byte()), AddressOf fnImage)
                 ElseIf Not TypeOf e.Value Is Image Then
-                    e.Value = Nothing
+                    e.Value = imgNone
                 End If
                 e.FormattingApplied = True
             End If
@@ -248,9 +249,16 @@ Namespace Syncfusion.WinForms.DataGrid
             subApplyStyle(argsCell.Style, e.CellStyle)
         End Sub
 
+        ' A selected row keeps its colours, the background darkened.
         Private Shared Sub subApplyStyle(ByVal style As GridCellStyleInfo, ByVal cellStyle As DataGridViewCellStyle)
-            If Not style.BackColor.IsEmpty Then cellStyle.BackColor = style.BackColor
-            If Not style.TextColor.IsEmpty Then cellStyle.ForeColor = style.TextColor
+            If Not style.BackColor.IsEmpty Then
+                cellStyle.BackColor = style.BackColor
+                cellStyle.SelectionBackColor = ControlPaint.Dark(style.BackColor)
+            End If
+            If Not style.TextColor.IsEmpty Then
+                cellStyle.ForeColor = style.TextColor
+                cellStyle.SelectionForeColor = style.TextColor
+            End If
         End Sub
 
         Private Shared Function fnImage(ByVal arrBytes() As Byte) As Image
