@@ -27,7 +27,6 @@ Namespace Syncfusion.Data
         DisplayText
     End Enum
 
-    <Serializable()>
     Public Class FilterPredicate
         Public Property FilterType As FilterType
         Public Property FilterValue As Object
