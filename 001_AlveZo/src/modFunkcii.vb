@@ -395,25 +395,9 @@ Module modFunkcii
                 Return True
         End Select
     End Function
-    Friend Function fnIsBiometry(ByVal intType As Integer) As Boolean
-        Select Case intType
-            Case 3, 4, 6, 7, 10, 11, 12, 14, 16 To 20, 24 To 28, 36 To 45
-                Return True
-            Case Else
-                Return False
-        End Select
-    End Function
     Friend Function fnIsFOCBiometry(ByVal intType As Integer) As Boolean
         Select Case intType
             Case 19, 27, 39, 44
-                Return True
-            Case Else
-                Return False
-        End Select
-    End Function
-    Friend Function fnIsBiometryNOT_FOC(ByVal intType As Integer) As Boolean
-        Select Case intType
-            Case 3, 4, 6, 7, 10, 11, 12, 14, 16, 17, 18, 20, 24, 25, 26, 28, 36, 37, 38, 40, 41, 42, 43, 45
                 Return True
             Case Else
                 Return False
