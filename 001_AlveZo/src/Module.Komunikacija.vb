@@ -283,7 +283,7 @@ Partial Public Class frmKomunikacija
 
                             ' Without the Guard_Panels license, entries are still stepped over but
                             ' no node is updated.
-                            If MELNEZOLicense = LicenseType.Guard_Panels Then
+                            If MELNEZOLicense = LicenseTypes.Guard_Panels Then
                                 tmpGAPBDR = gdtGAPB.Rows.Find(BitConverter.ToInt32(arr, intGAPBLocation))
                                 If Not tmpGAPBDR Is Nothing Then
                                     ' A disabled panel shows GAPB_Disabled whatever its status

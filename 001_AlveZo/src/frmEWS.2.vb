@@ -228,8 +228,8 @@ Partial Public Class frmEWS
 
         ' Under the LITE license the floor table and the global fire option stay visible but
         ' cannot be edited.
-        tlpFloors.Enabled = MELNEZOLicense <> MelnezoLicenses.LITE
-        chkGlobalFire.Enabled = MELNEZOLicense <> MelnezoLicenses.LITE
+        tlpFloors.Enabled = MELNEZOLicense <> LicenseTypes.Lite
+        chkGlobalFire.Enabled = MELNEZOLicense <> LicenseTypes.Lite
 
         ' The loop starts at index 1, so entry 0 of gstrLanguageFull is never offered. Combo item
         ' k holds gstrLanguageFull(k + 1).

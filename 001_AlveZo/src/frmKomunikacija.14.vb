@@ -109,7 +109,7 @@ Partial Public Class frmKomunikacija
                                 If strOldMapName <> drRowInBase("Name").ToString Then        'AKO IMA PROMENA VO IME PRIKAZ VO TREE
                                     ' Tree nodes under Maps are keyed by the RedBr string.
                                     frmMain.tvSystem.Nodes("Maps").Nodes(drRowInBase("RedBr").ToString).Text = drRowInBase("Name").ToString
-                                    Call subEditToolstripButtonText(HardwareType.Maps, drRowInBase("RedBr"), drRowInBase("Name").ToString)  'prenesuvame podatoci do toolstripove
+                                    Call subEditToolstripButtonText(TreeHardware.MapNode, drRowInBase("RedBr"), drRowInBase("Name").ToString)  'prenesuvame podatoci do toolstripove
                                 End If
 
                                 Dim drRowFromServerInBase As DataRow
@@ -188,7 +188,7 @@ Partial Public Class frmKomunikacija
                         ' exception skips the toolstrip, log and window steps, although the data
                         ' is already deleted.
                         frmMain.tvSystem.Nodes("Maps").Nodes(intRedBr.ToString).Remove()    'Brisenje od Treeview
-                        subDeleteToolstripButton(HardwareType.Maps, intRedBr)               'Brisenje od toolstripovi
+                        subDeleteToolstripButton(TreeHardware.MapNode, intRedBr)               'Brisenje od toolstripovi
                         subAddEventToTable(Now, strMapName, My.Resources.MapDeleted, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
 
                         'Da se zatvorat frm edit i brisenje ako se otvorene
@@ -255,7 +255,7 @@ Partial Public Class frmKomunikacija
                         gdtGAPB.Rows.Add(drRow)
 
                         subAddEventToTable(Now, drRow("Name").ToString, My.Resources.ServerMessage_55001, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
-                        frmMain.tvSystem.Nodes("GAPB").Nodes.Add(New TreeNodeHardware(drRow("RedBr").ToString, HardwareType.GAPB, 0, drRow("RedBr"), drRow("Name").ToString))
+                        frmMain.tvSystem.Nodes("GAPB").Nodes.Add(New TreeNodeHardware(drRow("RedBr").ToString, TreeHardware.GapbNode, 0, drRow("RedBr"), drRow("Name").ToString))
                     End If
 
                 Case EventServer.GAPBCHANGED
@@ -290,7 +290,7 @@ Partial Public Class frmKomunikacija
                                     subAddEventToTable(Now, drRowInDatabase("Name").ToString, My.Resources.ServerMessage_55002, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                                     frmMain.tvSystem.Nodes("GAPB").Nodes(drRowFromServer("RedBr").ToString).ImageKey = strImageKey
                                     frmMain.tvSystem.Nodes("GAPB").Nodes(drRowFromServer("RedBr").ToString).SelectedImageKey = strImageKey
-                                    Call subEditToolstripButtonText(HardwareType.GAPB, drRowFromServer("RedBr"), drRowFromServer("Name").ToString)
+                                    Call subEditToolstripButtonText(TreeHardware.GapbNode, drRowFromServer("RedBr"), drRowFromServer("Name").ToString)
                                 End If
 
                             End If
@@ -310,7 +310,7 @@ Partial Public Class frmKomunikacija
                         subAddEventToTable(Now, drRow("Name").ToString, My.Resources.ServerMessage_55004, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).ImageKey = "GAPB_Stop"
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).SelectedImageKey = "GAPB_Stop"
-                        subSetToolstripButtonImage(HardwareType.GAPB, intRedBr, "GAPB_Stop")
+                        subSetToolstripButtonImage(TreeHardware.GapbNode, intRedBr, "GAPB_Stop")
                     End If
 
 
@@ -324,7 +324,7 @@ Partial Public Class frmKomunikacija
                         subAddEventToTable(Now, drRow("Name").ToString, My.Resources.ServerMessage_55005, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).ImageKey = "GAPB_Disabled"
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).SelectedImageKey = "GAPB_Disabled"
-                        subSetToolstripButtonImage(HardwareType.GAPB, intRedBr, "GAPB_Disabled")
+                        subSetToolstripButtonImage(TreeHardware.GapbNode, intRedBr, "GAPB_Disabled")
                     End If
 
 
@@ -345,7 +345,7 @@ Partial Public Class frmKomunikacija
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBrGAPB.ToString).Remove()
                         subAddEventToTable(Now, drRow("Name").ToString, My.Resources.ServerMessage_55003, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         drRow.Delete()
-                        subDeleteToolstripButton(HardwareType.GAPB, intRedBrGAPB)
+                        subDeleteToolstripButton(TreeHardware.GapbNode, intRedBrGAPB)
                     End If
 
 
@@ -356,7 +356,7 @@ Partial Public Class frmKomunikacija
                     Dim intRedBr As Integer = BitConverter.ToInt32(arrEventFromServer, 2)
                     frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).ImageKey = "GAPB_Run"
                     frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).SelectedImageKey = "GAPB_Run"
-                    subSetToolstripButtonImage(HardwareType.GAPB, intRedBr, "GAPB_Run")
+                    subSetToolstripButtonImage(TreeHardware.GapbNode, intRedBr, "GAPB_Run")
 
                 Case EventServer.GAPBStatusCHANGED_STOP
 
@@ -370,7 +370,7 @@ Partial Public Class frmKomunikacija
 
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).ImageKey = strImageKey
                         frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).SelectedImageKey = strImageKey
-                        subSetToolstripButtonImage(HardwareType.GAPB, intRedBr, strImageKey)
+                        subSetToolstripButtonImage(TreeHardware.GapbNode, intRedBr, strImageKey)
                     End If
 
                 Case EventServer.GAPBStatusCHANGED_HALF
@@ -379,7 +379,7 @@ Partial Public Class frmKomunikacija
 
                     frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).ImageKey = "GAPB_Half"
                     frmMain.tvSystem.Nodes("GAPB").Nodes(intRedBr.ToString).SelectedImageKey = "GAPB_Half"
-                    subSetToolstripButtonImage(HardwareType.GAPB, intRedBr, "GAPB_Half")
+                    subSetToolstripButtonImage(TreeHardware.GapbNode, intRedBr, "GAPB_Half")
 
                 Case Else
                     ' Other codes are shown only when the sender equals gintLogin. The resource

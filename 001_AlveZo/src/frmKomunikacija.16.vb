@@ -222,20 +222,20 @@ Partial Public Class frmKomunikacija
                     frmMain.listToolstripButtonsHardware.Remove(button)
                     button.GetCurrentParent.Items.Remove(button)
                     'ukoliko se radi o kontroleru, brisu se i vrata, fi i fo ciji je kontroler, u slucaju da se ponovo otkace negdje
-                    If ButtonType = ToolStripButtonTypes.Kontroler Then
+                    If ButtonType = TreeHardware.ControllerNode Then
                         'vrata
                         For Each rowDoor As DataRow In gdtDoors.Select("Controller = " + RedBr.ToString)
                             ' Children are removed without saving each one, so the toolbars are
                             ' saved only once below.
-                            subRemoveToolstripButtonNoSave(ToolStripButtonTypes.Drzac_vrata, CInt(rowDoor.Item("RedBr")))
+                            subRemoveToolstripButtonNoSave(TreeHardware.DoorNode, CInt(rowDoor.Item("RedBr")))
                         Next
                         'fi
                         For Each rowFI As DataRow In gdtFI.Select("Controller = " + RedBr.ToString)
-                            subRemoveToolstripButtonNoSave(ToolStripButtonTypes.Ulazi, CInt(rowFI.Item("RedBr")))
+                            subRemoveToolstripButtonNoSave(TreeHardware.RelayNode, CInt(rowFI.Item("RedBr")))
                         Next
                         'fo
                         For Each rowFO As DataRow In gdtFO.Select("Controller = " + RedBr.ToString)
-                            subRemoveToolstripButtonNoSave(ToolStripButtonTypes.Izlazi, CInt(rowFO.Item("RedBr")))
+                            subRemoveToolstripButtonNoSave(TreeHardware.OutputNode, CInt(rowFO.Item("RedBr")))
                         Next
                     End If
                     frmMain.subSaveToolbars()

@@ -231,7 +231,7 @@ Partial Public Class frmKomunikacija
                                             Case 56
                                                 ' Type 56 is dropped when the license is
                                                 ' AccessControl only.
-                                                If MELNEZOLicense <> eMelnezoLicense.AccessControl Then subObrabotiScenario()
+                                                If MELNEZOLicense <> LicenseTypes.AccessControl Then subObrabotiScenario()
 
                                             Case 7
                                                 subObrabotiVideoSystem()

@@ -252,11 +252,11 @@ Partial Public Class frmKomunikacija
 
                     frmMain.tvSystem.Nodes("Portals").Nodes(drNew("Portal").ToString).Nodes(drNew("RedBr").ToString).ExpandAll()
 
-                    subAddEventToTable(Now, My.Resources.Controller & ": " & drNew("Name").ToString, My.Resources.ServerMessage_2001, 0, gstrClientWhoSentCommandToServer_Operator, "", EventsEnumeration.subSystem, -16777216, My.Resources.Portal & ": " & glistPortals(inPortalIndex).Name, 0, Nothing, 0)
+                    subAddEventToTable(Now, My.Resources.Controller & ": " & drNew("Name").ToString, My.Resources.ServerMessage_2001, 0, gstrClientWhoSentCommandToServer_Operator, "", LogType.Information_Not_Important, -16777216, My.Resources.Portal & ": " & glistPortals(inPortalIndex).Name, 0, Nothing, 0)
                 End If
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", EventsEnumeration.subAppException, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -289,8 +289,8 @@ Partial Public Class frmKomunikacija
 
                             If (Not glistHideControllers.Contains(CInt(dr("RedBr")))) Then
                                 frmMain.tvSystem.Nodes("Portals").Nodes(dr("Portal").ToString).Nodes(dr("RedBr").ToString).Text = dr("Name").ToString
-                                subAddEventToTable(Now, My.Resources.Controller & ": " & dr("Name").ToString, My.Resources.ServerMessage_2002, 0, gstrClientWhoSentCommandToServer_Operator, "", EventsEnumeration.subSystem, -16777216, My.Resources.Portal & ": " & glistPortals(inPortalIndex).Name, 0, Nothing, 0)
-                                subEditToolstripButtonText(HardwareEnumeration.Controller, CInt(dr("RedBr")), dr("Name").ToString)
+                                subAddEventToTable(Now, My.Resources.Controller & ": " & dr("Name").ToString, My.Resources.ServerMessage_2002, 0, gstrClientWhoSentCommandToServer_Operator, "", LogType.Information_Not_Important, -16777216, My.Resources.Portal & ": " & glistPortals(inPortalIndex).Name, 0, Nothing, 0)
+                                subEditToolstripButtonText(TreeHardware.ControllerNode, CInt(dr("RedBr")), dr("Name").ToString)
                             End If
                         End If
                     End If
@@ -298,14 +298,14 @@ Partial Public Class frmKomunikacija
                 End If
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", EventsEnumeration.subAppException, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
     Private Sub subObrabotiDoor()
         Try
             Select Case arrEventFromServer(1)
-                Case CommStrukturi.OpsteNarachki.Change
+                Case 2 'Change
                     inDataRowSize = arrEventFromServer(6)
                     inDataRowSize = inDataRowSize + (CInt(arrEventFromServer(7)) << 8)
                     Dim arrDE(inDataRowSize - 1) As Byte
@@ -330,8 +330,8 @@ Partial Public Class frmKomunikacija
                                                 tnDoor.BackColor = Color.LightGray
                                             End If
                                         End If
-                                        subAddEventToTable(Now, My.Resources.Door & ": " & dr("Name").ToString, My.Resources.ServerMessage_3002, 0, gstrClientWhoSentCommandToServer_Operator, "", EventsEnumeration.subSystem, -16777216, My.Resources.Portal & ": " & drController("PortalName").ToString & vbNewLine & My.Resources.Controller & ": " & drController("Name").ToString, 0, Nothing, 0)
-                                        subEditToolstripButtonText(HardwareEnumeration.Door, CInt(dr("RedBr")), dr("Name").ToString)
+                                        subAddEventToTable(Now, My.Resources.Door & ": " & dr("Name").ToString, My.Resources.ServerMessage_3002, 0, gstrClientWhoSentCommandToServer_Operator, "", LogType.Information_Not_Important, -16777216, My.Resources.Portal & ": " & drController("PortalName").ToString & vbNewLine & My.Resources.Controller & ": " & drController("Name").ToString, 0, Nothing, 0)
+                                        subEditToolstripButtonText(TreeHardware.DoorNode, CInt(dr("RedBr")), dr("Name").ToString)
                                     End If
                                 End If
                             End If
@@ -345,7 +345,7 @@ Partial Public Class frmKomunikacija
             End Select
             gdtDoors.AcceptChanges()
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", EventsEnumeration.subAppException, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 

@@ -60,7 +60,7 @@ Partial Public Class frmKomunikacija
                                                 ' Tag holds the type as text. A non-numeric type
                                                 ' throws here and lands in the catch.
                                                 tnUpdateNode.NodeSubtype = CInt(tnUpdateNode.Tag)
-                                                subEditToolstripButtonTextImageSubtype(nodeHWTypes.Reader, drActualDataRow("RedBr"), tnUpdateNode.Text)
+                                                subEditToolstripButtonTextImageSubtype(TreeHardware.ReaderNode, drActualDataRow("RedBr"), tnUpdateNode.Text)
                                             End If
                                             If bConnection <> CInt(drActualDataRow("Door")) Then
                                                 ' The node must be fetched before drDoor is
@@ -259,7 +259,7 @@ Partial Public Class frmKomunikacija
                                             frmMain.tvSystem.Nodes("Portals").Nodes(drController("Portal").ToString).Nodes(drController("RedBr").ToString).Nodes("FI").Nodes(drActualDataRow("RedBr").ToString).Text = drActualDataRow("Name").ToString
                                         End If
                                         subAddEventToTable(Now, My.Resources.Inputs & ": " & drActualDataRow("Name").ToString, My.Resources.ServerMessage_5002, 0, gstrClientWhoSentCommandToServer_Operator)
-                                        subEditToolstripButtonText(nodeHWTypes.FuncInput, drActualDataRow("RedBr"), drActualDataRow("Name").ToString)
+                                        subEditToolstripButtonText(TreeHardware.RelayNode, drActualDataRow("RedBr"), drActualDataRow("Name").ToString)
                                     End If
                                 End If
                             End If
@@ -303,7 +303,7 @@ Partial Public Class frmKomunikacija
                                             frmMain.tvSystem.Nodes("Portals").Nodes(drController("Portal").ToString).Nodes(drController("RedBr").ToString).Nodes("FO").Nodes(drActualDataRow("RedBr").ToString).Text = drActualDataRow("Name").ToString
                                         End If
                                         subAddEventToTable(Now, My.Resources.Outputs & ": " & drActualDataRow("Name").ToString, My.Resources.ServerMessage_6002, 0, gstrClientWhoSentCommandToServer_Operator)
-                                        subEditToolstripButtonText(nodeHWTypes.FuncOutput, drActualDataRow("RedBr"), drActualDataRow("Name").ToString)
+                                        subEditToolstripButtonText(TreeHardware.OutputNode, drActualDataRow("RedBr"), drActualDataRow("Name").ToString)
                                     End If
                                 End If
                             End If
@@ -361,7 +361,7 @@ Partial Public Class frmKomunikacija
                                     'Update Name in Treeview
                                     frmMain.tvSystem.Nodes("Sites").Nodes(drEdit("RedBr").ToString).Text = drEdit("Name").ToString
                                     subAddEventToTable(Now, My.Resources.Sites & ": " & drEdit("Name").ToString, My.Resources.ServerMessage_50002, 0, gstrClientWhoSentCommandToServer_Operator)
-                                    subEditToolstripButtonText(nodeHWTypes.Site, drEdit("RedBr"), drEdit("Name").ToString)
+                                    subEditToolstripButtonText(TreeHardware.SiteNode, drEdit("RedBr"), drEdit("Name").ToString)
                                 End If
                             End If
                         End If
@@ -381,7 +381,7 @@ Partial Public Class frmKomunikacija
                         frmMain.tvSystem.Nodes("Sites").Nodes(intSiteRedBr.ToString).Remove()
                         subAddEventToTable(Now, My.Resources.Sites & ": " & drDelete("Name").ToString, My.Resources.ServerMessage_50003, 0, gstrClientWhoSentCommandToServer_Operator)
                         drDelete.Delete()
-                        subDeleteToolstripButton(nodeHWTypes.Site, intSiteRedBr)
+                        subDeleteToolstripButton(TreeHardware.SiteNode, intSiteRedBr)
                     End If
                 Case Is = 90 ' SiteMap alarm
 
@@ -400,7 +400,7 @@ Partial Public Class frmKomunikacija
                         ' A site missing from the tree throws and stops the remaining records.
                         frmMain.tvSystem.Nodes("Sites").Nodes(strSiteRedBr).ImageKey = strImage
                         frmMain.tvSystem.Nodes("Sites").Nodes(strSiteRedBr).SelectedImageKey = strImage
-                        subSetToolstripButtonImage(nodeHWTypes.Site, strSiteRedBr, strImage)
+                        subSetToolstripButtonImage(TreeHardware.SiteNode, strSiteRedBr, strImage)
                     Next
 
                 Case Else

@@ -48,7 +48,7 @@ Partial Public Class frmMain
 				MsgBox(My.Resources.InvalidFileName)
 			End If
 		Catch ex As Exception
-			subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", E_GeneralLogClass.GUIError, E_EventLogTypeWinService.ErrorType, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+			subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
 		End Try
 	End Sub
 
@@ -59,7 +59,7 @@ Partial Public Class frmMain
 				If frm.ListFilters.SelectedIndex < 0 Then Return
 				LoadEventsFilter(frm.ListFilters.Text)
 			Catch ex As Exception
-				subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", E_GeneralLogClass.GUIError, E_EventLogTypeWinService.ErrorType, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+				subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
 			End Try
 		End If
 	End Sub
@@ -79,7 +79,7 @@ Partial Public Class frmMain
 				sfdgvEvents.Columns(LoadedFilter.ColumnName).FilterPredicates.Add(Pred)
 			Next
 		Catch ex As Exception
-			subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", E_GeneralLogClass.GUIError, E_EventLogTypeWinService.ErrorType, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+			subAddEventToTable(Now(), MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, "frmMain", 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
 		End Try
 	End Sub
 
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 			Try
 				Dim ctrl As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 				Dim ItemDraged As ItemDraged = Nothing
-				ItemDraged.ItemType = DevicesEnum.Scenario
+				ItemDraged.ItemType = TreeHardware.ScenarioNode
 				ItemDraged.ItemRedBr = CInt(ctrl.Tag)
 				ItemDraged.ItemText = ctrl.Text
 				ItemDraged.ItemImageKey = "Scenario"

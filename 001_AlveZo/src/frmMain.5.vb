@@ -73,7 +73,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             Process.Start(My.Application.Info.DirectoryPath & "\Card designer.exe")
         Catch ex As Exception
             ' The exception is logged to the event table instead of being shown to the operator.
-            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", StateValues.Exception, StateValues.NonSet, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -133,7 +133,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
                 Help.ShowHelp(Me, My.Application.Info.DirectoryPath & "\Help\MELNEZO1.chm")
             End If
         Catch ex As Exception
-            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", StateValues.Exception, StateValues.NonSet, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
     Private Sub tsmiAboutMELNEZO_Click(sender As Object, e As EventArgs) Handles tsmiAboutMELNEZO.Click
@@ -458,7 +458,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             End If
 
         Catch ex As Exception
-            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", StateValues.Exception, StateValues.NonSet, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
 
     End Sub

@@ -21,7 +21,7 @@ Partial Public Class frmMain
         ' out of this one.
         glistMessageForServer.Clear()
 
-        glistMessageForServer.Add(Komponente.Control)
+        glistMessageForServer.Add(TCPTreeViewImageType.Door)
         glistMessageForServer.Add(ControlKomande.BlockDoorTemp)
         ' Two menu items share this handler, and the sender's Name decides the id source. The tree
         ' item takes the id from the selected node's Name, and any other item uses
@@ -47,7 +47,7 @@ Partial Public Class frmMain
     Private Sub tsmiDoorItemUnlock_Click(sender As Object, e As EventArgs) Handles tsmiDoorItemUnlock.Click, tsmiDoorUnlockFromToolstrip.Click
         glistMessageForServer.Clear()
 
-        glistMessageForServer.Add(Komponente.Control)
+        glistMessageForServer.Add(TCPTreeViewImageType.Door)
         glistMessageForServer.Add(ControlKomande.UnblockDoorTemp)
         If CType(sender, ToolStripMenuItem).Name = "tsmiDoorItemUnlock" Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -96,7 +96,7 @@ Partial Public Class frmMain
     Private Sub tsmiFreeOutputEnable_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputEnable.Click, tsmiOutputEnableFromToolbar.Click
 
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(Komponente.FreeOutput)
+        glistMessageForServer.Add(TCPTreeViewImageType.Output)
         glistMessageForServer.Add(FreeOutputKomande.Enable)
         If CType(sender, ToolStripMenuItem).Name = "tsmiFreeOutputEnable" Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -113,7 +113,7 @@ Partial Public Class frmMain
     Private Sub tsmiFreeOutputDisable_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputDisable.Click, tsmiOutputDisableFromToolbar.Click
 
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(Komponente.FreeOutput)
+        glistMessageForServer.Add(TCPTreeViewImageType.Output)
         glistMessageForServer.Add(FreeOutputKomande.Disable)
         If CType(sender, ToolStripMenuItem).Name = "tsmiFreeOutputDisable" Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -129,7 +129,7 @@ Partial Public Class frmMain
     Private Sub tsmiFreeOutputActivate_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputActivate.Click, tsmiOutputActivateFromToolbar.Click
         Try
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(Komponente.FreeOutput)
+            glistMessageForServer.Add(TCPTreeViewImageType.Output)
             glistMessageForServer.Add(FreeOutputKomande.Activate)
             If CType(sender, ToolStripMenuItem).Name = "tsmiFreeOutputActivate" Then
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -144,14 +144,14 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Errors are written to the event table rather than shown. The handlers without a Try
             ' block let exceptions escape to the caller.
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
     Private Sub tsmiOutputON_Click(sender As Object, e As EventArgs) Handles tsmiOutputON.Click, tsmiOutputONFromToolbar.Click
         Try
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(Komponente.FreeOutput)
+            glistMessageForServer.Add(TCPTreeViewImageType.Output)
             glistMessageForServer.Add(FreeOutputKomande.SetOn)
             If CType(sender, ToolStripMenuItem).Name = "tsmiOutputON" Then
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -164,7 +164,7 @@ Partial Public Class frmMain
                 tfrm.Show()
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
 
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class frmMain
     Private Sub tsmiOutputOFF_Click(sender As Object, e As EventArgs) Handles tsmiOutputOFF.Click, tsmiOutputOFFFromToolbar.Click
         Try
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(Komponente.FreeOutput)
+            glistMessageForServer.Add(TCPTreeViewImageType.Output)
             glistMessageForServer.Add(FreeOutputKomande.SetOff)
             If CType(sender, ToolStripMenuItem).Name = "tsmiOutputOFF" Then
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -185,7 +185,7 @@ Partial Public Class frmMain
                 tfrm.Show()
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class frmMain
                     Dim tint = CInt(tvSystem.SelectedNode.Name)
 
                     glistMessageForServer.Clear()
-                    glistMessageForServer.Add(Komponente.Site)
+                    glistMessageForServer.Add(TCPTreeViewImageType.Site)
                     glistMessageForServer.Add(SiteKomande.Remove)
                     ' Bytes are added lowest first, matching what BitConverter.GetBytes gives on
                     ' little-endian Windows in the other handlers, so every id field has one
@@ -259,7 +259,7 @@ Partial Public Class frmMain
 
     Private Sub RiseFireAlarmToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiRiseSiteFire.Click, tsmiSiteRiseFireFromToolbar.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(Komponente.Site)
+        glistMessageForServer.Add(TCPTreeViewImageType.Site)
         glistMessageForServer.Add(SiteKomande.RiseFire)
         If CType(sender, ToolStripMenuItem).Name = "tsmiRiseSiteFire" Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -275,7 +275,7 @@ Partial Public Class frmMain
 
     Private Sub ResetFireAlarmToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiResetSiteFire.Click, tsmiSiteResetFireFromToolbar.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(Komponente.Site)
+        glistMessageForServer.Add(TCPTreeViewImageType.Site)
         glistMessageForServer.Add(SiteKomande.ResetFire)
         If CType(sender, ToolStripMenuItem).Name = "tsmiResetSiteFire" Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -337,7 +337,7 @@ Partial Public Class frmMain
             If tfrm.ShowDialog() = DialogResult.Yes Then
 
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(Komponente.Area)
+                glistMessageForServer.Add(TCPTreeViewImageType.Area)
                 glistMessageForServer.Add(AreaKomande.Remove)
                 ' Same four-byte, low-byte-first id layout as in site deletion.
                 glistMessageForServer.Add(CByte(tint And &HFF))
@@ -414,7 +414,7 @@ Partial Public Class frmMain
             ' the command is simply not sent.
             If gdtMaps.Rows.Find(tint) IsNot Nothing Then
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(Komponente.Map)
+                glistMessageForServer.Add(TCPTreeViewImageType.Map)
                 glistMessageForServer.Add(MapKomande.Remove)
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
@@ -450,7 +450,7 @@ Partial Public Class frmMain
                 Dim tint As Integer = CInt(tvSystem.SelectedNode.Name)
 
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(Komponente.GAPB)
+                glistMessageForServer.Add(TCPTreeViewImageType.GAPB)
                 glistMessageForServer.Add(GAPBKomande.Remove)
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
@@ -461,14 +461,14 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
     Private Sub tsmiEnableGAPB_Click(sender As Object, e As EventArgs) Handles tsmiEnableGAPB.Click, tsmiGAPBEnableFromToolstrip.Click
         Try
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(Komponente.GAPB)
+            glistMessageForServer.Add(TCPTreeViewImageType.GAPB)
             glistMessageForServer.Add(GAPBKomande.Enable)
             If CType(sender, ToolStripMenuItem).Name = "tsmiEnableGAPB" Then
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -481,14 +481,14 @@ Partial Public Class frmMain
                 tfrm.Show()
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
     Private Sub tsmiDisableGAPB_Click(sender As Object, e As EventArgs) Handles tsmiDisableGAPB.Click, tsmiGAPBDisableFromToolstrip.Click
         Try
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(Komponente.GAPB)
+            glistMessageForServer.Add(TCPTreeViewImageType.GAPB)
             glistMessageForServer.Add(GAPBKomande.Disable)
             If CType(sender, ToolStripMenuItem).Name = "tsmiDisableGAPB" Then
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
@@ -501,7 +501,7 @@ Partial Public Class frmMain
                 tfrm.Show()
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -520,7 +520,7 @@ Partial Public Class frmMain
                     tint = ItemClickedRedBr
                 End If
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(Komponente.GAPB)
+                glistMessageForServer.Add(TCPTreeViewImageType.GAPB)
                 glistMessageForServer.Add(GAPBKomande.ResetAlarm)
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
@@ -530,7 +530,7 @@ Partial Public Class frmMain
                 End If
             End If
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, ItemAddedToEventList.ObjectType.System, String.Empty, String.Empty, EventColors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), ItemAddedToEventList.ObjectType.System)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, String.Empty, String.Empty, LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
 
     End Sub

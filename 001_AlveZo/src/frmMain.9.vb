@@ -66,7 +66,7 @@ Partial Public Class frmMain
 
             tvUsers.Nodes.Add("FCards", My.Resources.FunctionCards, "FCard", "FCard")
 
-            If MELNEZOLicense <> enumLicence.Demo Then
+            If MELNEZOLicense <> LicenseTypes.Demo Then
                 tvUsers.Nodes.Add("T_A", My.Resources.TA, "TA", "TA")
                 tvUsers.Nodes("T_A").Nodes.Add("WorkGroups", My.Resources.repWorkgroup, "Workgroups", "Workgroups") : tvUsers.Nodes("T_A").Nodes("WorkGroups").ContextMenuStrip = cmsWorkGroups
                 tvUsers.Nodes("T_A").Nodes.Add("HolidaysTA", My.Resources.Holidays, "Holiday", "Holiday") : tvUsers.Nodes("T_A").Nodes("HolidaysTA").ContextMenuStrip = cmsTAHolidays
@@ -90,7 +90,7 @@ Partial Public Class frmMain
             tvSystem.Nodes.Add(New TreeNodeHardware("Portals", enumTreeViewHardwareImages.Portal, 0, 0, My.Resources.Portals))
             tvSystem.Nodes.Add(New TreeNodeHardware("Sites", enumTreeViewHardwareImages.AreasIcon, 0, 0, My.Resources.Sites))
 
-            If MELNEZOLicense <> enumLicence.Demo Then
+            If MELNEZOLicense <> LicenseTypes.Demo Then
                 tvSystem.Nodes.Add(New TreeNodeHardware("GAPB", enumTreeViewHardwareImages.GAPB, 0, 0, My.Resources.GlobalAPBGroups))
                 subReadGAPB()
             End If
@@ -170,13 +170,13 @@ Partial Public Class frmMain
                 glistMessageForServer.Add(Communication.enumMasterPOSTS.AllowClientConnectionUpdate)
                 frmKomunikacija.fnSendCommandToServer()
             Catch ex As Exception
-                subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, enumSystemEvents.ClientComponentError, "", "", enumClientErrors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), enumSystemEventTypes.Exception)
+                subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
             End Try
 
             ' The event timer starts last, after the trees and server messages are in place.
             frmKomunikacija.tmrEvents.Enabled = True
         Catch ex As Exception
-            subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, enumSystemEvents.ClientComponentError, "", "", enumClientErrors.Exception, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), enumSystemEventTypes.Exception)
+            subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -406,7 +406,7 @@ Partial Public Class frmMain
 
         lblUserEdit.Enabled = gblnLoginDozvoli(2)
 
-        Dim blnEnabaleDemo As Boolean = (MELNEZOLicense <> enumLicence.Demo)
+        Dim blnEnabaleDemo As Boolean = (MELNEZOLicense <> LicenseTypes.Demo)
 
         tsmiWebReport.Enabled = blnEnabaleDemo
         tsmiScheduled_Tasks.Enabled = blnEnabaleDemo

@@ -158,7 +158,7 @@ Public Class frmSistemParameters
 
         ' Demo licences always send the shadow-table flag as off. Otherwise it can be changed only
         ' on an SQL database.
-        If MELNEZOLicense = enMELNEZOLicenseType.MELNEZO_Demo Then
+        If MELNEZOLicense = LicenseTypes.Demo Then
             chbUsersShadowTable.Enabled = False
             chbUsersShadowTable.Checked = False
         Else

@@ -17,7 +17,7 @@ Public Class frmSite
         Me.Text = SiteName
 
         ' Under a trial license, Global Fire cannot be changed.
-        chkGlobalFire.Enabled = (MELNEZOLicense <> License.Trial)
+        chkGlobalFire.Enabled = (MELNEZOLicense <> LicenseTypes.Trial)
     End Sub
 
     Private Sub frmSite_Load(sender As Object, e As EventArgs) Handles MyBase.Load

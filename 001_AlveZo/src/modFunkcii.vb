@@ -419,8 +419,8 @@ Module modFunkcii
                 Return False
         End Select
     End Function
-    Friend Sub subAddEventToTable(ByVal EventTime As Date, ByVal Device As String, ByVal Event1 As String, ByVal EventID As Integer, ByVal User As String, ByVal ID As String, _
-                               ByVal RowBackColor As Integer, ByVal RowForeColor As Integer, ByVal DeviceTooltip As String, ByVal UserRedBr As Integer, ByVal EventImage() As Byte, ByVal Camera As Integer)
+    Friend Sub subAddEventToTable(ByVal EventTime As Date, ByVal Device As String, ByVal Event1 As String, ByVal EventID As Integer, Optional ByVal User As String = "", Optional ByVal ID As String = "", _
+                               Optional ByVal RowBackColor As Integer = LogType.Information_Not_Important, Optional ByVal RowForeColor As Integer = -16777216, Optional ByVal DeviceTooltip As String = "", Optional ByVal UserRedBr As Integer = 0, Optional ByVal EventImage() As Byte = Nothing, Optional ByVal Camera As Integer = 0)
         Dim drNew = gdtLiveEvents.NewRow
         drNew.Item("colLocalTime") = Now
         drNew.Item("colEventTime") = EventTime

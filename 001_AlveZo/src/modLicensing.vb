@@ -3,9 +3,19 @@ Imports AlveZo.modFunkcii
 Imports AlveZo.modVarijabli
 
 Module modLicensing
+    ''' <summary>
+    ''' Free and Full are the levels this client sets (DefineLicense); the others are the levels
+    ''' other versions of the product compare against, never set here.
+    ''' </summary>
     Friend Enum LicenseTypes
         Free
         Full
+        Demo
+        Trial
+        Basic
+        Lite
+        AccessControl
+        Guard_Panels
     End Enum
     ''' <summary>
     ''' Zero means no dongle was detected.

@@ -85,7 +85,43 @@ Module modProtocol
         Reader = 4
         Input = 5
         Output = 6
+        Site = 50
+        Area = 51
         GAPB = 55
+        Map = 60
+    End Enum
+
+    ''' <summary>
+    ''' Vtoriot bajt na komandite od klientot za vrata (3), izlez (6), site (50), area (51), GAPB (55), mapa (60).
+    ''' </summary>
+    Friend Enum ControlKomande As Byte
+        Open = 12
+        BlockDoorTemp = 13
+        UnblockDoorTemp = 14
+    End Enum
+    Friend Enum FreeOutputKomande As Byte
+        Activate = 15
+        Enable = 16
+        Disable = 17
+        SetOn = 102
+        SetOff = 103
+    End Enum
+    Friend Enum SiteKomande As Byte
+        Remove = 3
+        RiseFire = 91
+        ResetFire = 92
+    End Enum
+    Friend Enum AreaKomande As Byte
+        Remove = 3
+    End Enum
+    Friend Enum MapKomande As Byte
+        Remove = 3
+    End Enum
+    Friend Enum GAPBKomande As Byte
+        Remove = 3
+        Enable = 94
+        Disable = 95
+        ResetAlarm = 96
     End Enum
 
     ''' <summary>

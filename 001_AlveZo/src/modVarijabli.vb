@@ -22,6 +22,73 @@ Module modVarijabli
     Friend gstrControllerType As String
     Friend gstrReport As String
     Friend gintPortalConfig As Integer
+    Friend gstrCommand As String
+
+    ''' <summary>
+    ''' First byte 1 (portal) and second byte 60 of the command that starts or stops polling a portal.
+    ''' </summary>
+    Friend Const grspMasterCommands As Byte = 1
+    Friend Const sccStartStopPullingPortal As Byte = 60
+
+    ''' <summary>
+    ''' Second byte of the server's messages 253 (hardware communication), 60 (maps) and 55 (GAPB).
+    ''' </summary>
+    Friend Enum EventServer As Byte
+        MapADDED = 1
+        GAPBADDED = 1
+        MapCHANGED = 2
+        GAPBCHANGED = 2
+        MapDELETED = 3
+        GAPBDELETED = 3
+        HardwareCommunicationSTART = &H55
+        HardwareCommunicationSTOP = &H56
+        GAPBENABLED = 94
+        GAPBDISABLED = 95
+        GAPBStatusCHANGED_RUN = 96
+        GAPBStatusCHANGED_STOP = 97
+        GAPBStatusCHANGED_HALF = 98
+        MapDUPLICATE_NAME = 252
+    End Enum
+
+    ''' <summary>
+    ''' Output and door actions of a scenario (the server's command bytes, 0 none) and the names of
+    ''' the cached user-event files (Servers\name\GetUserEvents.tla, Addevent.tla).
+    ''' </summary>
+    Friend Enum ClientRequest As Byte
+        Failure = 0
+        DoorReleaseLock = 12
+        DoorLock = 13
+        DoorUnlock = 14
+        OutputActivate_Toggle = 15
+        OutputON = 102
+        OutputOFF = 103
+        GetUserEvents = 240
+        Addevent = 241
+    End Enum
+
+    ''' <summary>
+    ''' Event of a door shown on a live map: the server's &amp;HFE/109 door-unlocked message.
+    ''' </summary>
+    Friend Enum enumEventLiveDesignator As Integer
+        Unlock = 109
+    End Enum
+
+    ''' <summary>
+    ''' Requests sent after the trees are built; this server dispatches neither and ignores [0, 0].
+    ''' </summary>
+    Friend Class Communication
+        Friend Enum enumServerCommands As Byte
+            Synchronization = 0
+            MasterPOSTS = 0
+        End Enum
+        Friend Enum enumSynchronizationCommads As Byte
+            DBVersion = 0
+        End Enum
+        Friend Enum enumMasterPOSTS As Byte
+            AllowClientConnectionUpdate = 0
+        End Enum
+    End Class
+
     Friend gblnOtkazi_Firmware_Uppgrade As Boolean
     Friend gimgUserImage As Image
     ''' <summary>
