@@ -62,7 +62,11 @@ Namespace Global.System.Data.OleDb
                     End If
                 Next
             End If
-            ' Access names a column that two tables share "Table.Column".
+            ' Access names an expression without alias ExprNNNN and a column that two tables share
+            ' "Table.Column".
+            For i As Integer = 0 To intN - 1
+                If marrImina(i).Contains("(") AndAlso fnTipOdIme(mrdrVnatre.GetDataTypeName(i)) Is Nothing Then marrImina(i) = "Expr" & (1000 + i).ToString()
+            Next
             For i As Integer = 0 To intN - 1
                 For j As Integer = 0 To intN - 1
                     If i <> j AndAlso String.Equals(mrdrVnatre.GetName(i), mrdrVnatre.GetName(j), StringComparison.OrdinalIgnoreCase) Then
