@@ -339,6 +339,89 @@ Partial Public Class frmMainID
             Return False
         End Try
     End Function
+    Private Function fnSavePanelControlsToTable(ByVal dtX As DataTable, ByVal spanelX As ShapedPanel) As Boolean
+        ''one row for the side's panel (back colour, background image, Zorder behind its items)
+        ''and one row per item on it, Zorder = the item's index (0 = on top)
+        Try
+            Dim blnFront As Boolean = spanelX Is spanelFront
+            Dim drNew As DataRow
+
+            drNew = dtX.NewRow
+            drNew.Item("Name") = spanelX.Name
+            drNew.Item("FrontSide") = blnFront
+            drNew.Item("Tip") = ControlTypes.ShapedPanel
+            drNew.Item("Left") = spanelX.Left
+            drNew.Item("Top") = spanelX.Top
+            drNew.Item("Width") = spanelX.Width
+            drNew.Item("Height") = spanelX.Height
+            drNew.Item("DisplayText") = spanelX.Tag.ToString
+            drNew.Item("BackColor") = spanelX.BackColor.ToArgb
+            If spanelX.BackgroundImage IsNot Nothing Then
+                drNew.Item("BackgroundImage") = fnImageToBytes(spanelX.BackgroundImage)
+            End If
+            drNew.Item("Zorder") = spanelX.Controls.Count
+            dtX.Rows.Add(drNew)
+
+            For Each ctlX As Control In spanelX.Controls
+                drNew = dtX.NewRow
+                drNew.Item("Name") = ctlX.Name
+                drNew.Item("FrontSide") = blnFront
+                drNew.Item("Left") = ctlX.Left
+                drNew.Item("Top") = ctlX.Top
+                drNew.Item("Width") = ctlX.Width
+                drNew.Item("Height") = ctlX.Height
+                drNew.Item("Zorder") = spanelX.Controls.GetChildIndex(ctlX)
+                drNew.Item("BackColor") = ctlX.BackColor.ToArgb
+                drNew.Item("Expand") = False
+                If TypeOf ctlX Is Label Then
+                    Dim lblX As Label = DirectCast(ctlX, Label)
+                    drNew.Item("Text") = lblX.Text
+                    drNew.Item("FontName") = lblX.Font.Name
+                    drNew.Item("FontSize") = lblX.Font.Size
+                    drNew.Item("FontStyle") = CInt(lblX.Font.Style)
+                    drNew.Item("TextAlign") = CInt(lblX.TextAlign)
+                    drNew.Item("FontForeColor") = lblX.ForeColor.ToArgb
+                End If
+                Select Case True
+                    Case TypeOf ctlX Is DataLabel
+                        Dim lblData As DataLabel = DirectCast(ctlX, DataLabel)
+                        drNew.Item("Tip") = ControlTypes.DataLabel
+                        drNew.Item("DataItem") = lblData.DataItem
+                        drNew.Item("DisplayText") = lblData.DisplayText
+                        drNew.Item("Expand") = lblData.Expand
+                    Case TypeOf ctlX Is DateTimeLabel
+                        Dim lblDate As DateTimeLabel = DirectCast(ctlX, DateTimeLabel)
+                        drNew.Item("Tip") = ControlTypes.DateTimeLabel
+                        drNew.Item("DataItem") = lblDate.DataItem
+                        drNew.Item("DisplayText") = lblDate.DisplayText
+                        drNew.Item("Expand") = lblDate.Expand
+                        drNew.Item("DateTimeFormat") = lblDate.DateTimeFormat
+                        drNew.Item("DateSeparator") = lblDate.DateSeparator
+                        drNew.Item("DateFormat") = lblDate.DateFormat1 & "," & lblDate.DateFormat2 & "," & lblDate.DateFormat3
+                    Case TypeOf ctlX Is TextLabel
+                        drNew.Item("Tip") = ControlTypes.TextLabel
+                        drNew.Item("DisplayText") = DirectCast(ctlX, TextLabel).DisplayText
+                    Case TypeOf ctlX Is DataPictureBox
+                        drNew.Item("Tip") = ControlTypes.DataPictureBox
+                        drNew.Item("DisplayText") = DirectCast(ctlX, DataPictureBox).DisplayText
+                    Case TypeOf ctlX Is FreePictureBox
+                        Dim pbxFree As FreePictureBox = DirectCast(ctlX, FreePictureBox)
+                        drNew.Item("Tip") = ControlTypes.FreePictureBox
+                        drNew.Item("DisplayText") = pbxFree.DisplayText
+                        If pbxFree.BackgroundImage IsNot Nothing Then
+                            drNew.Item("BackgroundImage") = fnImageToBytes(pbxFree.BackgroundImage)
+                        End If
+                    Case Else
+                        Continue For
+                End Select
+                dtX.Rows.Add(drNew)
+            Next
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
     Friend Function fnSerializeDatatable(ByRef tableX As DataTable) As Byte()
         'serialize the passed datatable into an array of bytes
         Try

@@ -138,6 +138,10 @@ Partial Public Class frmMainID
 
         subClearItemPropertiesDisplay()
 
+        ' An auto-sized top panel under Mono stays about four rows high; fixed, it takes the height of all its rows.
+        ToolStripContainer1.TopToolStripPanel.AutoSize = False
+        ToolStripContainer1.TopToolStripPanel.PerformLayout()
+
     End Sub
 #End Region
 
