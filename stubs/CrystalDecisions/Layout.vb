@@ -10,6 +10,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public Column As String = ""       ' column of the printed table
         Public LookupTable As String = ""  ' Column>Table.Field prints Field of the Table row whose RedBr is the value
         Public LookupField As String = ""
+        Public LookupKey As String = "RedBr"  ' Column>Table.Key.Field looks up by Key instead
     End Class
 
     Friend Class TableSpec
@@ -76,9 +77,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
             If intGt >= 0 Then
                 Dim strLookup As String = strSpec.Substring(intGt + 1).Trim()
                 strSpec = strSpec.Substring(0, intGt).Trim()
-                Dim intDot As Integer = strLookup.LastIndexOf("."c)
-                col.LookupTable = strLookup.Substring(0, intDot)
-                col.LookupField = strLookup.Substring(intDot + 1)
+                Dim arrParts() As String = strLookup.Split("."c)
+                col.LookupTable = arrParts(0).Trim()
+                col.LookupField = arrParts(arrParts.Length - 1).Trim()
+                If arrParts.Length > 2 Then col.LookupKey = arrParts(1).Trim()
             End If
             col.Column = strSpec
             Return col
@@ -120,25 +122,36 @@ Namespace CrystalDecisions.CrystalReports.Engine
             For Each tbl As TableSpec In lay.Tables
                 If Not ds.Tables.Contains(tbl.Name) Then Continue For
                 Dim dt As DataTable = ds.Tables(tbl.Name)
-                Dim lstCols = tbl.Columns.Where(Function(c) dt.Columns.Contains(c.Column)).ToList()
+                ' "*" stands for every column of the table not named on its own.
+                Dim lstCols As New List(Of ColumnSpec)
+                For Each col As ColumnSpec In tbl.Columns
+                    If col.Column = "*" Then
+                        For Each dc As DataColumn In dt.Columns
+                            If Not tbl.Columns.Any(Function(c) String.Equals(c.Column, dc.ColumnName, StringComparison.OrdinalIgnoreCase)) Then lstCols.Add(New ColumnSpec With {.Column = dc.ColumnName})
+                        Next
+                    ElseIf dt.Columns.Contains(col.Column) Then
+                        lstCols.Add(col)
+                    End If
+                Next
                 Dim rt As New RenderedTable With {.Name = tbl.Name}
                 For Each col As ColumnSpec In lstCols
                     Dim strCaption As String = ""
                     If col.Caption <> "" AndAlso dicText.ContainsKey(col.Caption) Then strCaption = dicText(col.Caption)
                     rt.Headers.Add(If(strCaption <> "", strCaption, col.Column))
                 Next
-                ' Lookups: the row of the named table whose RedBr equals the value.
+                ' Lookups: the row of the named table whose key column (RedBr unless named) equals the value.
                 Dim dicLookups As New Dictionary(Of String, Dictionary(Of String, DataRow))
                 For Each col As ColumnSpec In lstCols
-                    If col.LookupTable = "" OrElse dicLookups.ContainsKey(col.LookupTable) Then Continue For
+                    Dim strLookup As String = col.LookupTable & "." & col.LookupKey
+                    If col.LookupTable = "" OrElse dicLookups.ContainsKey(strLookup) Then Continue For
                     Dim dic As New Dictionary(Of String, DataRow)
-                    If ds.Tables.Contains(col.LookupTable) AndAlso ds.Tables(col.LookupTable).Columns.Contains("RedBr") Then
+                    If ds.Tables.Contains(col.LookupTable) AndAlso ds.Tables(col.LookupTable).Columns.Contains(col.LookupKey) Then
                         For Each dr As DataRow In ds.Tables(col.LookupTable).Rows
-                            Dim strKey As String = fnFormat(dr("RedBr"))
+                            Dim strKey As String = fnFormat(dr(col.LookupKey))
                             If Not dic.ContainsKey(strKey) Then dic(strKey) = dr
                         Next
                     End If
-                    dicLookups(col.LookupTable) = dic
+                    dicLookups(strLookup) = dic
                 Next
                 For Each dr As DataRow In dt.Rows
                     If dr.RowState = DataRowState.Deleted Then Continue For
@@ -148,7 +161,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                         Dim obj As Object = dr(col.Column)
                         If col.LookupTable <> "" Then
                             Dim drLookup As DataRow = Nothing
-                            If dicLookups(col.LookupTable).TryGetValue(fnFormat(obj), drLookup) AndAlso drLookup.Table.Columns.Contains(col.LookupField) Then
+                            If dicLookups(col.LookupTable & "." & col.LookupKey).TryGetValue(fnFormat(obj), drLookup) AndAlso drLookup.Table.Columns.Contains(col.LookupField) Then
                                 obj = drLookup(col.LookupField)
                             End If
                         End If
