@@ -235,33 +235,33 @@ Partial Public Class frmKomunikacija
                     Dim listControllerUpdate As New List(Of Integer)
                     Dim listReaderdUpdate As New List(Of Integer)
                     Dim boolFound As Boolean
-                    For Each update In listPendingUpdates
+                    For Each pendingUpdate In listPendingUpdates
                         boolFound = False
                         ' Tasks below 100 are counted per controller, 100 and above per reader.
-                        If update.Task < 100 Then
+                        If pendingUpdate.Task < 100 Then
                             ' Both lists are flat pairs of id and count, so the search steps by 2
                             ' and only even indexes hold ids. Updates for controllers 5, 5 and 7
                             ' give {5, 2, 7, 1}.
                             For i = 0 To listControllerUpdate.Count - 1 Step +2
-                                If update.Controller_or_Reader = listControllerUpdate(i) Then
+                                If pendingUpdate.Controller_or_Reader = listControllerUpdate(i) Then
                                     listControllerUpdate(i + 1) += 1
                                     boolFound = True
                                     Exit For
                                 End If
                             Next
                             If Not boolFound Then
-                                listControllerUpdate.AddRange(New Integer() {update.Controller_or_Reader, 1})
+                                listControllerUpdate.AddRange(New Integer() {pendingUpdate.Controller_or_Reader, 1})
                             End If
                         Else
                             For i = 0 To listReaderdUpdate.Count - 1 Step +2
-                                If update.Controller_or_Reader = listReaderdUpdate(i) Then
+                                If pendingUpdate.Controller_or_Reader = listReaderdUpdate(i) Then
                                     listReaderdUpdate(i + 1) += 1
                                     boolFound = True
                                     Exit For
                                 End If
                             Next
                             If Not boolFound Then
-                                listReaderdUpdate.AddRange(New Integer() {update.Controller_or_Reader, 1})
+                                listReaderdUpdate.AddRange(New Integer() {pendingUpdate.Controller_or_Reader, 1})
                             End If
                         End If
                     Next

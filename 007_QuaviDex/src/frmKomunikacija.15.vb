@@ -221,10 +221,10 @@ Partial Public Class frmKomunikacija
                                     Next
                                     For Each TReader In listReaders
                                         rowReader = modDatabase.gdtReaders.Rows.Find(TReader)
-                                        ' Only readers whose Type passes fnIsBiometryWithUsers get
+                                        ' Only readers whose Type passes fnIsBiometryNOT_FOC get
                                         ' task 100. Other readers are served through their
                                         ' controller's task 1.
-                                        If Not IsNothing(rowReader) AndAlso modFunkcii.fnIsBiometryWithUsers(CInt(rowReader("Type"))) Then
+                                        If Not IsNothing(rowReader) AndAlso modFunkcii.fnIsBiometryNOT_FOC(CInt(rowReader("Type"))) Then
                                             For Each rowUser As DataRow In rowsUsers
                                                 TUser = CUInt(rowUser("RedBr"))
                                                 TID = CUInt(rowUser("ID"))
@@ -319,14 +319,14 @@ Partial Public Class frmKomunikacija
             Dim dateDen As Date = DateSerial(BitConverter.ToInt32(modVarijabli.garrCommandFromClient, 6), modVarijabli.garrCommandFromClient(10), modVarijabli.garrCommandFromClient(11))
             Using dtNastani As New DataTable
                 Dim arrData As Byte()
-                Select Case modVarijabli.gstrDBType
+                Select Case gstrDBType
                     Case "Access"
                         ' One Access file per month, named year then two-digit month. For example,
                         ' March 2024 gives "2024 03.accdb". On first use it is copied from the
                         ' Nastani.accdb template.
-                        Dim strFile As String = modVarijabli.gstrDatabasePath & dateDen.Year.ToString() & " " & Format(dateDen.Month, "00") & ".accdb"
+                        Dim strFile As String = gstrDatabasePath & dateDen.Year.ToString() & " " & Format(dateDen.Month, "00") & ".accdb"
                         If Not My.Computer.FileSystem.FileExists(strFile) Then
-                            My.Computer.FileSystem.CopyFile(modVarijabli.gstrDatabasePath & "Nastani.accdb", strFile)
+                            My.Computer.FileSystem.CopyFile(gstrDatabasePath & "Nastani.accdb", strFile)
                         End If
                         modDatabase.gaccConnectionNastaniManual.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFile & ";Jet OLEDB:Database Password=DB_PASSWORD"
                         ' Access needs #M/d/yyyy# literals and SQL Server gets yyyy-MM-dd strings.
@@ -404,11 +404,11 @@ Partial Public Class frmKomunikacija
             Dim i As Integer
             Using dtNastani As New DataTable
                 Dim arrData As Byte()
-                Select Case modVarijabli.gstrDBType
+                Select Case gstrDBType
                     Case "Access"
-                        Dim strFile As String = modVarijabli.gstrDatabasePath & dateDen.Year.ToString() & " " & Format(dateDen.Month, "00") & ".accdb"
+                        Dim strFile As String = gstrDatabasePath & dateDen.Year.ToString() & " " & Format(dateDen.Month, "00") & ".accdb"
                         If Not My.Computer.FileSystem.FileExists(strFile) Then
-                            My.Computer.FileSystem.CopyFile(modVarijabli.gstrDatabasePath & "Nastani.accdb", strFile)
+                            My.Computer.FileSystem.CopyFile(gstrDatabasePath & "Nastani.accdb", strFile)
                         End If
                         modDatabase.gaccConnectionNastaniManual.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFile & ";Jet OLEDB:Database Password=DB_PASSWORD"
                         modDatabase.fnSetdaNastaniManual("SELECT RedBr, Vreme, Nastan, Citac, ID FROM Nastani WHERE (Korisnik = " & intUser.ToString() & ") AND (Vreme BETWEEN #" & dateDen.Date.ToString("M/d/yyyy", CultureInfo.InvariantCulture) & " 00:00:00# AND #" & dateDen.Date.ToString("M/d/yyyy", CultureInfo.InvariantCulture) & " 23:59:59#) ORDER BY Vreme")

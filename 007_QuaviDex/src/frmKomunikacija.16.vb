@@ -195,7 +195,7 @@ Partial Public Class frmKomunikacija
                                 For Each rowReader As DataRow In gdtReaders.Rows
 
                                     '// za biometro
-                                    If fnIsBiometryWithUsers(rowReader("Type")) Then
+                                    If fnIsBiometryNOT_FOC(rowReader("Type")) Then
 
                                         If blnChange_w_ID Then
                                             Dim update As New stPendingUpdate
@@ -304,7 +304,7 @@ Partial Public Class frmKomunikacija
                                         For Each rowReader As DataRow In gdtReaders.Rows
 
                                             '// ova se odnesuva samo na biometrija
-                                            If fnIsBiometryWithUsers(rowReader("Type")) Then
+                                            If fnIsBiometryNOT_FOC(rowReader("Type")) Then
                                                 Dim update As New stPendingUpdate
                                                 update.Controller_or_Reader = rowReader("RedBr")
                                                 update.Task = 100
@@ -410,7 +410,7 @@ Partial Public Class frmKomunikacija
                         For Each rowReader As DataRow In gdtReaders.Rows
 
                             '// ova se odnesuva samo na biometrija
-                            If fnIsBiometryWithUsers(rowReader("Type")) Then
+                            If fnIsBiometryNOT_FOC(rowReader("Type")) Then
                                 Dim update1 As New stPendingUpdate
                                 update1.Controller_or_Reader = rowReader("RedBr")
                                 update1.Task = 101 ' delete user foto

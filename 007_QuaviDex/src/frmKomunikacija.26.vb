@@ -154,7 +154,7 @@ Partial Public Class frmKomunikacija
                 Dim intReaderType As Integer = CInt(rowReader("Type"))
 
                 'ovde treba proveriti da li je digitalna ili biometrija ugradjen u kontroler
-                If fnIsBiometryReader(intReaderType) Then
+                If fnIsBiometry(intReaderType) Then
                     ' Reset for each reader so a previous reader's count is not reported for this
                     ' one.
                     intUsersInMemory = 0

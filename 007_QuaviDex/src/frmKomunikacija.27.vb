@@ -151,7 +151,7 @@ userTaskDone:
                         rowReaderTask = gdtReaders.Rows.Find(listPendingUpdates.Item(intCurrentUpdate).Controller_or_Reader)
                         ' Tasks for a missing reader, or for a reader type without users, are
                         ' dropped.
-                        If IsNothing(rowReaderTask) OrElse Not fnIsBiometryWithUsers(rowReaderTask("Type")) Then
+                        If IsNothing(rowReaderTask) OrElse Not fnIsBiometryNOT_FOC(rowReaderTask("Type")) Then
                             listPendingUpdates.RemoveAt(intCurrentUpdate)
                             GoTo nextTry
                         End If

@@ -123,7 +123,7 @@ Partial Public Class frmKomunikacija
 
                             subDatabaseUpdate(gdtUsers, gaccdaUsers, gsqldaUsers)
                             subWriteSistemEvent(intRedBr, 90002, 0, strName, "Server")
-                            garrTablesDate(IndexTable.Users) = dblLastChange
+                            garrTablesDate(enumTableNames.Users) = dblLastChange
                             fnWriteTableChangeDateToFile()
 
                             TUser = CUInt(rowCheckDuplicate.Item("RedBr"))
@@ -164,35 +164,35 @@ Partial Public Class frmKomunikacija
                                     If blnID Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                        stPending.Task = Tasks.User_Delete
+                                        stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID
                                         listPendingUpdates.Add(stPending)
                                     End If
                                     If blnID1 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                        stPending.Task = Tasks.User_Delete
+                                        stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID1
                                         listPendingUpdates.Add(stPending)
                                     End If
                                     If blnID2 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                        stPending.Task = Tasks.User_Delete
+                                        stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID2
                                         listPendingUpdates.Add(stPending)
                                     End If
                                     If blnID3 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                        stPending.Task = Tasks.User_Delete
+                                        stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID3
                                         listPendingUpdates.Add(stPending)
                                     End If
 
                                     Dim stPendingUser As New stPendingUpdate
                                     stPendingUser.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                    stPendingUser.Task = Tasks.User_Add
+                                    stPendingUser.Task = Tasks.AddUserToController
                                     stPendingUser.User_or_ID = TUser
                                     listPendingUpdates.Add(stPendingUser)
                                 Next
@@ -209,22 +209,22 @@ Partial Public Class frmKomunikacija
 
                             If blnID OrElse blnKeyCode OrElse blnBio OrElse blnaccesdata Then
                                 For Each rowDoorReader As DataRow In gdtReaders.Rows
-                                    ' Only readers for which fnIsBiometryWithUsers is true get
+                                    ' Only readers for which fnIsBiometryNOT_FOC is true get
                                     ' user tasks. They receive a delete for ID alone, never for
                                     ' ID1 to ID3.
-                                    If fnIsBiometryWithUsers(CInt(rowDoorReader.Item("Type"))) Then
+                                    If fnIsBiometryNOT_FOC(CInt(rowDoorReader.Item("Type"))) Then
 
                                         If blnID Then
                                             Dim stPending As New stPendingUpdate
                                             stPending.Controller_or_Reader = CInt(rowDoorReader.Item("RedBr"))
-                                            stPending.Task = Tasks.Biometry_User_Delete
+                                            stPending.Task = Tasks.DeleteIDFromBiometry
                                             stPending.User_or_ID = uintID
                                             listPendingUpdates.Add(stPending)
                                         End If
 
                                         Dim stPendingUser As New stPendingUpdate
                                         stPendingUser.Controller_or_Reader = CInt(rowDoorReader.Item("RedBr"))
-                                        stPendingUser.Task = Tasks.Biometry_User_Add
+                                        stPendingUser.Task = Tasks.AddUserToBiometry
                                         stPendingUser.User_or_ID = TUser
                                         listPendingUpdates.Add(stPendingUser)
                                     End If
@@ -292,7 +292,7 @@ Partial Public Class frmKomunikacija
 
                                 subDatabaseUpdate(gdtUsers, gaccdaUsers, gsqldaUsers)
 
-                                garrTablesDate(IndexTable.Users) = dblLastChange
+                                garrTablesDate(enumTableNames.Users) = dblLastChange
                                 fnWriteTableChangeDateToFile()
 
                                 ' The row is looked up again by name to get the RedBr it has after
@@ -307,7 +307,7 @@ Partial Public Class frmKomunikacija
                                     For Each rowDoorController As DataRow In gdtControlers.Rows
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                                        stPending.Task = Tasks.User_Add
+                                        stPending.Task = Tasks.AddUserToController
                                         stPending.User_or_ID = TUser
                                         listPendingUpdates.Add(stPending)
                                     Next
@@ -324,10 +324,10 @@ Partial Public Class frmKomunikacija
                                     ' biometric data.
                                     If blnBio Then
                                         For Each rowDoorReader As DataRow In gdtReaders.Rows
-                                            If fnIsBiometryWithUsers(CInt(rowDoorReader.Item("Type"))) Then
+                                            If fnIsBiometryNOT_FOC(CInt(rowDoorReader.Item("Type"))) Then
                                                 Dim stPendingUser As New stPendingUpdate
                                                 stPendingUser.Controller_or_Reader = CInt(rowDoorReader.Item("RedBr"))
-                                                stPendingUser.Task = Tasks.Biometry_User_Add
+                                                stPendingUser.Task = Tasks.AddUserToBiometry
                                                 stPendingUser.User_or_ID = TUser
                                                 listPendingUpdates.Add(stPendingUser)
                                             End If
@@ -409,28 +409,28 @@ Partial Public Class frmKomunikacija
                     For Each rowDoorController As DataRow In gdtControlers.Rows
                         Dim stPending As New stPendingUpdate
                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
-                        stPending.Task = Tasks.User_Delete
+                        stPending.Task = Tasks.DeleteIDFromController
                         stPending.User_or_ID = uintID
                         listPendingUpdates.Add(stPending)
 
                         If uintID1 Then
                             Dim stPending1 As New stPendingUpdate
                             stPending1.Controller_or_Reader = stPending.Controller_or_Reader
-                            stPending1.Task = Tasks.User_Delete
+                            stPending1.Task = Tasks.DeleteIDFromController
                             stPending1.User_or_ID = uintID1
                             listPendingUpdates.Add(stPending1)
                         End If
                         If uintID2 Then
                             Dim stPending2 As New stPendingUpdate
                             stPending2.Controller_or_Reader = stPending.Controller_or_Reader
-                            stPending2.Task = Tasks.User_Delete
+                            stPending2.Task = Tasks.DeleteIDFromController
                             stPending2.User_or_ID = uintID2
                             listPendingUpdates.Add(stPending2)
                         End If
                         If uintID3 Then
                             Dim stPending3 As New stPendingUpdate
                             stPending3.Controller_or_Reader = stPending.Controller_or_Reader
-                            stPending3.Task = Tasks.User_Delete
+                            stPending3.Task = Tasks.DeleteIDFromController
                             stPending3.User_or_ID = uintID3
                             listPendingUpdates.Add(stPending3)
                         End If
@@ -438,11 +438,11 @@ Partial Public Class frmKomunikacija
                     Next
 
                     For Each rowDoorReader As DataRow In gdtReaders.Rows
-                        If fnIsBiometryWithUsers(CInt(rowDoorReader.Item("Type"))) Then
+                        If fnIsBiometryNOT_FOC(CInt(rowDoorReader.Item("Type"))) Then
 
                             Dim stPending As New stPendingUpdate
                             stPending.Controller_or_Reader = CInt(rowDoorReader.Item("RedBr"))
-                            stPending.Task = Tasks.Biometry_User_Delete
+                            stPending.Task = Tasks.DeleteIDFromBiometry
                             stPending.User_or_ID = uintID
                             listPendingUpdates.Add(stPending)
 

@@ -254,7 +254,7 @@ Partial Public Class frmKomunikacija
             If booleanResetNeeded = True Then
                 ' A reset is sent only to biometry readers, even when a reset column changed on
                 ' another type.
-                If fnIsBiometryReader(rowOldfn("Type")) Then
+                If fnIsBiometry(rowOldfn("Type")) Then
                     subConfigure_Readers(intClient, rowOldfn)
                 End If
             End If
@@ -272,10 +272,10 @@ Partial Public Class frmKomunikacija
         Dim byteTypeN As Integer = rowNew("Type")
         Dim byteTypeO As Integer = rowOld("Type")
         'Da proverime dali prethodniot reader bil Biometrija so korisnici
-        If fnIsBiometryWithUsers(byteTypeO) Then
+        If fnIsBiometryNOT_FOC(byteTypeO) Then
             'prethodniot bil biometrija
             'Dali noviot ne e
-            If Not fnIsBiometryWithUsers(byteTypeN) Then
+            If Not fnIsBiometryNOT_FOC(byteTypeN) Then
                 'da go izbrisheme gistoto task vo listata
                 TReader = rowOld("RedBr")
                 listPendingUpdates.RemoveAll(AddressOf FindTaskByReader)
@@ -283,7 +283,7 @@ Partial Public Class frmKomunikacija
         Else
             'prethodniot ne bil biometrija so korisnici
             'Dali noviot e
-            If fnIsBiometryWithUsers(byteTypeN) Then
+            If fnIsBiometryNOT_FOC(byteTypeN) Then
                 'Da go dodademe task zatoa sto za sekoj korisnik mora da napravime update
                 TReader = rowOld("RedBr")
 
@@ -330,7 +330,7 @@ Partial Public Class frmKomunikacija
 
                     ' A reply goes to the client only for biometry readers with users; other found
                     ' readers get no reply.
-                    If fnIsBiometryWithUsers(rowReader("Type")) Then
+                    If fnIsBiometryNOT_FOC(rowReader("Type")) Then
                         glistMessageForClient.AddRange(BitConverter.GetBytes(CInt(rowReader("RedBr"))))
                         subSendEventToClient(intClientNowLoop)
                     End If
@@ -360,7 +360,7 @@ Partial Public Class frmKomunikacija
                     ' Older tasks for this reader and user are dropped first, so task 101 is the
                     ' only one left queued for them.
                     listPendingUpdates.RemoveAll(AddressOf FindTaskBy_Reader_and_User_or_ID)
-                    If fnIsBiometryWithUsers(rowR("Type")) Then
+                    If fnIsBiometryNOT_FOC(rowR("Type")) Then
                         Dim stPendingUpdateX As New stPendingUpdate
                         stPendingUpdateX.Controller_or_Reader = TReader
                         stPendingUpdateX.Task = 101

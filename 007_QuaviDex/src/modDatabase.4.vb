@@ -87,7 +87,7 @@ Partial Module modDatabase
                     gsqldaFO.InsertCommand.Parameters.Add("@Enable", SqlDbType.Bit, 1, "Enable")
             End Select
 
-            gdtFO.TableName = garrTableNames(OutputTypes.FO)
+            gdtFO.TableName = garrTableNames(enumTableNames.FO)
 
             ' Only the adapter matching gstrDBType is built above, so the fill helper receives
             ' both adapter fields and has to work from the one that was set.
@@ -305,7 +305,7 @@ Partial Module modDatabase
 
             End Select
 
-            gdtOperators.TableName = garrTableNames(OutputTypes.Operators)
+            gdtOperators.TableName = garrTableNames(enumTableNames.Operators)
 
             ' Only the adapter for the active database type was built above.
             If fnDatabaseFill_With_UTC_DateTime(gdtOperators, gaccdaOperators, gsqldaOperators) = False Then Return False

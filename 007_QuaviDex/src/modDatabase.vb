@@ -68,7 +68,6 @@ Partial Module modDatabase
     Friend gaccdaReaders As OleDbDataAdapter
     Friend gaccdaReaderTypes As OleDbDataAdapter
     Friend gaccdaShifts As OleDbDataAdapter
-    Friend gaccdaSistem As OleDbDataAdapter
     Friend gaccdaSites As OleDbDataAdapter
     Friend gaccdaTAShort As OleDbDataAdapter
     Friend gaccdaTZ As OleDbDataAdapter
@@ -90,10 +89,6 @@ Partial Module modDatabase
 
     Friend gsqldaSystemEventsWrite As SqlDataAdapter
 
-    ''' <summary>
-    ''' Holds the parts joined into the SQL Server connection strings in subSetirajConnectionString.
-    ''' </summary>
-    Friend gstSQLDatabase As New stSQLDatabase
 
 
     ''' <summary>
@@ -118,7 +113,6 @@ Partial Module modDatabase
     Friend gdtTZ As New DataTable
     Friend gdtHolidays As New DataTable
     Friend gdtRType As New DataTable
-    Friend gdtSistem As New DataTable
     Friend gdtPrinters As New DataTable
     Friend gdtTasks As New DataTable
     Friend gdtReports As New DataTable
@@ -136,7 +130,6 @@ Partial Module modDatabase
     Friend gsqlConnection As New SqlConnection
     Friend gsqlConnectionWrite As New SqlConnection
     Friend gsqlConnectionNastani As New OleDbConnection
-    Friend gaccConnection As New OleDbConnection
     Friend gaccConnectionNastani As New OleDbConnection
     Friend gaccConnectionNastaniWrite As New OleDbConnection
     Friend gaccConnectionNastaniPrethodenMesec As New OleDbConnection

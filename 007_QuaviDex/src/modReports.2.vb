@@ -454,18 +454,4 @@ Partial Module modReports
         Call subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
 
-    '***** Keep only whole numbers from a comma separated id list *****
-    Private Function fnSafeIdList(ByVal strIds As String) As String
-        ' A Nothing list is returned as Nothing. Otherwise the result keeps only entries that
-        ' Integer.TryParse accepts, rewritten in plain form: " 07,abc,-3" becomes "7,-3" and "abc"
-        ' becomes "".
-        If strIds Is Nothing Then Return Nothing
-        Dim lstIds As New List(Of String)
-        For Each strId As String In Split(strIds, ",")
-            Dim intId As Integer
-            If Integer.TryParse(strId, intId) Then lstIds.Add(intId.ToString)
-        Next
-        Return Join(lstIds.ToArray, ",")
-    End Function
-
 End Module

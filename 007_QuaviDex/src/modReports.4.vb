@@ -215,19 +215,6 @@ Partial Module modReports
         subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
 
-    ''' <summary>
-    ''' Keeps only entries that parse as integers after trimming and writes them back in plain form.
-    ''' Example: "3, 7,x" becomes "3,7". Returns an empty string when none parse.
-    ''' </summary>
-    Private Function fnSafeIdList(ByVal strIds As String) As String
-        Dim lstIds As New List(Of String)
-        For Each strId As String In Split(strIds, ",")
-            Dim intId As Integer
-            If Integer.TryParse(Trim(strId), intId) Then lstIds.Add(intId.ToString)
-        Next
-        Return Join(lstIds.ToArray(), ",")
-    End Function
-
     Private Function fnFilterDenoviVtorMesec(ByVal dateTo As Date) As String
         Dim strFilter As String = ""
         For intDen As Integer = 1 To dateTo.Day

@@ -624,17 +624,4 @@ Partial Module modReports
 #End Region
 #End Region
 
-    ''' <summary>
-    ''' Rebuilds a comma separated list of numeric ids so that only whole numbers reach the SQL text
-    ''' </summary>
-    Private Function fnSafeIdList(ByVal strIds As String) As String
-        ' Each item is trimmed and parsed as a Long, so " 7, 012" becomes "7,12". An empty list,
-        ' an empty item, non-numeric text or a value beyond the Long range throws, and the calling
-        ' report catches it.
-        Dim lstIds As New List(Of String)
-        For Each strId As String In Split(strIds, ",")
-            lstIds.Add(Long.Parse(Trim(strId), NumberStyles.Integer, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture))
-        Next
-        Return Join(lstIds.ToArray, ",")
-    End Function
 End Module

@@ -25,7 +25,6 @@ Module modVarijabli
 
     Friend gstrSoftwareTitle As String
     Friend gcolorTitle As System.Drawing.Color
-    Friend gstrDBType As String
 
 #Region "Definicii za tabelite"
     'ControllerType
@@ -232,7 +231,6 @@ Module modVarijabli
     Friend gdsReport As DataSet
 
     Friend gstrDBNastani As String
-    Friend gstrDatabasePath As String
 
     Friend gintPortal As Integer
     Friend gstrPortalIP As String

@@ -1,0 +1,129 @@
+''' <summary>
+''' Konstanti na serverot: sostojbi na vrati, vlezovi, izlezi i site (vrednostite na sostojbite se
+''' kodovite na nastanite od kontrolerot), indeksite na tabelite vo garrTableNames, tipovite na
+''' promenite vo UsersShadow, video sistemite i odredistata na izvestaite.
+''' </summary>
+Module modConstants
+
+    ''' <summary>Nastani 128-133 za vratata (132 e AutoUnlocked vo LockStatus).</summary>
+    Friend Enum DoorStatus As Byte
+        Unknown = 0
+        Open = 128
+        ForcedOpen = 129
+        LeftOpen_Alarm1 = 130
+        OpenTooLong_Alarm2 = 131
+        Closed = 133
+    End Enum
+
+    Friend Enum LockStatus As Byte
+        Unknown = 0
+        AutoUnlocked = 132
+        Unlocked = 136
+        Blocked = 137
+        Locked = 138
+    End Enum
+
+    ''' <summary>Alarmot na vratata, so kodot na nastanot sto go postavil (Normal = Closed).</summary>
+    Friend Enum DoorAlarm As Byte
+        ForcedOpen = 129
+        LeftOpen_Alarm1 = 130
+        OpenTooLong_Alarm2 = 131
+        Normal = 133
+    End Enum
+
+    Friend Enum InputState As Byte
+        Unknown = 0
+        InputON = 134
+        InputOFF = 135
+        FireON = 180
+        FireOFF = 181
+    End Enum
+
+    Friend Enum OutputState As Byte
+        Unknown = 0
+        OutputON = 139
+        OutputOFF = 140
+        Disabled = 142
+        AlternateOFF_State2 = 143
+        AlternateON_State4 = 149
+    End Enum
+
+    ''' <summary>FireState na site: 0-2 bez pozar, 253-255 pozar, 128 nepostaveno.</summary>
+    Friend Enum Site_FireState As Byte
+        FireOFFByInput = 0
+        FireOFFByOperator = 1
+        FireStateUnknown = 128
+        FireONByOperator = 253
+        FireONBySystem = 254
+        FireONByInput = 255
+    End Enum
+
+    ''' <summary>Bajtot na baranjeto za globalen pozar (komanda 63) pri start i stop na pozarot.</summary>
+    Friend Enum Diagnostic_Cause As Byte
+        FireON = 176
+        FireOFF = 177
+    End Enum
+
+    ''' <summary>LastChange vo UsersShadow (odgovorite 199, 299, 399).</summary>
+    Friend Enum LastChange_Types As Byte
+        Insert = 1
+        Update = 2
+        Delete = 3
+    End Enum
+
+    ''' <summary>Indeksite na garrTableNames (large-data baranjeto 20/n).</summary>
+    Friend Enum enumTableNames
+        AL = 0
+        Areas
+        Controllers
+        Department
+        Doors
+        FI
+        FO
+        HolidaysTA
+        Operators
+        Portals
+        Printers
+        Readers
+        Reports
+        Shifts
+        Sistem
+        Sites
+        Tasks
+        Users
+        Wiegand
+        Workgroups
+        Events
+        TAEvents
+        UsersLocation
+        Maps
+        MapDetails
+        RType
+        DesktopRType
+        GAPB
+        Scenarios
+        VideoSystems
+        Cameras
+    End Enum
+
+    ''' <summary>
+    ''' SType na video sistemite na koi serverot im gi prakja nastanite (api/createEvent). Konstanti,
+    ''' bidejki se spojuvaat kako broevi vo filterot "SType IN (...)".
+    ''' </summary>
+    Friend Class EDeviceList
+        Friend Const Videosistem As Integer = 5
+        Friend Const XProtectSMC As Integer = 6
+    End Class
+
+    ''' <summary>Kade odi izvestajot: 3 zakazani zadaci (datoteka), 4 klientot (large-data).</summary>
+    Friend Enum ReportDestination
+        Printer = 1
+        Email = 2
+        Screen = 3
+        Client = 4
+    End Enum
+    Friend Const reDestPrinter As Integer = ReportDestination.Printer
+    Friend Const reDestEmail As Integer = ReportDestination.Email
+    Friend Const reDestScreen As Integer = ReportDestination.Screen
+
+End Module
