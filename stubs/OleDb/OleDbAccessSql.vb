@@ -20,7 +20,8 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Access SQL to SQLite SQL, outside 'text' and [names]: #date# literals become 'yyyy-MM-dd
-        ''' HH:mm:ss' text, and @name parameter marks become "?" (Access binds both by position).
+        ''' HH:mm:ss' text, and @name parameter marks become "?" (Access binds both by position);
+        ''' [Table.Column] becomes [Table].[Column].
         ''' </summary>
         Friend Shared Function fnTranslate(strSql As String) As String
             If strSql Is Nothing Then Return ""
@@ -29,11 +30,16 @@ Namespace Global.System.Data.OleDb
             Do While i < strSql.Length
                 Dim c As Char = strSql(i)
                 Select Case c
-                    Case "'"c, "["c
-                        Dim chKraj As Char = If(c = "'"c, "'"c, "]"c)
-                        Dim j As Integer = strSql.IndexOf(chKraj, i + 1)
+                    Case "'"c
+                        Dim j As Integer = strSql.IndexOf("'"c, i + 1)
                         If j < 0 Then j = strSql.Length - 1
                         sb.Append(strSql, i, j - i + 1)
+                        i = j + 1
+                    Case "["c
+                        ' Access reads [Table.Column] as the column of that table.
+                        Dim j As Integer = strSql.IndexOf("]"c, i + 1)
+                        If j < 0 Then j = strSql.Length - 1
+                        sb.Append("["c).Append(strSql.Substring(i + 1, j - i - 1).Replace(".", "].[")).Append("]"c)
                         i = j + 1
                     Case "#"c
                         Dim j As Integer = strSql.IndexOf("#"c, i + 1)
