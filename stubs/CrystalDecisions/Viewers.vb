@@ -17,6 +17,7 @@ Namespace CrystalDecisions.Windows.Forms
 
         Public Sub New()
             Controls.Add(txtReport)
+            AddHandler txtReport.GotFocus, Sub() txtReport.Select(0, 0)
         End Sub
 
         Public Property ActiveViewIndex As Integer = -1
