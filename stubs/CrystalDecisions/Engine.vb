@@ -76,10 +76,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Function
 
         Public Sub ExportToDisk(ByVal formatType As ExportFormatType, ByVal fileName As String)
-            Dim strPath As String = ReportLayout.fnLocalPath(fileName)
-            Dim strDir As String = Path.GetDirectoryName(strPath)
-            If strDir <> "" AndAlso Not Directory.Exists(strDir) Then Directory.CreateDirectory(strDir)
-            ReportWriter.subWrite(fnRender(), formatType, strPath)
+            ReportWriter.subWrite(fnRender(), formatType, ReportLayout.fnLocalPath(fileName))
         End Sub
 
         ''' <summary>Prints the text form of the report through a PrintDocument on PrintOptions.PrinterName. Pages 0 to 0 print all pages.</summary>
