@@ -37,18 +37,7 @@ Friend NotInheritable Class SqlPrevod
             Dim c As Char = strSql(i)
             If c = "'"c OrElse c = "["c OrElse c = """"c Then
                 Dim cKraj As Char = If(c = "["c, "]"c, c)
-                Dim j As Integer = i + 1
-                Do While j < strSql.Length
-                    If strSql(j) = cKraj Then
-                        If j + 1 < strSql.Length AndAlso strSql(j + 1) = cKraj Then
-                            j += 1
-                        Else
-                            Exit Do
-                        End If
-                    End If
-                    j += 1
-                Loop
-                j = Math.Min(j, strSql.Length - 1)
+                Dim j As Integer = Math.Min(fnKrajNaNavodnik(strSql, i + 1, cKraj), strSql.Length - 1)
                 sb.Append(strSql, i, j - i + 1)
                 i = j + 1
             ElseIf c = "-"c AndAlso i + 1 < strSql.Length AndAlso strSql(i + 1) = "-"c Then
@@ -74,6 +63,21 @@ Friend NotInheritable Class SqlPrevod
         Return lst
     End Function
 
+    ''' <summary>The index of the quote that closes text begun before j (a doubled quote stays inside).</summary>
+    Private Shared Function fnKrajNaNavodnik(s As String, j As Integer, cKraj As Char) As Integer
+        Do While j < s.Length
+            If s(j) = cKraj Then
+                If j + 1 < s.Length AndAlso s(j + 1) = cKraj Then
+                    j += 1
+                Else
+                    Exit Do
+                End If
+            End If
+            j += 1
+        Loop
+        Return j
+    End Function
+
     Private Shared Sub subDodadi(lst As List(Of String), sb As StringBuilder)
         Dim s As String = sb.ToString().Trim()
         If s <> "" Then lst.Add(s)
@@ -94,18 +98,7 @@ Friend NotInheritable Class SqlPrevod
                 t.V = Vid.Prazno : t.T = " "
             ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso j < s.Length AndAlso s(j) = "'"c AndAlso (i = 0 OrElse Not (Char.IsLetterOrDigit(s(i - 1)) OrElse s(i - 1) = "_"c))) Then
                 Dim intPocetok As Integer = If(c = "'"c, i, i + 1)
-                j = intPocetok + 1
-                Do While j < s.Length
-                    If s(j) = "'"c Then
-                        If j + 1 < s.Length AndAlso s(j + 1) = "'"c Then
-                            j += 1
-                        Else
-                            Exit Do
-                        End If
-                    End If
-                    j += 1
-                Loop
-                j = Math.Min(j + 1, s.Length)
+                j = Math.Min(fnKrajNaNavodnik(s, intPocetok + 1, "'"c) + 1, s.Length)
                 t.V = Vid.Tekst : t.T = s.Substring(intPocetok, j - intPocetok)
             ElseIf c = "["c OrElse c = """"c Then
                 Dim cKraj As Char = If(c = "["c, "]"c, """"c)
