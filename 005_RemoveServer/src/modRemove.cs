@@ -25,7 +25,7 @@ namespace RemoveServer
 						scPROSCS.WaitForStatus(ServiceControllerStatus.Stopped, WaitTime);
 					}
 					// Remove Executable to Service
-					Process.Start("\"" + My.MyProject.Application.Info.DirectoryPath + "\\nssm.exe\"", "remove PROSCS confirm");
+					Process.Start(My.MyProject.Application.Info.DirectoryPath + "\\nssm.exe", "remove PROSCS confirm");
 				}
 				// Every path, found or not, success or failure, ends with exit code 0; nssm is
 				// started without waiting.

@@ -31,7 +31,7 @@ namespace StartServer
 				{
 					// The service is registered under the name PROSCS, the same name
 					// fnServiceExist matches and the controller is built from.
-					Process.Start("\"" + StartServer.My.MyProject.Application.Info.DirectoryPath + "\\nssm.exe\"", "install PROSCS \"" + StartServer.My.MyProject.Application.Info.DirectoryPath + "\\MELNEZO Server.exe\"");
+					Process.Start(StartServer.My.MyProject.Application.Info.DirectoryPath + "\\nssm.exe", "install PROSCS \"" + StartServer.My.MyProject.Application.Info.DirectoryPath + "\\MELNEZO Server.exe\"");
 					DateTime t = DateAndTime.Now;
 					bool flag;
 					// Busy-polls with no sleep until the service appears or more than nine whole
