@@ -76,7 +76,7 @@ Namespace Global.System.Data.OleDb
             Return New OleDbParameter()
         End Function
 
-        Partial Private Sub subExcelExecute(ByRef rdrRezultat As DbDataReader)
+        Partial Private Sub subExcelExecute(ByRef rdrRezultat As DbDataReader, ByRef intZafateni As Integer)
         End Sub
 
         ''' <summary>The SQLite command for this statement with its parameters bound by position.</summary>
@@ -104,9 +104,10 @@ Namespace Global.System.Data.OleDb
             If mconConnection Is Nothing Then Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized.")
             If mconConnection.State <> ConnectionState.Open Then Throw New InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.")
             Dim rdrVnatre As DbDataReader = Nothing
+            Dim intZafateni As Integer = -1
             Try
                 If mconConnection.ExcelWorkbook IsNot Nothing Then
-                    subExcelExecute(rdrVnatre)
+                    subExcelExecute(rdrVnatre, intZafateni)
                 Else
                     rdrVnatre = fnSqliteCommand().ExecuteReader(behavior And Not (CommandBehavior.CloseConnection Or CommandBehavior.SequentialAccess))
                 End If
@@ -114,7 +115,7 @@ Namespace Global.System.Data.OleDb
                 Throw New OleDbException(ex.Message, ex)
             End Try
             If rdrVnatre Is Nothing Then Throw New OleDbException("The Microsoft Access database engine could not find the object in '" & CommandText & "'.", Nothing)
-            Return New OleDbDataReader(rdrVnatre, If((behavior And CommandBehavior.CloseConnection) <> 0, mconConnection, Nothing))
+            Return New OleDbDataReader(rdrVnatre, If((behavior And CommandBehavior.CloseConnection) <> 0, mconConnection, Nothing), intZafateni)
         End Function
 
         Public Overrides Function ExecuteNonQuery() As Integer

@@ -20,9 +20,14 @@ Namespace Global.System.Data.OleDb
 
         Private Shared ReadOnly mregDatum As New Regex("^\d{4}-\d{2}-\d{2}( \d{2}:\d{2}:\d{2}(\.\d+)?)?$")
 
-        Friend Sub New(rdrVnatre As DbDataReader, conZatvori As OleDbConnection)
+        Private ReadOnly mintZafateni As Integer
+
+        ''' <param name="intZafateni">Rows a statement changed when the inner reader cannot tell
+        ''' (Excel sheets); -1 takes the inner reader's count.</param>
+        Friend Sub New(rdrVnatre As DbDataReader, conZatvori As OleDbConnection, intZafateni As Integer)
             mrdrVnatre = rdrVnatre
             mconZatvori = conZatvori
+            mintZafateni = intZafateni
             subPripremi()
         End Sub
 
@@ -233,6 +238,7 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides ReadOnly Property RecordsAffected As Integer
             Get
+                If mintZafateni >= 0 Then Return mintZafateni
                 Return mrdrVnatre.RecordsAffected
             End Get
         End Property
