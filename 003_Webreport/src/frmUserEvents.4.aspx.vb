@@ -496,14 +496,6 @@ Partial Public Class frmUserEvents
 
     End Function
 
-    Private Function fnSqlNumber(ByVal strValue As String) As String
-        Dim lngValue As Long
-        If Long.TryParse(strValue, lngValue) Then
-            Return lngValue.ToString()
-        End If
-        Return "NULL"
-    End Function
-
     Friend Sub subSetdaNastani(ByVal strFilter As String)
         Select Case strDBType
             Case "Access"

@@ -648,17 +648,4 @@ Partial Public Class frmUserEvents
         txtCalendarTo_CalendarExtender.SelectedDate = DateTime.Parse(txtCalendarTo.Text, System.Globalization.CultureInfo.InvariantCulture)
     End Sub
 
-    ''' <summary>
-    ''' Only text that Long.TryParse accepts is put into SQL, normalized (" 007" becomes "7").
-    ''' Anything else becomes NULL, and "= NULL" matches no rows, so a bad selection gives an empty
-    ''' report instead of a broken query.
-    ''' </summary>
-    Private Function fnSqlNumber(strValue As String) As String
-        Dim lngValue As Long
-        If Long.TryParse(strValue, lngValue) Then
-            Return lngValue.ToString
-        End If
-        Return "NULL"
-    End Function
-
 End Class
