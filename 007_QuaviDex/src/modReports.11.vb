@@ -671,22 +671,4 @@ Partial Module modReports
         End Try
     End Function
 
-    ''' <summary>
-    ''' Keeps only the comma-separated items that parse as Long and rewrites them in canonical form
-    ''' joined by ", ". Example: " 12, x,007, -3" gives "12, 7, -3". Empty input or no numeric item
-    ''' gives an empty string. Duplicates are kept.
-    ''' </summary>
-    Private Function fnSafeIdList(ByVal strList As String) As String
-        Dim lstIds As New List(Of String)
-        For Each strItem In Split(strList, ",")
-            Dim lngId As Long
-            ' Long.TryParse with default styles allows surrounding spaces and a leading sign but
-            ' no thousands separators or decimals.
-            If Long.TryParse(Trim(strItem), lngId) Then
-                lstIds.Add(lngId.ToString)
-            End If
-        Next
-        Return Join(lstIds.ToArray, ", ")
-    End Function
-
 End Module

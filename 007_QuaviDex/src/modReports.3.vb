@@ -15,9 +15,9 @@ Partial Module modReports
         Dim blnShowDetails As Boolean = strReportDetails(1)
         ' These lists are placed straight into DataView filters and SQL IN clauses, so each is
         ' first rebuilt from parsed integers only.
-        Dim strCriteria2 As String = fnSafeIntegerList(strReportDetails(3))
-        Dim strCriteria3 As String = fnSafeIntegerList(strReportDetails(4))
-        Dim strCriteria5 As String = fnSafeIntegerList(strReportDetails(6))
+        Dim strCriteria2 As String = fnSafeIdList(strReportDetails(3))
+        Dim strCriteria3 As String = fnSafeIdList(strReportDetails(4))
+        Dim strCriteria5 As String = fnSafeIdList(strReportDetails(6))
         Dim dateMonthEnd As Date = dateFrom.Date
         ' Caps the period at one month. For example, 15/3 to 20/4 becomes 15/3 to 14/4. The period
         ' therefore spans at most two calendar months and at most 31 days.
@@ -211,21 +211,6 @@ Partial Module modReports
         dtTAShort = Nothing
         Call subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
-
-    ''' <summary>
-    ''' Keeps only entries that parse as Integer, written back in canonical form. For example, "
-    ''' 05,x,7" becomes "5,7". Empty or fully invalid input returns "".
-    ''' </summary>
-    Private Function fnSafeIntegerList(ByVal strList As String) As String
-        Dim lstValues As New List(Of String)
-        For Each strValue As String In Split(strList, ",")
-            Dim intValue As Integer
-            If Integer.TryParse(strValue, intValue) Then
-                lstValues.Add(intValue.ToString)
-            End If
-        Next
-        Return Join(lstValues.ToArray, ",")
-    End Function
 
 #End Region 'TAShort
 

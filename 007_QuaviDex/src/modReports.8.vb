@@ -17,7 +17,7 @@ Partial Module modReports
             Dim allUsers As String = allData(3)
             ' Event ids are reduced to whole numbers before splitting. An empty field gives one
             ' empty element, which the loop skips.
-            Dim allEvents As String() = Split(fnSqlSafeIdList(allData(7)), ",")
+            Dim allEvents As String() = Split(fnSafeIdList(allData(7)), ",")
             ' ParseExact with the invariant culture accepts a one- or two-digit month and day and
             ' a 24-hour time. Any other layout throws, and the caller gets Nothing.
             Dim chosenDateTimeFrom As DateTime = DateTime.ParseExact(allData(8), "M/d/yyyy HH:mm", CultureInfo.InvariantCulture)
@@ -55,7 +55,7 @@ Partial Module modReports
                 Select Case allUsers(0).ToString
                     Case "0"
                     Case Else
-                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSqlSafeIdList(allUsers) & "))"
+                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSafeIdList(allUsers) & "))"
                 End Select
             End If
 
@@ -120,7 +120,7 @@ Partial Module modReports
             Dim eventFilter As Boolean = CBool(allData(1))
             Dim timeFilter As Boolean = CBool(allData(2))
             Dim allUsers As String = allData(3)
-            Dim allEvents As String() = Split(fnSqlSafeIdList(allData(7)), ",")
+            Dim allEvents As String() = Split(fnSafeIdList(allData(7)), ",")
             Dim chosenDateTimeFrom As DateTime = DateTime.ParseExact(allData(8), "M/d/yyyy HH:mm", CultureInfo.InvariantCulture)
             Dim chosenDateTimeTo As DateTime = DateTime.ParseExact(allData(9), "M/d/yyyy HH:mm", CultureInfo.InvariantCulture)
             Dim DateFrom As DateTime = DateTime.ParseExact(allData(10), "M/d/yyyy", CultureInfo.InvariantCulture)
@@ -149,7 +149,7 @@ Partial Module modReports
                 Select Case allUsers(0).ToString
                     Case "0"
                     Case Else
-                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSqlSafeIdList(allUsers) & "))"
+                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSafeIdList(allUsers) & "))"
                 End Select
             End If
 
@@ -251,14 +251,14 @@ Partial Module modReports
             If userListDistinct.Count > 0 Then
                 ' The reader ids are sanitised again after de-duplication, because workgroup
                 ' values come from stored text.
-                filterQuery &= " AND Citac IN (" & fnSqlSafeIdList(Join(userListDistinct, ",")) & ")"
+                filterQuery &= " AND Citac IN (" & fnSafeIdList(Join(userListDistinct, ",")) & ")"
             End If
 
             If dataSelection = "User" Then
                 Select Case allUsers(0).ToString
                     Case "0"
                     Case Else
-                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSqlSafeIdList(allUsers) & "))"
+                        filterQuery &= " AND (Nastani.Korisnik IN (" & fnSafeIdList(allUsers) & "))"
                 End Select
             End If
 
@@ -364,7 +364,7 @@ Partial Module modReports
                 Select Case allUsers(0).ToString
                     Case "0"
                     Case Else
-                        filterQuery &= " AND (MasterDetails.Korisnik IN (" & fnSqlSafeIdList(allUsers) & "))"
+                        filterQuery &= " AND (MasterDetails.Korisnik IN (" & fnSafeIdList(allUsers) & "))"
                 End Select
             End If
 
@@ -432,7 +432,7 @@ Partial Module modReports
                 Select Case allUsers(0).ToString
                     Case "0"
                     Case Else
-                        filterQuery &= " AND (MasterDetails.Korisnik IN (" & fnSqlSafeIdList(allUsers) & "))"
+                        filterQuery &= " AND (MasterDetails.Korisnik IN (" & fnSafeIdList(allUsers) & "))"
                 End Select
             End If
 
@@ -463,16 +463,6 @@ Partial Module modReports
         Catch ex As Exception
             Return Nothing
         End Try
-    End Function
-
-    'keeps only whole-number ids of a comma separated list, for use in SQL IN lists
-    Private Function fnSqlSafeIdList(ByVal strIds As String) As String
-        Dim ids As New List(Of String)
-        For Each strId As String In Split(strIds, ",")
-            Dim lngId As Long
-            If Long.TryParse(Trim(strId), NumberStyles.Integer, CultureInfo.InvariantCulture, lngId) Then ids.Add(lngId.ToString(CultureInfo.InvariantCulture))
-        Next
-        Return Join(ids.ToArray, ",")
     End Function
 
 #End Region

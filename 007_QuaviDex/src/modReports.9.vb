@@ -463,4 +463,19 @@ Partial Module modReports
         End If
     End Function
 
+    ''' <summary>
+    ''' Turns a comma list into SQL integers. Entries are trimmed, anything not an Int32 is dropped,
+    ''' and duplicates are kept. For example "12, x,7" gives "12,7". With no valid entry the result
+    ''' is "NULL", and IN (NULL) matches no rows.
+    ''' </summary>
+    Private Function fnSafeIdList(strIds As String) As String
+        Dim listIds As New List(Of String)
+        For Each strId As String In Split(strIds, ",")
+            Dim intId As Integer
+            If Integer.TryParse(Trim(strId), intId) Then listIds.Add(intId.ToString)
+        Next
+        If listIds.Count = 0 Then Return "NULL"
+        Return String.Join(",", listIds)
+    End Function
+
 End Module

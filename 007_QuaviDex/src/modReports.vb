@@ -365,7 +365,7 @@ Partial Module modReports
         Dim strCheckedUserDep As String = arrReportParam(3)
         Dim strIDUserDep As String = arrReportParam(4)
         Dim strTAEvent As String = arrReportParam(7)
-        Dim arrTAEvents() As String = Split(fnNumericIdList(strTAEvent), ",")
+        Dim arrTAEvents() As String = Split(fnSafeIdList(strTAEvent), ",")
         ' Implicit String-to-Date conversion uses the current culture.
         Dim datTimeFrom As Date = arrReportParam(8)
         Dim datTimeTo As Date = arrReportParam(9)
@@ -401,7 +401,7 @@ Partial Module modReports
                 Case "0"
                     gstrReportTitle = My.Resources.ResourceManager.GetString("AllUsersReport" & Jazik) & ChrW(13) & ChrW(10)
                 Case Else
-                    strCheckedUserDep = fnNumericIdList(strCheckedUserDep)
+                    strCheckedUserDep = fnSafeIdList(strCheckedUserDep)
                     strFilter = strFilter & " AND (RedBr IN (" & strCheckedUserDep & "))"
                     strTAEvents = strTAEvents & " AND (Nastani.Korisnik IN (" & strCheckedUserDep & "))"
                     'ID filter
@@ -429,7 +429,7 @@ Partial Module modReports
                 Case "0"
                     gstrReportTitle = My.Resources.ResourceManager.GetString("DepartmentReport" & Jazik) & ": " & My.Resources.ResourceManager.GetString("AllDepartments" & Jazik) & ChrW(13) & ChrW(10)
                 Case Else
-                    strIDUserDep = fnNumericIdList(strIDUserDep)
+                    strIDUserDep = fnSafeIdList(strIDUserDep)
                     strFilter = strFilter & " AND (Department IN (" & strIDUserDep & "))"
                     Dim arrIDDepartment() As String = Split(strIDUserDep, ",")
                     Dim lstNameDepartment As New List(Of String)
@@ -516,20 +516,5 @@ Partial Module modReports
         gstrReportTitle = gstrReportTitle & fnAddTimeTitle(dateFrom, dateTo, datTimeFrom, datTimeTo, blnRepeat, Jazik)
         subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
-
-    ''' <summary>
-    ''' Keeps only items that parse as integers and rejoins them without spaces: " 3, x,12" gives
-    ''' "3,12", and nothing valid gives "". This keeps the IN lists numeric.
-    ''' </summary>
-    Private Function fnNumericIdList(strList As String) As String
-        Dim lstValues As New List(Of String)
-        Dim intValue As Integer
-        For Each strItem As String In Split(strList, ",")
-            If Integer.TryParse(strItem.Trim(), System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture, intValue) Then
-                lstValues.Add(intValue.ToString(System.Globalization.CultureInfo.InvariantCulture))
-            End If
-        Next
-        Return Join(lstValues.ToArray, ",")
-    End Function
 
 End Module
