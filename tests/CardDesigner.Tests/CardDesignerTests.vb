@@ -21,6 +21,15 @@ Public Class CardDesignerTests
         GetType(frmMainID).GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, value)
     End Sub
 
+    Private Shared Sub subWithCardFile(ByVal act As Action(Of String))
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "cdtest-" & Guid.NewGuid.ToString("N") & ".idcard")
+        Try
+            act(strFile)
+        Finally
+            File.Delete(strFile)
+        End Try
+    End Sub
+
     ' A new designer as the program starts it: constructed and loaded.
     Private Shared Function fnNewDesigner() As frmMainID
         Dim frm As New frmMainID
@@ -97,8 +106,8 @@ Public Class CardDesignerTests
 
     <Fact>
     Public Sub NewLayout_EveryItemKind_SavedAndOpened_ComesBackTheSame()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), "cdtest-" & Guid.NewGuid.ToString("N") & ".idcard")
-        Try
+        subWithCardFile(
+            Sub(strFile)
             Using frm As frmMainID = fnNewDesigner()
                 subDesignEveryKind(frm)
                 frm.tsbuttonLandscape.PerformClick()
@@ -118,15 +127,13 @@ Public Class CardDesignerTests
                     Assert.Equal(Format(Now, "yyyy.MM.dd HH:mm"), lblDate.Text)
                 End Using
             End Using
-        Finally
-            File.Delete(strFile)
-        End Try
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SavedFile_IsTheDesignTable_ThePrintCodeReads()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), "cdtest-" & Guid.NewGuid.ToString("N") & ".idcard")
-        Try
+        subWithCardFile(
+            Sub(strFile)
             Using frm As frmMainID = fnNewDesigner()
                 subDesignEveryKind(frm)
                 frm.tscomboSides.SelectedIndex = 1
@@ -157,9 +164,7 @@ Public Class CardDesignerTests
             Assert.Equal(CInt(FontStyle.Bold), CInt(drName("FontStyle")))
             Assert.Equal(CInt(ContentAlignment.TopCenter), CInt(drName("TextAlign")))
             Assert.Equal(False, dt.Select("Name = 'FreeText_tabBack0'")(0)("FrontSide"))
-        Finally
-            File.Delete(strFile)
-        End Try
+            End Sub)
     End Sub
 
     <Fact>
