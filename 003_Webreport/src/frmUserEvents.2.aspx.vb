@@ -17,7 +17,7 @@ Partial Public Class frmUserEvents
         If Not IsPostBack Then
             ' The ACE OLE DB provider opens NEvents.accdb inside the folder held in
             ' Session("strDir"). This runs on first load only.
-            NEventsConnection.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Session("strDir").ToString & "\NEvents.accdb;"
+            NEventsConnection.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & CStr(Session("strDir")) & "\NEvents.accdb;"
             Session("NEventsConnection") = NEventsConnection
 
             ' A missing session key gives Nothing, and CBool(Nothing) is False, so an expired

@@ -171,7 +171,7 @@ Partial Public Class frmUserEvents
                         ' minute, so 08:00 to 16:30 matches '08:00:00' to '16:30:59'.
                         fnAddTimeFilter += " AND (Format([Nastani.Vreme],'HH:mm:ss') >= '" + strFromHour + ":00') AND (Format([Nastani.Vreme],'HH:mm:ss') <= '" + strToHour + ":59')"
                     Else
-                        fnAddTimeFilter += " AND (Format([Nastani.Vreme],'HH:mm:ss') >= '" + strFromHour + ":00') OR (Format([Nastani.Vreme],'HH:mm:ss') <= '" + strToHour + ":59')"
+                        fnAddTimeFilter += " AND ((Format([Nastani.Vreme],'HH:mm:ss') >= '" + strFromHour + ":00') OR (Format([Nastani.Vreme],'HH:mm:ss') <= '" + strToHour + ":59'))"
                     End If
                 End If
             Case Else
