@@ -237,6 +237,7 @@ Friend Class SqlBaza
         Dim strSqlite As String = SqlPrevod.fnPrevedi(strNaredba, lstIminja)
         Dim mTr As Match = mrgxTransakcija.Match(strNaredba)
         If mTr.Success Then strSqlite = If(mTr.Value.StartsWith("B", StringComparison.OrdinalIgnoreCase), "BEGIN", mTr.Value.ToUpperInvariant())
+        If gblnTrace Then subLog(mstrBaza & ": " & strNaredba & If(strSqlite <> strNaredba, vbLf & "    as: " & strSqlite, ""))
         Dim strPrvo As String = strSqlite.TrimStart().Split({" "c, vbCr(0), vbLf(0), vbTab(0), "("c}, 2)(0).ToUpperInvariant()
         Using cmd As SqliteCommand = fnKonekcija(mstrBaza).CreateCommand()
             cmd.CommandText = strSqlite

@@ -3,7 +3,8 @@
 ' from T-SQL into SQLite SQL and run on one SQLite file per database name (Mono.Data.Sqlite), kept
 ' in the data folder. A database that does not exist yet is made from the schema scripts listed in
 ' Schema.txt of the schema folder.
-'   mono SqlServerStandIn.exe [--port 1433] [--data <folder>] [--schema <folder>]
+'   mono SqlServerStandIn.exe [--port 1433] [--data <folder>] [--schema <folder>] [--trace]
+' --trace writes every statement it runs (as received and as run on SQLite) to the console.
 ' Defaults: port 1433 on 127.0.0.1, data folder "SqlServerData" and schema folder "Database/SQL"
 ' beside this program.
 Imports System.Net
@@ -15,6 +16,7 @@ Module modSqlServer
     Friend gstrDataFolder As String
     Friend gstrSchemaFolder As String
     Friend gintPort As Integer = 1433
+    Friend gblnTrace As Boolean
 
     Function Main(args As String()) As Integer
         Dim strExeFolder As String = AppDomain.CurrentDomain.BaseDirectory
@@ -34,8 +36,10 @@ Module modSqlServer
                 Case "--schema", "-s"
                     gstrSchemaFolder = Path.GetFullPath(strValue)
                     i += 1
+                Case "--trace"
+                    gblnTrace = True
                 Case Else
-                    Console.Error.WriteLine("usage: SqlServerStandIn.exe [--port N] [--data folder] [--schema folder]")
+                    Console.Error.WriteLine("usage: SqlServerStandIn.exe [--port N] [--data folder] [--schema folder] [--trace]")
                     Return 2
             End Select
             i += 1
