@@ -221,6 +221,8 @@ Friend NotInheritable Class SqlPrevod
                     sb.Append("(").Append(fnIzrazi(lst, i + 1, k, lstIminja)).Append(")")
                     i = k + 1
                     Continue Do
+                Case Vid.Tekst
+                    sb.Append(fnDatumLiteral(t.T))
                 Case Vid.Parametar
                     Select Case t.T.ToUpperInvariant()
                         Case "@@IDENTITY" : sb.Append("last_insert_rowid()")
@@ -295,6 +297,19 @@ Friend NotInheritable Class SqlPrevod
         Loop
         If strLimit IsNot Nothing Then sb.Append(" LIMIT ").Append(strLimit)
         Return sb.ToString()
+    End Function
+
+    Private Shared ReadOnly mrgxDatumLiteral As New Text.RegularExpressions.Regex("^'(\d{4}-\d{1,2}-\d{1,2}|\d{1,2}/\d{1,2}/\d{4})( \d{1,2}:\d{2}(:\d{2}(\.\d{1,3})?)?)?'$")
+
+    ''' <summary>
+    ''' A date written as text ('2024-01-05', '1/5/2024 08:00') in the form the files keep dates in,
+    ''' so that it compares with a datetime column as SQL Server converts it ('2024-01-05 00:00:00').
+    ''' </summary>
+    Private Shared Function fnDatumLiteral(strLiteral As String) As String
+        If Not mrgxDatumLiteral.IsMatch(strLiteral) Then Return strLiteral
+        Dim d As Date
+        If Not SqlVrednosti.fnParseDatum(strLiteral.Trim("'"c), d) Then Return strLiteral
+        Return fnNavodnici(SqlVrednosti.fnDatumTekst(d))
     End Function
 
     ''' <summary>A T-SQL function call (name, "(" at n, ")" at k) in SQLite; Nothing to keep it as it is.</summary>
