@@ -55,8 +55,8 @@ Public Class frmDepartment
             ' Message layout: command, DML kind, two-byte payload length, then the compressed row.
             ' Clearing first drops bytes left from any earlier message.
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(SendFromClient.RequestDepartmentDML)
-            glistMessageForServer.Add(DMLClass.AddNew)
+            glistMessageForServer.Add(120)
+            glistMessageForServer.Add(1)
 
             Dim bytes() As Byte = fnSerializeAndCompressDATAROW(rowDB)
             If Not IsNothing(bytes) Then
@@ -93,8 +93,8 @@ Public Class frmDepartment
             If fnHasChangesInDATAROW_PutNULLs(rowDepartment, rowDB) Then
 
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(SendFromClient.RequestDepartmentDML)
-                glistMessageForServer.Add(DMLClass.EditExisting)
+                glistMessageForServer.Add(120)
+                glistMessageForServer.Add(2)
 
                 Dim bytes() As Byte = fnSerializeAndCompressDATAROW(rowDB)
                 If Not IsNothing(bytes) Then
@@ -142,7 +142,7 @@ Public Class frmDepartment
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "departments.html")
         Catch ex As Exception
-            Dim frmNotif As New frmNotification(2, ex.Message, AlertStyles.Danger, True)
+            Dim frmNotif As New frmNotification(2, ex.Message, NotificationDialogType.OK, True)
         End Try
     End Sub
 End Class

@@ -382,8 +382,8 @@ Public Class frmDoor
             ' The message is the command, the table kind, a two-byte length, then the compressed
             ' row.
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(CommandTypes.ChangeDB)
-            glistMessageForServer.Add(ChangeDB_DBDataTypes.DoorsDB)
+            glistMessageForServer.Add(TCPTreeViewImageType.Door)
+            glistMessageForServer.Add(2)
 
             bytes = fnSerializeAndCompressDATAROW(rowDoorNew)
             If Not IsNothing(bytes) Then

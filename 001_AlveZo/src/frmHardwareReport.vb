@@ -58,8 +58,8 @@ Public Class frmHardwareReport
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        subResourcesInitialization(Me, enmFormStyle.NO_STYLE, Me.Name) 'set the control text depends of language settings
-        subResourcesInitialization(Me.components, enmFormStyle.CONTEXT_MENU, Me.Name)
+        subResourcesInitialization(Me, 0, Me.Name) 'set the control text depends of language settings
+        subResourcesInitialization(Me.components, 7, Me.Name)
     End Sub
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click

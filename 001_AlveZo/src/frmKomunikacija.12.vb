@@ -112,9 +112,11 @@ Partial Public Class frmKomunikacija
 
 
                                 'If frmSistemParameters is open
+#If frmSistemParameters_InBuild Then
                                 Dim frmSistemParametersx As frmSistemParameters = frmSistemParameters
                                 If frmSistemParametersx.Visible Then frmSistemParametersx.intUserEditedRedBr = intUserRedBr
                                 frmSistemParametersx = Nothing
+#End If
 
                             End If
 
@@ -249,6 +251,7 @@ Partial Public Class frmKomunikacija
                                 ' the result belongs to a user still being added.
                                 Dim intUserRedBr As Integer = BitConverter.ToInt32(arrEventFromServer, 2)
 
+#If frmUsers_InBuild Then
                                 If intUserRedBr = 0 Then
 
                                     If .blnAddingUser Then
@@ -291,6 +294,7 @@ Partial Public Class frmKomunikacija
                                     End If
 
                                 End If
+#End If
 
                             End If
 
@@ -344,6 +348,7 @@ Partial Public Class frmKomunikacija
 
                                 ' This compares with rowUserSelected, not with the grid's current
                                 ' row.
+#If frmUsers_InBuild Then
                                 If CInt(.rowUserSelected("RedBr")) = userRedBr Then
 
                                     ' Bytes 10 to 13 give the UTF-8 log length and the text
@@ -364,6 +369,7 @@ Partial Public Class frmKomunikacija
                                     .pbLoading.Image = Nothing
 
                                 End If
+#End If
 
                             End If
 
@@ -597,6 +603,7 @@ Partial Public Class frmKomunikacija
 
                             Case Else
 
+#If frmTAReport_InBuild Then
                                 For Each frm As frmTAReport In Application.OpenForms.OfType(Of frmTAReport)
 
                                     frm.cboxReports.Items.Add(drReport("Name").ToString)
@@ -606,6 +613,7 @@ Partial Public Class frmKomunikacija
                                     End If
 
                                 Next
+#End If
 
 
                         End Select
@@ -647,11 +655,13 @@ Partial Public Class frmKomunikacija
                                 frmSystemReportsx = Nothing
 
                             Case Else
+#If frmTAReport_InBuild Then
                                 For Each frm As frmTAReport In Application.OpenForms.OfType(Of frmTAReport)
 
                                     frm.cboxReports.Items.Remove(rptTName)
                                     If frm.cboxReports.Text = rptTName Then frm.cboxReports.Text = ""
                                 Next
+#End If
 
                         End Select
 

@@ -44,7 +44,7 @@ Partial Public Class frmMain
         AddHandler subSubMItem15.Click, AddressOf tsmiViewRecordingToolstrip_Click
         subMItem.DropDownItems.Add(subSubMItem15)
     End Sub
-    Private Sub frmMain_Load(sender As Object, e As EventArgs)
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' On Error Resume Next skips any failing step, and the rest of the start-up still runs.
         On Error Resume Next
         modControls.DoubleBuffered(tlpUserEvent, True)
@@ -66,7 +66,7 @@ Partial Public Class frmMain
         CreateTimeZonesList()
     End Sub
 
-    Private Sub frmMain_Shown(sender As Object, e As EventArgs)
+    Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         AutoCheckUpdate()
         ' The Default filter is the one saved by tsmiSaveAsDefaultEventFilter. It is loaded only
         ' when its file exists.
@@ -443,8 +443,10 @@ Partial Public Class frmMain
             ' screen, not for the current grid row.
             If listEventDetails.Count > 0 AndAlso intDisplayedEvent > -1 AndAlso intDisplayedEvent < listEventDetails.Count Then
                 Dim stDetails = listEventDetails(intDisplayedEvent)
+#If frmUsers_InBuild Then
                 Dim tempfrmUser As New frmUsers(0, stDetails.UserRedBr.ToString, listEventDetails(intDisplayedEvent).EID)
                 tempfrmUser.Show(Me)
+#End If
             End If
         Catch
             'ignored

@@ -98,7 +98,9 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub tsmiSystem_Parameters_Click(sender As Object, e As EventArgs) Handles tsmiSystem_Parameters.Click
+#If frmSistemParameters_InBuild Then
 		frmSistemParameters.Show(Me)
+#End If
 	End Sub
 
 	Private Sub WebReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiWebReport.Click
@@ -336,7 +338,9 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub tsmiMemoryStatusMainMenu_Click(sender As Object, e As EventArgs) Handles tsmiMemoryStatusMainMenu.Click
+#If frmReadersMemory_InBuild Then
 		frmReadersMemory.Show(Me)
+#End If
 	End Sub
 
 	Private Sub DeleteExpiredUsersFromAllReadersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiDeleteExpiredUsersFromAllReaders.Click

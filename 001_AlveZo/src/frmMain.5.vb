@@ -281,6 +281,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
     Private Sub tsbtnFindUser_Click(sender As Object, e As EventArgs) Handles tsbtnFindUser.Click
         ' Only one Find User window is allowed. An open one is focused instead.
+#If frmFindUser_InBuild Then
         For Each Formi As frmFindUser In Application.OpenForms().OfType(Of frmFindUser)()
             Formi.Focus()
             Return
@@ -288,6 +289,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
         Dim frm As New frmFindUser
         frm.Show(Me)
+#End If
     End Sub
 
     Private Sub tsbtnAccessReport_Click(sender As Object, e As EventArgs) Handles tsbtnAccessReport.Click
@@ -313,12 +315,14 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
     Private Sub tsbtnTAReport_Click(sender As Object, e As EventArgs) Handles tsbtnTAReport.Click
         ' Here permission is checked before an open window is even focused.
         If gblnLoginDozvoli(5) Then
+#If frmTAReport_InBuild Then
             For Each Formi As frmTAReport In Application.OpenForms().OfType(Of frmTAReport)()
                 Formi.Focus()
                 Return
             Next
             Dim frm As New frmTAReport
             frm.Show(Me)
+#End If
         End If
     End Sub
 
@@ -579,8 +583,10 @@ End Sub
     End Sub
 
     Private Sub tsmiAddEWS_Click(sender As Object, e As EventArgs) Handles tsmiAddEWS.Click
+#If frmEWS_InBuild Then
         Dim frm As New frmEWS(True, "")
         frm.Show(Me)
+#End If
 
     End Sub
 

@@ -66,8 +66,10 @@ Partial Public Class frmMain
 
                 Select Case iSType
                     Case 1 To 4
+#If AddCameraNXWitness_InBuild Then
                         Dim frmAdd As New AddCameraNXWitness(iVSID)
                         frmAdd.Show(Me)
+#End If
                 End Select
 
             Else
@@ -116,8 +118,10 @@ Partial Public Class frmMain
 #Region "Users"
 
     Private Sub tsmiALAddUG_Click(sender As Object, e As EventArgs) Handles tsmiAccessLevelAddAL.Click
+#If frmAccessLevel_InBuild Then
         Dim frmAdd As New frmAccessLevel(True)
         frmAdd.Show(Me)
+#End If
 
     End Sub
 
@@ -134,8 +138,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsmiALProperties_Click(sender As Object, e As EventArgs) Handles tsmiALProperties.Click
+#If frmAccessLevel_InBuild Then
         Dim frmAdd As New frmAccessLevel(False)
         frmAdd.Show(Me)
+#End If
 
     End Sub
 
@@ -429,8 +435,10 @@ Partial Public Class frmMain
                         ' Right 2 controls card and user windows; without it the operator gets a
                         ' notice instead.
                         If gblnLoginDozvoli(2) = True Then
+#If frmUsers_InBuild Then
                             Dim frmUsers As New frmUsers(2, Nothing, Nothing)
                             frmUsers.Show(Me)
+#End If
                         Else
                             Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
                             frmInfo.Show()
@@ -502,8 +510,10 @@ Partial Public Class frmMain
                                 ' The T&A card list opens frmUsers in mode 1; the root FCards node
                                 ' uses mode 2.
                                 If gblnLoginDozvoli(2) = True Then
+#If frmUsers_InBuild Then
                                     Dim frmUsers As New frmUsers(1, Nothing, Nothing)
                                     frmUsers.Show(Me)
+#End If
                                 Else
                                     Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
                                     frmInfo.Show()

@@ -26,4 +26,14 @@ Partial Public Class frmMain
     Private ReadOnly autoFitOptions As Syncfusion.WinForms.DataGrid.RowAutoFitOptions
     Private MouseMoved As Boolean
 
+    Public Sub New()
+        InitializeComponent()
+        listEventDetails = New List(Of stEventDetails)
+        autoFitOptions = New Syncfusion.WinForms.DataGrid.RowAutoFitOptions
+        listToolstripButtonsHardware = New List(Of ToolStripButtonHardware)
+        ' Rows with a user's photo get the photo height; the grid shows the live events table.
+        sfdgvEvents.AutoSizeController = New CustomAutoSizeController(sfdgvEvents)
+        sfdgvEvents.DataSource = gdtLiveEvents
+    End Sub
+
 End Class

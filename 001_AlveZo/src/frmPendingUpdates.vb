@@ -170,7 +170,7 @@ Public Class frmPendingUpdates
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "pendingupdates.html")
         Catch ex As Exception
             ' A help failure is logged instead of being thrown.
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", DogadjajiBoje.GreskaUProgramuZuta, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 End Class

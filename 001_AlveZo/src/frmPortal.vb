@@ -290,7 +290,7 @@ Public Class frmPortal
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addanetworkportal.html")
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", eEventType.UpozorenjeSistem, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
 
     End Sub

@@ -97,7 +97,7 @@ Public Class frmSaveReport
 
         ' The message buffer is shared, so it is cleared before the message is built.
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(MessagesToServer.SaveReport)
+        glistMessageForServer.Add(160)
         glistMessageForServer.Add(1)
         Dim compressed() As Byte = fnSerializeAndCompressDATAROW(nNewRow)
         ' With no compressed data nothing is sent, yet the dialog still closes.

@@ -121,7 +121,7 @@ Public Class frmSetupPortalOnline
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "configuretheportal.html")
         Catch ex As Exception
-            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, imeNastan.Exception, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images!Exception), 0)
+            Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images!Exception), 0)
         End Try
     End Sub
     Private Sub btnSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetup.Click
@@ -241,7 +241,7 @@ Public Class frmSetupPortalOnline
         ' byte order, then the data. If serialization returns Nothing, only the first two items
         ' are present.
         glistMessageForServer.Add(1)
-        glistMessageForServer.Add(Requests.PortalUPDATEINITIALIZATION)
+        glistMessageForServer.Add(47)
         Dim arrData() As Byte = fnSerializeAndCompressDATATABLE(dtPortalSettings)
         If Not IsNothing(arrData) Then
             glistMessageForServer.AddRange(BitConverter.GetBytes(arrData.Length))

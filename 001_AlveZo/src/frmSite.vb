@@ -161,7 +161,7 @@ Public Class frmSite
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "sites.html")
         Catch ex As Exception
-            Call subAddEventToTable(Now(), System.Reflection.MethodInfo.GetCurrentMethod.Name, ex.Message, 0, "", "", PROSevents.HelpOpenError, PROScategories.None, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            Call subAddEventToTable(Now(), System.Reflection.MethodInfo.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 

@@ -212,8 +212,8 @@ Public Class frmUSBDongleRegistration
     Public Sub New()
         InitializeComponent()
         ' Must run after InitializeComponent, because it works on the controls that call creates.
-        Call subResourcesInitialization(Me, stgForm, Me.Name)
-        Call subResourcesInitialization(components, stgComponents, Me.Name)
+        Call subResourcesInitialization(Me, 0, Me.Name)
+        Call subResourcesInitialization(components, 7, Me.Name)
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click

@@ -107,8 +107,8 @@ Public Class frmWorkGroup
                 ' The message is laid out as command, sub-message, a two-byte payload length, then
                 ' the compressed row.
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(server_RALRALIO_messages.ADD_EDIT)
-                glistMessageForServer.Add(SUB_MESSAGE.NEW_DATA)
+                glistMessageForServer.Add(200)
+                glistMessageForServer.Add(1)
                 byteX = fnSerializeAndCompressDATAROW(ro)
                 If Not IsNothing(byteX) Then
                     ' The length goes out as two bytes, low byte first, so only its low 16 bits
@@ -126,8 +126,8 @@ Public Class frmWorkGroup
                 ' Nothing is sent when no field differs; a notice is shown instead.
                 If fnHasChangesInDATAROW_PutNULLs(rowWG, ro) Then
                     glistMessageForServer.Clear()
-                    glistMessageForServer.Add(server_RALRALIO_messages.ADD_EDIT)
-                    glistMessageForServer.Add(SUB_MESSAGE.EDIT_DATA)
+                    glistMessageForServer.Add(200)
+                    glistMessageForServer.Add(2)
                     byteX = fnSerializeAndCompressDATAROW(ro)
                     If Not IsNothing(byteX) Then
                         glistMessageForServer.Add(byteX.Count And &HFF)

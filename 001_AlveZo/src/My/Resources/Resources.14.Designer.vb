@@ -80,6 +80,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property Toggle() As String
+            Get
+                Return ResourceManager.GetString("Toggle", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property TooManyWrongPasswords() As String
             Get
                 Return ResourceManager.GetString("TooManyWrongPasswords", resourceCulture)
