@@ -108,10 +108,10 @@ Module modTACalculation
 #Region "TA Calculation"
 
    ''' <summary>
-   ''' Main Access database with Users, Workgroups, HolidaysTA and Shifts. It is built when the
-   ''' module is first used, so gstrDatabasePath must be set by then.
+   ''' Main Access database with Users, Workgroups, HolidaysTA and Shifts. Its connection string is
+   ''' set on each run of subCalculateTA, once gstrDatabasePath is known.
    ''' </summary>
-   Private accConnectionTA As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & gstrDatabasePath & "NSistem.accdb;Jet OLEDB:Database Password=<password>")
+   Private accConnectionTA As New OleDb.OleDbConnection
    Private sqlConnectionTA As SqlClient.SqlConnection
    Private dtHolidaysTA As New DataTable
    Private dtShifts As New DataTable
@@ -173,6 +173,7 @@ Module modTACalculation
 
       Select Case gstrDBType
          Case "Access"
+            accConnectionTA.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & gstrDatabasePath & "NSistem.accdb;Jet OLEDB:Database Password=<password>"
             Dim accdaX As New OleDb.OleDbDataAdapter("SELECT RedBr, Workgroup  FROM Users", accConnectionTA)
 
             accdaX.Fill(dtUsers)
@@ -1039,7 +1040,7 @@ Module modTACalculation
 
             ' MasterDetails is read for the widened window, so rows for days outside the range are
             ' loaded too.
-            accdaMaster = New OleDb.OleDbDataAdapter("Select * FROM MasterDetails WHERE Datum BETWEEN #" & dateOdDen.ToString("MM/dd/yyy", CultureInfo.InvariantCulture) & "# AND #" & dateDoDen.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#", accConnectionNastaniTA)
+            accdaMaster = New OleDb.OleDbDataAdapter("Select * FROM MasterDetails WHERE Datum BETWEEN #" & dateOdDen.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# AND #" & dateDoDen.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#", accConnectionNastaniTA)
             accdaMaster.UpdateCommand = New OleDb.OleDbCommand("UPDATE MasterDetails SET SmenaStart = ?, SmenaStop = ?, InTime = ?, OutTime = ?, LateMark = ?, HalfDay = ?, WeeklyOff = ?, Absent = ?, LateWorking = ?, TotalWork = ?, EarlyArrival = ?, LateArrival = ?, EarlyDeparture = ?, LateDeparture = ?, HalfDayMark = ?, Shift = ? WHERE RedBr = ?", accConnectionNastaniTA)
             accdaMaster.UpdateCommand.Parameters.Add("@SmenaStart", OleDb.OleDbType.Date, 8, "SmenaStart")
             accdaMaster.UpdateCommand.Parameters.Add("@SmenaStop", OleDb.OleDbType.Date, 8, "SmenaStop")
@@ -1172,7 +1173,7 @@ Module modTACalculation
             sqldaSmeni.Fill(dtSmeni)
 
             sqldaOdsastva = New SqlClient.SqlDataAdapter("SELECT * FROM Odsastva" & strBaza, sqlConnectionTA)
-            sqldaOdsastva.UpdateCommand = New SqlClient.SqlCommand("UPDATE Odsastva SET D1 = @D1, D2 = @D2, D3 = @D3, D4 = @D4, D5 = @D5, D6 = @D6, D7 = @D7, D8 = @D8, D9 = @D9, D10 = @D10, D11 = @D11, D12 = @D12, D13 = @D13, D14 = @D14, D15 = @D15, D16 = @D16, D17 = @D17, D18 = @D18, D19 = @D19, D20 = @D20, D21 = @D21, D22 = @D22, D23 = @D23, D24 = @D24, D25 = @D25, D26 = @D26, D27 = @D27, D28 = @D28, D29 = @D29, D30 = @D30, D31 = @D31, WHERE RedBr = @OldRedBr", sqlConnectionTA)
+            sqldaOdsastva.UpdateCommand = New SqlClient.SqlCommand("UPDATE Odsastva SET D1 = @D01, D2 = @D02, D3 = @D03, D4 = @D04, D5 = @D05, D6 = @D06, D7 = @D07, D8 = @D08, D9 = @D09, D10 = @D10, D11 = @D11, D12 = @D12, D13 = @D13, D14 = @D14, D15 = @D15, D16 = @D16, D17 = @D17, D18 = @D18, D19 = @D19, D20 = @D20, D21 = @D21, D22 = @D22, D23 = @D23, D24 = @D24, D25 = @D25, D26 = @D26, D27 = @D27, D28 = @D28, D29 = @D29, D30 = @D30, D31 = @D31 WHERE RedBr = @RedBr", sqlConnectionTA)
             For i As Integer = 1 To 31
                sqldaOdsastva.UpdateCommand.Parameters.Add("@D" & Format(i, "00"), SqlDbType.SmallInt, 2, "D" & i.ToString)
             Next
