@@ -100,22 +100,23 @@ Namespace Global.System.ServiceProcess
         End Sub
 
         ''' <summary>
-        ''' Asks the service's process group to end: every member but the leader (the program and its
-        ''' Xvfb), so that xvfb-run, the leader, clears up after them and ends; the leader itself when
-        ''' it has no other member. The service counts as stopped once the leader is gone.
+        ''' Ends the service's process group: every member but the leader (the program and its Xvfb)
+        ''' until the leader, xvfb-run, has cleared up after them and ended (members it starts late
+        ''' are caught too); the whole group when that takes over five seconds. The service counts
+        ''' as stopped once the leader is gone.
         ''' </summary>
         Friend Shared Sub subStop(s As ServiceEntry)
-            Dim blnClen As Boolean = False
-            For Each strDir As String In Directory.GetDirectories("/proc")
-                Dim pid As Integer
-                If Not Integer.TryParse(Path.GetFileName(strDir), pid) OrElse pid = s.Pid Then Continue For
-                Dim arrPole() As String = fnStat(pid)
-                If arrPole IsNot Nothing AndAlso arrPole(2) = s.Pid.ToString() Then
-                    kill(pid, SIGTERM)
-                    blnClen = True
-                End If
-            Next
-            If Not blnClen Then kill(s.Pid, SIGTERM)
+            Dim dtKraj As Date = Now.AddSeconds(5)
+            Do While fnIsRunning(s) AndAlso Now < dtKraj
+                For Each strDir As String In Directory.GetDirectories("/proc")
+                    Dim pid As Integer
+                    If Not Integer.TryParse(Path.GetFileName(strDir), pid) OrElse pid = s.Pid Then Continue For
+                    Dim arrPole() As String = fnStat(pid)
+                    If arrPole IsNot Nothing AndAlso arrPole(2) = s.Pid.ToString() Then kill(pid, SIGTERM)
+                Next
+                Threading.Thread.Sleep(100)
+            Loop
+            If fnIsRunning(s) Then kill(-s.Pid, SIGTERM)
         End Sub
 
     End Class
