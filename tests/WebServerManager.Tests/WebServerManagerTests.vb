@@ -19,6 +19,8 @@ Public Class WebServerManagerTests
         If Not Directory.Exists(strWebReport) Then Process.Start("ln", "-s """ & Path.Combine(strOut, "Web report") & """ """ & strWebReport & """").WaitForExit()
         Directory.CreateDirectory(Path.Combine(strBin, "Database"))
         File.Copy(Path.Combine(strOut, "Database", "NSistem.accdb"), Path.Combine(strBin, "Database", "NSistem.accdb"), True)
+        ' Nothing left registered by an earlier run: the program starts unregistered.
+        UWS.Configuration.Metabase.UnregisterApplication(New Guid("FFDD5D00-02C5-43CB-9B56-AA1B65976F88"))
         Dim domain As AppDomain = AppDomain.CreateDomain("WebServerManager", Nothing, New AppDomainSetup With {.ApplicationBase = strBin})
         Try
             domain.SetData("scenario", strScenario)
