@@ -168,6 +168,8 @@ Namespace UWS.Configuration
             sb.AppendLine("      fastcgi_param PATH_INFO """";")
             sb.AppendLine("      fastcgi_pass unix:" & strSocket & ";")
             sb.AppendLine("    }")
+            ' The folders ASP.NET keeps to itself are not served, as under any ASP.NET host.
+            sb.AppendLine("    location ~* ^/(bin|app_code|app_data|app_globalresources|app_localresources|app_browsers|app_webreferences)(/|$) { return 404; }")
             If entry.BypassAppServerForStaticContent Then
                 ' Static files straight from the folder; pages, services and the folder's own files go to ASP.NET.
                 sb.AppendLine("    location ~* \.(png|gif|jpe?g|ico|css|js|html?|txt)$ { }")
