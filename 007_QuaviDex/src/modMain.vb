@@ -79,7 +79,6 @@ Module modMain
             fnSetdaSistem()
             If Not fnDatabaseFill_With_UTC_DateTime(gdtSistem, gaccdaSistem, gsqldaSistem) Then Return False
             gdtSistem.TableName = garrTableNames(enumTableNames.Sistem)
-            gdtSistem.PrimaryKey = {gdtSistem.Columns("RedBr")}
 
             ' datumite na poslednite promeni na tabelite (fnWriteTableChangeDateToFile)
             Dim strTablesDate As String = gstrDatabasePath & "TablesDate.txt"

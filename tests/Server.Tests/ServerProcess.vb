@@ -1,0 +1,171 @@
+Imports System.IO
+Imports System.Net.Sockets
+Imports Mono.Data.Sqlite
+Imports QuaviDex
+
+''' <summary>
+''' The server ("MELNEZO Server.exe" from out/) started in a copy of the install folder with the
+''' blank databases, as a user starts it; stopped at the end. Needs a display (Xvfb).
+''' </summary>
+Public Class ServerProcess
+    Implements IDisposable
+
+    Public ReadOnly Folder As String
+    Public ReadOnly Proc As Process
+
+    Public Sub New()
+        Dim strOut As String = Path.GetDirectoryName(GetType(ServerProcess).Assembly.Location)
+        Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
+            strOut = Path.GetDirectoryName(strOut)
+        Loop
+        strOut = Path.Combine(strOut, "out")
+        Folder = Path.Combine(Path.GetTempPath(), "server-test-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(Folder, "Database"))
+        For Each strFile In Directory.GetFiles(strOut)
+            File.Copy(strFile, Path.Combine(Folder, Path.GetFileName(strFile)))
+        Next
+        For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
+            File.Copy(strFile, Path.Combine(Folder, "Database", Path.GetFileName(strFile)))
+        Next
+        Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Proc = Process.Start(psi)
+        Dim dateKraj As Date = Now.AddSeconds(90)
+        Do
+            Threading.Thread.Sleep(500)
+            Try
+                Using tcp As New TcpClient("127.0.0.1", 54321)
+                End Using
+                Exit Do
+            Catch ex As SocketException
+                If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
+            End Try
+        Loop
+        ' the probe connection is dropped by the server after its 3 + 2 s wait
+        Threading.Thread.Sleep(6000)
+    End Sub
+
+    Public ReadOnly Property MonthFile As String
+        Get
+            Return Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")
+        End Get
+    End Property
+
+    ''' <summary>Values of one column of a query on a database file of the server.</summary>
+    Public Function Query(ByVal strFile As String, ByVal strSQL As String) As List(Of String)
+        Dim lista As New List(Of String)
+        Using conn As New SqliteConnection("Data Source=" & strFile)
+            conn.Open()
+            Using cmd As New SqliteCommand(strSQL, conn)
+                Using rdr = cmd.ExecuteReader()
+                    While rdr.Read()
+                        lista.Add(Convert.ToString(rdr(0)))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return lista
+    End Function
+
+    ''' <summary>Waits until the system event is in SystemEvents of this month's file.</summary>
+    Public Function WaitForSystemEvent(ByVal intEvent As Integer, Optional ByVal intSekundi As Integer = 20) As Boolean
+        Dim dateKraj As Date = Now.AddSeconds(intSekundi)
+        Do
+            If Query(MonthFile, "SELECT Event FROM SystemEvents WHERE Event = " & intEvent.ToString).Count > 0 Then Return True
+            Threading.Thread.Sleep(250)
+        Loop While Now < dateKraj
+        Return False
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Proc.HasExited Then Proc.Kill()
+        Proc.WaitForExit(10000)
+        Try
+            Directory.Delete(Folder, True)
+        Catch
+        End Try
+    End Sub
+End Class
+
+''' <summary>A client session spoken the way the client does: AES frames on 54321, tables on the large-data port.</summary>
+Public Class ServerClient
+    Implements IDisposable
+
+    Public Events As TcpClient
+    Public LargeData As TcpClient
+    Public SessionKey() As Byte
+
+    Public Sub New()
+        Events = New TcpClient("127.0.0.1", 54321)
+        Events.ReceiveTimeout = 20000
+    End Sub
+
+    Public Shared Function LoginPayload(ByVal strName As String, ByVal strPassword As String, ByVal bytMajor As Byte) As List(Of Byte)
+        Dim lista As New List(Of Byte) From {0, 28}
+        For Each strX In {strName, strPassword, "TESTPC"}
+            Dim arr = Text.Encoding.UTF8.GetBytes(strX)
+            lista.Add(CByte(arr.Length)) : lista.AddRange(arr)
+        Next
+        lista.AddRange({bytMajor, 0, 0, 0})
+        Return lista
+    End Function
+
+    ''' <summary>Sends the login; returns the decrypted answer (0/10, 0/12, 0/13). On 0/10 the large-data channel is opened.</summary>
+    Public Function Login(ByVal strName As String, ByVal strPassword As String, Optional ByVal bytMajor As Byte = 1) As Byte()
+        Send(LoginPayload(strName, strPassword, bytMajor), AES_KEY_Predefined)
+        Dim arrOdgovor = Receive(Events, AES_KEY_Predefined)
+        If arrOdgovor(0) = 0 AndAlso arrOdgovor(1) = 10 Then
+            SessionKey = arrOdgovor.Skip(2).Take(16).ToArray
+            LargeData = New TcpClient("127.0.0.1", BitConverter.ToInt32(arrOdgovor, 18))
+            LargeData.ReceiveTimeout = 20000
+        End If
+        Return arrOdgovor
+    End Function
+
+    Public Sub Send(ByVal payload As List(Of Byte), Optional ByVal key() As Byte = Nothing)
+        Dim arr = fnCreateMessage(New List(Of Byte)(payload), If(key, SessionKey)).ToArray
+        Events.GetStream.Write(arr, 0, arr.Length)
+    End Sub
+
+    ''' <summary>Reads one frame (0x21, length, AES payload, 0x0A) and decrypts it.</summary>
+    Public Function Receive(ByVal tcp As TcpClient, Optional ByVal key() As Byte = Nothing) As Byte()
+        Dim strm = tcp.GetStream
+        If strm.ReadByte() <> &H21 Then Throw New InvalidDataException("no start byte")
+        Dim intLen As Integer = BitConverter.ToInt32(ReadExact(strm, 4), 0)
+        Dim arr = ReadExact(strm, intLen)
+        If strm.ReadByte() <> 10 Then Throw New InvalidDataException("no end byte")
+        Return fnDecrypt(arr, If(key, SessionKey))
+    End Function
+
+    ''' <summary>Next event frame whose first two bytes are bytObject/bytAction (others, e.g. beacons, are skipped).</summary>
+    Public Function ReceiveEvent(ByVal bytObject As Byte, ByVal bytAction As Byte) As Byte()
+        Do
+            Dim arr = Receive(Events)
+            If arr(0) = bytObject AndAlso arr(1) = bytAction Then Return arr
+        Loop
+    End Function
+
+    ''' <summary>Table n of the large-data index (request 20/n).</summary>
+    Public Function GetTable(ByVal bytIndex As Byte) As DataTable
+        Send(New List(Of Byte) From {20, bytIndex, 0, 0, 0, 0, 0, 0, 0, 0})
+        Dim arr = Receive(LargeData)
+        Dim intLen As Integer = BitConverter.ToInt32(arr, 2)
+        Return fnDeSerializeAndDeCompressDATATABLE(arr.Skip(6).Take(intLen).ToArray)
+    End Function
+
+    Private Shared Function ReadExact(ByVal strm As IO.Stream, ByVal intCount As Integer) As Byte()
+        Dim arr(intCount - 1) As Byte
+        Dim intPos As Integer
+        While intPos < intCount
+            Dim n = strm.Read(arr, intPos, intCount - intPos)
+            If n <= 0 Then Throw New EndOfStreamException
+            intPos += n
+        End While
+        Return arr
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If LargeData IsNot Nothing Then LargeData.Close()
+        Events.Close()
+    End Sub
+End Class
