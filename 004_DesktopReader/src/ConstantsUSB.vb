@@ -47,6 +47,22 @@ Public Module ConstantsUSB
     End Enum
 
     ''' <summary>
+    ''' The card type byte of the read-ID command (7) and of its answer (byte 4). MifareCepasID is
+    ''' the MIFARE read (2) that answers the MIFARE type and the 7-to-4 converted ID, ENQID and HID
+    ''' take the CardTypes codes 1 and 4; the other values follow no document at hand.
+    ''' </summary>
+    Public Enum CardType As Byte
+        ENQID = &H1
+        MifareCepasID = &H2
+        HID = &H4
+        HIDProx = &H8
+        MifareUID = &H10
+        MifareFull = &H20
+        IClass = &H40
+        MifarePlus = &H80
+    End Enum
+
+    ''' <summary>
     ''' Declared As Byte, so each key selector is a single byte.
     ''' </summary>
     Public Enum MifareKeys As Byte

@@ -3304,6 +3304,20 @@ ImportantMessage:
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Writes the output report when blnWrite is True, then starts reading the answer: the read
+    ''' (waiting up to gintUSBWaitTime ms) runs on a pool thread and GetInputReportData takes its
+    ''' report and marks the exchange done.
+    ''' </summary>
+    Private Sub ExchangeInputAndOutputReports(ByVal blnWrite As Boolean)
+        If blnWrite Then
+            If Not hidUSBCSN.WriteOutputReport(writeHandle, outputReportBuffer) Then Exit Sub
+        End If
+        Dim MyReadInputReportDelegate As New ReadInputReportDelegate(AddressOf hidUSBCSN.ReadInputReport)
+        MyReadInputReportDelegate.BeginInvoke(hidHandle, readHandle, writeHandle, myDeviceDetected, inputReportBuffer, False, _
+            New AsyncCallback(AddressOf GetInputReportData), MyReadInputReportDelegate)
+    End Sub
+
     '*** 
     '  Delegate for the ReadFile method DoReadInputReport.
     '  DoReadInputReport is called by the .NET runtime when an overlapped 
