@@ -133,6 +133,8 @@ Partial Public Class frmServerSetup
         subShowSettings()
         USBlicenseKey = fnHasLicensedRockey()
         lblUSBLicense.Text = If(USBlicenseKey = 0, "No USB key", "USB key " & USBlicenseKey.ToString())
+        ' Mono's GDI text path draws nothing in this bordered, self-sizing label.
+        lblRunningStopped.UseCompatibleTextRendering = True
         subShowServiceState()
         tmrService.Enabled = True
     End Sub
