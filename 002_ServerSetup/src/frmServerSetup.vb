@@ -146,20 +146,20 @@ Partial Public Class frmServerSetup
     Friend Sub subShowSettings()
         rbAccessDB.Checked = (gstrDBType = "Access")
         rbSQLDB.Checked = Not rbAccessDB.Checked
-        rbSQL_Local.Checked = (fnSistem("AttachDbFilename_S") <> "")
+        rbSQL_Local.Checked = (fnSistemIn(gdtSistem, "AttachDbFilename_S") <> "")
         rbSQL_Server.Checked = Not rbSQL_Local.Checked
-        txtSQL_IPAddress.Text = fnSistem("DataSource")
-        txtSQL_Port.Text = fnSistem("SQLServerPort")
-        txtSQL_User.Text = fnSistem("DBUser")
-        txtSQL_Password.Text = fnSistem("DBPassword")
-        txtSQL_ConnectTimeout.Text = fnSistem("ConnectTimeout")
-        chbUserInstance.Checked = (fnSistem("UserInstance") = "True")
+        txtSQL_IPAddress.Text = fnSistemIn(gdtSistem, "DataSource")
+        txtSQL_Port.Text = fnSistemIn(gdtSistem, "SQLServerPort")
+        txtSQL_User.Text = fnSistemIn(gdtSistem, "DBUser")
+        txtSQL_Password.Text = fnSistemIn(gdtSistem, "DBPassword")
+        txtSQL_ConnectTimeout.Text = fnSistemIn(gdtSistem, "ConnectTimeout")
+        chbUserInstance.Checked = (fnSistemIn(gdtSistem, "UserInstance") = "True")
         Select Case True
-            Case fnSistem("Trusted_Connection") = "True"
+            Case fnSistemIn(gdtSistem, "Trusted_Connection") = "True"
                 rbTrustedConnection.Checked = True
-            Case fnSistem("IntegratedSecurity") = "True"
+            Case fnSistemIn(gdtSistem, "IntegratedSecurity") = "True"
                 rbIntegratedSecurity.Checked = True
-            Case fnSistem("IntegratedSecurity") = "SSPI"
+            Case fnSistemIn(gdtSistem, "IntegratedSecurity") = "SSPI"
                 rbIntegratedSecuritySSPI.Checked = True
             Case Else
                 rbNone.Checked = True
@@ -169,19 +169,12 @@ Partial Public Class frmServerSetup
 
         cbMonth.Items.Clear()
         If IO.Directory.Exists(gstrDatabasePath) Then
-            For Each strFile As String In IO.Directory.GetFiles(gstrDatabasePath, "*.accdb")
+            For Each strFile As String In IO.Directory.GetFiles(gstrDatabasePath, "*.accdb").OrderBy(Function(f) f)
                 If IO.Path.GetFileName(strFile) Like "#### ##.accdb" Then cbMonth.Items.Add(IO.Path.GetFileNameWithoutExtension(strFile))
             Next
         End If
         If cbMonth.Items.Count > 0 Then cbMonth.SelectedIndex = cbMonth.Items.Count - 1
     End Sub
-
-    ''' <summary>Value1 of the Sistem row named strParameter, "" when there is none.</summary>
-    Private Function fnSistem(strParameter As String) As String
-        Dim row As DataRow = gdtSistem.Select("Parameter = '" & strParameter & "'").FirstOrDefault
-        If row Is Nothing Then Return ""
-        Return row("Value1").ToString()
-    End Function
 #End Region
 
 #Region "Database settings"
@@ -234,6 +227,7 @@ Partial Public Class frmServerSetup
         If row("Value1").ToString() <> strValue Then row("Value1") = strValue
     End Sub
 
+    ''' <summary>Value1 of the Sistem row named strParameter, "" when there is none.</summary>
     Private Function fnSistemIn(dtSistem As DataTable, strParameter As String) As String
         Dim row As DataRow = dtSistem.Select("Parameter = '" & strParameter & "'").FirstOrDefault
         If row Is Nothing Then Return ""
