@@ -26,9 +26,10 @@ Partial Public Class frmMainID
                             ' The starting text matches the default parts set below: dd, MM, yyyy
                             ' with "/" and a date-only format.
                             .Text = Format(Now(), "dd/MM/yyyy")
-                            ' Switching AutoSize on and refreshing sizes the label to its text and
-                            ' font. Switching it off again lets the width be set below while
-                            ' keeping that height.
+                            ' The label takes the card's font first, then switching AutoSize on
+                            ' and refreshing sizes the label to its text and that font. Switching
+                            ' it off again lets the width be set below while keeping that height.
+                            .Font = spanelFront.Font
                             .AutoSize = True
                             .Refresh()
                             .AutoSize = False
@@ -76,6 +77,7 @@ Partial Public Class frmMainID
                         With NewlabelData
                             .Name = NewItemName
                             .Text = item.Text
+                            .Font = spanelFront.Font
                             .AutoSize = True
                             .Refresh()
                             .AutoSize = False
@@ -178,6 +180,7 @@ Partial Public Class frmMainID
             With NewTextLabel
                 .Name = newName
                 .Text = "Enter text here"
+                .Font = spanelFront.Font
                 .AutoSize = True
                 .Refresh()
                 .AutoSize = False

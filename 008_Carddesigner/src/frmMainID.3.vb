@@ -481,9 +481,7 @@ Partial Public Class frmMainID
                         lblcstm.DisplayText = drow.Item("DisplayText").ToString
                         lblcstm.DataItem = drow.Item("DataItem").ToString
                         lblcstm.Text = drow.Item("Text").ToString
-                        Using fntX As Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
-                            lblcstm.Font = fntX
-                        End Using
+                        lblcstm.Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
                         lblcstm.TextAlign = CType(drow.Item("TextAlign"), ContentAlignment)
                         lblcstm.ForeColor = Color.FromArgb(CInt(drow.Item("FontForeColor")))
                         lblcstm.BackColor = Color.Transparent
@@ -523,9 +521,7 @@ Partial Public Class frmMainID
                                 Dtx = "HH:mm " & Dtx
                         End Select
                         lblcstm.Text = Format(Now, Dtx)
-                        Using fntX As Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
-                            lblcstm.Font = fntX
-                        End Using
+                        lblcstm.Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
                         lblcstm.TextAlign = CType(drow.Item("TextAlign"), ContentAlignment)
                         lblcstm.ForeColor = Color.FromArgb(CInt(drow.Item("FontForeColor")))
                         lblcstm.BackColor = Color.Transparent
@@ -551,9 +547,7 @@ Partial Public Class frmMainID
                         lblcstm.Height = CInt(drow.Item("Height"))
                         lblcstm.DisplayText = drow.Item("DisplayText").ToString
                         lblcstm.Text = drow.Item("Text").ToString
-                        Using fntX As Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
-                            lblcstm.Font = fntX
-                        End Using
+                        lblcstm.Font = New Font(drow.Item("FontName").ToString, CSng(drow.Item("FontSize")), CType(drow.Item("FontStyle"), FontStyle))
                         lblcstm.TextAlign = CType(drow.Item("TextAlign"), ContentAlignment)
                         lblcstm.ForeColor = Color.FromArgb(CInt(drow.Item("FontForeColor")))
                         lblcstm.BackColor = Color.Transparent

@@ -123,6 +123,12 @@ Public Class CardDesignerTests
                     Assert.Equal(lstFront, fnDescribe(frmOpen.spanelFront))
                     Assert.Equal(lstBack, fnDescribe(frmOpen.spanelBack))
                     Assert.Equal(0, frmOpen.tscomboSides.SelectedIndex)
+                    ' the opened items paint (their fonts stay usable)
+                    For Each ctl As Control In frmOpen.spanelFront.Controls
+                        Using bmp As New Bitmap(ctl.Width, ctl.Height)
+                            ctl.DrawToBitmap(bmp, New Rectangle(0, 0, ctl.Width, ctl.Height))
+                        End Using
+                    Next
                     Dim lblDate As DateTimeLabel = DirectCast(frmOpen.spanelFront.Controls("Start_tabFront"), DateTimeLabel)
                     Assert.Equal(Format(Now, "yyyy.MM.dd HH:mm"), lblDate.Text)
                 End Using
@@ -189,7 +195,9 @@ Public Class CardDesignerTests
             frm.tsbuttonfreetext.PerformClick()
             frm.tsbuttonfreetext.PerformClick()
             Assert.NotNull(frm.spanelFront.Controls("FreeText_tabFront1"))
-            Dim lbl As Control = frm.spanelFront.Controls("FreeText_tabFront1")
+            Dim lbl As Label = DirectCast(frm.spanelFront.Controls("FreeText_tabFront1"), Label)
+            ' a new item is as high as its text in the card's font
+            Assert.True(lbl.Height >= lbl.PreferredHeight)
             Dim intLeft As Integer = lbl.Left
             fnCall(frm, "frmMain_KeyDown", frm, New KeyEventArgs(Keys.Right))
             Assert.Equal(intLeft + 1, lbl.Left)
