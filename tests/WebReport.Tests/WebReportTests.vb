@@ -77,7 +77,7 @@ Public Class WebReportTests
             {"lbAccessBasicFilter", "chkUseAccFilter=on|TabContainer1=2", "At area Building"},
             {"lbTADetail", "", "T&A single user report: Ana Petrova"},
             {"lbTAShort", "", "T&A single user report: Ana Petrova"},
-            {"lbTAEvents", "", "Single user report: Ana Petrova"},
+            {"lbTAEvents", "chkTAFilter=on|cblTAEvents$0=1001", "Event: Shift start"},
             {"lbTAEventsManual", "chkAllUsers=on", "All users report"},
             {"lbTAMonthly", "", "T&A monthly absences report: Ana Petrova"},
             {"lbFirstLast", "", "First and last registration: Ana Petrova"},
