@@ -1,0 +1,142 @@
+Imports System.IO
+Imports QuaviDex
+Imports Xunit
+
+<CollectionDefinition("ServerReports", DisableParallelization:=True)>
+Public Class ServerReportsCollection
+End Class
+
+''' <summary>The server's reports, T&amp;A calculation, tasks and mail, on the made month of ReportServer.</summary>
+<Collection("ServerReports")>
+Public Class ServerReportsTests
+    Implements IClassFixture(Of ReportServer)
+
+    Private ReadOnly srv As ReportServer
+
+    Public Sub New(ByVal server As ReportServer)
+        srv = server
+    End Sub
+
+    ''' <summary>Asks report n (150/n) the way the client does; the table comes on the large-data channel.</summary>
+    Private Shared Function Report(ByVal cl As ServerClient, ByVal bytReport As Byte, ByVal strFilter As String) As DataTable
+        Dim arr = Text.Encoding.UTF8.GetBytes(strFilter)
+        Dim payload As New List(Of Byte) From {150, bytReport}
+        payload.AddRange(BitConverter.GetBytes(arr.Length))
+        payload.AddRange(arr)
+        cl.Send(payload)
+        Dim arrOdg = cl.Receive(cl.LargeData)
+        Assert.Equal({150, CInt(bytReport)}, arrOdg.Take(2).Select(Function(b) CInt(b)))
+        Dim intName As Integer = BitConverter.ToInt32(arrOdg, 2)
+        Dim intLen As Integer = BitConverter.ToInt32(arrOdg, 6 + intName)
+        Return fnDeSerializeAndDeCompressDATATABLE(arrOdg.Skip(10 + intName).Take(intLen).ToArray)
+    End Function
+
+    Private Shared Function Framed(ByVal bytObject As Byte, ByVal bytAction As Byte, ParamArray arrParts() As Object) As List(Of Byte)
+        Dim lista As New List(Of Byte) From {bytObject, bytAction}
+        For Each objX In arrParts
+            Select Case True
+                Case TypeOf objX Is String
+                    Dim arr = Text.Encoding.UTF8.GetBytes(CStr(objX))
+                    lista.AddRange(BitConverter.GetBytes(arr.Length)) : lista.AddRange(arr)
+                Case TypeOf objX Is Integer : lista.AddRange(BitConverter.GetBytes(CInt(objX)))
+                Case Else : lista.Add(CByte(objX))
+            End Select
+        Next
+        Return lista
+    End Function
+
+    <Fact>
+    Public Sub ReportData_AccessAndSystem_ReturnTheStoredRowsForTheFilter()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            ' access report of reader 7 only, all users, March 2025
+            Dim dt = Report(cl, 27, "Users|Readers|False|False|0||7||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
+            Assert.Equal("1|7", String.Join(";", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Korisnik").ToString & "|" & r("Citac").ToString)))
+            ' system report of today: the server's start (10001) and this login (20001)
+            Dim strDen = Now.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture)
+            dt = Report(cl, 28, "0|x|False|" & strDen & " 00:00|" & strDen & " 23:59|" & strDen & "|" & strDen)
+            Dim listaNastani = dt.Rows.Cast(Of DataRow).Select(Function(r) r("Event").ToString).ToList
+            Assert.Contains("10001", listaNastani)
+            Assert.Contains("20001", listaNastani)
+        End Using
+    End Sub
+
+    ''' <summary>The made month: Mon 3 in 07:45 (early 15), Tue 4 in 08:20 (late 20), Wed 5 out 14:00 (missing 120),
+    ''' Thu 6 out 17:30 (overtime 90 after 16:30), Fri 7 absent, Mon 10 vacation; Boris only a 09:00 entry on Mon 3.</summary>
+    <Fact>
+    Public Sub TACalculation_MadeMonth_LateEarlyOvertimeAbsence_WithProgress()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            Dim payload = Framed(11, 0, "3/1/2025|3/31/2025")
+            payload.RemoveAt(1)
+            cl.Send(payload)
+            Assert.Equal(0, cl.ReceiveEvent(11, 81)(2))
+            cl.ReceiveEvent(11, 83)
+            Dim listaR = srv.Rows("2025 03", "SELECT Korisnik, Den, Kod, D3, D4, D5, D6, D7, D10 FROM Raboteno WHERE Den = 32 ORDER BY Korisnik, Kod")
+            Assert.Equal({"1|32|1|480|460|360|480|0|0", "1|32|2|15|0|0|0|0|0", "1|32|3|0|20|0|0|0|0", "1|32|5|0|0|120|0|0|0",
+                          "1|32|9|0|0|0|90|0|0", "1|32|2003|0|0|0|0|0|1", "2|32|3|60|0|0|0|0|0", "2|32|7|420|0|0|0|0|0"}, listaR)
+            Assert.Equal({"1|1|1|1|1|0|0"}, srv.Rows("2025 03", "SELECT Korisnik, D3, D4, D5, D6, D7, D8 FROM Smeni WHERE Korisnik = 1"))
+            ' MasterDetails: Fri 7 absent (202), Sat 8 weekly off (203), Tue 4 late mark 20
+            Assert.Equal({"202|200", "200|203"}, srv.Rows("2025 03", "SELECT Absent, WeeklyOff FROM MasterDetails WHERE Korisnik = 1 AND Datum IN ('2025-03-07 00:00:00', '2025-03-08 00:00:00') ORDER BY Datum"))
+            Assert.Equal({"20"}, srv.Rows("2025 03", "SELECT LateMark FROM MasterDetails WHERE Korisnik = 1 AND Datum = '2025-03-04 00:00:00'"))
+            ' each punch marked: shift start, shift end, exit, overtime end
+            Assert.Equal({"1001", "1002", "1001", "1002", "1001", "1004", "1001", "1015", "0"}, srv.Rows("2025 03", "SELECT TAEvent FROM Nastani WHERE Korisnik = 1 ORDER BY RedBr"))
+            ' the short T&A report reads the result back for the client
+            Dim dt = Report(cl, 33, "User|False|False|1|||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
+            Dim rowAna = dt.Select("Korisnik = 1").Single
+            Assert.Equal({1780, 15, 20, 120, 90, 1}, {"Worked", "Early", "Late", "Missing", "Overtime", "Vacation"}.Select(Function(k) CInt(rowAna(k))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TaskRunNow_SavesReport_AndMailsItThroughSmtp_RptlogRemoved()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            Dim strIme = "SystemLog_" & Now.AddDays(-1).ToString("dd.MM.yyyy") & "_" & Now.AddDays(-1).ToString("dd.MM.yyyy")
+            cl.Send(Framed(223, 58, 2))
+            Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", strIme & ".csv")
+            Dim dateKraj = Now.AddSeconds(20)
+            Do Until File.Exists(strSaved) OrElse Now > dateKraj
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.True(File.Exists(strSaved))
+
+            cl.Send(Framed(223, 58, 1))
+            Dim strMail = srv.Mail.WaitForMessage(30)
+            Assert.NotNull(strMail)
+            Assert.Contains("Subject: " & strIme, strMail)
+            Assert.Matches("To: .*boss@test\.local.*hr@test\.local", strMail)
+            Threading.Thread.Sleep(1000)
+            Assert.Empty(Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MailTest_FromClientSettings_SendsThroughTheGivenServer()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(221, 100, "tester@test.local", "x", "127.0.0.1", srv.Mail.Port, 0, "to@test.local"))
+            Assert.Equal(255, cl.ReceiveEvent(221, 100)(6))
+            Assert.Contains("Subject: TEST", srv.Mail.WaitForMessage(10))
+        End Using
+    End Sub
+
+    ''' <summary>Purge (21/136): a limit under six months old is refused; otherwise monthly files before it go.</summary>
+    <Fact>
+    Public Sub StoragePurge_DeletesMonthlyFilesBeforeTheLimit_RefusesRecentLimit()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            File.Copy(srv.Db("Nastani"), srv.Db("2024 01"))
+            Dim dateSkoro = Now.AddMonths(-5)
+            cl.Send(New List(Of Byte) From {21, 136, 0, 0, CByte(dateSkoro.Year - 2000), CByte(dateSkoro.Month)})
+            Assert.Equal(CByte(dateSkoro.Month), cl.ReceiveEvent(21, 137)(3))
+            Assert.True(File.Exists(srv.Db("2024 01")))
+
+            cl.Send(New List(Of Byte) From {21, 136, 0, 0, 24, 2})
+            Assert.Equal({24, 2}, cl.ReceiveEvent(21, 138).Skip(2).Take(2).Select(Function(b) CInt(b)))
+            Assert.False(File.Exists(srv.Db("2024 01")))
+            Assert.True(File.Exists(srv.Db("2025 03")))
+            Assert.True(File.Exists(srv.Db("NSistem")))
+        End Using
+    End Sub
+End Class
