@@ -59,11 +59,12 @@ Public Class ReportServer
 
         ' another server (another test run) may hold the fixed ports for a while
         Dim dateSlobodno As Date = Now.AddMinutes(3)
-        Do While Now < dateSlobodno
+        Do
             Try
                 Using tcp As New TcpClient("127.0.0.1", 54321)
                 End Using
                 Threading.Thread.Sleep(2000)
+                If Now > dateSlobodno Then Throw New Exception("port 54321 is taken by another server")
             Catch ex As SocketException
                 Exit Do
             End Try

@@ -115,7 +115,7 @@ Public Class ServerReportsTests
     Public Sub MailTest_FromClientSettings_SendsThroughTheGivenServer()
         Using cl As New ServerClient
             Assert.Equal(10, cl.Login("Admin", "admin")(1))
-            cl.Send(Framed(221, 100, "tester@test.local", "x", "127.0.0.1", srv.Mail.Port, 0, "to@test.local"))
+            cl.Send(Framed(221, 100, "tester@test.local", "x", "127.0.0.1", srv.Mail.Port, CByte(0), "to@test.local"))
             Assert.Equal(255, cl.ReceiveEvent(221, 100)(6))
             Assert.Contains("Subject: TEST", srv.Mail.WaitForMessage(10))
         End Using
