@@ -285,7 +285,7 @@ nextTry:
                     IO.File.Delete(strTaskpath)
                 End If
             Else
-                Using fs As New IO.FileStream(strTaskpath, IO.FileMode.OpenOrCreate)
+                Using fs As New IO.FileStream(strTaskpath, IO.FileMode.Create)
                     f.Serialize(fs, listPendingUpdates)
                 End Using
             End If

@@ -70,21 +70,9 @@ Partial Public Class frmMain
                     Case "SQL"
                         gsqlConnectionWrite.Close()
                 End Select
-                Dim strTasksFilePath As String = My.Application.Info.DirectoryPath & "\Tasks.tsk"
-                ' Tasks.tsk is written only when updates are pending. An empty list deletes the
-                ' file so no earlier task list is left behind.
-                If Not frmKomunikacija.listPendingUpdates.Count = 0 Then
-                    Using fsTasksFile As New FileStream(strTasksFilePath, FileMode.OpenOrCreate)
-                        ' Every element of listPendingUpdates must be serializable. Otherwise
-                        ' Serialize throws, the error is skipped and the file is left incomplete.
-                        Dim bf As Runtime.Serialization.Formatters.Binary.BinaryFormatter = New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                        bf.Serialize(fsTasksFile, frmKomunikacija.listPendingUpdates)
-                    End Using
-                Else
-                    If System.IO.File.Exists(strTasksFilePath) Then
-                        System.IO.File.Delete(strTasksFilePath)
-                    End If
-                End If
+                ' Tasks.tsk is written by subSaveTasks only: an empty list deletes the file so no
+                ' earlier task list is left behind.
+                frmKomunikacija.subSaveTasks()
                 End
         End Select
 
