@@ -43,6 +43,9 @@ Public Class ReportServer
              "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (1, 'SystemLog', '0|x|False', 200)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (1, 'Mailed', 2, 0, 1, 6, 'boss@test.local, hr@test.local', 1, 10, 1)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (2, 'Saved', 3, 0, 1, 6, '', 1, 10, 1)",
+             "INSERT INTO Sites (RedBr, Name) VALUES (1, 'HQ')",
+             "INSERT INTO Scenarios (RedBr, Name, Enabled, SendMail, MailAddress, RunExe, ExeFile, ExeArguments, SendMessage, MessageToAllOperators, MessageText) " &
+             "VALUES (1, 'Alarm', 1, 1, 'guard@test.local', 1, '/usr/bin/touch', '" & Path.Combine(Folder, "scenario-ran") & "', 1, 1, 'Alarm at the gate')",
              "UPDATE Sistem SET Value1 = 'server@test.local' WHERE Parameter = 'mail_Address'",
              "UPDATE Sistem SET Value1 = '127.0.0.1' WHERE Parameter = 'mail_SMTP_Server'",
              "UPDATE Sistem SET Value1 = '" & Mail.Port.ToString & "' WHERE Parameter = 'mail_SMTP_Port'")
@@ -186,13 +189,14 @@ Public Class SmtpListener
         End Try
     End Sub
 
-    Public Function WaitForMessage(ByVal intSekundi As Integer) As String
+    ''' <summary>The first message holding the text, waiting up to the given seconds.</summary>
+    Public Function WaitForMessage(ByVal strSodrzi As String, ByVal intSekundi As Integer) As String
         Dim dateKraj = Now.AddSeconds(intSekundi)
-        Dim strMsg As String = Nothing
-        Do Until Messages.TryDequeue(strMsg) OrElse Now > dateKraj
+        Do
+            Dim strMsg = Messages.FirstOrDefault(Function(m) m.Contains(strSodrzi))
+            If strMsg IsNot Nothing OrElse Now > dateKraj Then Return strMsg
             Threading.Thread.Sleep(200)
         Loop
-        Return strMsg
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

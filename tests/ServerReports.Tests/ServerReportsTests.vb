@@ -52,6 +52,9 @@ Public Class ServerReportsTests
             ' access report of reader 7 only, all users, March 2025
             Dim dt = Report(cl, 27, "Users|Readers|False|False|0||7||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
             Assert.Equal("1|7", String.Join(";", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Korisnik").ToString & "|" & r("Citac").ToString)))
+            ' IO report of the door events of March 2025 (all ten stored are access granted, 32)
+            dt = Report(cl, 30, "1|3/1/2025|3/31/2025|3/1/2025 00:00|3/31/2025 23:59|False|crFI.rpt| Nastani.Nastan IN (32)")
+            Assert.Equal(10, dt.Rows.Count)
             ' system report of today: the server's start (10001) and this login (20001)
             Dim strDen = Now.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture)
             dt = Report(cl, 28, "0|x|False|" & strDen & " 00:00|" & strDen & " 23:59|" & strDen & "|" & strDen)
@@ -102,7 +105,7 @@ Public Class ServerReportsTests
             Assert.True(File.Exists(strSaved))
 
             cl.Send(Framed(223, 58, 1))
-            Dim strMail = srv.Mail.WaitForMessage(30)
+            Dim strMail = srv.Mail.WaitForMessage("Subject: " & strIme, 30)
             Assert.NotNull(strMail)
             Assert.Contains("Subject: " & strIme, strMail)
             Assert.Matches("To: .*boss@test\.local.*hr@test\.local", strMail)
@@ -117,7 +120,7 @@ Public Class ServerReportsTests
             Assert.Equal(10, cl.Login("Admin", "admin")(1))
             cl.Send(Framed(221, 100, "tester@test.local", "x", "127.0.0.1", srv.Mail.Port, CByte(0), "to@test.local"))
             Assert.Equal(255, cl.ReceiveEvent(221, 100)(6))
-            Assert.Contains("Subject: TEST", srv.Mail.WaitForMessage(10))
+            Assert.NotNull(srv.Mail.WaitForMessage("Subject: TEST", 10))
         End Using
     End Sub
 
@@ -137,6 +140,40 @@ Public Class ServerReportsTests
             Assert.False(File.Exists(srv.Db("2024 01")))
             Assert.True(File.Exists(srv.Db("2025 03")))
             Assert.True(File.Exists(srv.Db("NSistem")))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub Scenario_RunFromClient_MailsRunsExeAndPopsUpAtClients()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(56, 130, 1))
+            Assert.Equal(1, BitConverter.ToInt32(cl.ReceiveEvent(56, 130), 2))
+            Dim strMail = srv.Mail.WaitForMessage("Subject: Alarm", 20)
+            Assert.NotNull(strMail)
+            Assert.Contains("guard@test.local", strMail)
+            Dim dateKraj = Now.AddSeconds(10)
+            Do Until File.Exists(Path.Combine(srv.Folder, "scenario-ran")) OrElse Now > dateKraj
+                Threading.Thread.Sleep(200)
+            Loop
+            Assert.True(File.Exists(Path.Combine(srv.Folder, "scenario-ran")))
+        End Using
+    End Sub
+
+    ''' <summary>The fire-report settings with "print now": the evacuation report is made, saved where asked and mailed.</summary>
+    <Fact>
+    Public Sub Evacuation_ReportPrintedSavedAndMailed()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            Dim arrPrinters = fnSerializeAndCompressDATATABLE(cl.GetTable(enumTableNames.Printers))
+            Dim strPapka = Path.Combine(srv.Folder, "Evacuation")
+            Dim payload = Framed(222, 2, CByte(0), CByte(1), CByte(1), arrPrinters.Length)
+            payload.AddRange(arrPrinters)
+            payload.AddRange(Framed(1, 10, strPapka, CByte(1), "evac@test.local"))
+            cl.Send(payload)
+            Dim strMail = srv.Mail.WaitForMessage("evac@test.local", 30)
+            Assert.NotNull(strMail)
+            Assert.Contains("Subject: Evacuation report - HQ", strMail)
+            Assert.Single(Directory.GetFiles(strPapka, "Evacuation report *.csv"))
         End Using
     End Sub
 End Class
