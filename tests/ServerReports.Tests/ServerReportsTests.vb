@@ -176,4 +176,37 @@ Public Class ServerReportsTests
             Assert.Single(Directory.GetFiles(strPapka, "Evacuation report *.csv"))
         End Using
     End Sub
+    ''' <summary>The .rptlog of a mailed task: "send", recipients without spaces, subject, body, attachment;
+    ''' kept with its report while the SMTP server cannot be reached, sent on the next run.</summary>
+    <Fact>
+    Public Sub MailedTask_SmtpDown_RptlogKeptInItsFormat_SentOnNextRun()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            Try
+                cl.Send(Framed(221, 25, "server@test.local", "", "127.0.0.1", 1, CByte(0)))
+                cl.ReceiveEvent(221, 25)
+                cl.Send(Framed(223, 58, 1))
+                Dim strMail = Path.Combine(srv.Folder, "MailReports")
+                Dim dateKraj = Now.AddSeconds(20)
+                Do Until Directory.GetFiles(strMail, "*.rptlog").Length > 0 OrElse Now > dateKraj
+                    Threading.Thread.Sleep(250)
+                Loop
+                Threading.Thread.Sleep(2000)
+                Dim arrRedovi = File.ReadAllLines(Directory.GetFiles(strMail, "*.rptlog").Single)
+                Dim strIme = "SystemLog_" & Now.AddDays(-1).ToString("dd.MM.yyyy") & "_" & Now.AddDays(-1).ToString("dd.MM.yyyy")
+                Assert.Equal({"send", "boss@test.local,hr@test.local", strIme, QuaviDex.My.Resources.MailMessage1}, arrRedovi.Take(4))
+                Assert.Matches("MailReports.+" & Text.RegularExpressions.Regex.Escape(strIme) & "__[0-9.,]+\.csv$", arrRedovi(4))
+                Assert.True(File.Exists(Path.Combine(strMail, Path.GetFileName(arrRedovi(4).Replace("\", "/")))))
+            Finally
+                cl.Send(Framed(221, 25, "server@test.local", "", "127.0.0.1", srv.Mail.Port, CByte(0)))
+                cl.ReceiveEvent(221, 25)
+            End Try
+            cl.Send(Framed(223, 58, 2))
+            Dim dateKraj2 = Now.AddSeconds(20)
+            Do Until Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")).Length = 0 OrElse Now > dateKraj2
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.Empty(Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")))
+        End Using
+    End Sub
 End Class
