@@ -5,7 +5,7 @@ cd "$(dirname "$0")"
 
 # What the build and the programs need from Debian, installed when missing.
 need=()
-for p in mono-complete xvfb xauth libgdiplus nginx-light mono-fastcgi-server4; do
+for p in mono-complete xvfb xauth libgdiplus nginx-light mono-fastcgi-server4 sqlite3 cups printer-driver-cups-pdf; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then

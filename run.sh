@@ -15,6 +15,11 @@ case "$name" in
   *) echo "unknown program: $name" >&2; exit 2 ;;
 esac
 export MONO_IOMAP=all
+# Printing goes through CUPS: a PDF printer queue (Debian's cups-pdf) stands in for the operators' printers.
+if command -v cupsd >/dev/null; then
+  pgrep -x cupsd >/dev/null || cupsd
+  lpstat -d 2>/dev/null | grep -q PDF || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null; lpadmin -d PDF; }
+fi
 if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then
   exec xvfb-run -a mono "$exe" "$@"
 fi
