@@ -21,29 +21,32 @@ Public Class ServerProcess
         strOut = Path.Combine(strOut, "out")
         Folder = Path.Combine(Path.GetTempPath(), "server-test-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(Folder, "Database"))
-        For Each strFile In Directory.GetFiles(strOut)
+        For Each strFile In Directory.GetFiles(strOut).Where(Function(f) Not f.EndsWith(".log") AndAlso Not f.EndsWith(".tsk"))
             File.Copy(strFile, Path.Combine(Folder, Path.GetFileName(strFile)))
         Next
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Path.Combine(Folder, "Database", Path.GetFileName(strFile)))
         Next
+        ' the ports are fixed: wait while another server (another run) still holds them
+        Dim dateSlobodno As Date = Now.AddSeconds(180)
+        While PortInUse() AndAlso Now < dateSlobodno
+            Threading.Thread.Sleep(1000)
+        End While
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
         Dim dateKraj As Date = Now.AddSeconds(90)
         Do
             Threading.Thread.Sleep(500)
-            Try
-                Using tcp As New TcpClient("127.0.0.1", 54321)
-                End Using
-                Exit Do
-            Catch ex As SocketException
-                If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
-            End Try
-        Loop
-        ' the probe connection is dropped by the server after its 3 + 2 s wait
-        Threading.Thread.Sleep(6000)
+            If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
+        Loop Until File.Exists(MonthFile) AndAlso PortInUse()
+        Threading.Thread.Sleep(3000)
+        If Proc.HasExited Then Throw New Exception("server ended (port 54321 taken?)")
     End Sub
+
+    Private Shared Function PortInUse() As Boolean
+        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321)
+    End Function
 
     Public ReadOnly Property MonthFile As String
         Get
