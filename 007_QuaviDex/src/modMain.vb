@@ -70,10 +70,8 @@ Module modMain
             Next
 
             subSetirajConnectionString()
-            Select Case gstrDBType
-                Case "Access" : gaccConnection.Open()
-                Case Else : gsqlConnection.Open()
-            End Select
+            ' SQL: gsqlConnection i gsqlConnectionWrite gi otvora frmMain_Load
+            If gstrDBType = "Access" Then gaccConnection.Open()
 
             gdtSistem = New DataTable
             fnSetdaSistem()

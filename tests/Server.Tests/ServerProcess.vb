@@ -83,10 +83,14 @@ Public Class ServerProcess
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Proc.HasExited Then Proc.Kill()
         Proc.WaitForExit(10000)
-        Try
-            Directory.Delete(Folder, True)
-        Catch
-        End Try
+        For intObid As Integer = 1 To 5
+            Try
+                Directory.Delete(Folder, True)
+                Exit For
+            Catch
+                Threading.Thread.Sleep(1000)
+            End Try
+        Next
     End Sub
 End Class
 
