@@ -246,6 +246,7 @@ Friend Class SqlBaza
                 If Not dicParametri.TryGetValue(strIme, obj) Then Throw New InvalidOperationException("Must declare the scalar variable ""@" & strIme & """.")
                 cmd.Parameters.Add(New SqliteParameter("@" & strIme, SqlVrednosti.fnZaSqlite(obj)))
             Next
+            If gblnTrace AndAlso lstIminja.Count > 0 Then subLog("    with: " & String.Join(", ", lstIminja.Select(Function(x) "@" & x & "=" & If(dicParametri(x) Is Nothing, "NULL", If(TypeOf dicParametri(x) Is Byte(), "(" & CType(dicParametri(x), Byte()).Length & " bytes)", Convert.ToString(dicParametri(x), Globalization.CultureInfo.InvariantCulture))))))
             Using rdr As SqliteDataReader = cmd.ExecuteReader()
                 If rdr.FieldCount > 0 Then
                     lngBroj = SqlVrednosti.fnRezultat(rdr, odg)
