@@ -38,10 +38,16 @@ Public Class ServerProcess
         Dim dateKraj As Date = Now.AddSeconds(90)
         Do
             Threading.Thread.Sleep(500)
-            If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
+            If Now > dateKraj OrElse Proc.HasExited Then
+                Dispose()
+                Throw New Exception("server did not start")
+            End If
         Loop Until File.Exists(MonthFile) AndAlso PortInUse()
         Threading.Thread.Sleep(3000)
-        If Proc.HasExited Then Throw New Exception("server ended (port 54321 taken?)")
+        If Proc.HasExited Then
+            Dispose()
+            Throw New Exception("server ended (port 54321 taken?)")
+        End If
     End Sub
 
     Private Shared Function PortInUse() As Boolean
