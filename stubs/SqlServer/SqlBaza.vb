@@ -79,7 +79,7 @@ Friend Class SqlBaza
     Private Function fnKonekcija(strBaza As String) As SqliteConnection
         Dim con As SqliteConnection = Nothing
         If mdicKonekcii.TryGetValue(strBaza, con) AndAlso con.State = ConnectionState.Open Then Return con
-        If Not File.Exists(fnDatoteka(strBaza)) Then Throw New InvalidOperationException("Database '" & strBaza & "' does not exist.")
+        If Not File.Exists(fnDatoteka(strBaza)) Then Throw New SqlGreska(911, "Database '" & strBaza & "' does not exist.")
         con = New SqliteConnection("Data Source=" & fnDatoteka(strBaza) & ";Version=3;Default Timeout=30;Pooling=False")
         con.Open()
         mdicKonekcii(strBaza) = con
@@ -144,7 +144,7 @@ Friend Class SqlBaza
                 subNaredba(lstNaredbi(i), dicParametri, odg, intCmd, lngBroj)
                 odg.subDone(intMore Or If(lngBroj >= 0, TdsOdgovor.DONE_COUNT, 0), intCmd, Math.Max(lngBroj, 0), bytDone)
             Catch ex As Exception
-                Dim intBroj As Integer = 50000
+                Dim intBroj As Integer = If(TypeOf ex Is SqlGreska, CType(ex, SqlGreska).Broj, 50000)
                 Dim strPoraka As String = String.Join(" ", ex.Message.Split({vbCr(0), vbLf(0)}, StringSplitOptions.RemoveEmptyEntries).Where(Function(x) x <> "SQLite error").Distinct())
                 If TypeOf ex Is SqliteException Then
                     If strPoraka.Contains("no such table") Then intBroj = 208
@@ -172,7 +172,7 @@ Friend Class SqlBaza
     Private Function fnVrednost(strIzraz As String, dicParametri As Dictionary(Of String, Object)) As String
         If strIzraz.StartsWith("@") Then
             Dim obj As Object = Nothing
-            If Not dicParametri.TryGetValue(strIzraz.Substring(1), obj) Then Throw New InvalidOperationException("Must declare the scalar variable """ & strIzraz & """.")
+            If Not dicParametri.TryGetValue(strIzraz.Substring(1), obj) Then Throw New SqlGreska(137, "Must declare the scalar variable """ & strIzraz & """.")
             Return Convert.ToString(obj, CultureInfo.InvariantCulture)
         End If
         If strIzraz.StartsWith("N") Then strIzraz = strIzraz.Substring(1)
@@ -185,7 +185,7 @@ Friend Class SqlBaza
         If m.Success Then
             Dim strStara As String = mstrBaza
             Dim strGreska As String = fnUse(m.Groups(1).Value)
-            If strGreska IsNot Nothing Then Throw New InvalidOperationException(strGreska)
+            If strGreska IsNot Nothing Then Throw New SqlGreska(911, strGreska)
             odg.subEnvChange(1, mstrBaza, strStara)
             Return
         End If
@@ -198,7 +198,7 @@ Friend Class SqlBaza
         m = mrgxRestore.Match(strNaredba)
         If m.Success Then
             Dim strPateka As String = fnPateka(fnVrednost(m.Groups(3).Value, dicParametri))
-            If Not File.Exists(strPateka) Then Throw New IOException("Cannot open backup device '" & strPateka & "'. Operating system error 2(The system cannot find the file specified.).")
+            If Not File.Exists(strPateka) Then Throw New SqlGreska(3201, "Cannot open backup device '" & strPateka & "'. Operating system error 2(The system cannot find the file specified.).")
             Select Case m.Groups(1).Value.ToUpperInvariant()
                 Case "DATABASE" : subRestore(fnIme(m.Groups(2).Value), strPateka)
                 Case "FILELISTONLY" : subFileList(strPateka, odg, lngBroj)
@@ -223,10 +223,10 @@ Friend Class SqlBaza
             Dim strBaza As String = fnIme(m.Groups(2).Value)
             Select Case m.Groups(1).Value.ToUpperInvariant()
                 Case "CREATE"
-                    If File.Exists(fnDatoteka(strBaza)) Then Throw New InvalidOperationException("Database '" & strBaza & "' already exists. Choose a different database name.")
+                    If File.Exists(fnDatoteka(strBaza)) Then Throw New SqlGreska(1801, "Database '" & strBaza & "' already exists. Choose a different database name.")
                     subKreiraj(strBaza)
                 Case "DROP"
-                    If Not File.Exists(fnDatoteka(strBaza)) Then Throw New InvalidOperationException("Cannot drop the database '" & strBaza & "', because it does not exist.")
+                    If Not File.Exists(fnDatoteka(strBaza)) Then Throw New SqlGreska(3701, "Cannot drop the database '" & strBaza & "', because it does not exist.")
                     subZatvoriSite(strBaza)
                     File.Delete(fnDatoteka(strBaza))
             End Select
@@ -243,7 +243,7 @@ Friend Class SqlBaza
             cmd.CommandText = strSqlite
             For Each strIme As String In lstIminja
                 Dim obj As Object = Nothing
-                If Not dicParametri.TryGetValue(strIme, obj) Then Throw New InvalidOperationException("Must declare the scalar variable ""@" & strIme & """.")
+                If Not dicParametri.TryGetValue(strIme, obj) Then Throw New SqlGreska(137, "Must declare the scalar variable ""@" & strIme & """.")
                 cmd.Parameters.Add(New SqliteParameter("@" & strIme, SqlVrednosti.fnZaSqlite(obj)))
             Next
             If gblnTrace AndAlso lstIminja.Count > 0 Then subLog("    with: " & String.Join(", ", lstIminja.Select(Function(x) "@" & x & "=" & If(dicParametri(x) Is Nothing, "NULL", If(TypeOf dicParametri(x) Is Byte(), "(" & CType(dicParametri(x), Byte()).Length & " bytes)", Convert.ToString(dicParametri(x), Globalization.CultureInfo.InvariantCulture))))))
@@ -270,9 +270,9 @@ Friend Class SqlBaza
 
     ''' <summary>BACKUP DATABASE: a consistent copy of the SQLite file written to the backup path.</summary>
     Private Sub subBackup(strBaza As String, strPateka As String)
-        If Not File.Exists(fnDatoteka(strBaza)) Then Throw New InvalidOperationException("Database '" & strBaza & "' does not exist.")
+        If Not File.Exists(fnDatoteka(strBaza)) Then Throw New SqlGreska(911, "Database '" & strBaza & "' does not exist.")
         Dim strPapka As String = Path.GetDirectoryName(strPateka)
-        If strPapka <> "" AndAlso Not Directory.Exists(strPapka) Then Throw New IOException("Cannot open backup device '" & strPateka & "'. Operating system error 3(The system cannot find the path specified.).")
+        If strPapka <> "" AndAlso Not Directory.Exists(strPapka) Then Throw New SqlGreska(3201, "Cannot open backup device '" & strPateka & "'. Operating system error 3(The system cannot find the path specified.).")
         Dim strPrivremena As String = Path.Combine(gstrDataFolder, strBaza & "." & Guid.NewGuid().ToString("N") & ".bak")
         Try
             Using cmd As SqliteCommand = fnKonekcija(strBaza).CreateCommand()
@@ -293,7 +293,7 @@ Friend Class SqlBaza
             con.Open()
             Using cmd As SqliteCommand = con.CreateCommand()
                 cmd.CommandText = "PRAGMA quick_check"
-                If Convert.ToString(cmd.ExecuteScalar()) <> "ok" Then Throw New InvalidOperationException("The media family on device '" & strPateka & "' is incorrectly formed.")
+                If Convert.ToString(cmd.ExecuteScalar()) <> "ok" Then Throw New SqlGreska(3241, "The media family on device '" & strPateka & "' is incorrectly formed.")
             End Using
         End Using
         SyncLock mobjKreiranje
@@ -319,4 +319,14 @@ Friend Class SqlBaza
         lngBroj = 2
     End Sub
 
+End Class
+
+''' <summary>An error as SQL Server numbers it (911 no such database, 3201 backup device, ...).</summary>
+Friend Class SqlGreska
+    Inherits Exception
+    Friend ReadOnly Broj As Integer
+    Friend Sub New(intBroj As Integer, strPoraka As String)
+        MyBase.New(strPoraka)
+        Broj = intBroj
+    End Sub
 End Class
