@@ -166,7 +166,7 @@ Friend Class SqlBaza
     Private Shared ReadOnly mrgxRestore As New Regex("^RESTORE\s+(DATABASE|FILELISTONLY|HEADERONLY|VERIFYONLY|LABELONLY)\s+(?:(\S+)\s+)?FROM\s+DISK\s*=\s*(N?'(?:[^']|'')*'|@\w+)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
     Private Shared ReadOnly mrgxShrink As New Regex("^DBCC\s+(\w+)\s*(?:\(\s*([^,)\s]+))?", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
     Private Shared ReadOnly mrgxDatabase As New Regex("^(CREATE|DROP|ALTER)\s+DATABASE\s+(\S+)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-    Private Shared ReadOnly mrgxBezDejstvo As New Regex("^(SET|CHECKPOINT|PRINT|DECLARE)\b", RegexOptions.IgnoreCase)
+    Private Shared ReadOnly mrgxBezDejstvo As New Regex("^(SET|CHECKPOINT|PRINT|DECLARE|BACKUP\s+LOG\s+\S+\s+WITH)\b", RegexOptions.IgnoreCase)
     Private Shared ReadOnly mrgxTransakcija As New Regex("^(BEGIN\s+TRAN(SACTION)?|COMMIT|ROLLBACK)\b", RegexOptions.IgnoreCase)
 
     Private Function fnVrednost(strIzraz As String, dicParametri As Dictionary(Of String, Object)) As String
