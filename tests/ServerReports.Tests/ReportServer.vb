@@ -74,6 +74,8 @@ Public Class ReportServer
         Loop
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' the single-instance pipe of this server lives in its own folder, not beside other servers' in /tmp
+        psi.EnvironmentVariables("TMPDIR") = Folder
         Proc = Process.Start(psi)
         Dim dateKraj As Date = Now.AddSeconds(90)
         Do
