@@ -6,6 +6,8 @@ Imports MaterialSkin
 ''' </summary>
 Module modVarijabli
     Friend gstrLanguageNumber As String
+    ''' <summary>The languages by name, with their number 1-11 (gstrLanguageFull), for the language lists.</summary>
+    Friend ReadOnly glistLanguages As List(Of KeyValuePair(Of String, Byte)) = Enumerable.Range(1, gstrLanguageFull.Length - 1).Select(Function(i) New KeyValuePair(Of String, Byte)(gstrLanguageFull(i), CByte(i))).ToList
     '--------------------------------------------------
     ''INIFile strings-------------------------------------------------
     Friend gstrHelpFile As String
@@ -313,6 +315,9 @@ Module modVarijabli
     '-------------------------------------
     'Slika koja gouka za kamera. Ja citam od bajt koj ja zema slikata od database.
     Friend CameraIconByteArray As Byte()
+
+    'LogEvents na nov kontroler (prazno: serverot i kontrolerot ne cuvaat posebni filtri)
+    Friend gbyteLogEventsInit As Byte() = New Byte() {}
 
     Friend IndexOfcolCameraImage As Integer
 

@@ -176,6 +176,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property UpdatePROXUSBXS() As String
+            Get
+                Return ResourceManager.GetString("UpdatePROXUSBXS", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property UploadAllUsersToReader() As String
             Get
                 Return ResourceManager.GetString("UploadAllUsersToReader", resourceCulture)
