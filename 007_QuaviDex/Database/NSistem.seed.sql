@@ -41,7 +41,7 @@ INSERT INTO Sistem (Parameter, Value1) VALUES ('SQLServerPort', '1433');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('AttachDbFilename_S', '');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('AttachDbFilename', '');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('InitialCatalog_S', ';Initial Catalog=');
-INSERT INTO Sistem (Parameter, Value1) VALUES ('InitialCatalog', 'MELNEZO');
+INSERT INTO Sistem (Parameter, Value1) VALUES ('InitialCatalog', 'NSistem');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('IntegratedSecurity_S', ';Integrated Security=');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('IntegratedSecurity', 'False');
 INSERT INTO Sistem (Parameter, Value1) VALUES ('ConnectTimeout_S', ';Connect Timeout=');

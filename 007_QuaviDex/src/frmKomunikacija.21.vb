@@ -409,7 +409,7 @@ Partial Public Class frmKomunikacija
                                     glistMessageForClient.Add(141)
                                     subSendEventToClient(intClient)
                                 Else
-                                    bvDeleteEvents.RunWorkerAsync(New DeleteEventsArguments With {.DeleteDateX = dateT, .intClientX = intClient})
+                                    bvDeleteEvents.RunWorkerAsync(New DeleteEventsArguments With {.DeleteDateX = dateT, .intClientX = intClient, .DeleteSystemLogX = garrCommandFromClient(2) <> 0, .ShrinkX = garrCommandFromClient(3) <> 0})
                                 End If
                         End Select
                     End If

@@ -176,6 +176,8 @@ Partial Public Class frmKomunikacija
     Private Structure DeleteEventsArguments
         Dim intClientX As Integer
         Dim DeleteDateX As Date
+        Dim DeleteSystemLogX As Boolean
+        Dim ShrinkX As Boolean
     End Structure
 
     Public Enum EventDevice As Integer

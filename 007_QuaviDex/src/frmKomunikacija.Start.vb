@@ -63,15 +63,31 @@ Partial Public Class frmKomunikacija
         Try
             Using sqlConn As New SqlClient.SqlConnection(gsqlConnection.ConnectionString)
                 sqlConn.Open()
-                For Each strTabela As String In {"Nastani", "SystemEvents"}
+                ' The system log is deleted only when the client asked for it (byte 2 of 21/136).
+                Dim listTabeli As New List(Of String) From {"Nastani"}
+                If args.DeleteSystemLogX Then listTabeli.Add("SystemEvents")
+                For Each strTabela As String In listTabeli
                     Using sqlCmd As New SqlClient.SqlCommand("DELETE FROM " & strTabela & " WHERE Vreme < @Datum", sqlConn)
                         sqlCmd.CommandTimeout = 0
                         sqlCmd.Parameters.AddWithValue("@Datum", args.DeleteDateX)
                         sqlCmd.ExecuteNonQuery()
                     End Using
                 Next
+                glistThreadMessages.Add(New List(Of Byte) From {21, 138, CByte(args.DeleteDateX.Year - 2000), CByte(args.DeleteDateX.Month)})
+                ' Byte 3 of 21/136 asks for the database and its log to be shrunk afterwards.
+                If args.ShrinkX Then
+                    Using sqlCmd As New SqlClient.SqlCommand("DBCC SHRINKDATABASE (0)", sqlConn)
+                        sqlCmd.CommandTimeout = 0
+                        sqlCmd.ExecuteNonQuery()
+                    End Using
+                    glistThreadMessages.Add(New List(Of Byte) From {21, 139})
+                    Using sqlCmd As New SqlClient.SqlCommand("DBCC SHRINKFILE (2)", sqlConn)
+                        sqlCmd.CommandTimeout = 0
+                        sqlCmd.ExecuteNonQuery()
+                    End Using
+                    glistThreadMessages.Add(New List(Of Byte) From {21, 140})
+                End If
             End Using
-            glistThreadMessages.Add(New List(Of Byte) From {21, 138, CByte(args.DeleteDateX.Year - 2000), CByte(args.DeleteDateX.Month)})
         Catch ex As Exception
             subWriteLog(Reflection.MethodBase.GetCurrentMethod().Name & ", Exception: ," & ex.Message)
         End Try
