@@ -416,7 +416,9 @@ Partial Public Class frmServerSetup
             gstrDBType = gdtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString()
             subShowSettings()
         Else
-            Using sqlConnection As New SqlClient.SqlConnection(fnSQLConnectionString(gdtSistem))
+            ' The restore runs from master: SQL Server refuses to restore a database the connection is using.
+            Dim sqlBuilder As New SqlClient.SqlConnectionStringBuilder(fnSQLConnectionString(gdtSistem)) With {.InitialCatalog = "master"}
+            Using sqlConnection As New SqlClient.SqlConnection(sqlBuilder.ConnectionString)
                 Dim sqlCommand As New SqlClient.SqlCommand("RESTORE DATABASE NSistem FROM DISK=@BackupFile WITH REPLACE", sqlConnection)
                 sqlCommand.CommandTimeout = 0
                 sqlCommand.Parameters.AddWithValue("@BackupFile", strBackupFile)
