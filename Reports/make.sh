@@ -3,3 +3,5 @@
 set -euo pipefail
 mkdir -p "$1/Reports"
 cp "$(dirname "$0")"/*.rpt "$1/Reports/"
+# the server's scheduled report tasks write into these (Tip 3 saved reports, Tip 2 reports waiting to be mailed)
+mkdir -p "$1/Saved Reports" "$1/MailReports"

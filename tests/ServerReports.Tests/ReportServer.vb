@@ -20,14 +20,16 @@ Public Class ReportServer
             strOut = Path.GetDirectoryName(strOut)
         Loop
         strOut = Path.Combine(strOut, "out")
-        For Each strDir In {"Database", "Reports", "MailReports", "Saved Reports"}
-            Directory.CreateDirectory(Path.Combine(Folder, strDir))
-        Next
+        Directory.CreateDirectory(Path.Combine(Folder, "Database"))
         For Each strFile In Directory.GetFiles(strOut)
             File.Copy(strFile, Path.Combine(Folder, Path.GetFileName(strFile)))
         Next
-        For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Reports"))
-            File.Copy(strFile, Path.Combine(Folder, "Reports", Path.GetFileName(strFile)))
+        ' the install folder's report layouts and the folders the report tasks write into
+        For Each strDir In {"Reports", "MailReports", "Saved Reports"}
+            Directory.CreateDirectory(Path.Combine(Folder, strDir))
+            For Each strFile In Directory.GetFiles(Path.Combine(strOut, strDir))
+                File.Copy(strFile, Path.Combine(Folder, strDir, Path.GetFileName(strFile)))
+            Next
         Next
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Db(Path.GetFileNameWithoutExtension(strFile)))
