@@ -97,6 +97,8 @@ Partial Public Class frmKomunikacija
                         subSendErrorMessageToClient(intClientNowLoop, 7, byteServerresponse)
                     End If
             End Select
+            ' the first video system starts the worker; later changes restart it from RunWorkerCompleted
+            If Not bvVideoSystem.IsBusy AndAlso gdtVideoSystems.Rows.Count > 0 Then bvVideoSystem.RunWorkerAsync()
         Catch ex As Exception
             subWriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & _
                         ", Exception: ," & ex.Message)
