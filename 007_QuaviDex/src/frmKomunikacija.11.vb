@@ -435,7 +435,7 @@ Partial Public Class frmKomunikacija
             If CBool(gdtSistem.Select("Parameter = 'DefaultNetworkOnly'").First.Item("Value1")) Then
 
                 Dim requestData As Byte() = {65, 89, 84, 63, 63}
-                Dim ServerEp As New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8000)
+                Dim ServerEp As New IPEndPoint(IPAddress.Parse(fnPortalDiscoveryAddress()), 8000)
 
                 Dim Client As New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
                 Client.Send(requestData, 5, ServerEp)
@@ -512,7 +512,7 @@ Partial Public Class frmKomunikacija
                             Dim localEp As New IPEndPoint(alistLocalIPInt(i) And &HFFFFFFFFL, 0)
 
                             Dim requestData As Byte() = {65, 89, 84, 63, 63}
-                            Dim ClientServerEp As New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8000)
+                            Dim ClientServerEp As New IPEndPoint(IPAddress.Parse(fnPortalDiscoveryAddress()), 8000)
 
                             Dim ClientClient As New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
                             ' Binding to the local address makes the broadcast leave from that

@@ -135,6 +135,62 @@ Partial Public Class frmKomunikacija
         End Try
     End Function
 
+    ''' <summary>
+    ''' Povrzuvanje so portalite preku podrazbiranata mreza (DefaultNetworkOnly): vrskata ja bira
+    ''' sistemot, bez vrzuvanje za sekoja lokalna adresa; potoa seriskite porti.
+    ''' </summary>
+    Private Sub subZapaliKomunikacijaSoKontroleri()
+        For k As Integer = 0 To glistPortals.Count - 1
+            Try
+                Dim objPortal As stPortal = glistPortals(k)
+                If Not (objPortal.PullNow AndAlso objPortal.Network) Then Continue For
+                blnPortalWasConnected = objPortal.Connected
+                If blnPortalWasConnected AndAlso Not IsNothing(objPortal.TCP_Client) AndAlso Not IsNothing(objPortal.TCP_Client.Client) AndAlso
+                        objPortal.TCP_Client.Client.Connected AndAlso Not IsNothing(objPortal.TCP_Stream) Then Continue For
+                If Not IsNothing(objPortal.TCP_Client) Then objPortal.TCP_Client.Close()
+
+                objPortal.TCP_Client = New TcpClient With {.NoDelay = True}
+                objPortal.TCP_Client.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.KeepAlive, True)
+                objPortal.TCP_Client.BeginConnect(objPortal.IP, CInt(objPortal.Port), New AsyncCallback(AddressOf OnConnect), objPortal.TCP_Client)
+                tmrPortalWaitForResponse.Interval = Math.Max(objPortal.ResponseTime, 1)
+                tmrPortalWaitForResponse.Enabled = True
+                Do
+                    Thread.Sleep(1)
+                    Application.DoEvents()
+                Loop While Not objPortal.TCP_Client.Connected AndAlso tmrPortalWaitForResponse.Enabled
+                tmrPortalWaitForResponse.Enabled = False
+
+                objPortal.Connected = objPortal.TCP_Client.Connected
+                If objPortal.Connected Then
+                    objPortal.TCP_Stream = objPortal.TCP_Client.GetStream
+                    objPortal.TCP_Stream.ReadTimeout = 3000
+                    objPortal.TCP_Stream.WriteTimeout = 2000
+                End If
+                glistPortals(k) = objPortal
+
+                If objPortal.Connected <> blnPortalWasConnected Then
+                    subWriteSistemEvent(objPortal.RedBr, If(objPortal.Connected, 31002, 31001), 0, objPortal.Name, "")
+                    glistMessageForClient.Clear()
+                    glistMessageForClient.Add(1)
+                    glistMessageForClient.Add(If(objPortal.Connected, CByte(32), CByte(33)))
+                    glistMessageForClient.AddRange(BitConverter.GetBytes(objPortal.RedBr))
+                    subSendEventToAllClients()
+                    If Not objPortal.Connected Then
+                        For Each drRow As DataRow In gdtControlers.Select("Portal = " & objPortal.RedBr.ToString)
+                            drRow.Item("Conected") = gintEWSRetryCounter
+                        Next
+                    End If
+                End If
+            Catch ex As Exception
+                subWriteLog(MethodBase.GetCurrentMethod().Name + ", Exception: ," + ex.Message)
+            End Try
+            subSendBeacon()
+            subCheckPendingConnections()
+            subRecieveCommandFromClient()
+        Next
+        subZapaliKomunikacijaSoKontroleriNaSeriskaPorta()
+    End Sub
+
 #End Region
 
 End Class

@@ -45,11 +45,6 @@ Partial Public Class frmKomunikacija
         tmrPool.Enabled = True
     End Sub
 
-    ''' <summary>Povrzuvanje so portalite preku podrazbiranata mreza.</summary>
-    Private Sub subZapaliKomunikacijaSoKontroleri()
-        subZapaliKomunikacijaSoKontroleriNaSiteMrezi()
-    End Sub
-
     ''' <summary>Nitkata za golemite podatoci na eden klient (tabeli 20/n, izvestai 150/n).</summary>
     Private Sub subSendLargeDataToClientInAppThread(ByVal intClient As Integer, ByVal arrQuery() As Byte)
         subSendLargeDataToClient(intClient, arrQuery)

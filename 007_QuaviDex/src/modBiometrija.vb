@@ -8,8 +8,12 @@ Module modBiometrija
     Friend Const STX As Byte = &H21
     Friend Const EOT As Byte = 10
 
-    Friend Const LCMD_DUMMY As Byte = &HE
-    Friend Const LCMD_FUNCTION As Byte = &HF
+    ''' <summary>
+    ''' Stojat na mestoto na dolzinata (nizok bajt, pa 0, pa komandata) kako kaj ramkite do
+    ''' kontrolerite: LCMD_DUMMY za komanda so 4 bajti ID (5), LCMD_FUNCTION za komanda bez podatoci (1).
+    ''' </summary>
+    Friend Const LCMD_DUMMY As Byte = 5
+    Friend Const LCMD_FUNCTION As Byte = 1
     Friend Const LCMD_BIO_RemoveUserTemplate As Byte = &H1E
     Friend Const LCMD_FT500_RemoveUserTemplate As Byte = &H16
 
