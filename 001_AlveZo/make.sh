@@ -8,4 +8,7 @@ mkdir -p "$out/Ikoni"
 while read -r name; do
   [ -n "$name" ] && [ ! -f "$out/Ikoni/$name.ico" ] && cp Ikoni/blank.ico "$out/Ikoni/$name.ico"
 done < Ikoni/names.txt
+# Sounds\ (the sounds a scenario plays; the scenario screen lists the folder): a silent placeholder.
+mkdir -p "$out/Sounds"
+[ -f "$out/Sounds/Silence.wav" ] || printf 'RIFF\x24\x00\x00\x00WAVEfmt \x10\x00\x00\x00\x01\x00\x01\x00\x40\x1f\x00\x00\x40\x1f\x00\x00\x01\x00\x08\x00data\x00\x00\x00\x00' > "$out/Sounds/Silence.wav"
 exit 0

@@ -36,7 +36,7 @@ Public Class AddCameraNXWitness
             VSType = rowVS("SType")
             Select Case VSType
 
-                Case enmVideoSystemType.Tiandy, enmVideoSystemType.Uniview
+                Case VideoSystemTypes.Dahua, VideoSystemTypes.Uniview
                     Me.colID.HeaderText = My.Resources.ChannelVideo
                     dgvCameras.Columns("colAudio").Visible = False
 
@@ -64,7 +64,7 @@ Public Class AddCameraNXWitness
         Try
 
             Select Case VSType
-                Case enmVideoSystemType.NXWitness, enmVideoSystemType.NXWitness11
+                Case VideoSystemTypes.NXWitness, VideoSystemTypes.NXWitness11
 
                     Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("http://" & rowVS("IP").ToString & ":" & rowVS("Port").ToString & "/ec2/getCamerasEx?format=json")
                     request.Credentials = New NetworkCredential(rowVS("VLogin").ToString, rowVS("VPassword").ToString)
@@ -93,7 +93,7 @@ Public Class AddCameraNXWitness
                         End If
                     Next
 
-                Case enmVideoSystemType.Tiandy
+                Case VideoSystemTypes.Dahua
 
                     Dim request As Net.WebRequest
                     If CInt(rowVS("HTTPSPort")) Then
@@ -129,7 +129,7 @@ Public Class AddCameraNXWitness
                         Next
                     End If
 
-                Case enmVideoSystemType.Uniview
+                Case VideoSystemTypes.Uniview
 
                     Dim request As WebRequest
                     Dim requestUri As Uri
@@ -219,8 +219,8 @@ Public Class AddCameraNXWitness
                     rowCamera("RedBr") = 0
 
                     glistMessageForServer.Clear()
-                    glistMessageForServer.Add(enmCommunicationMessageType.Database)
-                    glistMessageForServer.Add(enmCommMessageDatabaseAction.Insert)
+                    glistMessageForServer.Add(8)
+                    glistMessageForServer.Add(1)
                     Dim ByteArray As Byte()
                     ByteArray = fnSerializeAndCompressDATAROW(rowCamera)
                     If Not IsNothing(ByteArray) Then
@@ -244,8 +244,8 @@ Public Class AddCameraNXWitness
                         rowCamera1("Name") = dgvCameras(colName.Index, e.RowIndex).Value.ToString
 
                         glistMessageForServer.Clear()
-                        glistMessageForServer.Add(enmCommunicationMessageType.Database)
-                        glistMessageForServer.Add(enmCommMessageDatabaseAction.Update)
+                        glistMessageForServer.Add(8)
+                        glistMessageForServer.Add(2)
                         Dim ByteArray As Byte()
                         ByteArray = fnSerializeAndCompressDATAROW(rowCamera1)
                         If Not IsNothing(ByteArray) Then

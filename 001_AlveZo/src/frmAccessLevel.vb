@@ -157,7 +157,7 @@ Public Class frmAccessLevel
                     Dim ControlerName As String = rowControler("Name").ToString
                     ' Uses the name of reader 1 on the controller. If no such row exists the
                     ' exception goes to the Catch below, which stops filling the grids.
-                    Dim ReaderName As String = gdtReaders.Select("(Controller = " & rowControler("RedBr").ToString & ") AND (Reader = 1)").FirstOrDefault("Name").ToString
+                    Dim ReaderName As String = gdtReaders.Select("(Controller = " & rowControler("RedBr").ToString & ") AND (Reader = 1)").FirstOrDefault()("Name").ToString
                     Dim strFloor As String = My.Resources.Floor & " "
                     ' The controller supplies floor names as a comma list. With fewer than 32
                     ' names, the generic names Floor 1 to Floor 32 are used instead.
@@ -199,7 +199,7 @@ Public Class frmAccessLevel
                 'ПОЛНИ ТАБЕЛА ЗА СЕКОЈА ГДТ НА КОТЧИЊА ЏА ИМА НИВА
                 For Each rowControler As DataRow In gdtControlers.Select("Lift = TRUE")
                     Dim ControlerName As String = rowControler("Name").ToString
-                    Dim ReaderName As String = gdtReaders.Select("(Controller = " & rowControler("RedBr").ToString & ") AND (Reader = 1)").FirstOrDefault("Name").ToString
+                    Dim ReaderName As String = gdtReaders.Select("(Controller = " & rowControler("RedBr").ToString & ") AND (Reader = 1)").FirstOrDefault()("Name").ToString
                     Dim strFloor As String = My.Resources.Floor & " "
                     Dim ControlerFloors As String() = Split(rowControler("Floors").ToString, ",", , CompareMethod.Binary)
                     If ControlerFloors.Length < 32 Then
@@ -236,7 +236,7 @@ Public Class frmAccessLevel
             End If
 
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, EventsTypes.EXCEPTION, "", "", EventManagementIDs.Exception_AccessLevel, DoorStates.UNDEFINED, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), OperatorTypes.ADMIN)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
         Cursor = Cursors.Default
     End Sub
@@ -372,7 +372,7 @@ Public Class frmAccessLevel
 
 
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, EventsTypes.EXCEPTION, "", "", EventManagementIDs.Exception_AccessLevel, DoorStates.UNDEFINED, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), OperatorTypes.ADMIN)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
         ' Reached after a send, after the no-changes notice, or after a caught exception.
         Me.Close()

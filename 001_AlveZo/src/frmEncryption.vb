@@ -28,7 +28,7 @@ Public Class frmEncryption
 
     Private Sub txtName_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        e.Handled = KeyPressFilters.isNameText(Asc(e.KeyChar))
+        e.Handled = fnCheckNameBoxKeypress(e.KeyChar)
     End Sub
 
     Private Sub lblHelpDesfireMasterKey_Click(sender As Object, e As EventArgs) Handles lblHelpDesfireMasterKey.Click

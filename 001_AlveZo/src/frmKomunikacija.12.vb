@@ -112,11 +112,9 @@ Partial Public Class frmKomunikacija
 
 
                                 'If frmSistemParameters is open
-#If frmSistemParameters_InBuild Then
                                 Dim frmSistemParametersx As frmSistemParameters = frmSistemParameters
                                 If frmSistemParametersx.Visible Then frmSistemParametersx.intUserEditedRedBr = intUserRedBr
                                 frmSistemParametersx = Nothing
-#End If
 
                             End If
 
@@ -603,7 +601,6 @@ Partial Public Class frmKomunikacija
 
                             Case Else
 
-#If frmTAReport_InBuild Then
                                 For Each frm As frmTAReport In Application.OpenForms.OfType(Of frmTAReport)
 
                                     frm.cboxReports.Items.Add(drReport("Name").ToString)
@@ -613,7 +610,6 @@ Partial Public Class frmKomunikacija
                                     End If
 
                                 Next
-#End If
 
 
                         End Select
@@ -655,13 +651,11 @@ Partial Public Class frmKomunikacija
                                 frmSystemReportsx = Nothing
 
                             Case Else
-#If frmTAReport_InBuild Then
                                 For Each frm As frmTAReport In Application.OpenForms.OfType(Of frmTAReport)
 
                                     frm.cboxReports.Items.Remove(rptTName)
                                     If frm.cboxReports.Text = rptTName Then frm.cboxReports.Text = ""
                                 Next
-#End If
 
                         End Select
 

@@ -150,10 +150,8 @@ Partial Public Class frmKomunikacija
                                     ' edited map.
                                     If frm.Tag.ToString = drRowInBase("RedBr").ToString Then
                                         Call frm.Close()
-#If frmMap_InBuild Then
                                         frm = New frmMap(drRowInBase("RedBr"))
                                         frm.Show(frmMain)
-#End If
 
                                         Exit For
                                     End If
@@ -202,7 +200,6 @@ Partial Public Class frmKomunikacija
                                 Exit For
                             End If
                         Next
-#If frmMapSetup_InBuild Then
                         For Each frm As frmMapSetup In frmMain.OwnedForms.OfType(Of frmMapSetup)
                             If frm.Tag.ToString = intRedBr.ToString Then
                                 Call frm.Close()
@@ -210,7 +207,6 @@ Partial Public Class frmKomunikacija
                                 Exit For
                             End If
                         Next
-#End If
                     End If
 
 

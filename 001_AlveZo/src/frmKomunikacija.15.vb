@@ -27,9 +27,7 @@ Partial Public Class frmKomunikacija
                             ' it.
                             it.listScenarios.Items.Add(New CheckListItem With {.Name = drResult("Name").ToString, .RedBr = drResult("RedBr")})
                             ' Once a scenario exists, Delete takes the same enabled state as New.
-#If frmScenarios_InBuild Then
                             it.btnDelete.Enabled = it.btnNew.Enabled
-#End If
                         Next
 
                         If CBool(drResult("Enabled")) = True Then

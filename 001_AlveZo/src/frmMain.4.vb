@@ -98,9 +98,7 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub tsmiSystem_Parameters_Click(sender As Object, e As EventArgs) Handles tsmiSystem_Parameters.Click
-#If frmSistemParameters_InBuild Then
 		frmSistemParameters.Show(Me)
-#End If
 	End Sub
 
 	Private Sub WebReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiWebReport.Click

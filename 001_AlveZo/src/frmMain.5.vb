@@ -315,14 +315,12 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
     Private Sub tsbtnTAReport_Click(sender As Object, e As EventArgs) Handles tsbtnTAReport.Click
         ' Here permission is checked before an open window is even focused.
         If gblnLoginDozvoli(5) Then
-#If frmTAReport_InBuild Then
             For Each Formi As frmTAReport In Application.OpenForms().OfType(Of frmTAReport)()
                 Formi.Focus()
                 Return
             Next
             Dim frm As New frmTAReport
             frm.Show(Me)
-#End If
         End If
     End Sub
 
@@ -583,10 +581,8 @@ End Sub
     End Sub
 
     Private Sub tsmiAddEWS_Click(sender As Object, e As EventArgs) Handles tsmiAddEWS.Click
-#If frmEWS_InBuild Then
         Dim frm As New frmEWS(True, "")
         frm.Show(Me)
-#End If
 
     End Sub
 

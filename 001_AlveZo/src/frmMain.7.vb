@@ -363,10 +363,8 @@ Partial Public Class frmMain
         gblnNew = True
         ' 0 is passed for a new map, and gblnNew is True. The properties handler passes the node
         ' id with gblnNew False.
-#If frmMapSetup_InBuild Then
         Dim tfrmMapSetup = New frmMapSetup(0)
         tfrmMapSetup.Show(Me)
-#End If
     End Sub
 
     Private Sub tsmiShowMap_Click(sender As Object, e As EventArgs) Handles tsmiShowMap.Click, tsmiMapShowFromToolstrip.Click
@@ -381,7 +379,6 @@ Partial Public Class frmMain
             ' A map window already open for the same id, kept in its Tag, is brought forward
             ' instead of opening a second one. If that window is minimized, it is first restored
             ' to its saved wsWindowState.
-#If frmMap_InBuild Then
             For Each tfrmMapTemp As frmMap In OwnedForms.OfType(Of frmMap)
                 If tfrmMapTemp.Tag.ToString = tint.ToString Then
                     If tfrmMapTemp.WindowState = FormWindowState.Minimized Then tfrmMapTemp.WindowState = tfrmMapTemp.wsWindowState
@@ -393,7 +390,6 @@ Partial Public Class frmMain
             Dim tfrmMap = New frmMap(tint)
 
             tfrmMap.Show(Me)
-#End If
 
         Catch
 
@@ -405,10 +401,8 @@ Partial Public Class frmMain
     Private Sub tsmiMapProperties_Click(sender As Object, e As EventArgs) Handles tsmiMapProperties.Click
         tvSystem.Enabled = False
         gblnNew = False
-#If frmMapSetup_InBuild Then
         Dim tfrmMapSetup = New frmMapSetup(CInt(tvSystem.SelectedNode.Name))
         tfrmMapSetup.Show(Me)
-#End If
     End Sub
 
     Private Sub tsmiDeleteMap_Click(sender As Object, e As EventArgs) Handles tsmiDeleteMap.Click
@@ -549,17 +543,13 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tsmiAddVideoSystem_Click(sender As Object, e As EventArgs) Handles tsmiAddVideoSystem.Click
 
-#If frmVideoSystem_InBuild Then
         Dim tfrm As New frmVideoSystem(0)
         tfrm.Show(Me)
-#End If
     End Sub
 
     Private Sub tsmiVideoSystemProperties_Click(sender As Object, e As EventArgs) Handles tsmiVideoSystemProperties.Click
-#If frmVideoSystem_InBuild Then
         Dim tfrm As New frmVideoSystem(CInt(tvSystem.SelectedNode.Name))
         tfrm.Show(Me)
-#End If
     End Sub
 #End Region
 

@@ -66,10 +66,8 @@ Partial Public Class frmMain
 
                 Select Case iSType
                     Case 1 To 4
-#If AddCameraNXWitness_InBuild Then
                         Dim frmAdd As New AddCameraNXWitness(iVSID)
                         frmAdd.Show(Me)
-#End If
                 End Select
 
             Else
@@ -118,10 +116,8 @@ Partial Public Class frmMain
 #Region "Users"
 
     Private Sub tsmiALAddUG_Click(sender As Object, e As EventArgs) Handles tsmiAccessLevelAddAL.Click
-#If frmAccessLevel_InBuild Then
         Dim frmAdd As New frmAccessLevel(True)
         frmAdd.Show(Me)
-#End If
 
     End Sub
 
@@ -138,10 +134,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsmiALProperties_Click(sender As Object, e As EventArgs) Handles tsmiALProperties.Click
-#If frmAccessLevel_InBuild Then
         Dim frmAdd As New frmAccessLevel(False)
         frmAdd.Show(Me)
-#End If
 
     End Sub
 

@@ -460,7 +460,6 @@ Partial Public Class frmMain
                             ' Maps no longer in gdtMaps are skipped.
                             If IsNothing(gdtMaps.Rows.Find(intMapID)) = True Then Continue For
 
-#If frmMap_InBuild Then
                             Dim frmMapa As New frmMap(intMapID)
                             ' Bounds are the summed width of all screens and the tallest screen
                             ' height. Two 1920x1080 screens give sumWidth 3840 and maxHeight 1080.
@@ -506,7 +505,6 @@ Partial Public Class frmMain
                                     End If
                                     frmMapa.SetDesktopLocation(x, y)
                             End Select
-#End If
 
                         End If
                     End If

@@ -63,7 +63,7 @@ Public Class frmMap
                 blnButtonFind = False
                 intTmpRedBr = rowMD.Item("ItemRedBr")
                 Select Case CByte(rowMD.Item("Item"))
-                    Case frmMessage.Door
+                    Case TCPTreeViewImageType.Door
                         If glistHideDoors.Contains(intTmpRedBr) = False Then
                             'rowTmp kao return value
                             'imgIcon kao return value 
@@ -77,7 +77,7 @@ Public Class frmMap
                                 cmsControlStrip = cmsDoor
                             End If
                         End If
-                    Case frmMessage.Reader
+                    Case TCPTreeViewImageType.Reader
                         If glistHideReaders.Contains(intTmpRedBr) = False Then
                             'rowTmp kao return value
                             'imgIcon kao return value 
@@ -88,7 +88,7 @@ Public Class frmMap
                                 cmsControlStrip = Nothing
                             End If
                         End If
-                    Case frmMessage.Input
+                    Case TCPTreeViewImageType.Input
                         If glistHideInputs.Contains(intTmpRedBr) = False Then
                             'rowTmp kao return value
                             'imgIcon kao return value 
@@ -99,7 +99,7 @@ Public Class frmMap
                                 cmsControlStrip = Nothing
                             End If
                         End If
-                    Case frmMessage.Output
+                    Case TCPTreeViewImageType.Output
                         If glistHideOutputs.Contains(intTmpRedBr) = False Then
                             'rowTmp kao return value
                             'imgIcon kao return value 
@@ -110,7 +110,7 @@ Public Class frmMap
                                 cmsControlStrip = cmsOutput
                             End If
                         End If
-                    Case frmMessage.Operator
+                    Case 130 ' operator station (130, the operators' message byte)
                         ' Operator stations are looked up in the reader table and hidden by the
                         ' reader hide list.
                         If glistHideReaders.Contains(intTmpRedBr) = False Then
@@ -121,7 +121,7 @@ Public Class frmMap
                                 cmsControlStrip = Nothing
                             End If
                         End If
-                    Case frmMessage.Camera
+                    Case TreeHardware.NetworkObjectCameraNode
                         If glistHideCameras.Contains(intTmpRedBr) = False Then
                             rowTmp = gdtCameras.Rows.Find(intTmpRedBr)
                             If IsNothing(rowTmp) = False Then
@@ -157,7 +157,7 @@ Public Class frmMap
                     pbSlika.Controls.Add(tmpPictureBox)
                     ' Operator icons get a border, are not brought to front, and never get name or
                     ' last-event labels.
-                    If CByte(rowMD("Item")) = frmMessage.Operator Then
+                    If CByte(rowMD("Item")) = 130 Then
                         tmpPictureBox.BorderStyle = BorderStyle.FixedSingle
                     Else
                         tmpPictureBox.BringToFront()
@@ -178,7 +178,7 @@ Public Class frmMap
 
                         If CBool(rowMD("ShowLastEvent")) = True Then
                             ' Cameras never get a last-event label.
-                            If CByte(rowMD("Item")) <> frmMessage.Camera Then
+                            If CByte(rowMD("Item")) <> TreeHardware.NetworkObjectCameraNode Then
                                 lblLastEvent = New Label
                                 ' Blank text gives the label a visible width before any event text
                                 ' is set.
@@ -206,7 +206,7 @@ Public Class frmMap
 
                 ' Names without "|" split into one field and are skipped.
                 If strItemParameters.Length > 1 Then
-                    If strItemParameters(1) = CommandForItem.User.ToString Then
+                    If strItemParameters(1) = "115" Then ' users (115, the users' message byte)
                         'korisnici video idu na dno
                         tmpPictureBox.SendToBack()
                     End If
@@ -380,8 +380,8 @@ Public Class frmMap
         ' type byte, the command byte, then the four bytes of intRedBr in machine byte order
         ' (little-endian on Windows).
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Door)
-        glistMessageForServer.Add(CommandForDoor.Open)
+        glistMessageForServer.Add(TCPTreeViewImageType.Door)
+        glistMessageForServer.Add(ControlKomande.Open)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -393,8 +393,8 @@ Public Class frmMap
     'DOOR
     Private Sub tsmiDoorItemLock_Click(sender As Object, e As EventArgs) Handles tsmiDoorItemLock.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Door)
-        glistMessageForServer.Add(CommandForDoor.Lock)
+        glistMessageForServer.Add(TCPTreeViewImageType.Door)
+        glistMessageForServer.Add(ControlKomande.BlockDoorTemp)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -406,8 +406,8 @@ Public Class frmMap
     'DOOR
     Private Sub tsmiDoorItemUnlock_Click(sender As Object, e As EventArgs) Handles tsmiDoorItemUnlock.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Door)
-        glistMessageForServer.Add(CommandForDoor.Unlock)
+        glistMessageForServer.Add(TCPTreeViewImageType.Door)
+        glistMessageForServer.Add(ControlKomande.UnblockDoorTemp)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -437,8 +437,8 @@ Public Class frmMap
     'OUTPUT
     Private Sub tsmiEnable_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputEnable.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Output)
-        glistMessageForServer.Add(CommandForOutput.EnableControl)
+        glistMessageForServer.Add(TCPTreeViewImageType.Output)
+        glistMessageForServer.Add(FreeOutputKomande.Enable)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -450,8 +450,8 @@ Public Class frmMap
     'OUTPUT
     Private Sub tsmiDisable_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputDisable.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Output)
-        glistMessageForServer.Add(CommandForOutput.DisableControl)
+        glistMessageForServer.Add(TCPTreeViewImageType.Output)
+        glistMessageForServer.Add(FreeOutputKomande.Disable)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -463,8 +463,8 @@ Public Class frmMap
     'OUTPUT
     Private Sub tsmiActivate_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputActivate.Click
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(frmMessage.Output)
-        glistMessageForServer.Add(CommandForOutput.Activate)
+        glistMessageForServer.Add(TCPTreeViewImageType.Output)
+        glistMessageForServer.Add(FreeOutputKomande.Activate)
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
@@ -533,14 +533,14 @@ Public Class frmMap
     'CAMERA
     Private Sub tsmiVievLiveToolstrip_Click(sender As Object, e As EventArgs)
         ' The live item's Tag "0" is not read here; live video starts at Now.
-        subShowVideo(GetVideoPriority.Map, intRedBr, True, Now, True)
+        subShowVideo(TreeHardware.NetworkObjectCameraNode, intRedBr, True, Now, True)
     End Sub
 
     'CAMERA
     Private Sub tsmiViewRecordingToolstrip_Click(sender As Object, e As EventArgs)
         ' The Tag of a recording item is the number of minutes back. For example, Tag "5" starts
         ' playback at Now minus 5 minutes.
-        subShowVideo(GetVideoPriority.Map, intRedBr, False, Now.AddMinutes(-CType(CType(sender, ToolStripMenuItem).Tag, Integer)), True)
+        subShowVideo(TreeHardware.NetworkObjectCameraNode, intRedBr, False, Now.AddMinutes(-CType(CType(sender, ToolStripMenuItem).Tag, Integer)), True)
     End Sub
 #End Region
 End Class

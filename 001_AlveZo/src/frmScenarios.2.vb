@@ -358,8 +358,8 @@ Partial Public Class frmScenarios
             ' as 4 bytes from BitConverter, which is little-endian on Windows x86/x64.
             SyncLock glistMessageForServer
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(modConstants.EventsBetweenClientAndServer.Scenario)
-                glistMessageForServer.Add(modConstants.CommandsBeweenClientAndServer.FillTable)
+                glistMessageForServer.Add(56)
+                glistMessageForServer.Add(3)
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowScenario("RedBr"))))
             End SyncLock
 

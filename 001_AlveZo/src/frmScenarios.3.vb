@@ -285,8 +285,8 @@ Partial Public Class frmScenarios
             If intScenario = 0 Then
                 ' new scenario
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(ServerRequest.ModifyScenario)
-                glistMessageForServer.Add(DatabaseActions.DB_INSERT)
+                glistMessageForServer.Add(56)
+                glistMessageForServer.Add(1)
 
                 Dim cbData As Byte() = fnSerializeAndCompressDATAROW(nRowScenario)
                 'send DB_INSERT data to server 
@@ -313,8 +313,8 @@ Partial Public Class frmScenarios
                     If fnHasChangesInDATAROW_PutNULLs(rowScenario, nRowScenario) Then
                         'send change to server   
                         glistMessageForServer.Clear()
-                        glistMessageForServer.Add(ServerRequest.ModifyScenario)
-                        glistMessageForServer.Add(DatabaseActions.DB_UPDATE)
+                        glistMessageForServer.Add(56)
+                        glistMessageForServer.Add(2)
                         Dim cbData As Byte() = fnSerializeAndCompressDATAROW(nRowScenario)
                         'send DB_UPDATE data to server
                         If Not IsNothing(cbData) Then

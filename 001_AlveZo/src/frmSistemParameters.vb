@@ -461,9 +461,9 @@ Public Class frmSistemParameters
 
     End Sub
 
-    Private Sub rbMIFARE_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbMIFARE_CheckedChanged(sender As Object, e As EventArgs) Handles ComboCardType.SelectedIndexChanged
         ' The 7-to-4 byte conversion applies only to the Mifare card type.
-        chkConvert7Bytes.Enabled = CType(ComboCardType.SelectedValue, Byte) = enCardTypes.Mifare
+        chkConvert7Bytes.Enabled = CType(ComboCardType.SelectedValue, Byte) = DesktopReader.ConstantsUSB.CardTypes.MIFARE
     End Sub
 
     Private Sub btnUpdatePROXUSBXS_Click(sender As Object, e As EventArgs) Handles btnUpdatePROXUSBXS.Click
@@ -503,7 +503,7 @@ Public Class frmSistemParameters
 
                 ' Reads a card serial number to check the new settings. Status byte 0 means
                 ' success, and other values are shown as ReaderErrorCodesUSB names.
-                Dim result As Byte() = modPROX_USB_XS.ExchangeMessage(CardOperations.GetSerialNumber, {}, PROXUSBXSPort)
+                Dim result As Byte() = modPROX_USB_XS.ExchangeMessage(modPROX_USB_XS.ReaderCommands.GET_CARD_ID, {}, PROXUSBXSPort)
                 If result Is Nothing Then
                     MsgBox(NoResponse)
                 ElseIf result(0) <> 0 Then
@@ -523,7 +523,7 @@ Public Class frmSistemParameters
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
         Try
-            Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "systemparameters.html")
+            System.Windows.Forms.Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "systemparameters.html")
         Catch ex As Exception
             Dim msg As New frmNotification(2, ex.Message, 3, True, Nothing)
         End Try
@@ -553,7 +553,7 @@ Public Class frmSistemParameters
             End If
 
             ' Logged only after a successful send.
-            subAddEventToTable(Now, "", EncryptionSaved, 0, "", "", glngTipNaEvent.Correct, -16777216, "", 0, Nothing, 0)
+            subAddEventToTable(Now, "", EncryptionSaved, 0, "", "", LogType.Information_Not_Important, -16777216, "", 0, Nothing, 0)
         End If
 
 

@@ -889,7 +889,6 @@ Module modReportsClient
 
         Select Case gstrReport
             Case "crTADetailed.rpt", "crAbsent.rpt"
-#If frmTAReport_InBuild Then
                 Dim frmRep As frmTAReport         'For every open form of type frmTAReports
                 ' Uses the first open frmTAReport only, because of the Exit For below. With none
                 ' open, every slot stays unset.
@@ -902,7 +901,6 @@ Module modReportsClient
                     Next
                     Exit For
                 Next
-#End If
         End Select
         For Each crTextDocObject As CrystalDecisions.CrystalReports.Engine.TextObject In rdReport.ReportDefinition.ReportObjects.OfType(Of CrystalDecisions.CrystalReports.Engine.TextObject)()
             ' Text objects named rep* or TAWorked* take the resource string of the same name.

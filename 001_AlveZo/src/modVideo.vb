@@ -42,10 +42,8 @@ Module modVideo
                                     Dim frmNot As New frmNotification(0, My.Resources.InstallVLC, 3)
                                     frmNot.Show()
                                 Else
-#If frmViewCameraLiveNXWitness_InBuild Then
                                     Dim frmVideo As New frmViewCameraLiveNXWitness(intCamera, Live, PlayPosition)
                                     frmVideo.Show(frmMain)
-#End If
                                 End If
 
 
