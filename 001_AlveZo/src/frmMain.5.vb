@@ -581,8 +581,10 @@ End Sub
     End Sub
 
     Private Sub tsmiAddEWS_Click(sender As Object, e As EventArgs) Handles tsmiAddEWS.Click
+#If frmEWS_InBuild Then
         Dim frm As New frmEWS(True, "")
         frm.Show(Me)
+#End If
 
     End Sub
 
