@@ -249,7 +249,6 @@ Partial Public Class frmKomunikacija
                                 ' the result belongs to a user still being added.
                                 Dim intUserRedBr As Integer = BitConverter.ToInt32(arrEventFromServer, 2)
 
-#If frmUsers_InBuild Then
                                 If intUserRedBr = 0 Then
 
                                     If .blnAddingUser Then
@@ -292,7 +291,6 @@ Partial Public Class frmKomunikacija
                                     End If
 
                                 End If
-#End If
 
                             End If
 
@@ -346,7 +344,6 @@ Partial Public Class frmKomunikacija
 
                                 ' This compares with rowUserSelected, not with the grid's current
                                 ' row.
-#If frmUsers_InBuild Then
                                 If CInt(.rowUserSelected("RedBr")) = userRedBr Then
 
                                     ' Bytes 10 to 13 give the UTF-8 log length and the text
@@ -367,7 +364,6 @@ Partial Public Class frmKomunikacija
                                     .pbLoading.Image = Nothing
 
                                 End If
-#End If
 
                             End If
 

@@ -232,10 +232,8 @@ Partial Public Class frmMain
                 op.Focus()
                 Exit Sub
             Next
-#If frmUsers_InBuild Then
             Dim frmN As New frmUsers(frmUsers.subUserMode.Normal, Nothing, Nothing)
             frmN.Show(Me)
-#End If
         Else
             Dim frmNew As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
             frmNew.Show()

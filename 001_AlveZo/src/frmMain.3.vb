@@ -443,10 +443,8 @@ Partial Public Class frmMain
             ' screen, not for the current grid row.
             If listEventDetails.Count > 0 AndAlso intDisplayedEvent > -1 AndAlso intDisplayedEvent < listEventDetails.Count Then
                 Dim stDetails = listEventDetails(intDisplayedEvent)
-#If frmUsers_InBuild Then
                 Dim tempfrmUser As New frmUsers(0, stDetails.UserRedBr.ToString, listEventDetails(intDisplayedEvent).EID)
                 tempfrmUser.Show(Me)
-#End If
             End If
         Catch
             'ignored

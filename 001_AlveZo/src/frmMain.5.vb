@@ -281,7 +281,6 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
     Private Sub tsbtnFindUser_Click(sender As Object, e As EventArgs) Handles tsbtnFindUser.Click
         ' Only one Find User window is allowed. An open one is focused instead.
-#If frmFindUser_InBuild Then
         For Each Formi As frmFindUser In Application.OpenForms().OfType(Of frmFindUser)()
             Formi.Focus()
             Return
@@ -289,7 +288,6 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
         Dim frm As New frmFindUser
         frm.Show(Me)
-#End If
     End Sub
 
     Private Sub tsbtnAccessReport_Click(sender As Object, e As EventArgs) Handles tsbtnAccessReport.Click
@@ -581,10 +579,8 @@ End Sub
     End Sub
 
     Private Sub tsmiAddEWS_Click(sender As Object, e As EventArgs) Handles tsmiAddEWS.Click
-#If frmEWS_InBuild Then
         Dim frm As New frmEWS(True, "")
         frm.Show(Me)
-#End If
 
     End Sub
 

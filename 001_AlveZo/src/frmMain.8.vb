@@ -429,10 +429,8 @@ Partial Public Class frmMain
                         ' Right 2 controls card and user windows; without it the operator gets a
                         ' notice instead.
                         If gblnLoginDozvoli(2) = True Then
-#If frmUsers_InBuild Then
                             Dim frmUsers As New frmUsers(2, Nothing, Nothing)
                             frmUsers.Show(Me)
-#End If
                         Else
                             Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
                             frmInfo.Show()
@@ -504,10 +502,8 @@ Partial Public Class frmMain
                                 ' The T&A card list opens frmUsers in mode 1; the root FCards node
                                 ' uses mode 2.
                                 If gblnLoginDozvoli(2) = True Then
-#If frmUsers_InBuild Then
                                     Dim frmUsers As New frmUsers(1, Nothing, Nothing)
                                     frmUsers.Show(Me)
-#End If
                                 Else
                                     Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
                                     frmInfo.Show()

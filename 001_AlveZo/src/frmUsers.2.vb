@@ -541,7 +541,7 @@ Partial Public Class frmUsers
 #Region "Variable Declarations..."
 
     Dim num_scanners As Integer
-    Private blnAddingUser As Boolean = False
+    Friend blnAddingUser As Boolean = False
 
     ''' <summary>
     ''' Field initializers run before the constructor body, so gdtUsers must already exist when the
@@ -555,8 +555,8 @@ Partial Public Class frmUsers
     ''' <summary>
     ''' One template buffer for each finger, indices 0 to 9.
     ''' </summary>
-    Private arrFingers(9)() As Byte
-    Private arrFingersQuality(9) As Byte
+    Friend arrFingers(9)() As Byte
+    Friend arrFingersQuality(9) As Byte
     Private res As UFS_STATUS
 #End Region
 

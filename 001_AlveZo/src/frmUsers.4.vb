@@ -131,7 +131,7 @@ Partial Public Class frmUsers
             If txtReal.TextLength = 0 OrElse CULng(txtReal.Text) > UInteger.MaxValue OrElse CUInt(txtReal.Text) = 0 Then Throw New Exception(My.Resources.Suprema118)
             ' The PROX USB family is tried before the XS reader on its COM port. If both are
             ' present, the USB reader wins.
-            If USBReader.AttachedDevice = ConstantsUSB.AttachedDevice.PROX_USB OrElse USBReader.AttachedDevice = ConstantsUSB.AttachedDevice.PROX_USB_MOBILE OrElse USBReader.AttachedDevice = ConstantsUSB.AttachedDevice.OP_PROXY_USB Then
+            If USBReader.AttachedDevice = ConstantsUSB.Devices.B100PROXUSB OrElse USBReader.AttachedDevice = ConstantsUSB.Devices.BIOPROXUSB OrElse USBReader.AttachedDevice = ConstantsUSB.Devices.PROXUSB Then
                 ' BitConverter gives 4 bytes in machine order, little-endian on Windows. For
                 ' example, 1234567 becomes 87 D6 12 00.
                 EncodeWithPROXUSB(BitConverter.GetBytes(CUInt(txtReal.Text)))
@@ -159,12 +159,12 @@ Partial Public Class frmUsers
         Dim Ret = USBReader.DesfireCreateFile(CustomEncryption.bAppID, CustomEncryption.FileID, &H100, 1, CustomEncryption.bAppKey)
         ' A duplicate error means the file already exists, so re-encoding a card that was prepared
         ' earlier goes straight on to the write.
-        If Ret <> ConstantsUSB.ErrorCodes.STATUS_OK AndAlso Ret <> ConstantsUSB.ErrorCodes.CARDDESFIRE_DUPLICATE_ERROR Then Throw New Exception($"Failed to create file: {[Enum].GetName(GetType(ConstantsUSB.ErrorCodes), Ret)}")
+        If Ret <> ConstantsUSB.ErrorCodes.OK AndAlso Ret <> ConstantsUSB.ErrorCodes.DUPLICATE_ERROR Then Throw New Exception($"Failed to create file: {[Enum].GetName(GetType(ConstantsUSB.ErrorCodes), Ret)}")
 
         'Write to the file
         Thread.Sleep(20)
         Ret = USBReader.DesfireWriteFile(CustomEncryption.bAppID, CustomEncryption.FileID, CustomEncryption.Offset, ID, 1, CustomEncryption.bAppKey)
-        If Ret <> ConstantsUSB.ErrorCodes.STATUS_OK Then Throw New Exception($"Failed to write to file: {[Enum].GetName(GetType(ConstantsUSB.ErrorCodes), Ret)}")
+        If Ret <> ConstantsUSB.ErrorCodes.OK Then Throw New Exception($"Failed to write to file: {[Enum].GetName(GetType(ConstantsUSB.ErrorCodes), Ret)}")
     End Sub
 
     Public Sub EncodeWithPROXUSBXS(ID As Byte())
@@ -187,17 +187,17 @@ Partial Public Class frmUsers
     Friend Overloads Function GetCardID(getDetails As Boolean) As frmGen2_Setup.CardIDDetails
         Dim CardInfo As New frmGen2_Setup.CardIDDetails
         CardInfo.IsCard = False
-        If USBReader.AttachedDevice = ConstantsUSB.AttachedDevice.NO_DEVICE Then Return CardInfo
+        If USBReader.AttachedDevice = ConstantsUSB.Devices.NONE Then Return CardInfo
 
         Dim tmpResault = USBReader.ReadCardID(2)
-        If tmpResault.ErrorCode <> ConstantsUSB.ErrorCodes.STATUS_OK Then Return CardInfo
+        If tmpResault.ErrorCode <> ConstantsUSB.ErrorCodes.OK Then Return CardInfo
         Select Case tmpResault.MifareType
-            Case ConstantsUSB.MifareTypes.MIFARE_CODE_CARD_DESFIRE
+            Case ConstantsUSB.MifareTypes.Desfire
                 ' Size and Version are filled only when getDetails is True and the property read
                 ' succeeds. Otherwise they keep their defaults.
                 If getDetails Then
                     Dim BlockData As ConstantsUSB.ReadBlockResault = USBReader.GetCardProperties()
-                    If BlockData.ErrorCode = ConstantsUSB.ErrorCodes.STATUS_OK Then
+                    If BlockData.ErrorCode = ConstantsUSB.ErrorCodes.OK Then
                         ' The size comes from byte 5: 2 to the power of (byte >> 1). An odd byte
                         ' adds half the gap to the next power down. For example, 24 gives 4096,
                         ' and 25 gives 4096 + (4096 - 2048) / 2 = 5120.
@@ -334,7 +334,7 @@ Partial Public Class frmUsers
             btnReadCardID.Enabled = True
         Else
             btnReadCardID.BackgroundImage = ilIkoni.Images("USBReaderCSN")
-            btnReadCardID.Enabled = USBReader.AttachedDevice <> ConstantsUSB.AttachedDevice.NO_DEVICE OrElse PROXUSBXSDetected
+            btnReadCardID.Enabled = USBReader.AttachedDevice <> ConstantsUSB.Devices.NONE OrElse PROXUSBXSDetected
         End If
     End Sub
 
@@ -348,7 +348,7 @@ Partial Public Class frmUsers
             btnReadCardID_1.Enabled = True
         Else
             btnReadCardID_1.BackgroundImage = ilIkoni.Images("USBReaderCSN")
-            btnReadCardID_1.Enabled = USBReader.AttachedDevice <> ConstantsUSB.AttachedDevice.NO_DEVICE OrElse PROXUSBXSDetected
+            btnReadCardID_1.Enabled = USBReader.AttachedDevice <> ConstantsUSB.Devices.NONE OrElse PROXUSBXSDetected
         End If
     End Sub
 
@@ -361,7 +361,7 @@ Partial Public Class frmUsers
             btnReadCardID_2.Enabled = True
         Else
             btnReadCardID_2.BackgroundImage = ilIkoni.Images("USBReaderCSN")
-            btnReadCardID_2.Enabled = USBReader.AttachedDevice <> ConstantsUSB.AttachedDevice.NO_DEVICE OrElse PROXUSBXSDetected
+            btnReadCardID_2.Enabled = USBReader.AttachedDevice <> ConstantsUSB.Devices.NONE OrElse PROXUSBXSDetected
         End If
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class frmUsers
             btnReadCardID_3.Enabled = True
         Else
             btnReadCardID_3.BackgroundImage = ilIkoni.Images("USBReaderCSN")
-            btnReadCardID_3.Enabled = USBReader.AttachedDevice <> ConstantsUSB.AttachedDevice.NO_DEVICE OrElse PROXUSBXSDetected
+            btnReadCardID_3.Enabled = USBReader.AttachedDevice <> ConstantsUSB.Devices.NONE OrElse PROXUSBXSDetected
         End If
     End Sub
 #End Region

@@ -1,8 +1,6 @@
 Partial Public Class frmUsers
     Inherits System.Windows.Forms.Form
 
-    Friend arrFingers()() As Byte
-
     Private Structure stButtonPressed
         Const formLoad As Byte = 0
 

@@ -33,13 +33,6 @@ Partial Public Class frmUsers
     ''' </summary>
     Friend rowUserSelected As DataRow
 
-    ''' <summary>
-    ''' This is a jagged array, so each finger's template can have a different length. It is Nothing
-    ''' until allocated, and indexing it before then throws NullReferenceException. Because it is
-    ''' Friend, other code in the assembly can replace it, so its length should be checked rather
-    ''' than assumed.
-    ''' </summary>
-    Friend arrFingers()() As Byte
 
     ''' <summary>
     ''' This flag starts as False and stays False until something sets it. Handlers that check it
