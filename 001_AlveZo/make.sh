@@ -8,6 +8,10 @@ mkdir -p "$out/Ikoni"
 while read -r name; do
   [ -n "$name" ] && [ ! -f "$out/Ikoni/$name.ico" ] && cp Ikoni/blank.ico "$out/Ikoni/$name.ico"
 done < Ikoni/names.txt
+# the ID type pictures of the users screen (idtype0..9.png, one per TokenTypes value): blank placeholders
+for i in 0 1 2 3 4 5 6 7 8 9; do
+  [ ! -f "$out/Ikoni/idtype$i.png" ] && cp Ikoni/idtype.png "$out/Ikoni/idtype$i.png"
+done
 # Sounds\ (the sounds a scenario plays; the scenario screen lists the folder): a silent placeholder.
 mkdir -p "$out/Sounds"
 [ -f "$out/Sounds/Silence.wav" ] || printf 'RIFF\x24\x00\x00\x00WAVEfmt \x10\x00\x00\x00\x01\x00\x01\x00\x40\x1f\x00\x00\x40\x1f\x00\x00\x01\x00\x08\x00data\x00\x00\x00\x00' > "$out/Sounds/Silence.wav"
