@@ -22,7 +22,7 @@ Public Class DeskReaderGen2
         ' Add any initialization after the InitializeComponent() call.
         Me.MyForm = _MyForm
         ' Rows.Find needs a primary key on gdtDesktopRType and a row for PROX_USB_XS.
-        Me.Text = $"{gdtDesktopRType.Rows.Find(modConstants.stDesktopReaderTypes.PROX_USB_XS)("Name")}"
+        Me.Text = $"{gdtDesktopRType.Rows.Find(stDesktopReaderTypes.PROX_USB_XS)("Name")}"
         Me.btnConfiguration.Text = My.Resources.DeviceConfiguration
         Me.ButtonGeneralSettings.Text = My.Resources.frmDoor_tabBasic_Text
         Me.btnCommands.Text = My.Resources.Commands

@@ -74,9 +74,9 @@ Partial Public Class frmEWS
                 lblLiftRelayTime.Text &= " 3 " & My.Resources.Resources.Seconds
                 txtName.Text = NewDeviceSerial
                 ' Dashes are stripped and the rest is padded to nine digits, e.g. "12-345" gives
-                ' 12345 and then "000012345". A non-numeric serial throws, and the outer handler
-                ' catches it.
-                txtSerial.Text = Format(CInt(Replace(NewDeviceSerial, "-", "")), "000000000")
+                ' 12345 and then "000012345". With no serial (Add controller from the tree) it
+                ' starts as 000000000.
+                txtSerial.Text = Format(CInt(Val(Replace(NewDeviceSerial, "-", ""))), "000000000")
                 stCTX = glistControllerTypes(0)
                 cbRatio.Text = stCTX.Ratio(0)
                 cbRecycle.Checked = True

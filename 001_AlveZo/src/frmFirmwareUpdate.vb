@@ -68,6 +68,13 @@ Public Class frmFirmwareUpdate
         End If
     End Sub
 
+    ''' <summary>
+    ''' First byte of the firmware upload to the server (10: device, node RedBr, length, file).
+    ''' </summary>
+    Private Enum BYTE_CODE As Byte
+        CommandForDevice = 10
+    End Enum
+
     Sub New()
         ' ova mora da bide vo ovoj konstruktor
         InitializeComponent()
@@ -82,11 +89,11 @@ Public Class frmFirmwareUpdate
             glistMessageForServer.Add(BYTE_CODE.CommandForDevice)
             Select Case frmMain.tvSystem.SelectedNode.Level
                 Case 1
-                    glistMessageForServer.Add(DEVICE_TYPE.GateDevice)
+                    glistMessageForServer.Add(TCPTreeViewImageType.Portal)
                 Case 2
-                    glistMessageForServer.Add(DEVICE_TYPE.ReaderDevice)
+                    glistMessageForServer.Add(TCPTreeViewImageType.Controler)
                 Case Else
-                    glistMessageForServer.Add(DEVICE_TYPE.ReaderIO)
+                    glistMessageForServer.Add(TCPTreeViewImageType.Reader)
             End Select
             ' The message is built in this order: command, device type, node Name as a 4-byte
             ' Int32, file length as a 4-byte Int32, then the raw file.

@@ -6,8 +6,6 @@ Imports System.Threading
 Partial Public Class frmGen2_Setup
     Inherits System.Windows.Forms.Form
 
-    Private Property SerialNumber As String
-    Private Property SerialNumberBytes As Byte()
 
     Private Sub btnBLEFirmwareUpdate_Click(sender As Object, e As EventArgs) Handles btnBLEFirmwareUpdate.Click
         Try

@@ -283,9 +283,9 @@ Partial Public Class frmGen2_Setup
                 Return False
             End If
 
-            ' Only MIFARE_DESFIRE_EV2 cards are written. Other cards return False with no message
+            ' Only DESFire cards are written. Other cards return False with no message
             ' here.
-            If CardIDDetails.MifareType <> MifareTypes.MIFARE_DESFIRE_EV2 Then
+            If CardIDDetails.MifareType <> MifareTypes.Desfire Then
                 Return False
             End If
 
@@ -299,15 +299,15 @@ Partial Public Class frmGen2_Setup
             Threading.Thread.Sleep(20)
             Dim writeResult As Integer = USBReader.DesfireCreateFile(AppID, FileID, 384, 1, CardCMAC)
 
-            ' AlreadyExist means the file is held under another reader password, so writing stops.
-            ' MIFARE_DESFIRE_AlreadyCreated falls through to the write.
-            If writeResult = ErrorCodes.AlreadyExist Then
+            ' AUTHENTICATION_ERROR means the file is held under another reader password, so writing stops.
+            ' DUPLICATE_ERROR (file already created) falls through to the write.
+            If writeResult = ErrorCodes.AUTHENTICATION_ERROR Then
                 MessageBox.Show(($"Card is already written with other reader password.{vbNewLine}Erase the card if you want to use it with new reader password."), gstrSoftwareTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
 
             Select Case writeResult
-                Case ErrorCodes.OK, ErrorCodes.MIFARE_DESFIRE_AlreadyCreated 'Ger error is already create, but that not stop us to write settings
+                Case ErrorCodes.OK, ErrorCodes.DUPLICATE_ERROR 'Ger error is already create, but that not stop us to write settings
                     Threading.Thread.Sleep(20)
                     writeResult = USBReader.DesfireWriteFile(AppID, FileID, 0, cardSettings, 1, CardCMAC)
 
@@ -440,7 +440,7 @@ Partial Public Class frmGen2_Setup
     End Function
 
     ''' <summary>
-    ''' Returns IsCard = False on every failure. Only MIFARE_DESFIRE_EV2 cards come back with IsCard
+    ''' Returns IsCard = False on every failure. Only DESFire cards come back with IsCard
     ''' = True.
     ''' </summary>
     Friend Function GetCardID(ByVal getDetails As Boolean, EnableClassic As Boolean) As CardIDDetails
@@ -454,7 +454,7 @@ Partial Public Class frmGen2_Setup
                 Return result
             End If
 
-            Dim retID As ConstantsUSB.ReadIDResault = USBReader.ReadCardID(ConstantsUSB.USBApps.CheckID)
+            Dim retID As ConstantsUSB.ReadIDResault = USBReader.ReadCardID(ConstantsUSB.CardType.MifareCepasID)
 
             If retID.ErrorCode <> ConstantsUSB.ErrorCodes.OK Then
                 MessageBox.Show($"{My.Resources.GetCardID} - {My.Resources.Fail}: {ConstantsUSB.ErrorCodes.GetName(GetType(ConstantsUSB.ErrorCodes), retID.ErrorCode)}", gstrSoftwareTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -463,7 +463,7 @@ Partial Public Class frmGen2_Setup
             End If
 
             Select Case retID.MifareType
-                Case ConstantsUSB.MifareTypes.MIFARE_DESFIRE_EV2
+                Case ConstantsUSB.MifareTypes.Desfire
                     If getDetails Then
                         Dim getPropRet As ConstantsUSB.ReadBlockResault = USBReader.GetCardProperties()
 
@@ -568,7 +568,7 @@ Partial Public Class frmGen2_Setup
             Dim result As Integer
 
             Select Case readingResult.MifareType
-                Case ConstantsUSB.MifareTypes.MIFARE_DESFIRE_EV2
+                Case ConstantsUSB.MifareTypes.Desfire
                     result = USBReader.FormatDesfireCard
                     If result <> ConstantsUSB.ErrorCodes.OK Then
                         MessageBox.Show(($"{btnEraseConfigCard.Text} {My.Resources.Fail}: {ConstantsUSB.ErrorCodes.GetName(GetType(ConstantsUSB.ErrorCodes), result)}"), btnEraseConfigCard.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -124,11 +124,6 @@ Partial Public Class frmGen2_Setup
     Private MifareReaders, EMReaders, KeypadReaders, BLEReaders, ReadersWithBlueLED, ReadersWithBlueKeypad, ReaderswithOrangeBacklight As List(Of Integer)
 
     ''' <summary>
-    ''' WM_DEVICECHANGE is the Windows message sent to top-level windows when hardware is added or
-    ''' removed. It arrives through the window procedure, not as a form event.
-    ''' </summary>
-    Private Const WM_DEVICECHANGE As Integer = &H219
-    ''' <summary>
     ''' DBT_DEVICEARRIVAL and DBT_DEVICEREMOVE arrive as the wParam of WM_DEVICECHANGE. Other wParam
     ''' values use the same message, so the value must be checked before acting.
     ''' </summary>
@@ -140,5 +135,151 @@ Partial Public Class frmGen2_Setup
     Private ReadOnly ApplicationIDString As String
     Private ReadOnly AppID As Byte()
     Private ReadOnly FileID As Byte
+
+    Public Sub New(ByVal _ReaderName As String, ByVal _ReaderType As Integer, ByVal _AccessMode As Integer, ByVal _WiegandEWS As Integer, ByVal _ProductCode As Integer)
+        InitializeComponent()
+
+        ReaderName = _ReaderName
+        ReaderType = _ReaderType
+        AccessMode = _AccessMode
+        WiegandEWS = _WiegandEWS
+        ProductCode = _ProductCode
+
+        EncryptDir = IO.Path.Combine(My.Application.Info.DirectoryPath, "Readers")
+        ReaderSettingsFileExtension = "rcfg"
+        DeviceAddress = New Byte(3) {}
+        _serialNumberBytes = New Byte(3) {}
+        connectToDeviceText = "Connect device"
+        DescriptionDefaultText = lblAboutDesktopReader.Text
+
+        'DESFire aplikacija na konfiguraciskata karticka
+        systemIdentifier = "4D454C4E455A4F"
+        ApplicationIDString = "F52100"
+        AppID = HexStringToByteArray(ApplicationIDString)
+        FileID = 1
+
+        ' Listite na opciite: tekstot od stavkite na combo-ata, vrednosta e nivniot reden broj
+        Reader13MHzCard = fnIndexList(ComboBoxMifare.Items)
+        Reader125KHzCard = fnIndexList(ComboBox125KHz.Items)
+        EMFrequency = fnIndexList(ComboBoxEM400.Items)
+        MifareModes = ReaderConstants.MifareModes
+        Modes = New List(Of KeyValuePair(Of String, Byte)) From {
+            New KeyValuePair(Of String, Byte)("OSDP", InterfaceModes.OSDP),
+            New KeyValuePair(Of String, Byte)("WS4", InterfaceModes.WS4),
+            New KeyValuePair(Of String, Byte)("Wiegand, RS485", InterfaceModes.Wiegand)}
+        WiegandModes = New List(Of KeyValuePair(Of String, Byte))
+        For Each wm As frmShowSettings.WiegandModes In [Enum].GetValues(GetType(frmShowSettings.WiegandModes))
+            WiegandModes.Add(New KeyValuePair(Of String, Byte)(wm.ToString, CByte(wm)))
+        Next
+        CardWiegandList = New List(Of KeyValuePair(Of String, Byte))
+        For Each intBits As Integer In {26, 32, 34, 37}
+            CardWiegandList.Add(New KeyValuePair(Of String, Byte)("Wiegand " & intBits.ToString, CByte(intBits)))
+        Next
+        PinLengthList = New List(Of KeyValuePair(Of String, Byte))
+        For i As Integer = 4 To 8
+            PinLengthList.Add(New KeyValuePair(Of String, Byte)(i.ToString, CByte(i)))
+        Next
+        OSDPSpeeds = New List(Of KeyValuePair(Of String, Byte))
+        RS485BaudRates = New List(Of KeyValuePair(Of String, Byte))
+        Dim arrBaud() As String = {"9600", "19200", "38400", "57600", "115200"}
+        For i As Integer = 0 To arrBaud.Length - 1
+            OSDPSpeeds.Add(New KeyValuePair(Of String, Byte)(arrBaud(i), CByte(i)))
+            RS485BaudRates.Add(New KeyValuePair(Of String, Byte)(arrBaud(i), CByte(i)))
+        Next
+        OSDPAddresses = fnNumberList(0, 126)
+        TxAmp = fnNumberList(0, 3)
+        TxResidualCarrier = fnNumberList(0, 31)
+        RxGain = fnNumberList(0, 3)
+        RxCutoffFreq = fnNumberList(0, 3)
+
+        ComboMifareMode.DataSource = New BindingSource(MifareModes, Nothing)
+        ComboMifareMode.DisplayMember = "Key"
+        ComboMifareMode.ValueMember = "Value"
+        ComboBoxPINLength.DataSource = New BindingSource(PinLengthList, Nothing)
+        ComboBoxPINLength.DisplayMember = "Key"
+        ComboBoxPINLength.ValueMember = "Value"
+
+        ' Gen2 citacite (tipovite so Wiegand izlez) citaat 13.56 MHz i 125 KHz kartici
+        MifareReaders = New List(Of Integer) From {17, 18, 20, 21, 22, 24}
+        EMReaders = New List(Of Integer) From {17, 18, 20, 21, 22, 24}
+        KeypadReaders = New List(Of Integer) From {18, 21, 24}
+        BLEReaders = New List(Of Integer)
+        ReadersWithBlueLED = New List(Of Integer)
+        ReadersWithBlueKeypad = New List(Of Integer)
+        ReaderswithOrangeBacklight = New List(Of Integer)
+        Options.MHz13 = MifareReaders.Contains(ReaderType)
+        Options.KHz125 = EMReaders.Contains(ReaderType)
+        Options.Keypad = KeypadReaders.Contains(ReaderType)
+        Options.BLE = BLEReaders.Contains(ReaderType)
+        Options.BlueLED = ReadersWithBlueLED.Contains(ReaderType)
+        Options.BlueKeypad = ReadersWithBlueKeypad.Contains(ReaderType)
+        Options.OrangeBacklight = ReaderswithOrangeBacklight.Contains(ReaderType)
+        Options.BlueBacklight = Not Options.OrangeBacklight
+
+        AddHandler CheckBacklight.CheckedChanged, AddressOf CheckBacklight_CheckedChanged
+        For Each cb As ComboBox In {ComboBoxMifare, ComboBox125KHz, ComboBoxEM400, ComboMifareMode, ComboBoxPINLength, ComboBLE, comboPorts, comboFirmware}
+            AddHandler cb.MouseWheel, AddressOf ComboBox_MouseWheel
+        Next
+
+        USBReader = New Reader
+        AddHandler USBReader.USBEvent, AddressOf USBEventHandler
+    End Sub
+
+    Private Shared Function fnIndexList(ByVal items As ComboBox.ObjectCollection) As List(Of KeyValuePair(Of String, Byte))
+        Dim listX As New List(Of KeyValuePair(Of String, Byte))
+        For i As Integer = 0 To items.Count - 1
+            listX.Add(New KeyValuePair(Of String, Byte)(items(i).ToString, CByte(i)))
+        Next
+        Return listX
+    End Function
+
+    Private Shared Function fnNumberList(ByVal intOd As Integer, ByVal intDo As Integer) As List(Of KeyValuePair(Of String, Byte))
+        Dim listX As New List(Of KeyValuePair(Of String, Byte))
+        For i As Integer = intOd To intDo
+            listX.Add(New KeyValuePair(Of String, Byte)(i.ToString, CByte(i)))
+        Next
+        Return listX
+    End Function
+
+    Private Sub frmGen2_Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            Text = ReaderName
+            btnConnectToDevice.Text = connectToDeviceText
+            SetDefaults()
+            DisplayConnectionState(False)
+            EnableControl(USBReader.AttachedDevice)
+
+            comboFirmware.Items.Clear()
+            Dim strProductDir As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Products", ProductCode.ToString)
+            If IO.Directory.Exists(strProductDir) Then
+                For Each strFile As String In IO.Directory.GetFiles(strProductDir, "p" & ProductCode.ToString & "_v*.xhc")
+                    Dim strIme As String = IO.Path.GetFileNameWithoutExtension(strFile)
+                    comboFirmware.Items.Add(strIme.Substring(strIme.IndexOf("_v") + 2))
+                Next
+            End If
+
+            comboPorts_DropDown(Nothing, Nothing)
+        Catch ex As Exception
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+        End Try
+    End Sub
+
+    Private Sub comboPorts_DropDown(sender As Object, e As EventArgs) Handles comboPorts.DropDown
+        displayports()
+    End Sub
+
+    Private Sub frmGen2_Setup_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            OtkaziUpdate = True
+            btnConnectToDevice.Text = connectToDeviceText
+            ClosePortDependFromConnectButton()
+            If USBReader IsNot Nothing Then
+                RemoveHandler USBReader.USBEvent, AddressOf USBEventHandler
+                USBReader.Dispose()
+            End If
+        Catch ex As Exception
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+        End Try
+    End Sub
 
 End Class

@@ -27,10 +27,8 @@ Partial Public Class frmMain
         End Try
     End Sub
     Private Sub tsmiControllerProperties_Click(sender As Object, e As EventArgs) Handles tsmiControllerProperties.Click
-#If frmEWS_InBuild Then
         Dim fc As New frmEWS(False, Nothing)
         fc.Show(Me)
-#End If
     End Sub
     Private Sub tsmiStartPool_Click(sender As Object, e As EventArgs) Handles tsmiStartPool.Click
         ' Rows.Find looks the row up by the tree node's ID, but the message carries the row's
