@@ -96,7 +96,6 @@ Partial Public Class frmKomunikacija
                     ' readers, and any other value is the RedBr of a single reader.
                     Dim inController As Integer = BitConverter.ToInt32(arrEventFromServer, 6)
                     If inController = 0 Then
-#If frmReadersMemory_InBuild Then
                         Dim frm = frmReadersMemory
                         ' The grid is refilled only while the memory form is visible and still
                         ' shows its timeout label. The "Stopped" tag marks that the reply arrived.
@@ -130,7 +129,6 @@ Partial Public Class frmKomunikacija
                         End If
                         ' This clears only the local variable and leaves the form open.
                         frm = Nothing
-#End If
                     Else
                         'List_All_Users
                         Dim drReader As DataRow = gdtReaders.Rows.Find(inController)

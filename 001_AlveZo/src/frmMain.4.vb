@@ -336,9 +336,7 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub tsmiMemoryStatusMainMenu_Click(sender As Object, e As EventArgs) Handles tsmiMemoryStatusMainMenu.Click
-#If frmReadersMemory_InBuild Then
 		frmReadersMemory.Show(Me)
-#End If
 	End Sub
 
 	Private Sub DeleteExpiredUsersFromAllReadersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiDeleteExpiredUsersFromAllReaders.Click
