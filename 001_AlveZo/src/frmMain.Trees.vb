@@ -35,6 +35,7 @@ Partial Public Class frmMain
                     If gdtOperators.Columns.Contains("AccessEventDetails") AndAlso dr("AccessEventDetails").ToString.Length > 0 Then
                         glistAccessEventDetails.AddRange(Split(dr("AccessEventDetails").ToString, ","))
                     End If
+                    subEnableMenu()
                 End If
             Next
         Catch ex As Exception

@@ -34,6 +34,12 @@ Partial Public Class frmMain
         ' Rows with a user's photo get the photo height; the grid shows the live events table.
         sfdgvEvents.AutoSizeController = New CustomAutoSizeController(sfdgvEvents)
         sfdgvEvents.DataSource = gdtLiveEvents
+        ' The trees and the hardware toolbars show the icons of Ikoni by their image keys.
+        tvSystem.ImageList = ilIkoni
+        tvUsers.ImageList = ilIkoni
+        tsLeft.ImageList = ilIkoni
+        tsRight.ImageList = ilIkoni
+        tsBottom.ImageList = ilIkoni
     End Sub
 
 End Class
