@@ -7,7 +7,7 @@ Partial Public Class frmKomunikacija
     ''' </summary>
     Private intUpploadUserVoKontrolerY As Integer
     Private intUpploadUserVoKontrolerZ As Integer
-    Private listMessageCopyForOtherIDs As List(Of Byte)
+    Private listMessageCopyForOtherIDs As New List(Of Byte)
     Private byteArrayID() As Byte
 
     ''' <summary>
