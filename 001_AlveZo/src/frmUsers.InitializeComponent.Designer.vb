@@ -698,7 +698,7 @@ Partial Class frmUsers
         Me.tsmiCopyImage.Text = "Copy"
         Me.tsmiPasteImage.Text = "Paste"
         Me.tsmiSaveImageToFile.Text = "Save to file..."
-        Me.ofdFoto.Filter = My.Resources.frmUsers_ofdFoto_Filter
+        Me.ofdFoto.Filter = "Images|*.jpg;*.jpeg;*.png;*.bmp;*.gif|All files|*.*"
         Me.sfdSaveImage.Filter = "JPEG|*.jpg"
         Me.sfdSaveImage.DefaultExt = "jpg"
         Me.tlpID.ColumnCount = 12
