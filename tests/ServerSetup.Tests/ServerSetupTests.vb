@@ -123,7 +123,7 @@ Public Class ServerSetupTests
             subLogin(frm)
             Assert.Equal("SQL", gstrDBType)
             Assert.True(frm.rbSQLDB.Checked AndAlso frm.rbSQL_Server.Checked AndAlso frm.rbNone.Checked)
-            Assert.Equal("Data Source=127.0.0.1," & strPort & ";Initial Catalog=MELNEZO;Integrated Security=False;Connect Timeout=3;User ID=op;Password=pw;", frm.fnSQLConnectionString(gdtSistem))
+            Assert.Equal("Data Source=127.0.0.1," & strPort & ";Initial Catalog=NSistem;Integrated Security=False;Connect Timeout=3;User ID=op;Password=pw;", frm.fnSQLConnectionString(gdtSistem))
         End Using
     End Sub
 
@@ -137,7 +137,7 @@ Public Class ServerSetupTests
             frm.rbSQLDB.Checked = True
             frm.rbSQL_Local.Checked = True
             fnAnswering(Sub() subInvoke(frm, "btnSave_Click"))
-            Assert.Equal("Data Source=.\SQLEXPRESS;AttachDbFilename=" & gstrDatabasePath & "NSistem.mdf;Initial Catalog=MELNEZO;Integrated Security=False;Connect Timeout=15;User ID=sa;Password=saPassword;", frm.fnSQLConnectionString(gdtSistem))
+            Assert.Equal("Data Source=.\SQLEXPRESS;AttachDbFilename=" & gstrDatabasePath & "NSistem.mdf;Initial Catalog=NSistem;Integrated Security=False;Connect Timeout=15;User ID=sa;Password=saPassword;", frm.fnSQLConnectionString(gdtSistem))
 
             frm.rbSQL_Server.Checked = True
             frm.txtSQL_IPAddress.Text = "db1"
@@ -145,7 +145,7 @@ Public Class ServerSetupTests
             frm.txtSQL_User.Text = ""
             frm.rbTrustedConnection.Checked = True
             fnAnswering(Sub() subInvoke(frm, "btnSave_Click"))
-            Assert.Equal("Data Source=db1;Initial Catalog=MELNEZO;Connect Timeout=15;Trusted_Connection=True;", frm.fnSQLConnectionString(gdtSistem))
+            Assert.Equal("Data Source=db1;Initial Catalog=NSistem;Connect Timeout=15;Trusted_Connection=True;", frm.fnSQLConnectionString(gdtSistem))
         End Using
     End Sub
 
