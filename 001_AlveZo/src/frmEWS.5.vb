@@ -25,7 +25,8 @@ Partial Public Class frmEWS
             lblGAPBInfo.Text = My.Resources.APBDisabledByLift
             lblGAPBInfo.Visible = True
         Else
-            If Not lblGAPBInfo.Visible Then
+            ' Only what the lift locked is unlocked; a global APB group keeps both groups locked.
+            If lblGAPBInfo.Text = My.Resources.APBDisabledByLift Then
                 gbAPB1.Enabled = True
                 gbAPB2.Enabled = True
                 lblGAPBInfo.Visible = False

@@ -33,25 +33,29 @@ Public Class ControllerScreenTests
         Assert.True(fnPump(Function() glistPortals.Any(Function(p) p.Name = strName) AndAlso HardwareFixture.fnSelectNode(strName) IsNot Nothing))
     End Sub
 
+    Private Function fnAddController(ByVal strName As String, ByVal strSerial As String) As frmEWS
+        subAddPortal("Portal B")
+        Assert.NotNull(HardwareFixture.fnSelectNode("Portal B"))
+        Dim frm As New frmEWS(True, strSerial)
+        frm.Show()
+        HardwareFixture.fnWait(Function() False, 1)
+        frm.txtName.Text = strName
+        glistMessageForServer.Clear()
+        frm.btnChange.PerformClick()
+        Return frm
+    End Function
+
     ''' <summary>
-    ''' A controller added under a portal (2/1: serial from the search, default time zones and
-    ''' holidays) and then edited (2/2: name, a time zone, a holiday, APB timeout, counter
+    ''' A controller added under a portal from a searched serial (2/1 with the default time zones
+    ''' and holidays) and then edited (2/2: name, a time zone, a holiday, APB timeout, counter
     ''' threshold): the server stores each.
     ''' </summary>
     <Fact>
     Public Sub Controller_AddAndEdit()
-        subAddPortal("Portal B")
-        Assert.NotNull(HardwareFixture.fnSelectNode("Portal B"))
-
-        Dim frm As New frmEWS(True, "12-345")
-        frm.Show()
-        HardwareFixture.fnWait(Function() False, 1)
-        Assert.Equal("000012345", frm.txtSerial.Text)
-        frm.txtName.Text = "Kontroler B"
-        frm.btnChange.PerformClick()
+        fnAddController("Kontroler B", "01-02-03-123")
         Assert.Equal(New Byte() {2, 1}, glistMessageForServer.Take(2).ToArray)
         Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B'").Any))
-        Assert.Equal(12345L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler B'")))
+        Assert.Equal(10203123L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler B'")))
         Assert.StartsWith("TimeZone1,00:00,23:59,255,", CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler B'")))
 
         Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler B") IsNot Nothing))
@@ -71,6 +75,43 @@ Public Class ControllerScreenTests
         Assert.StartsWith("Nova godina,", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.Equal(45L, CLng(fx.fnStored("SELECT APB1Timeout FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.Equal(12L, CLng(fx.fnStored("SELECT CounterThreshold FROM Controllers WHERE Name = 'Kontroler B2'")))
+    End Sub
+
+    ''' <summary>
+    ''' What the controller screen refuses before sending anything: a name or serial another
+    ''' controller has, a malformed serial, a holiday range across years; the form stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub Controller_RulesRefuse()
+        fnAddController("Kontroler R", "02-03-04-005")
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler R'").Any))
+
+        Dim frm As frmEWS = fnAddController("Kontroler R", "02-03-04-006")
+        Assert.Empty(glistMessageForServer)
+        Assert.True(frm.Visible)
+
+        frm.txtName.Text = "Kontroler S"
+        frm.txtSerial.Text = "020304005"
+        frm.btnChange.PerformClick()
+        Assert.Empty(glistMessageForServer)
+
+        frm.txtSerial.Text = "991304006"
+        frm.btnChange.PerformClick()
+        Assert.Empty(glistMessageForServer)
+
+        frm.txtSerial.Text = "020304006"
+        frm.dgvHR("colHRStart", 0).Value = New Date(2025, 12, 30)
+        frm.dgvHR("colHREnd", 0).Value = New Date(2026, 1, 2)
+        frm.btnChange.PerformClick()
+        Assert.Empty(glistMessageForServer)
+        Assert.Same(frm.tabHolidays, frm.tabEWS.SelectedTab)
+
+        frm.dgvHR("colHREnd", 0).Value = New Date(2025, 12, 31)
+        frm.btnChange.PerformClick()
+        Assert.Equal(New Byte() {2, 1}, glistMessageForServer.Take(2).ToArray)
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler S'").Any))
+        Assert.Contains("12/30/2025,12/31/2025", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler S'")))
+        Assert.Contains(fx.listNotices, Function(n) n.Contains(AlveZo.My.Resources.RangeHolidayError))
     End Sub
 
 End Class
