@@ -379,7 +379,9 @@ Partial Public Class frmKomunikacija
                                     HID_Rockey = BitConverter.ToInt32(arrEventFromServer, 26)
 
                                     Dim tmpIndex As Integer = 30
+                                    glistDataTablesFromServer.Clear()
                                     For i = 0 To gintBrojNaTabeliVoBazaMinusEden
+                                        glistDataTablesFromServer.Add(CByte(i))
                                         garrTablesDate(i) = BitConverter.ToDouble(arrEventFromServer, tmpIndex)
                                         tmpIndex += 8
                                     Next

@@ -114,4 +114,37 @@ Public Class ControllerScreenTests
         Assert.Contains(fx.listNotices, Function(n) n.Contains(AlveZo.My.Resources.RangeHolidayError))
     End Sub
 
+    ''' <summary>
+    ''' Copy settings from the controller's tree menu: the time zones of one controller sent to
+    ''' another ticked in the list (2/2 with only TZ filled); the server stores them there.
+    ''' </summary>
+    <Fact>
+    Public Sub Controller_CopyTimeZones()
+        fnAddController("Kontroler C1", "03-04-05-001")
+        fnAddController("Kontroler C2", "03-04-05-002")
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler C2'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler C1") IsNot Nothing))
+        Dim frmE As New frmEWS(False, Nothing)
+        frmE.Show()
+        HardwareFixture.fnWait(Function() False, 1)
+        frmE.dgvTZ(1, 1).Value = "Smena"
+        frmE.btnChange.PerformClick()
+        Assert.True(fnPump(Function() CStr(gdtControlers.Select("Name = 'Kontroler C1'")(0)("TZName2")) = "Smena"))
+
+        HardwareFixture.fnSelectNode("Kontroler C1")
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        GetType(frmMain).GetMethod("tsmiCopySettingsToOtherControllers_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
+        Dim frmC As frmCopyTZandHolidays = Application.OpenForms.OfType(Of frmCopyTZandHolidays).Single
+        For Each tn As TreeNode In frmC.tvControllers.Nodes
+            For Each tnC As TreeNode In tn.Nodes
+                tnC.Checked = (tnC.Text = "Kontroler C2")
+            Next
+        Next
+        frmC.chkTZ.Checked = True
+        frmC.chkHolidays.Checked = False
+        frmC.btnSave.PerformClick()
+        Assert.Equal(New Byte() {2, 2}, glistMessageForServer.Take(2).ToArray)
+        Assert.True(fnPump(Function() "Smena".Equals(fx.fnStored("SELECT TZName2 FROM Controllers WHERE Name = 'Kontroler C2'"))))
+        Assert.Equal(30405002L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler C2'")))
+    End Sub
+
 End Class
