@@ -98,8 +98,8 @@ Partial Public Class frmEWS
                     dgvHR.Rows.Add(New Object() {X.ToString, False, My.Resources.Resources.Holiday & X.ToString, False, DateSerial(2010, 1, 1), DateSerial(2010, 1, 1)})
                 Next
 
-                'Site
-                cbSite.Text = gdtSites.Rows(0).Item("Name").ToString
+                'Site (so nitu eden site, ostanuva prazno kako pogore)
+                If gdtSites.Rows.Count > 0 Then cbSite.Text = gdtSites.Rows(0).Item("Name").ToString
                 lblPortal.Visible = False
                 cbPortal.Visible = False
 

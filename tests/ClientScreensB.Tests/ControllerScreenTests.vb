@@ -147,4 +147,37 @@ Public Class ControllerScreenTests
         Assert.Equal(30405002L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler C2'")))
     End Sub
 
+    ''' <summary>
+    ''' The reader the server made for a new controller, edited from its tree node's Properties
+    ''' (frmReader, 4/2 with what changed): the server stores the new name.
+    ''' </summary>
+    <Fact>
+    Public Sub Reader_Edit()
+        fnAddController("Kontroler D", "04-05-06-001")
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler D'").Any))
+        Dim intController As Integer = CInt(gdtControlers.Select("Name = 'Kontroler D'")(0)("RedBr"))
+        Dim tnController As TreeNode = Nothing
+        Dim tnReader As TreeNode = Nothing
+        Assert.True(fnPump(Function()
+                               tnController = HardwareFixture.fnSelectNode("Kontroler D")
+                               If tnController Is Nothing Then Return False
+                               For Each tnDoor As TreeNode In tnController.Nodes
+                                   If tnDoor.Nodes.Count > 0 Then tnReader = tnDoor.Nodes(0) : Return True
+                               Next
+                               Return False
+                           End Function))
+        AlveZo.My.MyProject.Forms.frmMain.tvSystem.SelectedNode = tnReader
+        Dim intReader As Integer = CInt(tnReader.Name)
+
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
+        Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
+        HardwareFixture.fnWait(Function() False, 1)
+        frmR.txtName.Text = "Vlez D"
+        frmR.btnChange.PerformClick()
+        Assert.Equal(New Byte() {4, 2}, glistMessageForServer.Take(2).ToArray)
+        Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = " & intReader.ToString))))
+        Assert.Equal(CLng(intController), CLng(fx.fnStored("SELECT Controller FROM Readers WHERE RedBr = " & intReader.ToString)))
+    End Sub
+
 End Class

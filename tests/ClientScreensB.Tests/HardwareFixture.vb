@@ -68,13 +68,11 @@ Public Class HardwareFixture
                                    End Sub
         tmrAnswer.Start()
 
-        If Not AlveZo.My.MyProject.Forms.frmMain.fnReadServerParameters("ScreensB") Then Throw New Exception("no server entry")
-        If Not AlveZo.My.MyProject.Forms.frmKomunikacija.fnConnect() Then Throw New Exception("no connection: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
-        glistMessageForServer.Clear()
-        glistMessageForServer.Add(20)
-        glistMessageForServer.Add(84)
-        AlveZo.My.MyProject.Forms.frmKomunikacija.fnSendCommandToServer()
-        If Not fnWait(Function() gdtControlers IsNot Nothing AndAlso gdtSites IsNot Nothing AndAlso gdtSites.Rows.Count > 0, 60) Then Throw New Exception("tables not loaded")
+        ' Connect from the main window's server menu (login, tables, trees).
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        frmM.Show()
+        GetType(frmMain).GetMethod("tsmiConnectToServer_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("ScreensB"))})
+        If Not fnWait(Function() gintLogin = 1 AndAlso gdtControlers IsNot Nothing AndAlso frmM.tvSystem.Nodes.ContainsKey("Portals"), 60) Then Throw New Exception("no login: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
         fnWait(Function() False, 2)
     End Sub
 
