@@ -1,0 +1,243 @@
+Imports System.IO
+Imports Xunit
+Imports AlveZo
+
+''' <summary>
+''' The client's jobs through its own code (the forms are made but not shown where they can be;
+''' a display is needed, Xvfb).
+''' </summary>
+Public Class ClientTests
+
+    ''' <summary>
+    ''' C1: what the start loads - the events from the AlveZo.Resources resx (English), the live
+    ''' events table the grid shows, and a log line with the short argument list the
+    ''' communication code uses (the tail takes the info colours).
+    ''' </summary>
+    <Fact>
+    Public Sub Start_LoadsEventsFromResourcesAndLogsEvents()
+        subStartClient()
+        Assert.True(gdtEvents.Rows.Count > 100)
+        Assert.Equal("Event 55", gdtEvents.Rows.Find(55)("Description"))
+        Assert.Equal("Yes", AlveZo.My.Resources.strYes)
+
+        subAddEventToTable(Now, "Server", "Started", 0, "Admin")
+        Dim dr As DataRow = gdtLiveEvents.Rows(gdtLiveEvents.Rows.Count - 1)
+        Assert.Equal(LogType.Information_Not_Important, CInt(dr("colBackColor")))
+        Assert.Equal("Admin", dr("colUser"))
+
+        Dim frm As New frmMain
+        Assert.Same(gdtLiveEvents, frm.sfdgvEvents.DataSource)
+    End Sub
+
+    ''' <summary>
+    ''' C2: a server added, edited, made default and saved to srv.txt (compressed table), its
+    ''' cache folder cleared after the question, then deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Servers_AddEditDefaultSaveClearCacheDelete()
+        subStartClient()
+        Dim strSrv As String = Path.Combine(strProgramFolder, "srv.txt")
+        Dim strCache As String = Path.Combine(strProgramFolder, "Servers", "TestSrv2")
+        Dim tmr As Timer = fnAnswerNotices()
+        Try
+            Dim frm As New frmServers
+            frm.Show()
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "TestSrv" : frm.txtIP.Text = "127.0.0.1" : frm.txtPort.Text = "54321"
+            frm.btnNew.PerformClick()
+            frm.btnSave.PerformClick()
+            Assert.Equal("TestSrv", fnDeSerializeAndDeCompressDATATABLE(File.ReadAllBytes(strSrv)).Rows(0)("Name"))
+
+            frm = New frmServers
+            frm.Show()
+            subPickRow(frm)
+            frm.btnEdit.PerformClick()
+            frm.txtName.Text = "TestSrv2" : frm.txtPort.Text = "54400"
+            frm.btnEdit.PerformClick()
+            frm.cbDefaultServer.Text = "TestSrv2"
+            frm.btnSave.PerformClick()
+            Dim dt As DataTable = fnDeSerializeAndDeCompressDATATABLE(File.ReadAllBytes(strSrv))
+            Assert.Equal(1, dt.Rows.Count)
+            Assert.Equal({"TestSrv2", "54400", "True"}, {dt.Rows(0)("Name"), dt.Rows(0)("Port"), dt.Rows(0)("Default")})
+
+            frm = New frmServers
+            frm.Show()
+            subPickRow(frm)
+            Directory.CreateDirectory(strCache)
+            frm.btnClearCache.PerformClick()
+            Assert.False(Directory.Exists(strCache))
+            frm.btnDelete.PerformClick()
+            frm.btnSave.PerformClick()
+            Assert.Equal(0, fnDeSerializeAndDeCompressDATATABLE(File.ReadAllBytes(strSrv)).Rows.Count)
+        Finally
+            tmr.Stop()
+            subDelete(strSrv)
+            subDelete(strCache)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Frames to the server: 0x21, the Int32 length, the AES block (the message, the second as a
+    ''' check byte, zero padding to 16) and 10; the payload reads back with the same key.
+    ''' </summary>
+    <Fact>
+    Public Sub Frame_BuiltAndReadBack()
+        Dim key() As Byte = AES_KEY_Predefined.ToArray
+        Dim frame As List(Of Byte) = fnCreateMessage(New List(Of Byte) From {0, 28, 5, 1, 2, 3, 4, 5}, key)
+        Assert.Equal(&H21, frame(0))
+        Assert.Equal(10, frame(frame.Count - 1))
+        Dim intLen As Integer = BitConverter.ToInt32(frame.ToArray, 1)
+        Assert.Equal(16, intLen)
+        Assert.Equal(frame.Count, intLen + 6)
+        Dim payload() As Byte = fnDecrypt(frame.Skip(5).Take(intLen).ToArray, key)
+        Assert.Equal(New Byte() {0, 28, 5, 1, 2, 3, 4, 5}, payload.Take(8).ToArray)
+        Assert.All(payload.Skip(9), Sub(b) Assert.Equal(0, b))
+    End Sub
+
+    ''' <summary>
+    ''' C3 cache: a table as received (compressed bytes and the trailing byte of the frame) is
+    ''' written to Servers\name\i.tla and read back into its global table on the next login.
+    ''' </summary>
+    <Fact>
+    Public Sub TableCache_WrittenAndReadBack()
+        subStartClient()
+        AlveZo.My.MyProject.Forms.frmMain.tsmiServerName.Text = "CacheTest"
+        Dim frmK As frmKomunikacija = AlveZo.My.MyProject.Forms.frmKomunikacija
+        Dim dt As New DataTable("Sites")
+        dt.Columns.Add("RedBr", GetType(Integer)) : dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(7, "North gate")
+        Dim arrData As List(Of Byte) = fnSerializeAndCompressDATATABLE(dt).ToList
+        arrData.Add(10)
+        Try
+            frmK.subZapisiTabelaVoFajl(arrData.ToArray, 15)
+            gdtSites = Nothing
+            Assert.True(frmK.fnLoadTableFromFile(15))
+            Assert.Equal("North gate", gdtSites.Rows(0)("Name"))
+            Assert.False(frmK.fnLoadTableFromFile(16))
+        Finally
+            subDelete(Path.Combine(strProgramFolder, "Servers", "CacheTest"))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' C3 rights: the logged-in operator's Dozvoli bytes (nonzero = right) become
+    ''' gblnLoginDozvoli, its RedBr gintLogin, its hide lists the hidden doors, and the menus follow.
+    ''' </summary>
+    <Fact>
+    Public Sub Rights_DecodedFromDozvoli()
+        subStartClient()
+        Dim frm As New frmMain
+        frm.tvUsers.Nodes.Add("Operators", "Operators")
+        gdtOperators = New DataTable("Operators")
+        For Each strColumn In {"Name", "HideDoors", "HideInputs", "HideOutputs", "NoControlDoors", "NoControlOutputs", "HideMaps", "HideCameras", "AccessEventDetails"}
+            gdtOperators.Columns.Add(strColumn, GetType(String))
+        Next
+        gdtOperators.Columns.Add("RedBr", GetType(Integer)) : gdtOperators.Columns.Add("Dozvoli", GetType(Byte()))
+        Dim arrDozvoli(50) As Byte
+        arrDozvoli(2) = 1 : arrDozvoli(4) = 1
+        gdtOperators.Rows.Add("Other", "", "", "", "", "", "", "", "", 1, Enumerable.Repeat(CByte(1), 51).ToArray)
+        gdtOperators.Rows.Add("Guard", "3,9", "", "", "", "", "", "", "", 5, arrDozvoli)
+        gstrLoginName = "guard"
+
+        frm.subReadOperators()
+
+        Assert.Equal(5, gintLogin)
+        Assert.True(gblnLoginDozvoli(2) AndAlso gblnLoginDozvoli(4))
+        Assert.False(gblnLoginDozvoli(1) OrElse gblnLoginDozvoli(5))
+        Assert.Equal({3, 9}, glistHideDoors.ToArray)
+        Assert.Equal(2, frm.tvUsers.Nodes("Operators").Nodes.Count)
+        Assert.True(frm.tsmiMuster.Enabled)
+        Assert.False(frm.tsmiSiteProperties.Enabled)
+    End Sub
+
+    ''' <summary>
+    ''' C4 toolbars: a site dragged to a toolbar is saved in Toolbars\server.txt as strip, node
+    ''' type (10 = site) and RedBr, and comes back on the next load; a deleted site does not.
+    ''' </summary>
+    <Fact>
+    Public Sub Toolbars_SavedAndLoaded()
+        subStartClient()
+        Dim frm As New frmMain
+        frm.tsmiServerName.Text = "ToolbarTest"
+        gdtSites = New DataTable("Sites")
+        gdtSites.Columns.Add("RedBr", GetType(Integer)) : gdtSites.Columns.Add("Name", GetType(String))
+        gdtSites.PrimaryKey = {gdtSites.Columns("RedBr")}
+        gdtSites.Rows.Add(4, "North gate")
+        Dim strFile As String = Path.Combine(strProgramFolder, "Toolbars", "ToolbarTest.txt")
+        Try
+            frm.subAddButtonInToolstrip(New ToolStripButtonHardware("tsbh_10_4", TreeHardware.SiteNode, 4), frm.tsLeft)
+            frm.subSaveToolbars()
+            Assert.Equal("18,10,4", File.ReadAllText(strFile).Trim)
+
+            Dim frm2 As New frmMain
+            frm2.tsmiServerName.Text = "ToolbarTest"
+            subLoadToolbars(frm2)
+            Dim btn As ToolStripButtonHardware = frm2.tsLeft.Items.OfType(Of ToolStripButtonHardware).Single
+            Assert.Equal("North" & vbCrLf & "gate", btn.Text)
+            Assert.Same(frm2.cmsSiteFromToolbar, btn.DropDown)
+
+            gdtSites.Rows.Clear()
+            Dim frm3 As New frmMain
+            frm3.tsmiServerName.Text = "ToolbarTest"
+            subLoadToolbars(frm3)
+            Assert.Empty(frm3.tsLeft.Items.OfType(Of ToolStripButtonHardware))
+        Finally
+            subDelete(strFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' C3 against the real server on loopback, the client (AlveZo.exe) run from the same install
+    ''' folder with its default server set to log on by itself: a wrong password is refused
+    ''' (nothing cached); the right one caches the tables (28; 20-22 are not cached) as Servers\Local\i.tla and Tables.tmr;
+    ''' the next login takes the unchanged tables from that cache.
+    ''' </summary>
+    <Fact>
+    Public Sub Login_TablesCachedAndReused()
+        subStartClient()
+        Using srv As New ServerOnLoopback
+            Dim strCache As String = Path.Combine(srv.strFolder, "Servers", "Local")
+            Dim dtIni As New DataTable("Parameter")
+            dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
+            dtIni.Rows.Add("Language", "1")
+            dtIni.WriteXml(Path.Combine(srv.strFolder, "inifile.xml"))
+
+            subRunClient(srv.strFolder, "wrong", 25)
+            Assert.False(File.Exists(Path.Combine(strCache, "Tables.tmr")))
+
+            subRunClient(srv.strFolder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
+            Assert.True(File.Exists(Path.Combine(strCache, "Tables.tmr")))
+            Assert.Equal(28, Directory.GetFiles(strCache, "*.tla").Length)
+
+            Dim dateSites As Date = File.GetLastWriteTime(Path.Combine(strCache, "15.tla"))
+            subRunClient(srv.strFolder, "admin", 60, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
+            Assert.Equal(dateSites, File.GetLastWriteTime(Path.Combine(strCache, "15.tla")))
+            Assert.True(File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
+        End Using
+    End Sub
+
+    ''' <summary>Runs AlveZo.exe with one default server (loopback, Admin) until fnDone or the time is up.</summary>
+    Private Shared Sub subRunClient(ByVal strFolder As String, ByVal strPassword As String, ByVal intSeconds As Integer, Optional ByVal fnDone As Func(Of Boolean) = Nothing)
+        gdtServersFile.Clear()
+        gdtServersFile.Rows.Add({"Local", "127.0.0.1", "54321", "True", "Admin", strPassword, "True"})
+        File.WriteAllBytes(Path.Combine(strFolder, "srv.txt"), fnSerializeAndCompressDATATABLE(gdtServersFile))
+        Dim psi As New ProcessStartInfo("mono", "AlveZo.exe") With {.WorkingDirectory = strFolder, .UseShellExecute = False}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using proc As Process = Process.Start(psi)
+            ServerOnLoopback.fnWait(Function() proc.HasExited OrElse (fnDone IsNot Nothing AndAlso fnDone()), intSeconds)
+            Threading.Thread.Sleep(2000)
+            If Not proc.HasExited Then proc.Kill()
+            proc.WaitForExit(10000)
+        End Using
+    End Sub
+
+    ''' <summary>The operator picks the server row (the grid's CellEnter; Mono raises none for the first row at load).</summary>
+    Private Shared Sub subPickRow(ByVal frm As frmServers)
+        GetType(frmServers).GetMethod("subFillParameters", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+    End Sub
+
+    Private Shared Sub subLoadToolbars(ByVal frm As frmMain)
+        GetType(frmMain).GetMethod("subLoadToolbars", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+    End Sub
+
+End Class
