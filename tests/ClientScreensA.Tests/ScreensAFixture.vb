@@ -88,6 +88,7 @@ Public Class ScreensAFixture
         glistMessageForServer.Add(20)
         glistMessageForServer.Add(84)
         AlveZo.My.MyProject.Forms.frmKomunikacija.fnSendCommandToServer()
+        AlveZo.My.MyProject.Forms.frmKomunikacija.tmrEvents.Enabled = True
         If Not fnWait(Function() gdtUsers IsNot Nothing AndAlso gdtDesktopRType IsNot Nothing AndAlso gdtDesktopRType.Rows.Count > 0, 60) Then Throw New Exception("tables not loaded")
     End Sub
 
@@ -118,6 +119,11 @@ Public Class ScreensAFixture
         Return True
     End Function
 
+    ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
+    Friend Function fnDiag() As String
+        Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
+    End Function
+
     ''' <summary>What the server stored: one value from its NSistem database.</summary>
     Friend Function fnStored(ByVal strSql As String) As Object
         Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(strServerFolder, "Database", "NSistem.accdb"))
@@ -138,7 +144,7 @@ Public Class ScreensAFixture
         If Not proc.HasExited Then proc.Kill()
         proc.WaitForExit(10000)
         Try
-            Directory.Delete(strServerFolder, True)
+            If Environment.GetEnvironmentVariable("SCREENSA_KEEP") Is Nothing Then Directory.Delete(strServerFolder, True)
         Catch
         End Try
     End Sub

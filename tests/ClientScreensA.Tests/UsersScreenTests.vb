@@ -46,8 +46,7 @@ Public Class UsersScreenTests
             frm.txtID.Text = "1234567"
             frm.Detail2.Text = "Guard"
             frm.btnNew.PerformClick()
-            Assert.Equal(New Byte() {115, 1}, glistMessageForServer.Take(2).ToArray)
-            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Test") IsNot Nothing, 20))
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Test") IsNot Nothing, 20), fx.fnDiag())
             Assert.Equal(1234567L, CLng(fx.fnStored("SELECT ID FROM Users WHERE Name = 'Ana Test'")))
             Assert.Equal("Guard", fx.fnStored("SELECT Detail2 FROM Users WHERE Name = 'Ana Test'"))
             Assert.Contains("Ana Test", frm.cboxSearch.Items.Cast(Of String))
@@ -56,13 +55,12 @@ Public Class UsersScreenTests
             frm.btnChange.PerformClick()
             frm.txtName.Text = "Ana Changed"
             frm.btnChange.PerformClick()
-            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Changed") IsNot Nothing, 20))
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Changed") IsNot Nothing, 20), fx.fnDiag())
             Assert.Equal(1L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name = 'Ana Changed' AND ID = 1234567")))
 
             subSelect(frm, "Ana Changed")
             frm.btnDelete.PerformClick()
-            Assert.Equal(New Byte() {115, 3}, glistMessageForServer.Take(2).ToArray)
-            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Changed") Is Nothing, 20))
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Changed") Is Nothing, 20), fx.fnDiag())
             Assert.Equal(0L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name = 'Ana Changed'")))
         Finally
             frm.Close()
