@@ -508,7 +508,7 @@ Partial Public Class frmUsers
     Private Sub subSetTextLogTab()
         txtTextLog.Clear()
         pbLoading.Image = Nothing
-        If rowUserSelected Is Nothing OrElse dgvUsers.RowCount = 0 Then
+        If dgvUsers.RowCount = 0 OrElse dgvUsers.CurrentRow Is Nothing Then
             lblLogIDNumber.Text = ""
             btnLoadTextLog.Enabled = False
             btnAddToTextLog.Enabled = False

@@ -28,6 +28,8 @@ Public Class ScreensAFixture
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Path.Combine(strServerFolder, "Database", Path.GetFileName(strFile)), True)
         Next
+        ' The server keeps users' text logs in TextLogs\ of its folder and does not make it.
+        Directory.CreateDirectory(Path.Combine(strServerFolder, "TextLogs"))
         Dim strInfo As String = File.ReadAllText(Path.Combine(strServerFolder, "Info.txt"))
         Dim intStart As Integer = strInfo.IndexOf("Desktop Readers")
         Dim intEnd As Integer = strInfo.IndexOf("End Desktop Readers")

@@ -67,4 +67,165 @@ Public Class UsersScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The checks before sending: no name, the same card twice in one user, a name another user
+    ''' has: nothing reaches the server.
+    ''' </summary>
+    <Fact>
+    Public Sub Users_RulesStopTheSave()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = ""
+            frm.btnNew.PerformClick()
+            Assert.Same(frm.txtName, frm.ActiveControl)
+
+            frm.txtName.Text = "Rule Test"
+            frm.txtID.Text = "555"
+            frm.txtID2.Text = "555"
+            frm.btnNew.PerformClick()
+            Assert.Same(frm.tabID, frm.tabUsers.SelectedTab)
+            ScreensAFixture.fnWait(Function() False, 3)
+            Assert.Equal(0L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name = 'Rule Test'")))
+            Assert.Equal(AlveZo.My.Resources.Save, frm.btnNew.Text)
+
+            frm.txtID2.Text = "556"
+            frm.btnNew.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Rule Test") IsNot Nothing, 20), fx.fnDiag())
+
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "Rule Test"
+            frm.txtID.Text = "777"
+            frm.btnNew.PerformClick()
+            ScreensAFixture.fnWait(Function() False, 3)
+            Assert.Equal(1L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name = 'Rule Test'")))
+            frm.btnCancel.PerformClick()
+            Assert.False(frm.btnCancel.Visible)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The text log: a line added (115/&amp;H58) lands in the server's TextLogs file and comes back
+    ''' in the log tab (115/&amp;H57, answered 115/88).
+    ''' </summary>
+    <Fact>
+    Public Sub Users_TextLogAddedAndLoaded()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "Log Test"
+            frm.txtID.Text = "4242"
+            frm.btnNew.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Log Test") IsNot Nothing, 20), fx.fnDiag())
+            subSelect(frm, "Log Test")
+            Dim intRedBr As Integer = CInt(fnRowNamed("Log Test")("RedBr"))
+            Assert.Equal(intRedBr.ToString, frm.lblLogIDNumber.Text)
+
+            frm.tabUsers.SelectedTab = frm.tabTextLog
+            frm.txtAddToLog.Text = "Lost card, new one given"
+            frm.btnAddToTextLog.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() frm.txtTextLog.Text.Contains("Lost card, new one given"), 20), fx.fnDiag())
+            Assert.Contains("Lost card, new one given", IO.File.ReadAllText(IO.Path.Combine(fx.strServerFolder, "TextLogs", intRedBr.ToString & ".txt")))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The filter (frmUsersFilter's settings) keeps only the matching users and turns the Filter
+    ''' button red; clearing it brings every user back.
+    ''' </summary>
+    <Fact>
+    Public Sub Users_FilterAndClear()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            For Each strName In {"Filter One", "Filter Two"}
+                frm.btnNew.PerformClick()
+                frm.txtName.Text = strName
+                frm.txtID.Text = If(strName.EndsWith("One"), "9001", "9002")
+                frm.Detail2.Text = If(strName.EndsWith("One"), "Driver", "Clerk")
+                frm.btnNew.PerformClick()
+                Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed(strName) IsNot Nothing, 20), fx.fnDiag())
+            Next
+            Dim intAll As Integer = frm.dgvUsers.Rows.Count
+
+            Dim tmrFilter As New Timer With {.Interval = 500}
+            AddHandler tmrFilter.Tick, Sub()
+                                           For Each frmFilter In Application.OpenForms.OfType(Of frmUsersFilter).ToList
+                                               tmrFilter.Stop()
+                                               frmFilter.chkJobTitle.Checked = True
+                                               frmFilter.txtJobTitle.Text = "driv"
+                                               frmFilter.btnApply.PerformClick()
+                                           Next
+                                       End Sub
+            tmrFilter.Start()
+            frm.btnFilter.PerformClick()
+            Assert.Equal({"Filter One"}, frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString).ToArray)
+            Assert.Equal(Color.Red, frm.btnFilter.ForeColor)
+            Assert.True(frm.btnClearFilters.Enabled)
+
+            frm.btnClearFilters.PerformClick()
+            Assert.Equal(intAll, frm.dgvUsers.Rows.Count)
+            Assert.False(frm.btnClearFilters.Enabled)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The desk reader (004 on its stand-in, no device) is shown absent and its actions say so.
+    ''' </summary>
+    <Fact>
+    Public Sub DeskReader_ShownAbsent()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            Assert.Equal(AlveZo.My.Resources.DesktopReaderNotFound, frm.lblDesktopReader.Text)
+            Assert.Null(frm.pbDesktopReader.Image)
+            Assert.False(frm.btnReadCardID.Enabled)
+            Assert.False(frm.flpDesktopReader.Enabled)
+            Dim intBefore As Integer = fx.listNotices.Count
+            frm.btnFirmwareUpdate.PerformClick()
+            frm.GetType.GetMethod("pbDesktopReader_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.pbDesktopReader, EventArgs.Empty})
+            Assert.True(ScreensAFixture.fnWait(Function() fx.listNotices.Skip(intBefore).Count(Function(n) n.Contains(AlveZo.My.Resources.DesktopReaderNotFound)) >= 1, 10), fx.fnDiag())
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A T&amp;A card and a function card: the kind is the checked radio button's Tag (FCard), a
+    ''' counter card keeps its value in FO, and each list shows only its own kind.
+    ''' </summary>
+    <Fact>
+    Public Sub Cards_TAAndFunction()
+        Dim frmTA As frmUsers = fnOpenUsers(1)
+        Try
+            frmTA.btnNew.PerformClick()
+            frmTA.txtName.Text = "TA Card"
+            frmTA.txtID.Text = "3101"
+            frmTA.rb43.Checked = True
+            frmTA.btnNew.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("TA Card") IsNot Nothing, 20), fx.fnDiag())
+            Assert.Equal(43L, CLng(fx.fnStored("SELECT FCard FROM Users WHERE Name = 'TA Card'")))
+        Finally
+            frmTA.Close()
+        End Try
+        Dim frmF As frmUsers = fnOpenUsers(2)
+        Try
+            frmF.btnNew.PerformClick()
+            frmF.txtName.Text = "Counter Card"
+            frmF.txtID.Text = "3102"
+            frmF.rb96.Checked = True
+            frmF.txtCounterValue.Text = "25"
+            frmF.btnNew.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Counter Card") IsNot Nothing, 20), fx.fnDiag())
+            Assert.Equal("25", fx.fnStored("SELECT FO FROM Users WHERE Name = 'Counter Card'").ToString)
+            Assert.Equal({"Counter Card"}, frmF.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString).ToArray)
+        Finally
+            frmF.Close()
+        End Try
+    End Sub
+
 End Class
