@@ -10,11 +10,10 @@ Module modHardver
 
     ''' <summary>
     ''' Ja prakja glistMessage na portalot i go ceka odgovorot (najmalku intBytesOdgovor bajti,
-    ''' najmnogu intResponseTime ms). intBytesOdgovor = 0: samo prakja (ACK).
+    ''' najmnogu intResponseTime ms). intBytesOdgovor = 0: samo prakja (ACK), glistInData ne se menuva.
     ''' </summary>
     Friend Sub subSendCommand(ByVal intBytesOdgovor As Integer, ByVal blnController As Boolean, ByVal stPortalX As stPortal, Optional ByVal intResponseTime As Integer = 0)
         Try
-            glistInData.Clear()
             Dim strmX As IO.Stream
             If stPortalX.Network Then
                 If IsNothing(stPortalX.TCP_Client) OrElse IsNothing(stPortalX.TCP_Stream) Then Exit Sub
@@ -29,7 +28,10 @@ Module modHardver
                 strmX = frmKomunikacija.comSerial.BaseStream
             End If
             strmX.Write(glistMessage.ToArray, 0, glistMessage.Count)
+            ' bez odgovor (potvrda na nastan): glistInData ostanuva so primeniot nastan, koj povikuvacot
+            ' go cita ponatamu
             If intBytesOdgovor = 0 Then Exit Sub
+            glistInData.Clear()
 
             Dim dateKraj As Date = Now.AddMilliseconds(Math.Max(intResponseTime, 100))
             Dim dateTisina As Date = Date.MaxValue

@@ -52,21 +52,26 @@ Public Class HardwareServer
         End Using
         File.WriteAllText(EventsFile, "")
 
-        ' the client ports are fixed: wait while another server (another run) still holds them
-        Dim dateSlobodno As Date = Now.AddSeconds(180)
-        While PortInUse(54321) AndAlso Now < dateSlobodno
-            Threading.Thread.Sleep(1000)
-        End While
         StartStandIn("47101=100101001")
-        Dim proc = Start("MELNEZO Server.exe", "")
-        Dim dateKraj As Date = Now.AddSeconds(90)
+        ' the server runs once on a machine (single instance, fixed client ports): other runs of it
+        ' (other test projects) are waited for, and a start that loses the race is tried again
+        Dim dateKraj As Date = Now.AddMinutes(10)
         Do
-            Threading.Thread.Sleep(500)
-            If Now > dateKraj OrElse proc.HasExited Then
+            While OtherServerRuns() AndAlso Now < dateKraj
+                Threading.Thread.Sleep(1000)
+            End While
+            Dim proc = Start("MELNEZO Server.exe", "")
+            Do
+                Threading.Thread.Sleep(500)
+            Loop Until proc.HasExited OrElse Now > dateKraj OrElse
+                       (PortOwnedBy(proc.Id, 54321) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")))
+            If Not proc.HasExited AndAlso PortOwnedBy(proc.Id, 54321) Then Exit Do
+            If Not proc.HasExited Then proc.Kill()
+            If Now > dateKraj Then
                 Dispose()
                 Throw New Exception("server did not start")
             End If
-        Loop Until PortOwnedBy(proc.Id, 54321) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb"))
+        Loop
         Threading.Thread.Sleep(3000)
         Client = New ServerClient
         If Client.Login("Admin", "admin")(1) <> 10 Then Throw New Exception("no login")
@@ -97,8 +102,16 @@ Public Class HardwareServer
         Return proc
     End Function
 
-    Private Shared Function PortInUse(ByVal intPort As Integer) As Boolean
-        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = intPort)
+    Private Function OtherServerRuns() As Boolean
+        If Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321) Then Return True
+        For Each strDir In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(strDir & "/cmdline").Contains("MELNEZO Server.exe") AndAlso
+                        Not listProc.Any(Function(pr) "/proc/" & pr.Id.ToString = strDir) Then Return True
+            Catch
+            End Try
+        Next
+        Return False
     End Function
 
     ''' <summary>True when the process listens on the port (other server runs use the same fixed port).</summary>
@@ -192,9 +205,6 @@ Public Class HardwareServer
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        SyncLock listLinii
-            IO.File.WriteAllLines("/tmp/hw-lines.txt", listLinii)
-        End SyncLock
         If Client IsNot Nothing Then Client.Dispose()
         For Each proc In listProc
             If Not proc.HasExited Then proc.Kill()

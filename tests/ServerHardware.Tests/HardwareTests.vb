@@ -61,8 +61,9 @@ Public Class HardwareJobTests
         Threading.Thread.Sleep(1500)
         srv.AddEvents("100101001, 12345, 45, 1, 1")
         ' 255 live, date, controller, user, event, door, ID, reader, FI, FO, 4 bytes, 6 bytes, portal
-        Dim arr = srv.WaitForMessage(Function(a) a(0) = 255 AndAlso a.Length >= 50 AndAlso a(15) = 45)
+        Dim arr = srv.WaitForMessage(Function(a) (a(0) = 255 OrElse a(0) = 252) AndAlso a.Length >= 50 AndAlso a(15) = 45)
         Assert.NotNull(arr)
+        Assert.Equal(255, arr(0))
         Assert.Equal(1, Int(arr, 7))   ' Controller 1
         Assert.Equal(1, Int(arr, 11))  ' Ana Test
         Assert.Equal(1, Int(arr, 16))  ' Front door
