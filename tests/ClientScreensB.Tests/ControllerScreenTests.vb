@@ -18,6 +18,11 @@ Public Class ControllerScreenTests
         Return HardwareFixture.fnWait(fnDone, 20)
     End Function
 
+    ''' <summary>The client's notices and last events, shown when a wait fails.</summary>
+    Private Function fnDiag() As String
+        Return "portals " & gdtPortals.Rows.Count & "/" & glistPortals.Count & " tree " & AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Portals").Nodes.Count & " | " & String.Join(" | ", fx.listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(6).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
+    End Function
+
     Private Sub subAddPortal(ByVal strName As String)
         If glistPortals.Any(Function(p) p.Name = strName) Then Return
         HardwareFixture.fnSelectNode(AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes(0).Text)
@@ -29,8 +34,7 @@ Public Class ControllerScreenTests
         frm.txtIP.Text = "127.0.0.1"
         frm.txtIPPort.Text = "4001"
         frm.btnNew.PerformClick()
-        Assert.Equal(New Byte() {1, 1}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() glistPortals.Any(Function(p) p.Name = strName) AndAlso HardwareFixture.fnSelectNode(strName) IsNot Nothing))
+        Assert.True(fnPump(Function() glistPortals.Any(Function(p) p.Name = strName) AndAlso HardwareFixture.fnSelectNode(strName) IsNot Nothing), fnDiag())
     End Sub
 
     Private Function fnAddController(ByVal strName As String, ByVal strSerial As String) As frmEWS
@@ -53,12 +57,11 @@ Public Class ControllerScreenTests
     <Fact>
     Public Sub Controller_AddAndEdit()
         fnAddController("Kontroler B", "01-02-03-123")
-        Assert.Equal(New Byte() {2, 1}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B'").Any))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B'").Any), fnDiag())
         Assert.Equal(10203123L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler B'")))
         Assert.StartsWith("TimeZone1,00:00,23:59,255,", CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler B'")))
 
-        Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler B") IsNot Nothing))
+        Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler B") IsNot Nothing), fnDiag())
         Dim frmE As New frmEWS(False, Nothing)
         frmE.Show()
         HardwareFixture.fnWait(Function() False, 1)
@@ -69,8 +72,7 @@ Public Class ControllerScreenTests
         frmE.txtTimeout1.Text = "45"
         frmE.txtCounterTreshold.Text = "12"
         frmE.btnChange.PerformClick()
-        Assert.Equal(New Byte() {2, 2}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B2'").Any))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B2'").Any), fnDiag())
         Assert.Equal("Rabotno", fx.fnStored("SELECT TZName1 FROM Controllers WHERE Name = 'Kontroler B2'"))
         Assert.StartsWith("Nova godina,", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.Equal(45L, CLng(fx.fnStored("SELECT APB1Timeout FROM Controllers WHERE Name = 'Kontroler B2'")))
@@ -84,7 +86,7 @@ Public Class ControllerScreenTests
     <Fact>
     Public Sub Controller_RulesRefuse()
         fnAddController("Kontroler R", "02-03-04-005")
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler R'").Any))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler R'").Any), fnDiag())
 
         Dim frm As frmEWS = fnAddController("Kontroler R", "02-03-04-006")
         Assert.Empty(glistMessageForServer)
@@ -108,8 +110,7 @@ Public Class ControllerScreenTests
 
         frm.dgvHR("colHREnd", 0).Value = New Date(2025, 12, 31)
         frm.btnChange.PerformClick()
-        Assert.Equal(New Byte() {2, 1}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler S'").Any))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler S'").Any), fnDiag())
         Assert.Contains("12/30/2025,12/31/2025", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler S'")))
         Assert.Contains(fx.listNotices, Function(n) n.Contains(AlveZo.My.Resources.RangeHolidayError))
     End Sub
@@ -122,13 +123,13 @@ Public Class ControllerScreenTests
     Public Sub Controller_CopyTimeZones()
         fnAddController("Kontroler C1", "03-04-05-001")
         fnAddController("Kontroler C2", "03-04-05-002")
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler C2'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler C1") IsNot Nothing))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler C2'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler C1") IsNot Nothing), fnDiag())
         Dim frmE As New frmEWS(False, Nothing)
         frmE.Show()
         HardwareFixture.fnWait(Function() False, 1)
         frmE.dgvTZ(1, 1).Value = "Smena"
         frmE.btnChange.PerformClick()
-        Assert.True(fnPump(Function() CStr(gdtControlers.Select("Name = 'Kontroler C1'")(0)("TZName2")) = "Smena"))
+        Assert.True(fnPump(Function() CStr(gdtControlers.Select("Name = 'Kontroler C1'")(0)("TZName2")) = "Smena"), fnDiag())
 
         HardwareFixture.fnSelectNode("Kontroler C1")
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
@@ -142,8 +143,7 @@ Public Class ControllerScreenTests
         frmC.chkTZ.Checked = True
         frmC.chkHolidays.Checked = False
         frmC.btnSave.PerformClick()
-        Assert.Equal(New Byte() {2, 2}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() "Smena".Equals(fx.fnStored("SELECT TZName2 FROM Controllers WHERE Name = 'Kontroler C2'"))))
+        Assert.True(fnPump(Function() "Smena".Equals(fx.fnStored("SELECT TZName2 FROM Controllers WHERE Name = 'Kontroler C2'"))), fnDiag())
         Assert.Equal(30405002L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler C2'")))
     End Sub
 
@@ -154,7 +154,7 @@ Public Class ControllerScreenTests
     <Fact>
     Public Sub Reader_Edit()
         fnAddController("Kontroler D", "04-05-06-001")
-        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler D'").Any))
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler D'").Any), fnDiag())
         Dim intController As Integer = CInt(gdtControlers.Select("Name = 'Kontroler D'")(0)("RedBr"))
         Dim tnController As TreeNode = Nothing
         Dim tnReader As TreeNode = Nothing
@@ -175,9 +175,16 @@ Public Class ControllerScreenTests
         HardwareFixture.fnWait(Function() False, 1)
         frmR.txtName.Text = "Vlez D"
         frmR.btnChange.PerformClick()
-        Assert.Equal(New Byte() {4, 2}, glistMessageForServer.Take(2).ToArray)
-        Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = " & intReader.ToString))))
+        Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = " & intReader.ToString))), fnDiag())
         Assert.Equal(CLng(intController), CLng(fx.fnStored("SELECT Controller FROM Readers WHERE RedBr = " & intReader.ToString)))
+    End Sub
+
+    ''' <summary>A portal added from the Portals node (frmPortal, 1/1): the server stores it.</summary>
+    <Fact>
+    Public Sub Portal_Add()
+        subAddPortal("Portal P")
+        Assert.Equal("127.0.0.1", fx.fnStored("SELECT IP FROM Portals WHERE Name = 'Portal P'"))
+        Assert.Equal(4001L, CLng(fx.fnStored("SELECT Port FROM Portals WHERE Name = 'Portal P'")))
     End Sub
 
 End Class

@@ -68,6 +68,9 @@ Public Class HardwareFixture
                                    End Sub
         tmrAnswer.Start()
 
+        ' No table cache from an earlier run (its tables may carry the same dates).
+        Dim strCache As String = Path.Combine(My.Application.Info.DirectoryPath, "Servers", "ScreensB")
+        If Directory.Exists(strCache) Then Directory.Delete(strCache, True)
         ' Connect from the main window's server menu (login, tables, trees).
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         frmM.Show()
@@ -151,6 +154,9 @@ Public Class HardwareFixture
         If Not proc.HasExited Then proc.Kill()
         proc.WaitForExit(10000)
         Try
+            For Each strLog In Directory.GetFiles(strServerFolder, "*.log")
+                File.Copy(strLog, Path.Combine(Path.GetTempPath(), "screensB-" & Path.GetFileName(strLog)), True)
+            Next
             Directory.Delete(strServerFolder, True)
         Catch
         End Try
