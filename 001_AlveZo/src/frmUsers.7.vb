@@ -55,11 +55,11 @@ Partial Public Class frmUsers
         If stUsersFilter.blnUserName AndAlso Not fnTextContains(dr("Name"), stUsersFilter.strUserName) Then Return False
         If stUsersFilter.blnJobTitle AndAlso Not fnTextContains(dr("Detail2"), stUsersFilter.strJobTitle) Then Return False
         If stUsersFilter.blnBlood AndAlso Not fnTextContains(dr("Detail8"), stUsersFilter.strBlood) Then Return False
-        If stUsersFilter.blnDetail1 AndAlso Not fnTextContains(dr("Detail14"), stUsersFilter.strDetail1) Then Return False
-        If stUsersFilter.blnDetail2 AndAlso Not fnTextContains(dr("Detail15"), stUsersFilter.strDetail2) Then Return False
-        If stUsersFilter.blnDetail3 AndAlso Not fnTextContains(dr("Detail16"), stUsersFilter.strDetail3) Then Return False
-        If stUsersFilter.blnDetail4 AndAlso Not fnTextContains(dr("Detail17"), stUsersFilter.strDetail4) Then Return False
-        If stUsersFilter.blnDetail5 AndAlso Not fnTextContains(dr("Detail18"), stUsersFilter.strDetail5) Then Return False
+        If stUsersFilter.blnDetail1 AndAlso Not fnTextContains(dr("Detail13"), stUsersFilter.strDetail1) Then Return False
+        If stUsersFilter.blnDetail2 AndAlso Not fnTextContains(dr("Detail14"), stUsersFilter.strDetail2) Then Return False
+        If stUsersFilter.blnDetail3 AndAlso Not fnTextContains(dr("Detail15"), stUsersFilter.strDetail3) Then Return False
+        If stUsersFilter.blnDetail4 AndAlso Not fnTextContains(dr("Detail16"), stUsersFilter.strDetail4) Then Return False
+        If stUsersFilter.blnDetail5 AndAlso Not fnTextContains(dr("Detail17"), stUsersFilter.strDetail5) Then Return False
         Return True
     End Function
 

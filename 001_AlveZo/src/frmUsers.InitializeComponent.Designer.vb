@@ -1002,70 +1002,70 @@ Partial Class frmUsers
         Me.Detail8.Size = New System.Drawing.Size(350, 20)
         Me.Detail8.MaxLength = 30
         Me.tlpDetails.Controls.Add(Me.lblWebPassword, 0, 8)
-        Me.tlpDetails.Controls.Add(Me.Detail9, 1, 8)
+        Me.tlpDetails.Controls.Add(Me.Detail18, 1, 8)
         Me.lblWebPassword.AutoSize = True
         Me.lblWebPassword.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail9.Size = New System.Drawing.Size(350, 20)
-        Me.Detail9.MaxLength = 50
+        Me.Detail18.Size = New System.Drawing.Size(350, 20)
+        Me.Detail18.MaxLength = 30
         Me.tlpDetails2.ColumnCount = 2
         Me.tlpDetails2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.AutoSize))
         Me.tlpDetails2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.AutoSize))
         Me.tlpDetails2.Dock = System.Windows.Forms.DockStyle.Top
         Me.tlpDetails2.AutoSize = True
         Me.tlpDetails2.Controls.Add(Me.lblPersonalEmail, 0, 0)
-        Me.tlpDetails2.Controls.Add(Me.Detail10, 1, 0)
+        Me.tlpDetails2.Controls.Add(Me.Detail9, 1, 0)
         Me.lblPersonalEmail.AutoSize = True
         Me.lblPersonalEmail.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail10.Size = New System.Drawing.Size(350, 20)
-        Me.Detail10.MaxLength = 30
+        Me.Detail9.Size = New System.Drawing.Size(350, 20)
+        Me.Detail9.MaxLength = 50
         Me.tlpDetails2.Controls.Add(Me.lblHomePhone, 0, 1)
-        Me.tlpDetails2.Controls.Add(Me.Detail11, 1, 1)
+        Me.tlpDetails2.Controls.Add(Me.Detail10, 1, 1)
         Me.lblHomePhone.AutoSize = True
         Me.lblHomePhone.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail11.Size = New System.Drawing.Size(350, 20)
-        Me.Detail11.MaxLength = 30
+        Me.Detail10.Size = New System.Drawing.Size(350, 20)
+        Me.Detail10.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblPrivateMobile, 0, 2)
-        Me.tlpDetails2.Controls.Add(Me.Detail12, 1, 2)
+        Me.tlpDetails2.Controls.Add(Me.Detail11, 1, 2)
         Me.lblPrivateMobile.AutoSize = True
         Me.lblPrivateMobile.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail12.Size = New System.Drawing.Size(350, 20)
-        Me.Detail12.MaxLength = 30
+        Me.Detail11.Size = New System.Drawing.Size(350, 20)
+        Me.Detail11.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblHomeAddress, 0, 3)
-        Me.tlpDetails2.Controls.Add(Me.Detail13, 1, 3)
+        Me.tlpDetails2.Controls.Add(Me.Detail12, 1, 3)
         Me.lblHomeAddress.AutoSize = True
         Me.lblHomeAddress.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail13.Size = New System.Drawing.Size(350, 20)
-        Me.Detail13.MaxLength = 30
+        Me.Detail12.Size = New System.Drawing.Size(350, 20)
+        Me.Detail12.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblDetail1, 0, 4)
-        Me.tlpDetails2.Controls.Add(Me.Detail14, 1, 4)
+        Me.tlpDetails2.Controls.Add(Me.Detail13, 1, 4)
         Me.lblDetail1.AutoSize = True
         Me.lblDetail1.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail14.Size = New System.Drawing.Size(350, 20)
-        Me.Detail14.MaxLength = 30
+        Me.Detail13.Size = New System.Drawing.Size(350, 20)
+        Me.Detail13.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblDetail2, 0, 5)
-        Me.tlpDetails2.Controls.Add(Me.Detail15, 1, 5)
+        Me.tlpDetails2.Controls.Add(Me.Detail14, 1, 5)
         Me.lblDetail2.AutoSize = True
         Me.lblDetail2.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail15.Size = New System.Drawing.Size(350, 20)
-        Me.Detail15.MaxLength = 30
+        Me.Detail14.Size = New System.Drawing.Size(350, 20)
+        Me.Detail14.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblDetail3, 0, 6)
-        Me.tlpDetails2.Controls.Add(Me.Detail16, 1, 6)
+        Me.tlpDetails2.Controls.Add(Me.Detail15, 1, 6)
         Me.lblDetail3.AutoSize = True
         Me.lblDetail3.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail16.Size = New System.Drawing.Size(350, 20)
-        Me.Detail16.MaxLength = 30
+        Me.Detail15.Size = New System.Drawing.Size(350, 20)
+        Me.Detail15.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblDetail4, 0, 7)
-        Me.tlpDetails2.Controls.Add(Me.Detail17, 1, 7)
+        Me.tlpDetails2.Controls.Add(Me.Detail16, 1, 7)
         Me.lblDetail4.AutoSize = True
         Me.lblDetail4.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail17.Size = New System.Drawing.Size(350, 20)
-        Me.Detail17.MaxLength = 30
+        Me.Detail16.Size = New System.Drawing.Size(350, 20)
+        Me.Detail16.MaxLength = 30
         Me.tlpDetails2.Controls.Add(Me.lblDetail5, 0, 8)
-        Me.tlpDetails2.Controls.Add(Me.Detail18, 1, 8)
+        Me.tlpDetails2.Controls.Add(Me.Detail17, 1, 8)
         Me.lblDetail5.AutoSize = True
         Me.lblDetail5.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Detail18.Size = New System.Drawing.Size(350, 20)
-        Me.Detail18.MaxLength = 30
+        Me.Detail17.Size = New System.Drawing.Size(350, 20)
+        Me.Detail17.MaxLength = 30
         Me.lblWorkMobile.Text = My.Resources.frmUsers_lblWorkMobile_Text
         Me.tabDetails1.Controls.Add(Me.tlpDetails)
         Me.btnEditDetailsDescription.AutoSize = True

@@ -28,6 +28,16 @@ Public Class ScreensAFixture
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Path.Combine(strServerFolder, "Database", Path.GetFileName(strFile)), True)
         Next
+        ' The two fixed access levels (1 unlimited, 2 no access) the screens take for granted; the
+        ' blank database has none.
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(strServerFolder, "Database", "NSistem.accdb"))
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = "INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) SELECT 1, 'Unlimited', '', '' WHERE NOT EXISTS (SELECT 1 FROM AccessLevels WHERE RedBr = 1); " &
+                                  "INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) SELECT 2, 'No access', '', '' WHERE NOT EXISTS (SELECT 1 FROM AccessLevels WHERE RedBr = 2)"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
         ' The server keeps users' text logs in TextLogs\ of its folder and does not make it.
         Directory.CreateDirectory(Path.Combine(strServerFolder, "TextLogs"))
         Dim strInfo As String = File.ReadAllText(Path.Combine(strServerFolder, "Info.txt"))
@@ -51,6 +61,8 @@ Public Class ScreensAFixture
         ' The client's own folder: icons and ID type pictures as installed.
         Dim strProgram As String = Path.GetDirectoryName(GetType(frmUsers).Assembly.Location)
         CopyFolder(Path.Combine(strOut, "Ikoni"), Path.Combine(strProgram, "Ikoni"))
+        ' No table cache of an earlier run: every table comes from this server.
+        If Directory.Exists(Path.Combine(strProgram, "Servers", "ScreensA")) Then Directory.Delete(Path.Combine(strProgram, "Servers", "ScreensA"), True)
 
         fnWait(Function() Not fnListening(), 180)
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = strServerFolder, .UseShellExecute = False}
@@ -63,6 +75,8 @@ Public Class ScreensAFixture
         app.CreateLiveEventsTable()
         app.LoadEventsFromResources()
         app.LoadIcons()
+        ' As the main window's load does: the ID type names in English (import and export use them).
+        gstrIDTypes_ENGLISH = Enumerable.Range(0, 7).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("ID_type_" & i.ToString, Globalization.CultureInfo.CreateSpecificCulture("en-US"))).ToArray
         ' As the start does: every table of the protocol is asked for.
         glistDataTablesFromServer.Clear()
         For i = 0 To gintBrojNaTabeliVoBazaMinusEden
@@ -85,7 +99,7 @@ Public Class ScreensAFixture
         tmrAnswer.Start()
 
         If Not AlveZo.My.MyProject.Forms.frmMain.fnReadServerParameters("ScreensA") Then Throw New Exception("no server entry")
-        If Not AlveZo.My.MyProject.Forms.frmKomunikacija.fnConnect() Then Throw New Exception("no connection: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
+        If Not AlveZo.My.MyProject.Forms.frmKomunikacija.fnConnect() Then Throw New Exception("no connection: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2)))))
         glistMessageForServer.Clear()
         glistMessageForServer.Add(20)
         glistMessageForServer.Add(84)
@@ -123,7 +137,7 @@ Public Class ScreensAFixture
 
     ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
     Friend Function fnDiag() As String
-        Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
+        Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2))))
     End Function
 
     ''' <summary>What the server stored: one value from its NSistem database.</summary>
@@ -150,4 +164,10 @@ Public Class ScreensAFixture
         Catch
         End Try
     End Sub
+End Class
+
+''' <summary>One server and one logged-in client for every test class of this project.</summary>
+<Xunit.CollectionDefinition("ScreensA")>
+Public Class ScreensACollection
+    Implements Xunit.ICollectionFixture(Of ScreensAFixture)
 End Class

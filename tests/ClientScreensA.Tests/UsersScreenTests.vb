@@ -5,8 +5,8 @@ Imports AlveZo
 ''' C4 through frmUsers as the main window opens it, with the client logged in to the real server:
 ''' what the screen sends and what the server stores and sends back. Needs a display (Xvfb).
 ''' </summary>
+<Collection("ScreensA")>
 Public Class UsersScreenTests
-    Implements IClassFixture(Of ScreensAFixture)
 
     Private ReadOnly fx As ScreensAFixture
 
