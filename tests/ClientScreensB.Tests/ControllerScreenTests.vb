@@ -20,7 +20,7 @@ Public Class ControllerScreenTests
 
     ''' <summary>The client's notices and last events, shown when a wait fails.</summary>
     Private Function fnDiag() As String
-        Return "portals " & gdtPortals.Rows.Count & "/" & glistPortals.Count & " tree " & AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Portals").Nodes.Count & " | " & String.Join(" | ", fx.listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(6).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
+        Return "controller columns " & gdtControlers.Columns.Count & " portals " & gdtPortals.Rows.Count & "/" & glistPortals.Count & " tree " & AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Portals").Nodes.Count & " | " & String.Join(" | ", fx.listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(6).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
     End Function
 
     Private Sub subAddPortal(ByVal strName As String)
