@@ -228,4 +228,28 @@ Public Class UsersScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A photo put on a user (as the file, clipboard and webcam paths do) is scaled down, stored by
+    ''' the server with the user, and shown again when the user is picked.
+    ''' </summary>
+    <Fact>
+    Public Sub Users_PhotoStoredAndShown()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "Photo Test"
+            frm.txtID.Text = "7070"
+            frm.subInsertImageToUser(New Bitmap(480, 640))
+            Assert.Equal(New Size(240, 320), frm.picFoto.Image.Size)
+            frm.btnNew.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Photo Test") IsNot Nothing, 20), fx.fnDiag())
+            Assert.True(CType(fx.fnStored("SELECT Foto FROM Users WHERE Name = 'Photo Test'"), Byte()).Length > 100)
+            frm.picFoto.Image = Nothing
+            subSelect(frm, "Photo Test")
+            Assert.NotNull(frm.picFoto.Image)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
 End Class
