@@ -758,6 +758,19 @@ Partial Public Class frmUsers
         End If
     End Sub
 
+    ''' <summary>
+    ''' The PROX USB XS reader's own setup (DeskReaderGen2), on the serial port it was found on.
+    ''' </summary>
+    Private Sub btnConfigXSReader_Click(sender As Object, e As EventArgs) Handles btnConfigXSReader.Click
+        If Not PROXUSBXSDetected Then
+            Dim frmNotif As New frmNotification(0, My.Resources.DesktopReaderNotFound, 3, True, Nothing)
+            frmNotif.Show()
+            Return
+        End If
+        Dim frmXS As New DeskReaderGen2(Me)
+        frmXS.ShowDialog(Me)
+    End Sub
+
     Private Sub pbDesktopReader_Click(sender As Object, e As EventArgs) Handles pbDesktopReader.Click
         DesktopReaderIN_OUT()
         If USBReader.AttachedDevice = ConstantsUSB.Devices.NONE AndAlso Not PROXUSBXSDetected Then
