@@ -19,5 +19,8 @@ for db in NSistem Nastani NEvents; do
   [ -f "$out/Database/$db.accdb" ] || cp "$blank/$db.accdb" "$out/Database/$db.accdb"
 done
 
+# The server keeps users' text logs in TextLogs\ beside itself.
+mkdir -p "$out/TextLogs"
+
 [ -f ../001_AlveZo/template.xls ] && cp -f ../001_AlveZo/template.xls "$out/template.xls"
 exit 0

@@ -58,3 +58,7 @@ INSERT INTO Operators (RedBr, Name, Lozinka, Dozvoli, Style, Shadow, HideDoors, 
     VALUES (1, 'Admin', 'admin', X'010101010101010101010101010101010101010101010101010101010101010101010101010101010101010101010101010101', '', 0, '', '', '', '', '', '', '', '');
 INSERT INTO Operators (RedBr, Name, Lozinka, Dozvoli, Style, Shadow, HideDoors, HideInputs, HideOutputs, NoControlDoors, NoControlOutputs, HideMaps, AccessEventDetails, HideCameras)
     VALUES (2, 'WebServer', 'webserver', X'000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000', '', 0, '', '', '', '', '', '', '', '');
+
+-- The two access levels every part treats as built in: 1 unlimited, 2 no access.
+INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (1, 'Unlimited', '', '');
+INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (2, 'No access', '', '');
