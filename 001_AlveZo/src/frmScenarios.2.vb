@@ -96,7 +96,8 @@ Partial Public Class frmScenarios
 
         btnBrowseExeFile.Enabled = (gstrServerIPAddress = "127.0.0.1")
         ' Open the file dialog at the system drive root, for example "C:\".
-        ofdExeFile.InitialDirectory = Path.GetPathRoot(Environment.SystemDirectory)
+        ' (Mono gives no system directory: the dialog then opens where it would.)
+        If Environment.SystemDirectory <> "" Then ofdExeFile.InitialDirectory = Path.GetPathRoot(Environment.SystemDirectory)
 
         'sounds
         Dim dirSounds As New DirectoryInfo(My.Application.Info.DirectoryPath & "\Sounds")

@@ -18,7 +18,7 @@ Module modConstants
 
     ''' <summary>
     ''' Events that start a scenario: every event code that frmScenarios.fnGetEventDevice (and the
-    ''' server's own) ties to a device. EventX&lt;n&gt; is the event code n, as the EventX resources.
+    ''' server's own) ties to a device and that has its EventX&lt;n&gt; text in the resources.
     ''' </summary>
     Friend Enum ActionHardwareEvents
         EventX3 = 3
@@ -29,7 +29,6 @@ Module modConstants
         EventX41 = 41
         EventX42 = 42
         EventX43 = 43
-        EventX44 = 44
         EventX45 = 45
         EventX46 = 46
         EventX47 = 47
@@ -69,7 +68,6 @@ Module modConstants
         EventX144 = 144
         EventX145 = 145
         EventX146 = 146
-        EventX147 = 147
         EventX148 = 148
         EventX149 = 149
         EventX150 = 150
