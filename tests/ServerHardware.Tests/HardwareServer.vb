@@ -44,7 +44,6 @@ Public Class HardwareServer
                 "INSERT INTO Readers (RedBr, Serial, Name, Door, Controller, Reader) VALUES (1, '1', 'Front reader', 1, 1, 1);" &
                 "INSERT INTO FI (RedBr, Name, Controller, FI) VALUES (1, 'Button', 1, 1);" &
                 "INSERT INTO FO (RedBr, Name, Controller, FO) VALUES (1, 'Siren', 1, 1);" &
-                "INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (1, 'All', '', '');" &
                 "INSERT INTO Users (RedBr, Name, AccessLevel, Start, Stop, ID) VALUES (1, 'Ana Test', 1, '2020-01-01 00:00:00', '2030-01-01 00:00:00', 12345), (2, 'Bo Test', 1, '2020-01-01 00:00:00', '2030-01-01 00:00:00', 777);" &
                 "INSERT INTO GAPB (RedBr, Name, Controlers, InReaders, Enabled) VALUES (1, 'Group 1', '1', '1', 0);", conn)
                 cmd.ExecuteNonQuery()
