@@ -44,7 +44,7 @@ Partial Public Class frmKomunikacija
             bytIndex = 0
 
             bytLength = arrData(bytIndex + 2)
-            bytLength += arrData(bytIndex + 3) << 8
+            bytLength += CInt(arrData(bytIndex + 3)) << 8
 
             ReDim arrDataTemp(0 To bytLength - 1)
 
@@ -356,7 +356,7 @@ Partial Public Class frmKomunikacija
             bytIndex = 0
 
             bytLength = arrData(bytIndex + 2)
-            bytLength += arrData(bytIndex + 3) << 8
+            bytLength += CInt(arrData(bytIndex + 3)) << 8
 
             ReDim arrDataTemp(0 To bytLength - 1)
 

@@ -407,6 +407,7 @@ Partial Public Class frmKomunikacija
                                                 If objClient.Operrator = CInt(drOperator("RedBr")) Then
 
                                                     Try
+                                                        Dim intBrojKlienti As Integer = glistClients.Count
                                                         subSendErrorMessageToClient(iClientIndex, 0, 144)
                                                         If Not IsNothing(objClient.stream) Then
                                                             objClient.stream.Close()
@@ -424,7 +425,8 @@ Partial Public Class frmKomunikacija
                                                             objClient.tcpclientLargeData.Close()
                                                             objClient.tcpclientLargeData = Nothing
                                                         End If
-                                                        glistClients.RemoveAt(iClientIndex)
+                                                        ' subSendEvent has already removed a client whose old stream failed the write.
+                                                        If glistClients.Count = intBrojKlienti Then glistClients.RemoveAt(iClientIndex)
                                                         objClient = Nothing
                                                     Catch ex As Exception
                                                         subWriteLog(Reflection.MethodBase.GetCurrentMethod().Name + ", Exception3: ," + ex.Message)
