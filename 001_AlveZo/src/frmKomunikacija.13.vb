@@ -55,7 +55,7 @@ Partial Public Class frmKomunikacija
                 Case 2 'Promeneta data od serverot - server has changed the data
                     ' The row size comes from bytes 6 and 7, and the serialized row starts at byte
                     ' 8.
-                    inDataRowSize = arrEventFromServer(6) + (arrEventFromServer(7) << 8)
+                    inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     ' ConstrainedCopy throws if the buffer holds fewer than 8 plus size bytes and
                     ' leaves the destination unchanged. The Catch logs it.
                     Dim arrBytesData(inDataRowSize - 1) As Byte
@@ -95,7 +95,7 @@ Partial Public Class frmKomunikacija
         Try
             Select Case arrEventFromServer(1) '1. podatok je komanda iste so v funkcijata subObrabobotiKomandaOdServer, dodeka so 2. podatok ja definirame potkomandata
                 Case 1 'Insertirana nova rabota
-                    inDataRowSize = arrEventFromServer(6) + (arrEventFromServer(7) << 8)
+                    inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim arrBytesData(inDataRowSize - 1) As Byte
                     Array.ConstrainedCopy(arrEventFromServer, 8, arrBytesData, 0, inDataRowSize)
 
@@ -118,7 +118,7 @@ Partial Public Class frmKomunikacija
                     End If
 
                 Case 2 'Promeneta data
-                    inDataRowSize = arrEventFromServer(6) + (arrEventFromServer(7) << 8)
+                    inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim arrBytesData(inDataRowSize - 1) As Byte
                     Array.ConstrainedCopy(arrEventFromServer, 8, arrBytesData, 0, inDataRowSize)
 

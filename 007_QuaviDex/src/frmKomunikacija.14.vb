@@ -336,7 +336,7 @@ Partial Public Class frmKomunikacija
                 Case 1 'insert
                     ' The payload length is two bytes, low first, at offsets 2 and 3, so at most
                     ' 65535; the compressed row starts at offset 4.
-                    Dim intCountBytes As Integer = garrCommandFromClient(2) + (garrCommandFromClient(3) << 8)
+                    Dim intCountBytes As Integer = garrCommandFromClient(2) + (CInt(garrCommandFromClient(3)) << 8)
                     Dim arrCompressedData(0 To intCountBytes - 1) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 4, arrCompressedData, 0, intCountBytes)
                     Dim drArea As DataRow = fnDeSerializeAndDeCompressDATAROW(arrCompressedData, gdtAreas)
@@ -394,7 +394,7 @@ Partial Public Class frmKomunikacija
                         subSendErrorMessageToClient(intClientNowLoop, 51, 254)
                     End If
                 Case 2 'update
-                    Dim intCountBytes As Integer = garrCommandFromClient(2) + (garrCommandFromClient(3) << 8)
+                    Dim intCountBytes As Integer = garrCommandFromClient(2) + (CInt(garrCommandFromClient(3)) << 8)
                     Dim arrCompressedData(0 To intCountBytes - 1) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 4, arrCompressedData, 0, intCountBytes)
                     Dim drArea As DataRow = fnDeSerializeAndDeCompressDATAROW(arrCompressedData, gdtAreas)

@@ -52,7 +52,7 @@ Partial Public Class frmKomunikacija
                         ' The payload length is two bytes, low byte first, at offsets 7 and 8, and
                         ' the payload starts at offset 9. For example, 0x10 and 0x02 give 0x0210 =
                         ' 528 bytes. The length is at most 65535.
-                        bytNumOfRecs = garrCommandFromClient(7) + (garrCommandFromClient(8) << 8)
+                        bytNumOfRecs = garrCommandFromClient(7) + (CInt(garrCommandFromClient(8)) << 8)
                         Dim bytRAWdata(bytNumOfRecs - 1) As Byte
                         Array.ConstrainedCopy(garrCommandFromClient, 9, bytRAWdata, 0, bytNumOfRecs)
                         Dim dtTemp2 As DataTable = fnDeSerializeAndDeCompressDATATABLE(bytRAWdata)
@@ -133,7 +133,7 @@ Partial Public Class frmKomunikacija
             Select Case garrCommandFromClient(1)
                 Case 2
                     Dim bytNumOfRecs As Integer
-                    bytNumOfRecs = garrCommandFromClient(2) + (garrCommandFromClient(3) << 8)
+                    bytNumOfRecs = garrCommandFromClient(2) + (CInt(garrCommandFromClient(3)) << 8)
                     Dim bytRAWdata(bytNumOfRecs - 1) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 4, bytRAWdata, 0, bytNumOfRecs)
                     Dim drWiegand As DataRow = fnDeSerializeAndDeCompressDATAROW(bytRAWdata, gdtWiegand)
@@ -184,7 +184,7 @@ Partial Public Class frmKomunikacija
 
                 Case 1 'INSERT
                     Dim bytNumOfRecs As Integer
-                    bytNumOfRecs = garrCommandFromClient(2) + (garrCommandFromClient(3) << 8)
+                    bytNumOfRecs = garrCommandFromClient(2) + (CInt(garrCommandFromClient(3)) << 8)
                     Dim bytRAWdata(bytNumOfRecs - 1) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 4, bytRAWdata, 0, bytNumOfRecs)
                     Dim drTemp As DataRow = fnDeSerializeAndDeCompressDATAROW(bytRAWdata, gdtTasks)
@@ -240,7 +240,7 @@ Partial Public Class frmKomunikacija
                     End If
                 Case 2 'UPDATE
                     Dim bytNumOfRecs As Integer
-                    bytNumOfRecs = garrCommandFromClient(2) + (garrCommandFromClient(3) << 8)
+                    bytNumOfRecs = garrCommandFromClient(2) + (CInt(garrCommandFromClient(3)) << 8)
                     Dim bytRAWdata(bytNumOfRecs - 1) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 4, bytRAWdata, 0, bytNumOfRecs)
                     Dim drTemp As DataRow = fnDeSerializeAndDeCompressDATAROW(bytRAWdata, gdtTasks)
