@@ -158,7 +158,7 @@ Partial Module modFunkcii
                 If strDcName <> "RedBr" Then rowOrginal.Item(strDcName) = rowShadow.Item(strDcName) 'se vrakja primaren kluc vrednosta ama null e ovde
             End If
         Next
-        rowOrginal.AcceptChanges()
+        ' The row stays modified, so the server's adapter that saves it next writes the changes.
         Return True
     End Function
     Friend Function fnSerializeAndCompressDATATABLE(ByRef table As DataTable) As Byte()
