@@ -59,7 +59,7 @@ Public Class ControllerScreenTests
         fnAddController("Kontroler B", "01-02-03-123")
         Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B'").Any), fnDiag())
         Assert.Equal(10203123L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler B'")))
-        Assert.StartsWith("TimeZone1,00:00,23:59,255,", CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler B'")))
+        Assert.StartsWith(AlveZo.My.Resources.TimeZone & "1,00:00,23:59,255,", CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler B'")))
 
         Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler B") IsNot Nothing), fnDiag())
         Dim frmE As New frmEWS(False, Nothing)
@@ -73,7 +73,7 @@ Public Class ControllerScreenTests
         frmE.txtCounterTreshold.Text = "12"
         frmE.btnChange.PerformClick()
         Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler B2'").Any), fnDiag())
-        Assert.Equal("Rabotno", fx.fnStored("SELECT TZName1 FROM Controllers WHERE Name = 'Kontroler B2'"))
+        Assert.StartsWith("Rabotno,", CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.StartsWith("Nova godina,", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.Equal(45L, CLng(fx.fnStored("SELECT APB1Timeout FROM Controllers WHERE Name = 'Kontroler B2'")))
         Assert.Equal(12L, CLng(fx.fnStored("SELECT CounterThreshold FROM Controllers WHERE Name = 'Kontroler B2'")))
@@ -143,7 +143,7 @@ Public Class ControllerScreenTests
         frmC.chkTZ.Checked = True
         frmC.chkHolidays.Checked = False
         frmC.btnSave.PerformClick()
-        Assert.True(fnPump(Function() "Smena".Equals(fx.fnStored("SELECT TZName2 FROM Controllers WHERE Name = 'Kontroler C2'"))), fnDiag())
+        Assert.True(fnPump(Function() "Smena".Equals(CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler C2'")).Split(","c)(4))), fnDiag())
         Assert.Equal(30405002L, CLng(fx.fnStored("SELECT Serial FROM Controllers WHERE Name = 'Kontroler C2'")))
     End Sub
 
