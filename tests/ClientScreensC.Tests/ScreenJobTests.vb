@@ -149,6 +149,8 @@ Public Class ScreenJobTests
         frm.txtCompanyD1.Text = "Acme"
         frm.txtCompanyD2.Text = "Main street 1"
         frm.txtCompanyD3.Text = ""
+        frm.txtApplicationKey.Text = "00112233445566778899AABBCCDDEEFF"
+        frm.txtApplicationID.Text = "000001"
         frm.btnSave.PerformClick()
         s.Session.ReceiveEvent(221, &H29)
         Assert.Equal({"Acme" & vbCrLf & "Main street 1" & vbCrLf}, Stored("SELECT Value1 FROM Sistem WHERE Parameter = 'CompanyDetails'").ToArray)
