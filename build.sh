@@ -33,7 +33,7 @@ xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a)
 passed=0; failed=0; rc=0
 for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)
-  "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
+  timeout 1200 "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
   rm -f "$xml"
