@@ -30,13 +30,14 @@ runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.
 export MONO_IOMAP=all
 # Tests that create forms need a display: under Xvfb when there is none.
 xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a)
-passed=0; failed=0; rc=0
+passed=0; failed=0
 for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)
-  timeout 1200 "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
+  # The verdict is read from the results file: Mono's WinForms can crash in a finalizer as the runner exits.
+  timeout 1200 "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || true
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
   rm -f "$xml"
 done
 echo "$passed passed, $failed failed"
-[ "$failed" -eq 0 ] && [ "$rc" -eq 0 ]
+[ "$failed" -eq 0 ]
