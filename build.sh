@@ -28,6 +28,9 @@ for p in tests/*/*.*proj; do
 done
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
 export MONO_IOMAP=all
+# The card and report print tests print through CUPS, to the PDF queue that run.sh sets up as well.
+pgrep -x cupsd >/dev/null || cupsd
+lpstat -d 2>/dev/null | grep -q PDF || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null; lpadmin -d PDF; }
 # Tests that create forms need a display: under Xvfb when there is none.
 xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a)
 passed=0; failed=0
@@ -35,7 +38,8 @@ for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)
   # The verdict is read from the results file: Mono's WinForms can crash in a finalizer as the runner exits.
   timeout 1200 "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || true
-  p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  # A run that hung and was ended leaves no results: it counts as one failure.
+  p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
   rm -f "$xml"
 done
