@@ -41,12 +41,13 @@ Public Class WebReportSite
             "INSERT INTO Doors (RedBr, Name) VALUES (1, 'Front door')",
             "INSERT INTO Areas (RedBr, Name) VALUES (1, 'Building')",
             "INSERT INTO Workgroups (RedBr, Name) VALUES (1, 'Day shift')")
-        ' Events as the server stores them: time, event, user (0 unknown), reader, T&A event, card ID, door.
+        ' Events as the server stores them: time, event, user (0 unknown), reader, T&A event, card ID, door; Ana's day as its T&A calculation stores it.
         subExecute("2026 12.accdb",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/3/2026 07:55:00#, 30, 1, 3, 1001, 1234, 1)",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/3/2026 16:05:00#, 30, 1, 4, 1002, 1234, 1)",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/4/2026 22:30:00#, 30, 2, 3, 1001, 5678, 1)",
-            "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/5/2026 03:10:00#, 31, 0, 3, 0, 999, 1)")
+            "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/5/2026 03:10:00#, 31, 0, 3, 0, 999, 1)",
+            "INSERT INTO MasterDetails (Korisnik, Datum, InTime, OutTime, TotalWork) VALUES (1, #12/3/2026#, #12/3/2026 07:55:00#, #12/3/2026 16:05:00#, 490)")
         subExecute("2027 01.accdb",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#1/4/2027 08:10:00#, 30, 2, 3, 1001, 5678, 1)")
 

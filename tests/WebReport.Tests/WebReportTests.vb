@@ -96,6 +96,16 @@ Public Class WebReportTests
     End Sub
 
     <Fact>
+    Public Sub FirstLastAndInOutReportsListTheirRows()
+        Dim browser As Browser = fnOperator()
+        ' Ana's first and last registration of the 3rd, then her in and out times with the minutes worked.
+        Dim strPage As String = fnReport(browser, "lbFirstLast")
+        Assert.True(strPage.Contains("07:55") AndAlso strPage.Contains("16:05"), strPage)
+        strPage = fnReport(browser, "lblInOut")
+        Assert.True(strPage.Contains("16:05") AndAlso strPage.Contains("490"), strPage)
+    End Sub
+
+    <Fact>
     Public Sub DatesAndDailyHoursFilterTheEvents()
         Dim browser As Browser = fnOperator()
         ' The last day counts whole: the 16:05 event on the 3rd is in a period ending on the 3rd.
