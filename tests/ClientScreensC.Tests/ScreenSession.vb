@@ -36,7 +36,7 @@ Public Class ScreenSession
     Public Sub Reload()
         gdtAL = T(0) : gdtAreas = T(1) : gdtControlers = T(2) : gdtDepartments = T(3) : gdtDoors = T(4) : gdtFI = T(5) : gdtFO = T(6)
         gdtOperators = T(8) : gdtPortals = T(9) : gdtReaders = T(11) : gdtReports = T(12) : gdtSistem = T(14) : gdtSites = T(15)
-        gdtUsers = T(17) : gdtMaps = T(23) : gdtMapDetails = T(24) : gdtScenarios = T(28) : gdtVideoSystems = T(29) : gdtCameras = T(30)
+        gdtUsers = T(17) : gdtWorkgroups = T(19) : gdtPrinters = T(10) : gdtMaps = T(23) : gdtMapDetails = T(24) : gdtScenarios = T(28) : gdtVideoSystems = T(29) : gdtCameras = T(30)
     End Sub
 
     Private Function T(ByVal bytIndex As Byte) As DataTable

@@ -1,0 +1,170 @@
+Imports System.IO
+Imports System.Reflection
+Imports CrystalDecisions.CrystalReports.Engine
+Imports Xunit
+
+''' <summary>
+''' Report screens as a user does them: the request goes out through the client's own send; the
+''' server's answer is read by frmKomunikacija's own receive (large-data or events channel) and shown
+''' in the report viewer, from which it is exported.
+''' </summary>
+<Collection("Screens")>
+Public Class ReportJobTests
+
+    Private ReadOnly s As ScreenSession
+    Private Const bf As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+
+    Public Sub New(ByVal session As ScreenSession)
+        s = session
+        s.Reload()
+        ' the client reads its layouts from Reports\ of its own folder (the runner's here)
+        Dim strReports As String = Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "Reports")
+        Directory.CreateDirectory(strReports)
+        For Each strFile In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(ReportJobTests).Assembly.Location), "Reports"))
+            File.Copy(strFile, Path.Combine(strReports, Path.GetFileName(strFile)), True)
+        Next
+    End Sub
+
+    ''' <summary>The client's receive of one channel ("subCheckLargeDataIncoming" or "subCheckEventsDataIncoming") on the session's sockets, until fnDone (default: a report window is open) or 20 s.</summary>
+    Private Sub Deliver(ByVal strMetoda As String, Optional ByVal fnDone As Func(Of Boolean) = Nothing)
+        Dim frmK As frmKomunikacija = AlveZo.My.MyProject.Forms.frmKomunikacija
+        Dim tip As Type = GetType(frmKomunikacija)
+        tip.GetField("tcpclientEvents", bf).SetValue(frmK, s.Session.Events)
+        tip.GetField("streamEvents", bf).SetValue(frmK, s.Session.Events.GetStream)
+        tip.GetField("tcpClientLargeData", bf).SetValue(frmK, s.Session.LargeData)
+        tip.GetField("streamLargeData", bf).SetValue(frmK, s.Session.LargeData.GetStream)
+        Dim tcp As Net.Sockets.TcpClient = If(strMetoda.Contains("Large"), s.Session.LargeData, s.Session.Events)
+        Dim dateKraj As Date = Now.AddSeconds(20)
+        Do
+            Application.DoEvents()
+            If tcp.Available > 0 Then tip.GetMethod(strMetoda, bf).Invoke(frmK, Nothing) Else Threading.Thread.Sleep(50)
+        Loop Until Now > dateKraj OrElse (If(fnDone Is Nothing, Application.OpenForms.OfType(Of frmReport).Any, fnDone()))
+    End Sub
+
+    ''' <summary>The screen shown (then fnPripremi), its button pressed, the answer received on the channel (none: made in the client); the viewer's text (exported to strExport as CSV), both windows closed.</summary>
+    Private Function Report(ByVal frm As Form, ByVal btn As Button, Optional ByVal fnPripremi As Action = Nothing, Optional ByVal strKanal As String = "subCheckLargeDataIncoming", Optional ByVal strExport As String = Nothing) As String
+        frm.Show()
+        If fnPripremi IsNot Nothing Then fnPripremi()
+        btn.PerformClick()
+        If strKanal IsNot Nothing Then Deliver(strKanal)
+        Dim frmR As frmReport = Application.OpenForms.OfType(Of frmReport).Single
+        Dim strText As String = frmR.crvReport.Controls(0).Text
+        If strExport IsNot Nothing Then fnSaveReportToFile(CType(frmR.crvReport.ReportSource, ReportDocument), 10, strExport)
+        frmR.Close()
+        frm.Close()
+        Return strText
+    End Function
+
+    ''' <summary>A row of a cached table with every column given a plain value, then the named ones.</summary>
+    Private Shared Function AddRow(ByVal dt As DataTable, ParamArray arrValues() As Object) As DataRow
+        Dim dr As DataRow = dt.NewRow
+        For Each dc As DataColumn In dt.Columns
+            If dc.DataType Is GetType(String) Then
+                dr(dc) = ""
+            ElseIf dc.DataType Is GetType(Date) Then
+                dr(dc) = Now
+            ElseIf dc.DataType Is GetType(Boolean) Then
+                dr(dc) = False
+            ElseIf dc.DataType IsNot GetType(Byte()) Then
+                dr(dc) = 0
+            End If
+        Next
+        For i As Integer = 0 To arrValues.Length - 1 Step 2
+            dr(CStr(arrValues(i))) = arrValues(i + 1)
+        Next
+        dt.Rows.Add(dr)
+        Return dr
+    End Function
+
+    Private Sub AddEvent(ByVal intNastan As Integer, ByVal strPolinja As String, ByVal strVrednosti As String)
+        s.Server.Query(s.Server.MonthFile, "INSERT INTO Nastani (Vreme, Nastan, " & strPolinja & ") VALUES ('" & Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss") & "', " & intNastan & ", " & strVrednosti & ")")
+    End Sub
+
+    ''' <summary>C22 access: all users' events to the viewer (names looked up), exported as CSV.</summary>
+    <Fact>
+    Public Sub AccessReport_ViewerAndExport()
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
+        AddRow(gdtReaders, "RedBr", 5, "Name", "Gate in")
+        AddEvent(32, "Korisnik, Citac, Vrata", "1, 5, 1")
+        Dim frm As New frmReportAccess
+        Dim strCsv As String = Path.Combine(s.Server.Folder, "access")
+        Dim strText = Report(frm, frm.btnShow, strExport:=strCsv)
+        Assert.Contains("All users", strText)
+        Assert.Matches("Ana +Gate in", strText)
+        Assert.Contains(",Ana,Gate in,", File.ReadAllText(strCsv & ".csv"))
+    End Sub
+
+    ''' <summary>C22 system: the system events of the last month (the server's start, this login) to the viewer.</summary>
+    <Fact>
+    Public Sub SystemReport_Viewer()
+        Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
+        Dim strText = Report(frm, frm.btnShow)
+        Assert.Contains("System events", strText)
+        Assert.Matches("Event 20001 .* Admin", strText)
+    End Sub
+
+    ''' <summary>C22 IO: a door's events of one controller to the viewer, the door named.</summary>
+    <Fact>
+    Public Sub IOReport_DoorEvents()
+        AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
+        AddRow(gdtDoors, "RedBr", 4, "Name", "Back door", "Controller", 3, "Door", 1)
+        AddEvent(128, "Vrata, Controller", "4, 3")
+        Dim frm As New frmIOReports
+        Dim strText = Report(frm, frm.btnShow, Sub()
+                                                   frm.dgvControllers.CurrentCell = Nothing
+                                                   frm.dgvControllers.CurrentCell = frm.dgvControllers(0, 0)
+                                                   frm.tabFilter.SelectedTab = frm.tabDoors
+                                                   frm.dgvDoors(0, 0).Value = True
+                                               End Sub)
+        Assert.Matches("Back door +Event 128", strText)
+    End Sub
+
+    ''' <summary>C22 hardware: one controller's reader events to the viewer, the reader named.</summary>
+    <Fact>
+    Public Sub HardwareReport_Viewer()
+        AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
+        AddRow(gdtReaders, "RedBr", 5, "Name", "Gate in")
+        AddEvent(3, "Controller, Citac", "3, 5")
+        Dim frm As New frmHardwareReport
+        Dim strText = Report(frm, frm.btnShow)
+        Assert.Contains("Ctrl A", strText)
+        Assert.Matches("Gate in +Event 3", strText)
+    End Sub
+
+    ''' <summary>C22 evacuation: the site's users with their last area (from the server's answer), to the viewer.</summary>
+    <Fact>
+    Public Sub EvacuationReport_Viewer()
+        AddRow(gdtSites, "RedBr", 8, "Name", "HQ")
+        AddRow(gdtAreas, "RedBr", 9, "Name", "Hall", "Site", 8)
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "LastArea", 9)
+        Dim frm As frmEvacuation = AlveZo.My.MyProject.Forms.frmEvacuation
+        Dim strText = Report(frm, frm.btnChange, strKanal:="subCheckEventsDataIncoming")
+        Assert.Contains("HQ", strText)
+        Assert.Matches("Ana +0 +Hall", strText)
+    End Sub
+
+    ''' <summary>C22 ID: the users' IDs with access level, made in the client.</summary>
+    <Fact>
+    Public Sub IDReport_Viewer()
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "AccessLevel", 1)
+        Dim frm As New frmIDReports
+        Dim strText = Report(frm, frm.btnIDList, strKanal:=Nothing)
+        Assert.Matches("Ana +123456", strText)
+    End Sub
+
+    ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; printed to the viewer.</summary>
+    <Fact>
+    Public Sub MusterReport_Viewer()
+        AddRow(gdtSites, "RedBr", 8, "Name", "HQ", "MusterReaders", "")
+        AddRow(gdtAreas, "RedBr", 9, "Name", "Street", "Site", 0)
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "LastArea", 9, "EventTime", Now)
+        Dim dlg As New frmMusterReportDialog("HQ", 8)
+        dlg.Show()
+        dlg.dtpDate.Value = Today
+        dlg.dtpTime.Value = Now.AddMinutes(-10)
+        dlg.btnCreate.PerformClick()
+        Dim frm As frmMusterReport = Application.OpenForms.OfType(Of frmMusterReport).Single
+        Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing)
+        Assert.Matches("True +Ana", strText)
+    End Sub
+End Class
