@@ -167,4 +167,59 @@ Public Class ReportJobTests
         Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing)
         Assert.Matches("True +Ana", strText)
     End Sub
+    ''' <summary>C22 templates: an access report's settings saved under a name come back to the screen's list; loaded, they set the filter; deleted, they leave list and database.</summary>
+    <Fact>
+    Public Sub AccessTemplate_SavedLoadedDeleted()
+        Dim frm As New frmReportAccess
+        frm.Show()
+        frm.rb1.Checked = True
+        frm.btnSave.PerformClick()
+        Dim frmSave As frmSaveReport = frm.OwnedForms.OfType(Of frmSaveReport).Single
+        frmSave.txtName.Text = "Gates"
+        frmSave.btnSave.PerformClick()
+        Deliver("subCheckEventsDataIncoming", Function() frm.cboxReports.Items.Contains("Gates"))
+        Assert.Equal({"1|Users|Readers|False|False|0|0"}, s.Server.Query(s.NSistem, "SELECT Tip || '|' || substr(Podatoci, 1, 29) FROM Reports WHERE Name = 'Gates'").ToArray)
+        frm.rb0.Checked = True
+        frm.cboxReports.Text = "Gates"
+        frm.btnLoad.PerformClick()
+        Assert.True(frm.rb1.Checked)
+        Dim tmr As Timer = ScreenJobTests.fnAnswerYes()
+        frm.btnDelete.PerformClick()
+        tmr.Stop()
+        Deliver("subCheckEventsDataIncoming", Function() Not frm.cboxReports.Items.Contains("Gates"))
+        Assert.False(frm.cboxReports.Items.Contains("Gates"))
+        Assert.Empty(s.Server.Query(s.NSistem, "SELECT Name FROM Reports WHERE Name = 'Gates'"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>C22 templates: the system report's chosen events saved under a name (Tip 200) come back to its list.</summary>
+    <Fact>
+    Public Sub SystemTemplate_Saved()
+        Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
+        frm.Show()
+        frm.dgvEvents.Rows(0).Cells(1).Value = True
+        frm.btnSave.PerformClick()
+        Dim frmSave As frmSaveSystemReport = frm.OwnedForms.OfType(Of frmSaveSystemReport).Single
+        frmSave.txtName.Text = "Starts"
+        frmSave.btnSave.PerformClick()
+        Deliver("subCheckEventsDataIncoming", Function() frm.cboxReports.Items.Contains("Starts"))
+        Assert.Equal({"200|" & frm.dgvEvents.Rows(0).Cells(2).Value.ToString & "|0|False|"}, s.Server.Query(s.NSistem, "SELECT Tip || '|' || substr(Podatoci, 1, instr(Podatoci, 'False') + 5) FROM Reports WHERE Name = 'Starts'").ToArray)
+        frm.Close()
+    End Sub
+
+    ''' <summary>C22 fire-report printers: opened from the main menu, the server's printers listed; the PDF queue chosen and saved is stored for fire reports.</summary>
+    <Fact>
+    Public Sub FirePrinters_ListedAndSaved()
+        AlveZo.My.MyProject.Forms.frmMain.tsmiAutomaticFireReportPrinting.PerformClick()
+        Dim frm As frmFirePrint = AlveZo.My.MyProject.Forms.frmFirePrint
+        Deliver("subCheckEventsDataIncoming", Function() frm.dgvPrinters.Rows.Count > 0)
+        Dim row As DataGridViewRow = frm.dgvPrinters.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(1).Value.ToString = "PDF")
+        row.Cells(0).Value = True
+        frm.checkEnablePrint.Checked = True
+        frm.btnChange.PerformClick()
+        Assert.False(frm.Visible)
+        Deliver("subCheckEventsDataIncoming", Function() s.Server.Query(s.NSistem, "SELECT Fire FROM Printers WHERE Printer = 'PDF'").Count > 0)
+        Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Fire FROM Printers WHERE Printer = 'PDF'").ToArray)
+        Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Value1 FROM Sistem WHERE Parameter = 'ShowFireReport'").ToArray)
+    End Sub
 End Class

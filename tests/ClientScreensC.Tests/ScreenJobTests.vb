@@ -201,7 +201,7 @@ Public Class ScreenJobTests
     End Sub
 
     ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
-    Private Shared Function fnAnswerYes() As Timer
+    Friend Shared Function fnAnswerYes() As Timer
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
