@@ -222,4 +222,47 @@ Public Class ReportJobTests
         Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Fire FROM Printers WHERE Printer = 'PDF'").ToArray)
         Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Value1 FROM Sistem WHERE Parameter = 'ShowFireReport'").ToArray)
     End Sub
+
+    ''' <summary>C23 backup (Access): from the main menu, NSistem and the monthly files of the install folder zipped into the chosen folder.</summary>
+    <Fact>
+    Public Sub Backup_ZipOfNSistemAndMonths()
+        gstrDBType = gdtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString
+        ' client and server share one install folder: its Database is the client's (the runner's here)
+        Dim strDb As String = Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "Database")
+        Directory.CreateDirectory(strDb)
+        File.Copy(s.NSistem, Path.Combine(strDb, "NSistem.accdb"), True)
+        File.Copy(s.Server.MonthFile, Path.Combine(strDb, Path.GetFileName(s.Server.MonthFile)), True)
+        Dim strBackup As String = Path.Combine(s.Server.Folder, "Backup")
+        Directory.CreateDirectory(strBackup)
+        AlveZo.My.MyProject.Forms.frmMain.tsmiBackupDatabase.PerformClick()
+        Dim frm As frmBackupDatabase = Application.OpenForms.OfType(Of frmBackupDatabase).Single
+        frm.txtFolder.Text = strBackup
+        frm.btnBackup.PerformClick()
+        frm.Close()
+        Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Directory.GetFiles(strBackup, "*.zip").Single)
+            Assert.Equal({"NSistem.accdb", Path.GetFileName(s.Server.MonthFile)}, zip.EntryFileNames.OrderBy(Function(n) n.Length).ToArray)
+        End Using
+        Assert.Empty(Directory.GetDirectories(strBackup))
+    End Sub
+
+    ''' <summary>C23 delete events: from the main menu, twice confirmed, events older than the chosen 24 months go (their monthly files); this month's stay.</summary>
+    <Fact>
+    Public Sub DeleteEvents_OlderThanPeriod()
+        Dim strOld As String = Path.Combine(s.Server.Folder, "Database", "2020 01.accdb")
+        File.Copy(s.Server.MonthFile, strOld)
+        AlveZo.My.MyProject.Forms.frmMain.tsmiDeleteEvents.PerformClick()
+        Dim frm As frmDeleteEvents = Application.OpenForms.OfType(Of frmDeleteEvents).Single
+        CType(frm.Controls.Find("rbUsePeriod", True).Single, RadioButton).Checked = True
+        CType(frm.Controls.Find("ComboMonths", True).Single, ComboBox).SelectedItem = "24"
+        Dim tmr As Timer = ScreenJobTests.fnAnswerYes()
+        frm.btnDeleteEvents.PerformClick()
+        tmr.Stop()
+        Assert.True(frm.IsDisposed)
+        Dim dateKraj As Date = Now.AddSeconds(20)
+        While File.Exists(strOld) AndAlso Now < dateKraj
+            Threading.Thread.Sleep(200)
+        End While
+        Assert.False(File.Exists(strOld))
+        Assert.True(File.Exists(s.Server.MonthFile))
+    End Sub
 End Class
