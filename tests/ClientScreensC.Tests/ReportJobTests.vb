@@ -265,4 +265,57 @@ Public Class ReportJobTests
         Assert.False(File.Exists(strOld))
         Assert.True(File.Exists(s.Server.MonthFile))
     End Sub
+
+    ''' <summary>Answers the client's folder dialog with strFolder (OK) while the timer runs.</summary>
+    Private Shared Function fnAnswerFolder(ByVal strFolder As String) As Timer
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.FullName.EndsWith("DialogForm")).ToList
+                                     Dim fi As FieldInfo = f.GetType.GetFields(bf).First(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType))
+                                     CType(fi.GetValue(f), FolderBrowserDialog).SelectedPath = strFolder
+                                     f.DialogResult = DialogResult.OK
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ''' <summary>The install's template.xls beside the client (the runner's folder here) and a fresh folder to save into.</summary>
+    Private Function fnExportFolder() As String
+        File.Copy(Path.Combine(s.Server.Folder, "template.xls"), Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "template.xls"), True)
+        Dim strFolder As String = Path.Combine(s.Server.Folder, "Export" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    ''' <summary>C25 export: from the main menu into a chosen folder, the users (not function cards) written to a copy of the Excel template.</summary>
+    <Fact>
+    Public Sub ExportUsers_ToExcel()
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "Detail2", "Welder", "FCard", 0)
+        AddRow(gdtUsers, "RedBr", 2, "Name", "Fire card", "FCard", 240)
+        Dim strFolder As String = fnExportFolder()
+        Dim tmr As Timer = fnAnswerFolder(strFolder)
+        AlveZo.My.MyProject.Forms.frmMain.tsmiExport.PerformClick()
+        tmr.Stop()
+        Dim sheet As NPOI.SS.UserModel.ISheet
+        Using fs As New FileStream(Directory.GetFiles(strFolder, "Export_*.xls").Single, FileMode.Open, FileAccess.Read)
+            sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0)
+        End Using
+        Dim header = sheet.GetRow(0).Cells.Select(Function(c) c.StringCellValue).ToList
+        Assert.Equal(1, sheet.LastRowNum)
+        Dim row = sheet.GetRow(1)
+        Assert.Equal("Ana", row.GetCell(header.IndexOf("User")).StringCellValue)
+        Assert.Equal("123456", row.GetCell(header.IndexOf("ID")).StringCellValue)
+        Assert.Equal("Welder", row.GetCell(header.IndexOf("Job Title")).StringCellValue)
+    End Sub
+
+    ''' <summary>C25 template: from the main menu, the Excel template copied into the chosen folder.</summary>
+    <Fact>
+    Public Sub ExcelTemplate_Copied()
+        Dim strFolder As String = fnExportFolder()
+        Dim tmr As Timer = fnAnswerFolder(strFolder)
+        AlveZo.My.MyProject.Forms.frmMain.tsmiExcelTemplate.PerformClick()
+        tmr.Stop()
+        Assert.Equal(File.ReadAllBytes(Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "template.xls")), File.ReadAllBytes(Path.Combine(strFolder, "template.xls")))
+    End Sub
 End Class

@@ -28,6 +28,7 @@ Public Class ScreenSession
         gintLogin = 1
         gstrLanguageNumber = "1"
         If glistTimeZones.Count = 0 Then CreateTimeZonesList()
+        gstrIDTypes_ENGLISH = Enumerable.Range(0, 7).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("ID_type_" & i, Globalization.CultureInfo.CreateSpecificCulture("en-US"))).ToArray
         Directory.CreateDirectory(Path.Combine(My.Application.Info.DirectoryPath, "Sounds"))
         Reload()
     End Sub
