@@ -318,4 +318,59 @@ Public Class ReportJobTests
         tmr.Stop()
         Assert.Equal(File.ReadAllBytes(Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "template.xls")), File.ReadAllBytes(Path.Combine(strFolder, "template.xls")))
     End Sub
+
+    ''' <summary>The update dialog opened from the main menu (its check runs as it loads); its text once shown, the dialog closed.</summary>
+    Private Function fnUpdateText(ByVal strUrl As String) As String
+        OEM.UpdateURL = strUrl
+        Dim strText As String = Nothing
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.OfType(Of frmUpdate).ToList
+                                     strText = f.TextBoxUpdteDetails.Text
+                                     f.btnClose.PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+        AlveZo.My.MyProject.Forms.frmMain.BtnCheckUpdates.PerformClick()
+        tmr.Stop()
+        Return strText
+    End Function
+
+    ''' <summary>C26 check for updates: with nothing at the install's update address (Info.txt) the check fails through its own handling, quickly.</summary>
+    <Fact>
+    Public Sub CheckForUpdates_NoServer_FailsQuietly()
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        Dim strText As String = fnUpdateText(File.ReadLines(Path.Combine(s.Server.Folder, "Info.txt")).ElementAt(4))
+        Assert.Equal(AlveZo.My.Resources.FailToGetUpdate, strText)
+        Assert.InRange(sw.Elapsed.TotalSeconds, 0, 20)
+    End Sub
+
+    ''' <summary>An update description with an older version: no update, and the history lines between the markers shown.</summary>
+    <Fact>
+    Public Sub CheckForUpdates_OlderVersion_ShowsHistory()
+        Dim tcp As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        tcp.Start()
+        Dim task = Threading.Tasks.Task.Run(Sub()
+                                                Using cl = tcp.AcceptTcpClient(), strm = cl.GetStream, rdr As New StreamReader(strm)
+                                                    While rdr.ReadLine() <> "" : End While
+                                                    Dim arr = Text.Encoding.UTF8.GetBytes("HTTP/1.0 200 OK" & vbCrLf & vbCrLf & "<Version>" & vbCrLf & "0.0.1" & vbCrLf & "<History>" & vbCrLf & "Fixed reports" & vbCrLf & "<History end>" & vbCrLf)
+                                                    strm.Write(arr, 0, arr.Length)
+                                                End Using
+                                            End Sub)
+        Dim strText As String = fnUpdateText("http://127.0.0.1:" & CType(tcp.LocalEndpoint, Net.IPEndPoint).Port & "/updates/")
+        tcp.Stop()
+        Assert.Equal(AlveZo.My.Resources.NoUpdateAvailable.ToUpper & vbNewLine & vbNewLine & "Fixed reports" & vbNewLine, strText)
+    End Sub
+
+    ''' <summary>C26 About: from the main menu, the product's title and web address; a click closes it.</summary>
+    <Fact>
+    Public Sub About_ShownAndClosed()
+        gstrSoftwareTitle = "MELNEZO" : gstrCompanyWeb = "http://127.0.0.1/"
+        AlveZo.My.MyProject.Forms.frmMain.tsmiAboutMELNEZO.PerformClick()
+        Dim frm As frmAbout = Application.OpenForms.OfType(Of frmAbout).Single
+        Assert.Equal("MELNEZO", frm.MELNEZO.Text)
+        Assert.Equal("http://127.0.0.1/", frm.LabelProductName.Text)
+        GetType(frmAbout).GetMethod("frmAbout_MouseClick", bf).Invoke(frm, {frm.MELNEZO, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Assert.False(Application.OpenForms.OfType(Of frmAbout).Any)
+    End Sub
 End Class
