@@ -220,7 +220,7 @@ Partial Public Class frmKomunikacija
                     ' The list is changed while it is being enumerated. Exit Sub follows before
                     ' the enumerator can advance, which keeps the loop from throwing.
                     frmMain.listToolstripButtonsHardware.Remove(button)
-                    button.GetCurrentParent.Items.Remove(button)
+                    button.Owner.Items.Remove(button)
                     'ukoliko se radi o kontroleru, brisu se i vrata, fi i fo ciji je kontroler, u slucaju da se ponovo otkace negdje
                     If ButtonType = TreeHardware.ControllerNode Then
                         'vrata
@@ -255,7 +255,7 @@ Partial Public Class frmKomunikacija
                     ' Exit Sub right after Remove keeps the enumeration from continuing over the
                     ' changed list.
                     frmMain.listToolstripButtonsHardware.Remove(button)
-                    button.GetCurrentParent.Items.Remove(button)
+                    button.Owner.Items.Remove(button)
                     Exit Sub
                 End If
             Next
