@@ -452,7 +452,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
                     ' The button is removed from both the tracking list and its strip before
                     ' saving, so the saved toolbars match the screen.
                     listToolstripButtonsHardware.Remove(tsmiSender)
-                    tsmiSender.GetCurrentParent.Items.Remove(tsmiSender)
+                    tsmiSender.Owner.Items.Remove(tsmiSender)
                     subSaveToolbars()
                 End If
             End If
@@ -461,6 +461,11 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
 
+    End Sub
+
+    Private Sub tsmiDeleteToolstripButton_Click(sender As Object, e As EventArgs) Handles tsmiDeleteToolstripButton.Click
+        ' The hardware button whose menu this is goes as on its right click (question, then saved).
+        If TypeOf cmsDeleteButton.OwnerItem Is ToolStripButtonHardware Then ToolstripButton_MouseUp(cmsDeleteButton.OwnerItem, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
     End Sub
 
 

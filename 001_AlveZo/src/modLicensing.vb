@@ -4,18 +4,19 @@ Imports AlveZo.modVarijabli
 
 Module modLicensing
     ''' <summary>
-    ''' Free and Full are the levels this client sets (DefineLicense); the others are the levels
-    ''' other versions of the product compare against, never set here.
+    ''' Free and Full are the levels this client sets (DefineLicense) from the server's value (0 no
+    ''' licence, else a licence); the other names the code compares against are those two levels:
+    ''' the restricted ones Free, Guard_Panels Full.
     ''' </summary>
     Friend Enum LicenseTypes
         Free
         Full
-        Demo
-        Trial
-        Basic
-        Lite
-        AccessControl
-        Guard_Panels
+        Demo = Free
+        Trial = Free
+        Basic = Free
+        Lite = Free
+        AccessControl = Free
+        Guard_Panels = Full
     End Enum
     ''' <summary>
     ''' Zero means no dongle was detected.
