@@ -152,7 +152,8 @@ Public Class ClientTests
 
     ''' <summary>
     ''' C4 toolbars: a site dragged to a toolbar is saved in Toolbars\server.txt as strip, node
-    ''' type (10 = site) and RedBr, and comes back on the next load; a deleted site does not.
+    ''' type (10 = site) and RedBr, and comes back on the next load; a deleted site does not; the
+    ''' button's Delete item removes it from the toolbar and the file.
     ''' </summary>
     <Fact>
     Public Sub Toolbars_SavedAndLoaded()
@@ -164,6 +165,7 @@ Public Class ClientTests
         gdtSites.PrimaryKey = {gdtSites.Columns("RedBr")}
         gdtSites.Rows.Add(4, "North gate")
         Dim strFile As String = Path.Combine(strProgramFolder, "Toolbars", "ToolbarTest.txt")
+        Dim tmr As Timer = Nothing
         Try
             frm.subAddButtonInToolstrip(New ToolStripButtonHardware("tsbh_10_4", TreeHardware.SiteNode, 4), frm.tsLeft)
             frm.subSaveToolbars()
@@ -181,7 +183,15 @@ Public Class ClientTests
             frm3.tsmiServerName.Text = "ToolbarTest"
             subLoadToolbars(frm3)
             Assert.Empty(frm3.tsLeft.Items.OfType(Of ToolStripButtonHardware))
+
+            ' Delete on the button's menu asks, takes the button off and saves.
+            btn.DropDown = frm2.cmsDeleteButton
+            tmr = fnAnswerNotices()
+            frm2.tsmiDeleteToolstripButton.PerformClick()
+            Assert.Empty(frm2.tsLeft.Items.OfType(Of ToolStripButtonHardware))
+            Assert.Equal("", File.ReadAllText(strFile).Trim)
         Finally
+            If tmr IsNot Nothing Then tmr.Stop()
             subDelete(strFile)
         End Try
     End Sub
@@ -195,26 +205,179 @@ Public Class ClientTests
     <Fact>
     Public Sub Login_TablesCachedAndReused()
         subStartClient()
-        Using srv As New ServerOnLoopback
-            Dim strCache As String = Path.Combine(srv.strFolder, "Servers", "Local")
+        Using srv As ServerProcess = fnStartServer()
+            Dim strCache As String = Path.Combine(srv.Folder, "Servers", "Local")
             Dim dtIni As New DataTable("Parameter")
             dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
             dtIni.Rows.Add("Language", "1")
-            dtIni.WriteXml(Path.Combine(srv.strFolder, "inifile.xml"))
+            dtIni.WriteXml(Path.Combine(srv.Folder, "inifile.xml"))
 
-            subRunClient(srv.strFolder, "wrong", 25)
+            subRunClient(srv.Folder, "wrong", 25)
             Assert.False(File.Exists(Path.Combine(strCache, "Tables.tmr")))
 
-            subRunClient(srv.strFolder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
+            subRunClient(srv.Folder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
             Assert.True(File.Exists(Path.Combine(strCache, "Tables.tmr")))
             Assert.Equal(28, Directory.GetFiles(strCache, "*.tla").Length)
 
             Dim dateSites As Date = File.GetLastWriteTime(Path.Combine(strCache, "15.tla"))
-            subRunClient(srv.strFolder, "admin", 60, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
+            subRunClient(srv.Folder, "admin", 60, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
             Assert.Equal(dateSites, File.GetLastWriteTime(Path.Combine(strCache, "15.tla")))
             Assert.True(File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' C3 disconnect and reconnect from the main menu against the real server: Connect To logs in
+    ''' (licence Free: no T&amp;A or GAPB in the trees), Disconnect (after the question) ends the
+    ''' session and empties the window, Connect To again logs in a second time.
+    ''' </summary>
+    <Fact>
+    Public Sub MainMenu_DisconnectAndReconnect()
+        subLoggedIn(Sub(frm, srv)
+                Assert.Equal(AlveZo.My.Resources.LicenseFree, frm.tsslLicense.Text)
+                Assert.Null(frm.tvUsers.Nodes("T_A"))
+                Assert.Null(frm.tvSystem.Nodes("GAPB"))
+
+                frm.tsmiDisconnect.PerformClick()
+                Assert.True(fnWait(Function() gdtUsers Is Nothing AndAlso frm.tsmiConnectToServer.Enabled, 20), fnDiag())
+                Assert.Equal(AlveZo.My.Resources.NoServerSet, frm.tsmiServerName.Text)
+                Assert.Equal(0, frm.tvUsers.Nodes.Count)
+
+                Assert.True(fnConnectFromMenu(frm), fnDiag())
+                Assert.Equal("CoreTest", frm.tsmiServerName.Text)
+                Assert.Equal("2", srv.Query(srv.MonthFile, "SELECT COUNT(*) FROM SystemEvents WHERE Event = 20001").Single)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' C4 main menu commands to the server: hardware communication is switched off and on (the
+    ''' server's answer turns the caption), and Restart server (after the question) makes the server
+    ''' log 20004 and end (ServerRestartTests waits for its end); the client is told and disconnects.
+    ''' </summary>
+    <Fact>
+    Public Sub MainMenu_HardwareCommunicationAndRestartServer()
+        subLoggedIn(Sub(frm, srv)
+                Dim strCaption As String = frm.tsmiHardwareCommunication.Text
+                frm.tsmiHardwareCommunication.PerformClick()
+                Assert.True(fnWait(Function() frm.tsmiHardwareCommunication.Text <> strCaption, 20), fnDiag())
+                frm.tsmiHardwareCommunication.PerformClick()
+                Assert.True(fnWait(Function() frm.tsmiHardwareCommunication.Text = strCaption, 20), fnDiag())
+
+                frm.tsmiRestartServer.PerformClick()
+                Assert.True(srv.WaitForSystemEvent(20004), fnDiag())
+                Assert.True(fnWait(Function() gdtUsers Is Nothing AndAlso frm.tsmiConnectToServer.Enabled, 30), fnDiag())
+                Assert.True(fnWait(Function() listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.ServerIsRestarting)), 10))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' C4 main menu items of the client itself: a language is written to inifile.xml and taken as
+    ''' the UI culture, with the restart notice; an event filter saved from the grid comes back
+    ''' through Load events filter; About opens.
+    ''' </summary>
+    <Fact>
+    Public Sub MainMenu_LanguageEventFilterAbout()
+        subStartClient()
+        Dim frm As New frmMain
+        Dim strIni As String = Path.Combine(strProgramFolder, "inifile.xml")
+        Dim strFilters As String = Path.Combine(strProgramFolder, "EventsFilters")
+        gdtIniFile = New DataTable("Parameter")
+        gdtIniFile.Columns.Add("Name") : gdtIniFile.Columns.Add("Value")
+        gdtIniFile.PrimaryKey = {gdtIniFile.Columns("Name")}
+        For Each strName In {"Language", "MaxEvents", "MinEvents", "SiteCodeFormat", "UseCache", "Webcam", "WebcamRes", "CardPrinter"}
+            gdtIniFile.Rows.Add(strName, "1")
+        Next
+        gstrLanguageNumber = "1"
+        listNotices.Clear()
+        Dim tmr As Timer = fnAnswerNotices()
+        Try
+            frm.tsmiGerman.PerformClick()
+            Dim dtIni As New DataTable("Parameter")
+            dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
+            dtIni.ReadXml(strIni)
+            Assert.Equal("6", dtIni.Select("Name = 'Language'").Single()("Value"))
+            Assert.Equal("de", Globalization.CultureInfo.CurrentUICulture.TwoLetterISOLanguageName)
+            Assert.True(fnWait(Function() listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.PlsRestartApplication)), 5))
+
+            frm.sfdgvEvents.Columns("colEvent").FilterPredicates.Add(New Syncfusion.Data.FilterPredicate With {.FilterType = Syncfusion.Data.FilterType.Contains, .FilterValue = "Door"})
+            frm.SaveEventFilter("CoreTest")
+            frm.sfdgvEvents.ClearFilters()
+            frm.tsmiLoadEventsFilter.PerformClick()
+            Assert.Equal("Door", frm.sfdgvEvents.Columns("colEvent").FilterPredicates.Single.FilterValue)
+
+            frm.tsmiAboutMELNEZO.PerformClick()
+            Assert.True(fnWait(Function() Application.OpenForms.OfType(Of frmAbout).Any(Function(f) f.Visible), 5))
+        Finally
+            tmr.Stop()
+            For Each f In Application.OpenForms.OfType(Of frmAbout).ToList
+                f.Close()
+            Next
+            AlveZo.My.MyProject.Application.ChangeUICulture("en-US")
+            gstrLanguageNumber = "1"
+            subDelete(strIni)
+            subDelete(strFilters)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Licence levels: the server's 0 is Free, and Free keeps from the operator what the code keeps
+    ''' from the restricted levels (web report, scheduled tasks, scenarios, card printing and design,
+    ''' site fire), whatever the rights.
+    ''' </summary>
+    <Fact>
+    Public Sub Licence_FreeDisablesTheRestrictedItems()
+        subStartClient()
+        Dim frm As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        For i = 0 To 50
+            gblnLoginDozvoli(i) = True
+        Next
+        Try
+            HID_Rockey = 0
+            DefineLicense()
+            frm.subEnableMenu()
+            Assert.Equal(AlveZo.My.Resources.LicenseFree, frm.tsslLicense.Text)
+            Assert.All({frm.tsmiWebReport, frm.tsmiScheduled_Tasks, frm.tsmiScenarios, frm.tsmiPrintCards, frm.tsmiCardDesign, frm.tsmiRiseSiteFire}, Sub(m) Assert.False(m.Enabled, m.Name))
+        Finally
+            For i = 0 To 50
+                gblnLoginDozvoli(i) = False
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>The operator picks the server from Connect To (auto logon as Admin); True once the trees are built from its tables.</summary>
+    Private Shared Function fnConnectFromMenu(ByVal frm As frmMain) As Boolean
+        gdtServersFile.Clear()
+        gdtServersFile.Rows.Add({"CoreTest", "127.0.0.1", "54321", "True", "Admin", "admin", "False"})
+        frm.tsmiConnectToServer.DropDownItems.Clear()
+        frm.tsmiConnectToServer.DropDownItems.Add("CoreTest").PerformClick()
+        Return fnWait(Function() gdtUsers IsNot Nothing AndAlso frm.tvUsers.Nodes("Operators") IsNot Nothing AndAlso frm.tsmiDisconnect.Enabled, 60)
+    End Function
+
+    ''' <summary>
+    ''' A job against the real server with the client logged in from Connect To; the session ends
+    ''' and its table cache goes afterwards.
+    ''' </summary>
+    Private Shared Sub subLoggedIn(ByVal subJob As Action(Of frmMain, ServerProcess))
+        subStartClient()
+        Dim frm As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim tmr As Timer = fnAnswerNotices()
+        Try
+            Using srv As ServerProcess = fnStartServer()
+                Assert.True(fnConnectFromMenu(frm), fnDiag())
+                subJob(frm, srv)
+            End Using
+        Finally
+            tmr.Stop()
+            AlveZo.My.MyProject.Forms.frmKomunikacija.subDisconnect()
+            AlveZo.My.MyProject.Forms.frmKomunikacija.tmrEvents.Enabled = False
+            subDelete(Path.Combine(strProgramFolder, "Servers", "CoreTest"))
+        End Try
+    End Sub
+
+    ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
+    Private Shared Function fnDiag() As String
+        Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2))))
+    End Function
 
     ''' <summary>Runs AlveZo.exe with one default server (loopback, Admin) until fnDone or the time is up.</summary>
     Private Shared Sub subRunClient(ByVal strFolder As String, ByVal strPassword As String, ByVal intSeconds As Integer, Optional ByVal fnDone As Func(Of Boolean) = Nothing)
@@ -224,7 +387,7 @@ Public Class ClientTests
         Dim psi As New ProcessStartInfo("mono", "AlveZo.exe") With {.WorkingDirectory = strFolder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Using proc As Process = Process.Start(psi)
-            ServerOnLoopback.fnWait(Function() proc.HasExited OrElse (fnDone IsNot Nothing AndAlso fnDone()), intSeconds)
+            fnWait(Function() proc.HasExited OrElse (fnDone IsNot Nothing AndAlso fnDone()), intSeconds)
             Threading.Thread.Sleep(2000)
             If Not proc.HasExited Then proc.Kill()
             proc.WaitForExit(10000)
