@@ -12,8 +12,8 @@ Imports AlveZo
 Public Class ScreensAFixture
     Implements IDisposable
 
-    Friend ReadOnly strServerFolder As String = Path.Combine(Path.GetTempPath(), "screensA-" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly proc As Process
+    Private ReadOnly srv As ServerProcess
+    Friend ReadOnly strServerFolder As String
     Private ReadOnly tmrAnswer As Timer
     ''' <summary>The texts of the notices the client showed (answered by the timer).</summary>
     Friend ReadOnly listNotices As New List(Of String)
@@ -24,52 +24,19 @@ Public Class ScreensAFixture
             strOut = Path.GetDirectoryName(strOut)
         Loop
         strOut = Path.Combine(strOut, "out")
-        CopyFolder(strOut, strServerFolder)
-        For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
-            File.Copy(strFile, Path.Combine(strServerFolder, "Database", Path.GetFileName(strFile)), True)
-        Next
-        ' The two fixed access levels (1 unlimited, 2 no access) the screens take for granted; the
-        ' blank database has none.
-        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(strServerFolder, "Database", "NSistem.accdb"))
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = "INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) SELECT 1, 'Unlimited', '', '' WHERE NOT EXISTS (SELECT 1 FROM AccessLevels WHERE RedBr = 1); " &
-                                  "INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) SELECT 2, 'No access', '', '' WHERE NOT EXISTS (SELECT 1 FROM AccessLevels WHERE RedBr = 2)"
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        srv = fnStartServer()
+        strServerFolder = srv.Folder
         ' The server keeps users' text logs in TextLogs\ of its folder and does not make it.
         Directory.CreateDirectory(Path.Combine(strServerFolder, "TextLogs"))
-        Dim strInfo As String = File.ReadAllText(Path.Combine(strServerFolder, "Info.txt"))
-        Dim intStart As Integer = strInfo.IndexOf("Desktop Readers")
-        Dim intEnd As Integer = strInfo.IndexOf("End Desktop Readers")
-        If intStart >= 0 AndAlso intEnd > intStart Then
-            strInfo = strInfo.Substring(0, intStart) & "Desktop Readers" & vbCrLf & "1|BioE|0" & vbCrLf & "4|PROX USB|41" & vbCrLf & "5|PROX USB Mobile|42" & vbCrLf & "6|PROX USB XS|43" & vbCrLf & strInfo.Substring(intEnd)
-            File.WriteAllText(Path.Combine(strServerFolder, "Info.txt"), strInfo)
-        End If
 
         ' The client's My.Application.Info is its own assembly's, as when AlveZo.exe runs (the runner
         ' would give its own version, which the server refuses, and its own folder).
-        Dim objApp As Object = AlveZo.My.MyProject.Application
-        Dim t As Type = objApp.GetType
-        Do While t IsNot Nothing
-            For Each f In t.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
-                If f.FieldType Is GetType(Microsoft.VisualBasic.ApplicationServices.AssemblyInfo) Then f.SetValue(objApp, New Microsoft.VisualBasic.ApplicationServices.AssemblyInfo(GetType(frmUsers).Assembly))
-            Next
-            t = t.BaseType
-        Loop
+        subAsClientProgram()
         ' The client's own folder: icons and ID type pictures as installed.
         Dim strProgram As String = Path.GetDirectoryName(GetType(frmUsers).Assembly.Location)
         CopyFolder(Path.Combine(strOut, "Ikoni"), Path.Combine(strProgram, "Ikoni"))
         ' No table cache of an earlier run: every table comes from this server.
         If Directory.Exists(Path.Combine(strProgram, "Servers", "ScreensA")) Then Directory.Delete(Path.Combine(strProgram, "Servers", "ScreensA"), True)
-
-        fnWait(Function() Not fnListening(), 180)
-        Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = strServerFolder, .UseShellExecute = False}
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        proc = Process.Start(psi)
-        If Not fnWait(Function() fnListening() OrElse proc.HasExited, 90) OrElse proc.HasExited Then Throw New Exception("server did not start")
-        Threading.Thread.Sleep(2000)
 
         Dim app As New AlveZo.My.MyApplication
         app.CreateLiveEventsTable()
@@ -120,19 +87,9 @@ Public Class ScreensAFixture
         Next
     End Sub
 
-    Private Shared Function fnListening() As Boolean
-        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321)
-    End Function
-
     ''' <summary>Pumps the client's messages until the condition holds or the time is up.</summary>
     Friend Shared Function fnWait(ByVal fnDone As Func(Of Boolean), ByVal intSeconds As Integer) As Boolean
-        Dim dateEnd As Date = Now.AddSeconds(intSeconds)
-        Do Until fnDone()
-            If Now > dateEnd Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Return True
+        Return ClientProgram.fnWait(fnDone, intSeconds)
     End Function
 
     ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
@@ -157,12 +114,7 @@ Public Class ScreensAFixture
             AlveZo.My.MyProject.Forms.frmKomunikacija.subDisconnect()
         Catch
         End Try
-        If Not proc.HasExited Then proc.Kill()
-        proc.WaitForExit(10000)
-        Try
-            If Environment.GetEnvironmentVariable("SCREENSA_KEEP") Is Nothing Then Directory.Delete(strServerFolder, True)
-        Catch
-        End Try
+        srv.Dispose()
     End Sub
 End Class
 
