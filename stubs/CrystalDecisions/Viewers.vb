@@ -1,5 +1,5 @@
 ' Stands in for the Crystal Reports viewers: CrystalDecisions.Windows.Forms.CrystalReportViewer
-' (a WinForms control showing the report as text) and CrystalDecisions.Web (CrystalReportSource,
+' (a WinForms control showing the report as text, with its toolbar's Export and Print) and CrystalDecisions.Web (CrystalReportSource,
 ' CrystalReportViewer: a Web Forms control rendering the report as an HTML table).
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -14,10 +14,67 @@ Namespace CrystalDecisions.Windows.Forms
             .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .BackColor = Color.White,
             .Font = New Font(FontFamily.GenericMonospace, 9)}
         Private _ReportSource As Object
+        Private ReadOnly tsViewer As New ToolStrip With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden}
+        Private ReadOnly tsbExport As New ToolStripButton("Export")
+        Private ReadOnly tsbPrint As New ToolStripButton("Print")
 
         Public Sub New()
             Controls.Add(txtReport)
+            tsViewer.Items.AddRange({tsbExport, tsbPrint})
+            Controls.Add(tsViewer)
             AddHandler txtReport.GotFocus, Sub() txtReport.Select(0, 0)
+            AddHandler tsbExport.Click, Sub() ExportReport()
+            AddHandler tsbPrint.Click, Sub() PrintReport()
+        End Sub
+
+        ''' <summary>Export formats of the toolbar's Export: filter text and format, in dialog order.</summary>
+        Private Shared ReadOnly arrFormats As (Filter As String, Format As CrystalDecisions.Shared.ExportFormatType)() = {
+            ("PDF (*.pdf)|*.pdf", CrystalDecisions.Shared.ExportFormatType.PortableDocFormat),
+            ("Excel workbook (*.xlsx)|*.xlsx", CrystalDecisions.Shared.ExportFormatType.ExcelWorkbook),
+            ("Word (*.doc)|*.doc", CrystalDecisions.Shared.ExportFormatType.WordForWindows),
+            ("Rich text (*.rtf)|*.rtf", CrystalDecisions.Shared.ExportFormatType.RichText),
+            ("CSV (*.csv)|*.csv", CrystalDecisions.Shared.ExportFormatType.CharacterSeparatedValues),
+            ("Text (*.txt)|*.txt", CrystalDecisions.Shared.ExportFormatType.Text),
+            ("HTML (*.html)|*.html", CrystalDecisions.Shared.ExportFormatType.HTML40),
+            ("XML (*.xml)|*.xml", CrystalDecisions.Shared.ExportFormatType.Xml)}
+
+        Public Property ShowExportButton As Boolean
+            Get
+                Return tsbExport.Visible
+            End Get
+            Set(ByVal value As Boolean)
+                tsbExport.Visible = value
+            End Set
+        End Property
+
+        Public Property ShowPrintButton As Boolean
+            Get
+                Return tsbPrint.Visible
+            End Get
+            Set(ByVal value As Boolean)
+                tsbPrint.Visible = value
+            End Set
+        End Property
+
+        ''' <summary>Asks for a file and a format and exports the report there.</summary>
+        Public Sub ExportReport()
+            Dim rd As ReportDocument = TryCast(_ReportSource, ReportDocument)
+            If rd Is Nothing OrElse rd.Layout Is Nothing Then Exit Sub
+            Using dlg As New SaveFileDialog With {.Filter = String.Join("|", arrFormats.Select(Function(f) f.Filter)), .FileName = IO.Path.GetFileNameWithoutExtension(rd.FileName)}
+                If dlg.ShowDialog(Me) = DialogResult.OK Then rd.ExportToDisk(arrFormats(Math.Max(0, dlg.FilterIndex - 1)).Format, dlg.FileName)
+            End Using
+        End Sub
+
+        ''' <summary>Asks for a printer and prints the report on it.</summary>
+        Public Sub PrintReport()
+            Dim rd As ReportDocument = TryCast(_ReportSource, ReportDocument)
+            If rd Is Nothing OrElse rd.Layout Is Nothing Then Exit Sub
+            Using dlg As New PrintDialog
+                If dlg.ShowDialog(Me) = DialogResult.OK Then
+                    rd.PrintOptions.PrinterName = dlg.PrinterSettings.PrinterName
+                    rd.PrintToPrinter(dlg.PrinterSettings.Copies, dlg.PrinterSettings.Collate, 0, 0)
+                End If
+            End Using
         End Sub
 
         Public Property ActiveViewIndex As Integer = -1

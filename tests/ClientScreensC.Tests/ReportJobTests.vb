@@ -41,15 +41,24 @@ Public Class ReportJobTests
         Loop Until Now > dateKraj OrElse (If(fnDone Is Nothing, Application.OpenForms.OfType(Of frmReport).Any, fnDone()))
     End Sub
 
-    ''' <summary>The screen shown (then fnPripremi), its button pressed, the answer received on the channel (none: made in the client); the viewer's text (exported to strExport as CSV), both windows closed.</summary>
-    Private Function Report(ByVal frm As Form, ByVal btn As Button, Optional ByVal fnPripremi As Action = Nothing, Optional ByVal strKanal As String = "subCheckLargeDataIncoming", Optional ByVal strExport As String = Nothing) As String
+    ''' <summary>The screen shown (then fnPripremi), its button pressed, the answer received on the channel (none: made in the client); the viewer's text (exported to strExport as CSV through the viewer's Export, or printed through its Print on the default queue), both windows closed.</summary>
+    Private Function Report(ByVal frm As Form, ByVal btn As Button, Optional ByVal fnPripremi As Action = Nothing, Optional ByVal strKanal As String = "subCheckLargeDataIncoming", Optional ByVal strExport As String = Nothing, Optional ByVal blnPrint As Boolean = False) As String
         frm.Show()
         If fnPripremi IsNot Nothing Then fnPripremi()
         btn.PerformClick()
         If strKanal IsNot Nothing Then Deliver(strKanal)
         Dim frmR As frmReport = Application.OpenForms.OfType(Of frmReport).Single
         Dim strText As String = frmR.crvReport.Controls(0).Text
-        If strExport IsNot Nothing Then fnSaveReportToFile(CType(frmR.crvReport.ReportSource, ReportDocument), 10, strExport)
+        If strExport IsNot Nothing Then
+            Dim tmr As Timer = fnAnswerSave(strExport, 4)
+            frmR.crvReport.Controls.OfType(Of ToolStrip).Single.Items(0).PerformClick()
+            tmr.Stop()
+        End If
+        If blnPrint Then
+            Dim tmr As Timer = fnAnswerDialog(Sub(d, f) f.AcceptButton.PerformClick())
+            frmR.crvReport.Controls.OfType(Of ToolStrip).Single.Items(1).PerformClick()
+            tmr.Stop()
+        End If
         frmR.Close()
         frm.Close()
         Return strText
@@ -80,18 +89,18 @@ Public Class ReportJobTests
         s.Server.Query(s.Server.MonthFile, "INSERT INTO Nastani (Vreme, Nastan, " & strPolinja & ") VALUES ('" & Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss") & "', " & intNastan & ", " & strVrednosti & ")")
     End Sub
 
-    ''' <summary>C22 access: all users' events to the viewer (names looked up), exported as CSV.</summary>
+    ''' <summary>C22 access: all users' events to the viewer (names looked up), exported from it as CSV.</summary>
     <Fact>
     Public Sub AccessReport_ViewerAndExport()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
         AddRow(gdtReaders, "RedBr", 5, "Name", "Gate in")
         AddEvent(32, "Korisnik, Citac, Vrata", "1, 5, 1")
         Dim frm As New frmReportAccess
-        Dim strCsv As String = Path.Combine(s.Server.Folder, "access")
+        Dim strCsv As String = Path.Combine(s.Server.Folder, "access.csv")
         Dim strText = Report(frm, frm.btnShow, strExport:=strCsv)
         Assert.Contains("All users", strText)
         Assert.Matches("Ana +Gate in", strText)
-        Assert.Contains(",Ana,Gate in,", File.ReadAllText(strCsv & ".csv"))
+        Assert.Contains(",Ana,Gate in,", File.ReadAllText(strCsv))
     End Sub
 
     ''' <summary>C22 system: the system events of the last month (the server's start, this login) to the viewer.</summary>
@@ -152,7 +161,7 @@ Public Class ReportJobTests
         Assert.Matches("Ana +123456", strText)
     End Sub
 
-    ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; printed to the viewer.</summary>
+    ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; shown in the viewer and printed from it (the CUPS PDF queue writes it to ~/PDF).</summary>
     <Fact>
     Public Sub MusterReport_Viewer()
         AddRow(gdtSites, "RedBr", 8, "Name", "HQ", "MusterReaders", "")
@@ -164,8 +173,18 @@ Public Class ReportJobTests
         dlg.dtpTime.Value = Now.AddMinutes(-10)
         dlg.btnCreate.PerformClick()
         Dim frm As frmMusterReport = Application.OpenForms.OfType(Of frmMusterReport).Single
-        Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing)
+        Dim strPdf As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Dim fnNovi = Function() If(Directory.Exists(strPdf), Directory.GetFiles(strPdf, "*.pdf"), {})
+        Dim arrPrije As String() = fnNovi()
+        Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing, blnPrint:=True)
         Assert.Matches("True +Ana", strText)
+        Dim dateKraj As Date = Now.AddSeconds(20)
+        While fnNovi().Except(arrPrije).Count = 0 AndAlso Now < dateKraj
+            Threading.Thread.Sleep(250)
+        End While
+        Dim arrNovi As String() = fnNovi().Except(arrPrije).ToArray
+        Assert.NotEmpty(arrNovi)
+        Array.ForEach(arrNovi, AddressOf File.Delete)
     End Sub
     ''' <summary>C22 templates: an access report's settings saved under a name come back to the screen's list; loaded, they set the filter; deleted, they leave list and database.</summary>
     <Fact>
@@ -266,18 +285,34 @@ Public Class ReportJobTests
         Assert.True(File.Exists(s.Server.MonthFile))
     End Sub
 
-    ''' <summary>Answers the client's folder dialog with strFolder (OK) while the timer runs.</summary>
-    Private Shared Function fnAnswerFolder(ByVal strFolder As String) As Timer
+    ''' <summary>Answers the client's file or folder dialog while the timer runs: fnAnswer fills in the dialog (and its form) and closes it with OK.</summary>
+    Private Shared Function fnAnswerDialog(ByVal fnAnswer As Action(Of CommonDialog, Form)) As Timer
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.FullName.EndsWith("DialogForm")).ToList
-                                     Dim fi As FieldInfo = f.GetType.GetFields(bf).First(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType))
-                                     CType(fi.GetValue(f), FolderBrowserDialog).SelectedPath = strFolder
-                                     f.DialogResult = DialogResult.OK
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                     Dim fi As FieldInfo = f.GetType.GetFields(bf).FirstOrDefault(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType))
+                                     If fi IsNot Nothing Then fnAnswer(CType(fi.GetValue(f), CommonDialog), f)
                                  Next
                              End Sub
         tmr.Start()
         Return tmr
+    End Function
+
+    Private Shared Function fnAnswerFolder(ByVal strFolder As String) As Timer
+        Return fnAnswerDialog(Sub(d, f)
+                                  CType(d, FolderBrowserDialog).SelectedPath = strFolder
+                                  f.DialogResult = DialogResult.OK
+                              End Sub)
+    End Function
+
+    ''' <summary>Saves as strFile with the file type at intType (0-based) in Mono's save dialog (type and name boxes, Save button).</summary>
+    Private Shared Function fnAnswerSave(ByVal strFile As String, ByVal intType As Integer) As Timer
+        Return fnAnswerDialog(Sub(d, f)
+                                  Dim cbo = f.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).ToList
+                                  cbo(0).SelectedIndex = intType
+                                  cbo(1).Text = strFile
+                                  f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                              End Sub)
     End Function
 
     ''' <summary>The install's template.xls beside the client (the runner's folder here) and a fresh folder to save into.</summary>
