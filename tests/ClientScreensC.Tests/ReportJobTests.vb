@@ -408,4 +408,65 @@ Public Class ReportJobTests
         GetType(frmAbout).GetMethod("frmAbout_MouseClick", bf).Invoke(frm, {frm.MELNEZO, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
         Assert.False(Application.OpenForms.OfType(Of frmAbout).Any)
     End Sub
+
+    ''' <summary>Template names: none sends nothing; one another template has is refused and cleared (access and system templates).</summary>
+    <Fact>
+    Public Sub Templates_NameRequiredAndUnique()
+        AddRow(gdtReports, "RedBr", 70, "Name", "Taken", "Tip", 1)
+        Dim frmA As New frmReportAccess
+        frmA.Show()
+        Dim frmS As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
+        frmS.Show()
+        For Each frmSave As Form In {New frmSaveReport, CType(New frmSaveSystemReport, Form)}
+            frmSave.Show(If(TypeOf frmSave Is frmSaveReport, CType(frmA, Form), frmS))
+            Dim txtName As TextBox = CType(frmSave.Controls.Find("txtName", True).Single, TextBox)
+            Dim btnSave As Button = CType(frmSave.Controls.Find("btnSave", True).Single, Button)
+            For Each strName In {"", "Taken"}
+                glistMessageForServer.Clear()
+                txtName.Text = strName
+                btnSave.PerformClick()
+                Assert.Empty(glistMessageForServer)
+                Assert.Equal("", txtName.Text)
+                Assert.True(frmSave.Visible)
+            Next
+            frmSave.Close()
+        Next
+        frmA.Close()
+        frmS.Close()
+    End Sub
+
+    ''' <summary>Fire-report settings: saving to file needs a folder, mailing needs valid addresses; otherwise nothing is sent.</summary>
+    <Fact>
+    Public Sub FirePrinters_FolderAndMailChecked()
+        Dim frm As frmFirePrint = AlveZo.My.MyProject.Forms.frmFirePrint
+        frm.Show()
+        For Each fnSet As Action In {Sub()
+                                         frm.chbSaveReport.Checked = True
+                                         frm.txtSaveToFolder.Text = " "
+                                     End Sub,
+                                     Sub()
+                                         frm.chbSaveReport.Checked = False
+                                         frm.checkSendMail.Checked = True
+                                         frm.txtMailRecipients.Text = "guard@test.local; not-an-address"
+                                     End Sub}
+            fnSet()
+            glistMessageForServer.Clear()
+            frm.btnChange.PerformClick()
+            Assert.Empty(glistMessageForServer)
+            Assert.True(frm.Visible)
+        Next
+        Assert.Equal("guard@test.local,not-an-address", frm.txtMailRecipients.Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>Delete events: the limit is at least six months back.</summary>
+    <Fact>
+    Public Sub DeleteEvents_LimitAtLeastSixMonthsBack()
+        Dim frm As New frmDeleteEvents
+        frm.Show()
+        Dim dtp As DateTimePicker = CType(frm.Controls.Find("dtpDate", True).Single, DateTimePicker)
+        Assert.True(dtp.MaxDate <= Now.AddMonths(-6))
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() dtp.Value = Now.AddMonths(-5))
+        frm.Close()
+    End Sub
 End Class
