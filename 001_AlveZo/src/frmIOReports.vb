@@ -63,6 +63,8 @@ Public Class frmIOReports
             dgvControllers.Rows(dgvControllers.Rows.Count - 1).Tag = xrow("RedBr").ToString
         Next
         blnLoad = False
+        ' Mono makes the first row current while the rows are added (blnLoad), so its items are listed here
+        If dgvControllers.CurrentRow IsNot Nothing Then dgvControllers_RowEnter(dgvControllers, New DataGridViewCellEventArgs(0, dgvControllers.CurrentRow.Index))
         dtpFromDate.Value = Now.AddMonths(-1)
         dtpToDate.Value = Now
     End Sub

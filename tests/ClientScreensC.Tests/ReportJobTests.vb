@@ -120,8 +120,6 @@ Public Class ReportJobTests
         AddEvent(128, "Vrata, Controller", "4, 3")
         Dim frm As New frmIOReports
         Dim strText = Report(frm, frm.btnShow, Sub()
-                                                   frm.dgvControllers.CurrentCell = Nothing
-                                                   frm.dgvControllers.CurrentCell = frm.dgvControllers(0, 0)
                                                    frm.tabFilter.SelectedTab = frm.tabDoors
                                                    frm.dgvDoors(0, 0).Value = True
                                                End Sub)
