@@ -52,12 +52,13 @@ Public Class frmNotification
         btnNo.Text = My.Resources.strNo
         btnCancel.Text = My.Resources.frmLeaves_btnCancel_Text
         btnYes.Visible = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
-        btnNo.Visible = btnYes.Visible
+        ' Visible reads False until the form shows, so No and the default button follow intButtons.
+        btnNo.Visible = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
         btnCancel.Visible = (intButtons = NotificationDialogType.Yes_No_Cancel)
         btnOK.Visible = (intButtons = NotificationDialogType.OK)
-        If btnOK.Visible Then
+        If intButtons = NotificationDialogType.OK Then
             AcceptButton = btnOK
-        ElseIf btnYes.Visible Then
+        ElseIf intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel Then
             AcceptButton = btnYes
         End If
 
