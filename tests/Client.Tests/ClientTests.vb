@@ -344,6 +344,22 @@ Public Class ClientTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Notices: a question (buttons 1) offers Yes and No, Yes the default; an information with
+    ''' buttons 3 offers OK alone.
+    ''' </summary>
+    <Fact>
+    Public Sub Notification_QuestionOffersYesAndNo()
+        subStartClient()
+        Using frmQ As New frmNotification(1, "Delete?", 1, False, Nothing), frmI As New frmNotification(2, "Saved", 3, False, Nothing)
+            frmQ.Show()
+            frmI.Show()
+            Assert.True(frmQ.btnYes.Visible AndAlso frmQ.btnNo.Visible AndAlso Not frmQ.btnOK.Visible)
+            Assert.Same(frmQ.btnYes, frmQ.AcceptButton)
+            Assert.True(frmI.btnOK.Visible AndAlso Not frmI.btnNo.Visible AndAlso Not frmI.btnYes.Visible)
+        End Using
+    End Sub
+
     ''' <summary>The operator picks the server from Connect To (auto logon as Admin); True once the trees are built from its tables.</summary>
     Private Shared Function fnConnectFromMenu(ByVal frm As frmMain) As Boolean
         gdtServersFile.Clear()
