@@ -45,6 +45,8 @@ Public Class ReportServer
              "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (1, 'SystemLog', '0|x|False', 200)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (1, 'Mailed', 2, 0, 1, 6, 'boss@test.local, hr@test.local', 1, 10, 1)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (2, 'Saved', 3, 0, 1, 6, '', 1, 10, 1)",
+             "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (2, 'AnaAccess', 'Users|None|False|False|1|0|||||00:00|23:59', 1)",
+             "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (3, 'SavedAccess', 3, 0, 1, 6, '', 2, 10, 1)",
              "INSERT INTO Sites (RedBr, Name) VALUES (1, 'HQ')",
              "INSERT INTO Scenarios (RedBr, Name, Enabled, SendMail, MailAddress, RunExe, ExeFile, ExeArguments, SendMessage, MessageToAllOperators, MessageText) " &
              "VALUES (1, 'Alarm', 1, 1, 'guard@test.local', 1, '/usr/bin/touch', '" & Path.Combine(Folder, "scenario-ran") & "', 1, 1, 'Alarm at the gate')",

@@ -209,4 +209,22 @@ Public Class ServerReportsTests
             Assert.Empty(Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")))
         End Using
     End Sub
+
+    ''' <summary>An access report template as the client saves it (times only, Tip 1), run by its task: yesterday's events of the user saved in Saved Reports.</summary>
+    <Fact>
+    Public Sub TaskRunNow_AccessTemplate_SavedReport()
+        Dim datJuce As Date = Now.AddDays(-1)
+        If Not File.Exists(srv.Db(datJuce.ToString("yyyy MM"))) Then File.Copy(srv.Db("Nastani"), srv.Db(datJuce.ToString("yyyy MM")))
+        srv.Exec(datJuce.ToString("yyyy MM"), "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES ('" & datJuce.ToString("yyyy-MM-dd") & " 10:00:00', 32, 1, 5, 1)")
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(223, 58, 3))
+            Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", "AnaAccess_" & datJuce.ToString("dd.MM.yyyy") & "_" & datJuce.ToString("dd.MM.yyyy") & ".csv")
+            Dim dateKraj = Now.AddSeconds(20)
+            Do Until File.Exists(strSaved) OrElse Now > dateKraj
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.Matches("10:00.*,Ana,", File.ReadAllText(strSaved))
+        End Using
+    End Sub
 End Class
