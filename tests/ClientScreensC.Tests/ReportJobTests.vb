@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports CrystalDecisions.CrystalReports.Engine
 Imports Xunit
 
 ''' <summary>
