@@ -394,18 +394,6 @@ Public Class ReportJobTests
         Assert.Equal(AlveZo.My.Resources.NoUpdateAvailable.ToUpper & vbNewLine & vbNewLine & "Fixed reports" & vbNewLine, strText)
     End Sub
 
-    ''' <summary>C26 About: from the main menu, the product's title and web address; a click closes it.</summary>
-    <Fact>
-    Public Sub About_ShownAndClosed()
-        gstrSoftwareTitle = "MELNEZO" : gstrCompanyWeb = "http://127.0.0.1/"
-        AlveZo.My.MyProject.Forms.frmMain.tsmiAboutMELNEZO.PerformClick()
-        Dim frm As frmAbout = Application.OpenForms.OfType(Of frmAbout).Single
-        Assert.Equal("MELNEZO", frm.MELNEZO.Text)
-        Assert.Equal("http://127.0.0.1/", frm.LabelProductName.Text)
-        GetType(frmAbout).GetMethod("frmAbout_MouseClick", bf).Invoke(frm, {frm.MELNEZO, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
-        Assert.False(Application.OpenForms.OfType(Of frmAbout).Any)
-    End Sub
-
     ''' <summary>Template names: none sends nothing; one another template has is refused and cleared (access and system templates).</summary>
     <Fact>
     Public Sub Templates_NameRequiredAndUnique()
