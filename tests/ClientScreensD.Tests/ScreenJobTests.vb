@@ -1,0 +1,384 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' Screen jobs of the client as a user does them, against the running server: the screen made
+''' from the cached tables as the main window opens it, its fields filled, its button pressed;
+''' the message goes out through the client's own send, the server stores it, and its answer is
+''' handed to the client's own handler (frmKomunikacija) as the event loop does.
+''' </summary>
+<Collection("Screens")>
+Public Class ScreenJobTests
+
+    Private ReadOnly s As ScreenSession
+
+    Public Sub New(ByVal session As ScreenSession)
+        s = session
+        s.Reload()
+        gdtHolidaysTA = T(7) : gdtShifts = T(13) : gdtWorkgroups = T(19) : gdtDesktopRType = T(26)
+        gdtOperators.PrimaryKey = {gdtOperators.Columns("RedBr")}
+        With Main.tvUsers
+            .Nodes.Clear()
+            .Nodes.Add("Departments", "Departments") : .Nodes.Add("Operators", "Operators") : .Nodes.Add("T_A", "T_A")
+            .Nodes("T_A").Nodes.Add("WorkGroups", "WorkGroups") : .Nodes("T_A").Nodes.Add("HolidaysTA", "HolidaysTA")
+        End With
+        Main.subReadDepartment()
+        Main.subReadWorkgroupsAndShifts()
+        For Each dr As DataRow In gdtOperators.Rows
+            Main.tvUsers.Nodes("Operators").Nodes.Add(dr("RedBr").ToString, dr("Name").ToString)
+        Next
+        gstrLanguageNumber = "1"
+        gstrDBType = gdtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString
+    End Sub
+
+    Private Shared ReadOnly Property Main As frmMain
+        Get
+            Return AlveZo.My.MyProject.Forms.frmMain
+        End Get
+    End Property
+
+    Private Function T(ByVal bytIndex As Byte) As DataTable
+        Dim dt As DataTable = s.Session.GetTable(bytIndex)
+        dt.PrimaryKey = {dt.Columns("RedBr")}
+        Return dt
+    End Function
+
+    Private Function Stored(ByVal strSQL As String, Optional ByVal strFile As String = Nothing) As List(Of String)
+        Return s.Server.Query(If(strFile, s.NSistem), strSQL)
+    End Function
+
+    ''' <summary>Hands a server frame to the client's handler, as frmKomunikacija.3's dispatcher does.</summary>
+    Private Shared Sub Answer(ByVal strHandler As String, ByVal arr As Byte())
+        Dim frmK As frmKomunikacija = AlveZo.My.MyProject.Forms.frmKomunikacija
+        GetType(frmKomunikacija).GetField("arrEventFromServer", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frmK, arr)
+        GetType(frmKomunikacija).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmK, Nothing)
+    End Sub
+
+    ''' <summary>The client's last log lines (its handlers log their exceptions there).</summary>
+    Private Shared Function Logged() As String
+        Return String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(4).Select(Function(r) String.Join(";", r.ItemArray.Skip(1).Take(3))))
+    End Function
+
+    ''' <summary>Nothing went out: the send list was left as cleared.</summary>
+    Private Shared Sub NothingSent(ByVal act As Action)
+        glistMessageForServer.Clear()
+        act()
+        Assert.Empty(glistMessageForServer)
+    End Sub
+
+    Private Shared Sub Selected(ByVal node As TreeNode)
+        Main.tvUsers.SelectedNode = node
+    End Sub
+
+    ''' <summary>D1: a department added from the tree, then renamed; the tree follows the server's answers.</summary>
+    <Fact>
+    Public Sub Department_AddedAndRenamed()
+        gblnNew = True
+        Dim frm As New frmDepartment
+        frm.Show()
+        frm.txtName.Text = "Sales"
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 1))
+        Dim strRedBr As String = Stored("SELECT RedBr FROM Department WHERE Name = 'Sales'").Single
+        Dim node As TreeNode = Main.tvUsers.Nodes("Departments").Nodes(strRedBr)
+        Assert.Equal("Sales", node.Text)
+
+        gblnNew = False
+        Selected(node)
+        frm = New frmDepartment
+        frm.Show()
+        frm.txtName.Text = "Sales EU"
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 2))
+        Assert.Equal({"Sales EU"}, Stored("SELECT Name FROM Department WHERE RedBr = " & strRedBr).ToArray)
+        Assert.Equal("Sales EU", node.Text)
+        Assert.Equal("Sales EU", gdtDepartments.Rows.Find(CInt(strRedBr))("Name").ToString)
+    End Sub
+
+    ''' <summary>Department names: required, and not one another department has.</summary>
+    <Fact>
+    Public Sub Department_NameRequiredAndUnique()
+        gdtDepartments.Rows.Add(gdtDepartments.NewRow.ItemArray.Select(Function(o, i) If(i = gdtDepartments.Columns("RedBr").Ordinal, CObj(77), If(i = gdtDepartments.Columns("Name").Ordinal, CObj("Stores"), o))).ToArray)
+        gblnNew = True
+        Dim frm As New frmDepartment
+        frm.Show()
+        frm.txtName.Text = ""
+        NothingSent(Sub() frm.btnSave.PerformClick())
+        frm.txtName.Text = "Stores"
+        NothingSent(Sub() frm.btnSave.PerformClick())
+        Assert.True(frm.Visible)
+        frm.Close()
+    End Sub
+
+    ''' <summary>D2: a new operator is stored with its password and shows in the tree.</summary>
+    <Fact>
+    Public Sub Operator_Added()
+        gblnNew = True
+        Dim frm As New frmOperator
+        frm.Show()
+        frm.txtName.Text = "Guard"
+        frm.txtPassword.Text = "Gate#Pass1"
+        frm.txtPasswordConfirm.Text = "Gate#Pass1"
+        frm.btnNew.PerformClick()
+        Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 1))
+        Dim strRedBr As String = Stored("SELECT RedBr FROM Operators WHERE Name = 'Guard' AND Lozinka = 'Gate#Pass1'").Single
+        Assert.Equal("Guard", Main.tvUsers.Nodes("Operators").Nodes(strRedBr).Text)
+    End Sub
+
+    ''' <summary>An operator's password: confirmed, strong, and without the name in it; nothing is sent otherwise.</summary>
+    <Fact>
+    Public Sub Operator_PasswordRules()
+        gblnNew = True
+        Dim frm As New frmOperator
+        frm.Show()
+        frm.txtName.Text = "Porter"
+        For Each arrPw In {({"Gate#Pass1", "Gate#Pass2"}), ({"weakpass", "weakpass"}), ({"Porter#12", "Porter#12"})}
+            frm.txtPassword.Text = arrPw(0)
+            frm.txtPasswordConfirm.Text = arrPw(1)
+            NothingSent(Sub() frm.btnNew.PerformClick())
+        Next
+        frm.Close()
+    End Sub
+
+    ''' <summary>D3: the logged-in operator's password changed from the weak first one.</summary>
+    <Fact>
+    Public Sub OperatorPassword_Changed()
+        gstrLoginPassword = "admin"
+        Dim frm As New frmChangeOperatorPassword
+        frm.Show()
+        frm.txtCurrentPassword.Text = "wrong"
+        NothingSent(Sub() frm.btnChange.PerformClick())
+        frm.txtCurrentPassword.Text = "admin"
+        frm.txtNewPassword.Text = "Adm1n#Pass"
+        frm.txtPasswordConfirm.Text = "Adm1n#Pass"
+        frm.btnChange.PerformClick()
+        Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 2))
+        Assert.Equal({"Adm1n#Pass"}, Stored("SELECT Lozinka FROM Operators WHERE Name = 'Admin'").ToArray)
+        gstrLoginPassword = "Adm1n#Pass"
+        frm.Close()
+    End Sub
+
+    ''' <summary>D4: a workgroup, then a shift under it (Monday to Friday), stored and put in the tree.</summary>
+    <Fact>
+    Public Sub WorkgroupAndShift_Added()
+        gblnNew = True
+        Dim frm As New frmWorkGroup
+        frm.Show()
+        frm.txtName.Text = "Office"
+        frm.cbUseTACodes.Checked = True
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiWorkgroup", s.Session.ReceiveEvent(200, 1))
+        Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Office' AND TACodes <> 0").Single
+        Dim nodeWG As TreeNode = Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG)
+        Assert.NotNull(nodeWG)
+
+        Selected(nodeWG)
+        Dim frmS As New frmShift
+        frmS.Show()
+        frmS.txtName.Text = "Day"
+        For Each chk As CheckBox In frmS.gbWeekdays.Controls.OfType(Of CheckBox)
+            chk.Checked = CInt(chk.Tag) >= 2 AndAlso CInt(chk.Tag) <= 32
+        Next
+        frmS.dtpStart.Value = frmS.dtpStart.MinDate.AddHours(8)
+        frmS.dtpEnd.Value = frmS.dtpEnd.MinDate.AddHours(16)
+        frmS.btnSave.PerformClick()
+        Answer("subObrabotiShift", s.Session.ReceiveEvent(201, 1))
+        Assert.Equal({strWG & "|62"}, Stored("SELECT WorkGroup || '|' || WD FROM Shifts WHERE Name = 'Day'").ToArray)
+        Dim strShift As String = Stored("SELECT RedBr FROM Shifts WHERE Name = 'Day'").Single
+        Assert.Equal("Day", nodeWG.Nodes(strShift).Text)
+    End Sub
+
+    ''' <summary>D5: a T&amp;A holiday for a workgroup is stored with its day and month.</summary>
+    <Fact>
+    Public Sub HolidayTA_Added()
+        gblnNew = True
+        Dim frm As New frmHolidaysTA
+        frm.Show()
+        frm.txtName.Text = "New Year"
+        frm.dtpDate.Value = New Date(Now.Year, 1, 1)
+        frm.btnChange.PerformClick()
+        Answer("subObrabotiTAHolidays", s.Session.ReceiveEvent(202, 1))
+        Dim strRedBr As String = Stored("SELECT RedBr FROM HolidaysTA WHERE Name = 'New Year' AND Den = 1 AND Mesec = 1").Single
+        Assert.Equal("New Year", Main.tvUsers.Nodes("T_A").Nodes("HolidaysTA").Nodes(strRedBr).Text)
+    End Sub
+
+    ''' <summary>T&amp;A holidays: a name and a date no other holiday has.</summary>
+    <Fact>
+    Public Sub HolidayTA_NameAndDateUnique()
+        Dim row As DataRow = gdtHolidaysTA.NewRow
+        row("RedBr") = 88 : row("Name") = "Labour Day" : row("Den") = 1 : row("Mesec") = 5 : row("Workgroups") = ""
+        gdtHolidaysTA.Rows.Add(row)
+        gblnNew = True
+        Dim frm As New frmHolidaysTA
+        frm.Show()
+        frm.txtName.Text = "Labour Day"
+        frm.dtpDate.Value = New Date(Now.Year, 5, 2)
+        NothingSent(Sub() frm.btnChange.PerformClick())
+        frm.txtName.Text = "May Day"
+        frm.dtpDate.Value = New Date(Now.Year, 5, 1)
+        NothingSent(Sub() frm.btnChange.PerformClick())
+        frm.txtName.Text = ""
+        NothingSent(Sub() frm.btnChange.PerformClick())
+        frm.Close()
+    End Sub
+
+    ''' <summary>A user of the T&amp;A screens, added through the users screen once.</summary>
+    Private Function fnUser() As Integer
+        Dim row As DataRow = gdtUsers.Select("Name = 'Ana'").FirstOrDefault
+        If row Is Nothing Then
+            Dim frm As New frmUsers(0, Nothing, Nothing)
+            frm.Show()
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "Ana"
+            frm.txtID.Text = "4455"
+            frm.btnNew.PerformClick()
+            s.Session.ReceiveEvent(115, 1)
+            frm.Close()
+            s.Reload()
+            row = gdtUsers.Select("Name = 'Ana'").Single
+        End If
+        Return CInt(row("RedBr"))
+    End Function
+
+    ''' <summary>D6: the month's all-day absences loaded for the users, a vacation day marked and saved.</summary>
+    <Fact>
+    Public Sub Leaves_LoadedAndSaved()
+        Dim intUser As Integer = fnUser()
+        Dim frm As frmLeaves = AlveZo.My.MyProject.Forms.frmLeaves
+        frm.Show()
+        frm.btnLoad.PerformClick()
+        Answer("subObrabotiAllDayAbsence", s.Session.ReceiveEvent(203, 119))
+        Assert.True(frm.btnSave.Enabled, Logged())
+        Dim dgvRow As DataGridViewRow = frm.dgvLeaves.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Tag) = intUser)
+        frm.dgvLeaves.ClearSelection()
+        dgvRow.Cells("D3").Selected = True
+        frm.btnVacation.PerformClick()
+        frm.btnSave.PerformClick()
+        Assert.True(s.Server.WaitForSystemEvent(82002), Logged())
+        Assert.Equal({"2003"}, Stored("SELECT D3 FROM Odsastva WHERE Korisnik = " & intUser, s.Server.MonthFile).ToArray)
+        frm.Close()
+    End Sub
+
+    ''' <summary>D7: a manual punch for a user's day is stored and comes back in the day's list.</summary>
+    <Fact>
+    Public Sub ManualPunch_Added()
+        Dim intUser As Integer = fnUser()
+        Dim frm As frmManualPunch = AlveZo.My.MyProject.Forms.frmManualPunch
+        frm.Show()
+        frm.cboxUsers.SelectedItem = "Ana"
+        frm.dtpDen.Value = Now.Date
+        frm.btnGetEvents.PerformClick()
+        Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
+        Assert.True(frm.btnAdd.Enabled, Logged())
+        frm.dtpTime.Value = Now.Date.AddHours(8)
+        frm.cboxEvent.SelectedIndex = 0
+        frm.btnAdd.PerformClick()
+        Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
+        Assert.Equal(1, Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser & " AND Vreme = '" & Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss") & "'", s.Server.MonthFile).Count)
+        Assert.True(1 = frm.dgvEvents.Rows.Count, Logged())
+        frm.Close()
+    End Sub
+
+    ''' <summary>D8: a T&amp;A calculation asked for the month so far; the server reports it started and finished.</summary>
+    <Fact>
+    Public Sub TACalculation_RequestedAndFinished()
+        Dim frm As New frmTACalculate
+        frm.Show()
+        frm.monthData.SetSelectionRange(New Date(Now.Year, Now.Month, 1), Now.Date)
+        frm.btnCalculate.PerformClick()
+        Answer("subObrabotiTACalculation", s.Session.ReceiveEvent(11, 81))
+        Answer("subObrabotiTACalculation", s.Session.ReceiveEvent(11, 83))
+        Assert.False(frm.Visible)
+    End Sub
+
+    ''' <summary>D9: client parameters are taken and kept in the client's ini file.</summary>
+    <Fact>
+    Public Sub ClientParameters_Saved()
+        Dim frm As New frmClientParameters
+        frm.Show()
+        frm.txtMaxEvents.Text = "900"
+        frm.txtMinEvents.Text = "300"
+        frm.chkCardFormat.Checked = False
+        frm.btnChange.PerformClick()
+        Assert.Equal(900, gintDgvEventsMax)
+        Assert.Equal(1, gintCardDisplayFormat)
+    End Sub
+
+    ''' <summary>D10: user detail captions edited from the users screen are stored per language.</summary>
+    <Fact>
+    Public Sub UserDetailCaptions_Saved()
+        Dim frmU As New frmUsers(0, Nothing, Nothing)
+        frmU.Show()
+        Dim frm As New frmUserDetaisEdit
+        frm.Show(frmU)
+        frm.dgvDescription.Item(1, 0).Value = "Badge"
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiSistem", s.Session.ReceiveEvent(221, 93))
+        Assert.StartsWith("Badge|", Stored("SELECT Value1 FROM Sistem WHERE Parameter = 'UserDetDesc 1'").Single)
+        Assert.Equal("Badge", frmU.tlpDetails2.Controls("lblDetail1").Text)
+        frmU.Close()
+    End Sub
+
+    ''' <summary>D11: mail settings saved; a test mail asked for and its result answered (no mail server here: failed).</summary>
+    <Fact>
+    Public Sub MailSettings_SavedAndTested()
+        Dim frm As New frmMailSettings
+        frm.Show()
+        frm.chbAutomatic.Checked = False
+        frm.txtMELNEZOEmail.Text = "alarm@example.org"
+        frm.txtMELNEZOPassword.Text = "secret"
+        frm.txtSMTPServer.Text = "127.0.0.1"
+        frm.txtSMTPPort.Text = "2525"
+        frm.txtMailTo.Text = "boss@example.org"
+        frm.btnSendTestMessage.PerformClick()
+        Assert.Equal(0, s.Session.ReceiveEvent(221, 100)(6))
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiSistem", s.Session.ReceiveEvent(221, 25))
+        Assert.Equal({"alarm@example.org", "127.0.0.1", "2525"}, Stored("SELECT Value1 FROM Sistem WHERE Parameter IN ('mail_Address', 'mail_SMTP_Server', 'mail_SMTP_Port') ORDER BY RedBr").ToArray)
+        Assert.Equal("127.0.0.1", gdtSistem.Select("Parameter = 'mail_SMTP_Server'").First()("Value1").ToString)
+    End Sub
+
+    ''' <summary>A test mail needs valid addresses and a server; nothing is sent otherwise.</summary>
+    <Fact>
+    Public Sub MailSettings_TestFieldsChecked()
+        Dim frm As New frmMailSettings
+        frm.Show()
+        frm.chbAutomatic.Checked = False
+        frm.txtMELNEZOEmail.Text = "alarm@example.org"
+        frm.txtMELNEZOPassword.Text = "secret"
+        frm.txtSMTPServer.Text = "127.0.0.1"
+        frm.txtMailTo.Text = "not an address"
+        NothingSent(Sub() frm.btnSendTestMessage.PerformClick())
+        frm.txtMailTo.Text = "boss@example.org"
+        frm.txtSMTPServer.Text = ""
+        NothingSent(Sub() frm.btnSendTestMessage.PerformClick())
+        frm.Close()
+    End Sub
+
+    ''' <summary>D12: QR settings stored.</summary>
+    <Fact>
+    Public Sub QRSettings_Saved()
+        Dim frm As New frmQRCode
+        frm.Show()
+        frm.ComboQRSize.Text = "348"
+        frm.txtQRSbject.Text = "Your pass"
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiSistem", s.Session.ReceiveEvent(221, 146))
+        Assert.Equal({"348", "Your pass"}, Stored("SELECT Value1 FROM Sistem WHERE Parameter IN ('QRSize', 'QRMailSubject') ORDER BY RedBr").ToArray)
+        Assert.Equal("348", gdtSistem.Select("Parameter = 'QRSize'").First()("Value1").ToString)
+    End Sub
+
+    ''' <summary>D13: the encryption settings saved with the system parameters.</summary>
+    <Fact>
+    Public Sub EncryptionSettings_Saved()
+        Dim frm As New frmSistemParameters
+        frm.Show()
+        frm.txtApplicationKey.Text = "00112233445566778899AABBCCDDEEFF"
+        frm.txtApplicationID.Text = "A1B2C3"
+        frm.btnSave.PerformClick()
+        Answer("subObrabotiSistem", s.Session.ReceiveEvent(221, 145))
+        Assert.StartsWith("00112233445566778899AABBCCDDEEFF|A1B2C3|", Stored("SELECT Value1 FROM Sistem WHERE Parameter = 'DesfireEncryption'").Single)
+        Assert.StartsWith("00112233445566778899AABBCCDDEEFF|A1B2C3|", gdtSistem.Select("Parameter = 'DesfireEncryption'").First()("Value1").ToString)
+    End Sub
+
+End Class
