@@ -78,6 +78,8 @@ Public Class frmChangeOperatorPassword
             frmMain.tsmiConnectToServer.Enabled = True
             frmMain.tsmiDisconnect.Enabled = False
 
+            ' The new password is the one in force now, so the closing check lets the form go.
+            gstrLoginPassword = txtNewPassword.Text
             Me.Close()
         End If
     End Sub

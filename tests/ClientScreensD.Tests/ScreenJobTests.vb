@@ -154,8 +154,7 @@ Public Class ScreenJobTests
         frm.btnChange.PerformClick()
         Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 2))
         Assert.Equal({"Adm1n#Pass"}, Stored("SELECT Lozinka FROM Operators WHERE Name = 'Admin'").ToArray)
-        gstrLoginPassword = "Adm1n#Pass"
-        frm.Close()
+        Assert.False(frm.Visible)
     End Sub
 
     ''' <summary>D4: a workgroup, then a shift under it (Monday to Friday), stored and put in the tree.</summary>
