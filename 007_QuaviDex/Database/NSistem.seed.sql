@@ -62,8 +62,3 @@ INSERT INTO Operators (RedBr, Name, Lozinka, Dozvoli, Style, Shadow, HideDoors, 
 -- The two access levels every part treats as built in: 1 unlimited, 2 no access.
 INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (1, 'Unlimited', '', '');
 INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (2, 'No access', '', '');
-
--- The two readers every part treats as built in (the screens list only readers above 2): the
--- readers of manual punches, 1 in and 2 out.
-INSERT INTO Readers (RedBr, Name) VALUES (1, 'Manual punch in');
-INSERT INTO Readers (RedBr, Name) VALUES (2, 'Manual punch out');
