@@ -59,6 +59,18 @@ Public Class ScreenJobTests
         Return String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(4).Select(Function(r) String.Join(";", r.ItemArray.Skip(1).Take(3))))
     End Function
 
+    ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
+    Private Shared Function fnAnswerYes() As Timer
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
+                                     If f.btnYes.Visible Then f.btnYes.PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
     ''' <summary>Nothing went out: the send list was left as cleared.</summary>
     Private Shared Sub NothingSent(ByVal act As Action)
         glistMessageForServer.Clear()
@@ -262,6 +274,12 @@ Public Class ScreenJobTests
     <Fact>
     Public Sub ManualPunch_Added()
         Dim intUser As Integer = fnUser()
+        ' Punches are made on readers 1 (in) and 2 (out), which the blank database does not hold.
+        For Each intReader In {1, 2}
+            Dim rowReader As DataRow = gdtReaders.NewRow
+            rowReader("RedBr") = intReader : rowReader("Name") = "Manual " & intReader.ToString
+            gdtReaders.Rows.Add(rowReader)
+        Next
         Dim frm As frmManualPunch = AlveZo.My.MyProject.Forms.frmManualPunch
         frm.Show()
         frm.cboxUsers.SelectedItem = "Ana"
@@ -275,6 +293,15 @@ Public Class ScreenJobTests
         Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
         Assert.Equal(1, Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser & " AND Vreme = '" & Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss") & "'", s.Server.MonthFile).Count)
         Assert.True(1 = frm.dgvEvents.Rows.Count, Logged())
+
+        frm.btnGetEvents.PerformClick()
+        Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
+        Dim tmr As Timer = fnAnswerYes()
+        GetType(frmManualPunch).GetMethod("dgvEvents_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.dgvEvents, New DataGridViewCellEventArgs(4, 0)})
+        tmr.Stop()
+        Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
+        Assert.Empty(Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser, s.Server.MonthFile))
+        Assert.Equal(0, frm.dgvEvents.Rows.Count)
         frm.Close()
     End Sub
 
