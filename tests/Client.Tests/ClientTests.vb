@@ -384,7 +384,7 @@ Public Class ClientTests
             End Using
         Finally
             tmr.Stop()
-            AlveZo.My.MyProject.Forms.frmKomunikacija.subDisconnect()
+            If frm.tsmiDisconnect.Enabled Then AlveZo.My.MyProject.Forms.frmKomunikacija.subDisconnect()
             AlveZo.My.MyProject.Forms.frmKomunikacija.tmrEvents.Enabled = False
             subDelete(Path.Combine(strProgramFolder, "Servers", "CoreTest"))
         End Try
