@@ -5,8 +5,8 @@ Imports AlveZo
 ''' C11/C12 through the screens as the system tree's menus open them, with the client logged in
 ''' to the real server: what each screen sends and what the server stores. Needs a display (Xvfb).
 ''' </summary>
+<Collection("Hardware")>
 Public Class ControllerScreenTests
-    Implements IClassFixture(Of HardwareFixture)
 
     Private ReadOnly fx As HardwareFixture
 
@@ -14,7 +14,7 @@ Public Class ControllerScreenTests
         fx = _fx
     End Sub
 
-    Private Shared Function fnPump(ByVal fnDone As Func(Of Boolean)) As Boolean
+    Friend Shared Function fnPump(ByVal fnDone As Func(Of Boolean)) As Boolean
         Return HardwareFixture.fnWait(fnDone, 20)
     End Function
 
@@ -23,7 +23,7 @@ Public Class ControllerScreenTests
         Return "controller columns " & gdtControlers.Columns.Count & " portals " & gdtPortals.Rows.Count & "/" & glistPortals.Count & " tree " & AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Portals").Nodes.Count & " | " & String.Join(" | ", fx.listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(6).Select(Function(r) String.Join(";", r.ItemArray.Take(4))))
     End Function
 
-    Private Sub subAddPortal(ByVal strName As String)
+    Friend Shared Sub subAddPortal(ByVal strName As String, Optional ByVal intPort As Integer = 0)
         If glistPortals.Any(Function(p) p.Name = strName) Then Return
         HardwareFixture.fnSelectNode(AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes(0).Text)
         gblnNew = True
@@ -32,14 +32,14 @@ Public Class ControllerScreenTests
         HardwareFixture.fnWait(Function() False, 1)
         frm.txtName.Text = strName
         frm.txtIP.Text = "127.0.0.1"
-        frm.txtIPPort.Text = (4001 + glistPortals.Count).ToString
+        frm.txtIPPort.Text = If(intPort = 0, 4001 + glistPortals.Count, intPort).ToString
         frm.btnNew.PerformClick()
-        Assert.True(fnPump(Function() glistPortals.Any(Function(p) p.Name = strName) AndAlso HardwareFixture.fnSelectNode(strName) IsNot Nothing), fnDiag())
+        Assert.True(fnPump(Function() glistPortals.Any(Function(p) p.Name = strName) AndAlso HardwareFixture.fnSelectNode(strName) IsNot Nothing))
     End Sub
 
-    Private Function fnAddController(ByVal strName As String, ByVal strSerial As String) As frmEWS
-        subAddPortal("Portal B")
-        Assert.NotNull(HardwareFixture.fnSelectNode("Portal B"))
+    Friend Shared Function fnAddController(ByVal strName As String, ByVal strSerial As String, Optional ByVal strPortal As String = "Portal B") As frmEWS
+        If strPortal = "Portal B" Then subAddPortal("Portal B")
+        Assert.NotNull(HardwareFixture.fnSelectNode(strPortal))
         Dim frm As New frmEWS(True, strSerial)
         frm.Show()
         HardwareFixture.fnWait(Function() False, 1)

@@ -4,44 +4,43 @@ Imports AlveZo
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The real server (out/) in a temporary install copy with blank databases, and this process's
-''' client logged in to it as Admin (server list entry with auto logon, frmKomunikacija.fnConnect
-''' as Connect does, then the tables). Notices are answered Yes/OK by a timer and kept.
+''' The real server (ServerProcess: out/ in a temporary install copy with blank databases), and this
+''' process's client logged in to it as Admin (server list entry with auto logon, from the main
+''' window's server menu), and the controller stand-in (Controllers.exe) that serves the portals the
+''' tests add. Notices are answered Yes/OK by a timer and kept.
 ''' </summary>
 Public Class HardwareFixture
     Implements IDisposable
 
-    Friend ReadOnly strServerFolder As String = Path.Combine(Path.GetTempPath(), "screensB-" & Guid.NewGuid.ToString("N"))
-    Private proc As Process
+    Friend ReadOnly Server As ServerProcess
     Private ReadOnly tmrAnswer As Timer
     Friend ReadOnly listNotices As New List(Of String)
+    Private ReadOnly listStandIns As New List(Of Process)
+    Friend ReadOnly listStandInLines As New List(Of String)
+
+    Friend ReadOnly Property strServerFolder As String
+        Get
+            Return Server.Folder
+        End Get
+    End Property
 
     Public Sub New()
         Dim strOut As String = Path.GetDirectoryName(GetType(HardwareFixture).Assembly.Location)
         Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
             strOut = Path.GetDirectoryName(strOut)
         Loop
-        strOut = Path.Combine(strOut, "out")
-        subCopyFolder(strOut, strServerFolder)
-        For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
-            File.Copy(strFile, Path.Combine(strServerFolder, "Database", Path.GetFileName(strFile)), True)
-        Next
-        subCopyFolder(Path.Combine(strOut, "Ikoni"), Path.Combine(My.Application.Info.DirectoryPath, "Ikoni"))
-
-        ' Other runs share the fixed ports: wait while one holds them, start again when ours lost the race.
-        Dim dateKraj As Date = Now.AddMinutes(10)
+        subCopyFolder(Path.Combine(strOut, "out", "Ikoni"), Path.Combine(My.Application.Info.DirectoryPath, "Ikoni"))
+        ' The server runs once on a machine (single instance, also across network namespaces): a
+        ' start while another run's server lives ends at once, and is tried again.
+        Dim dateKraj As Date = Now.AddMinutes(15)
         Do
-            fnWait(Function() Not fnListening(), 600)
-            Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = strServerFolder, .UseShellExecute = False}
-            psi.EnvironmentVariables("MONO_IOMAP") = "all"
-            proc = Process.Start(psi)
-            fnWait(Function() fnListening() OrElse proc.HasExited, 90)
-            Threading.Thread.Sleep(1000)
-            If Not proc.HasExited AndAlso fnOurs() Then Exit Do
-            If Not proc.HasExited Then proc.Kill()
-            If Now > dateKraj Then Throw New Exception("server did not start")
+            Try
+                Server = New ServerProcess
+                Exit Do
+            Catch ex As Exception When Now < dateKraj
+                Threading.Thread.Sleep(5000)
+            End Try
         Loop
-        Threading.Thread.Sleep(2000)
 
         ' The client reports its own version at login (the runner's would be refused as another one).
         Dim appClient As Object = AlveZo.My.MyProject.Application
@@ -91,19 +90,30 @@ Public Class HardwareFixture
         Next
     End Sub
 
-    ''' <summary>Our server holds the port (its log is in the listener's process is ours).</summary>
-    Private Function fnOurs() As Boolean
-        If proc.HasExited Then Return False
-        Dim psi As New ProcessStartInfo("ss", "-ltnpH sport = :54321") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using pss As Process = Process.Start(psi)
-            Dim strOut As String = pss.StandardOutput.ReadToEnd
-            pss.WaitForExit()
-            Return strOut.Contains("pid=" & proc.Id.ToString & ",")
-        End Using
-    End Function
+    ''' <summary>The controller stand-in for "PORT=SERIAL" (in the server's folder); the commands it got are collected.</summary>
+    Friend Sub subStartStandIn(ByVal strPortal As String)
+        Dim psi As New ProcessStartInfo("mono", "Controllers.exe " & strPortal) With {.WorkingDirectory = Server.Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim proc As Process = Process.Start(psi)
+        AddHandler proc.OutputDataReceived, Sub(s, e)
+                                                 SyncLock listStandInLines
+                                                     If e.Data IsNot Nothing Then listStandInLines.Add(e.Data)
+                                                 End SyncLock
+                                             End Sub
+        proc.BeginOutputReadLine()
+        listStandIns.Add(proc)
+    End Sub
 
-    Private Shared Function fnListening() As Boolean
-        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321)
+    ''' <summary>Pumps the client until the stand-in got a command line starting with strStart (after line intFrom); returns it.</summary>
+    Friend Function fnStandInGot(ByVal strStart As String, ByVal intFrom As Integer, Optional ByVal intSeconds As Integer = 30) As String
+        Dim strLine As String = Nothing
+        fnWait(Function()
+                   SyncLock listStandInLines
+                       strLine = listStandInLines.Skip(intFrom).FirstOrDefault(Function(l) l.StartsWith(strStart))
+                   End SyncLock
+                   Return strLine IsNot Nothing
+               End Function, intSeconds)
+        If strLine Is Nothing Then Throw New Exception("no '" & strStart & "' from the stand-in: " & String.Join(" / ", listStandInLines.Skip(intFrom).Take(12)) & " | " & String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2)))))
+        Return strLine
     End Function
 
     ''' <summary>Pumps the client's messages until the condition holds or the time is up.</summary>
@@ -151,14 +161,14 @@ Public Class HardwareFixture
             AlveZo.My.MyProject.Forms.frmKomunikacija.subDisconnect()
         Catch
         End Try
-        If Not proc.HasExited Then proc.Kill()
-        proc.WaitForExit(10000)
-        Try
-            For Each strLog In Directory.GetFiles(strServerFolder, "*.log")
-                File.Copy(strLog, Path.Combine(Path.GetTempPath(), "screensB-" & Path.GetFileName(strLog)), True)
-            Next
-            Directory.Delete(strServerFolder, True)
-        Catch
-        End Try
+        For Each proc In listStandIns
+            If Not proc.HasExited Then proc.Kill()
+        Next
+        Server.Dispose()
     End Sub
+End Class
+
+<Xunit.CollectionDefinition("Hardware")>
+Public Class HardwareCollection
+    Implements Xunit.ICollectionFixture(Of HardwareFixture)
 End Class

@@ -1,0 +1,172 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' Commands from the system tree's menus and the hardware screens, with the client logged in to the
+''' real server and the controller stand-in serving "Portal HW" (controller 10-01-01-001): what
+''' reaches the controller, what the server stores, what comes back to the client. Needs a display.
+''' </summary>
+<Collection("Hardware")>
+Public Class HardwareCommandTests
+
+    Private ReadOnly fx As HardwareFixture
+    Private Shared intController As Integer
+
+    Public Sub New(ByVal _fx As HardwareFixture)
+        fx = _fx
+        If intController <> 0 Then Return
+        ' a site first (from the Sites node's menu), so the controllers added next are in it
+        HardwareFixture.fnSelectNode(AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Sites").Text)
+        subMenu("tsmiSiteAddSite_Click", "tsmiSiteAddSite")
+        Dim frmS As frmSite = Application.OpenForms.OfType(Of frmSite).Single
+        frmS.txtName.Text = "Site HW"
+        frmS.btnNew.PerformClick()
+        Assert.True(HardwareFixture.fnWait(Function() gdtSites.Select("Name = 'Site HW'").Any, 20))
+        fx.subStartStandIn("47201=100101001")
+        ControllerScreenTests.subAddPortal("Portal HW", 47201)
+        ControllerScreenTests.fnAddController("Kontroler HW", "10-01-01-001", "Portal HW")
+        Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler HW'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler HW") IsNot Nothing, 30))
+        intController = CInt(gdtControlers.Select("Name = 'Kontroler HW'")(0)("RedBr"))
+    End Sub
+
+    ''' <summary>The tree node of kind strKind ("Door", "FI", "FO") number 1 of the controller, selected.</summary>
+    Private Shared Function fnSelect(ByVal dt As DataTable, ByVal strNumber As String) As Integer
+        Dim intRedBr As Integer = CInt(dt.Select("Controller = " & intController & " AND " & strNumber & " = 1")(0)("RedBr"))
+        Dim tv As TreeView = AlveZo.My.MyProject.Forms.frmMain.tvSystem
+        Dim tnC As TreeNode = HardwareFixture.fnSelectNode("Kontroler HW")
+        Dim tn As TreeNode = tnC.Nodes.Find(intRedBr.ToString, True)(0)
+        tv.SelectedNode = tn
+        Return intRedBr
+    End Function
+
+    ''' <summary>Runs a main window menu handler as its tree menu item's click does.</summary>
+    Friend Shared Sub subMenu(ByVal strHandler As String, ByVal strItem As String)
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim tsmi As Object = GetType(frmMain).GetProperty(strItem, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frmM)
+        GetType(frmMain).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmM, {tsmi, EventArgs.Empty})
+    End Sub
+
+    Private Function fnLines() As Integer
+        SyncLock fx.listStandInLines
+            Return fx.listStandInLines.Count
+        End SyncLock
+    End Function
+
+    ''' <summary>
+    ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
+    ''' (3/12-14, 6/15-17, 6/102-103): the controller gets each command for door/output 1.
+    ''' </summary>
+    <Fact>
+    Public Sub DoorAndOutputCommands_FromTree()
+        fnSelect(gdtDoors, "Door")
+        For Each job In {({"tmsiDoorItemOpen_Click", "tsmiDoorItemOpen", "50"}), ({"tsmiDoorItemLock_Click", "tsmiDoorItemLock", "51"}), ({"tsmiDoorItemUnlock_Click", "tsmiDoorItemUnlock", "52"})}
+            Dim intFrom As Integer = fnLines()
+            subMenu(job(0), job(1))
+            Assert.NotNull(fx.fnStandInGot("100101001 command " & job(2) & " data 1 answer 255", intFrom))
+        Next
+        fnSelect(gdtFO, "FO")
+        For Each job In {({"tsmiFreeOutputActivate_Click", "tsmiFreeOutputActivate", "60"}), ({"tsmiFreeOutputEnable_Click", "tsmiFreeOutputEnable", "62"}), ({"tsmiFreeOutputDisable_Click", "tsmiFreeOutputDisable", "61"}),
+                         ({"tsmiOutputON_Click", "tsmiOutputON", "64"}), ({"tsmiOutputOFF_Click", "tsmiOutputOFF", "65"})}
+            Dim intFrom As Integer = fnLines()
+            subMenu(job(0), job(1))
+            Assert.NotNull(fx.fnStandInGot("100101001 command " & job(2) & " data 1 answer 255", intFrom))
+        Next
+    End Sub
+
+    Private Function fnLiveEvent(ByVal strText As String) As Boolean
+        Return gdtLiveEvents.Rows.Cast(Of DataRow).Any(Function(r) r("colEvent").ToString.Contains(strText))
+    End Function
+
+    ''' <summary>
+    ''' Controller commands from its tree menu: set time (2/9), set counter through frmSetCounter
+    ''' (2/&amp;H85, confirmed) and get counter (2/134), whose answer shows the value in the live events.
+    ''' </summary>
+    <Fact>
+    Public Sub ControllerCommands_TimeAndCounter()
+        HardwareFixture.fnSelectNode("Kontroler HW")
+        Dim intFrom As Integer = fnLines()
+        subMenu("tsmiControllerSetTime_Click", "tsmiControllerSetTime")
+        Assert.NotNull(fx.fnStandInGot("100101001 command 90 data " & Now.Day.ToString, intFrom))
+
+        subMenu("tsmiSetCounter_Click", "tsmiSetCounter")
+        Dim frmC As frmSetCounter = Application.OpenForms.OfType(Of frmSetCounter).Single
+        frmC.txtCounter.Text = "512"
+        intFrom = fnLines()
+        frmC.btnSetCounter.PerformClick()
+        Assert.NotNull(fx.fnStandInGot("100101001 command 78 data 0 2 answer 255", intFrom))
+        frmC.Close()
+
+        subMenu("tsmiGetCounter_Click", "tsmiGetCounter")
+        Assert.True(HardwareFixture.fnWait(Function() fnLiveEvent(AlveZo.My.Resources.GetCounter & " - 512"), 20), String.Join(" | ", fx.listNotices))
+    End Sub
+
+    ''' <summary>
+    ''' The site (added from the Sites menu, 50/1, stored) raises and resets fire from its menu
+    ''' (50/91, 50/92): the server logs it and the site node shows Fire and then Site again (in Free
+    ''' mode no controller has global fire on, so none is sent the request); the muster report
+    ''' opens from the same menu.
+    ''' </summary>
+    <Fact>
+    Public Sub Site_FireOnOff_AndMusterReport()
+        Assert.Equal(0L, CLng(fx.fnStored("SELECT GlobalFire FROM Sites WHERE Name = 'Site HW'")))
+        Dim strSite As String = gdtSites.Select("Name = 'Site HW'")(0)("RedBr").ToString
+        Assert.Equal(strSite, gdtControlers.Select("Name = 'Kontroler HW'")(0)("Site").ToString)
+        Dim tnSite As TreeNode = HardwareFixture.fnSelectNode("Site HW")
+        subMenu("RiseFireAlarmToolStripMenuItem_Click", "tsmiRiseSiteFire")
+        Assert.True(HardwareFixture.fnWait(Function() tnSite.ImageKey = "Fire", 20))
+        Assert.True(fx.Server.WaitForSystemEvent(50004))
+        HardwareFixture.fnSelectNode("Site HW")
+        subMenu("ResetFireAlarmToolStripMenuItem_Click", "tsmiResetSiteFire")
+        Assert.True(HardwareFixture.fnWait(Function() tnSite.ImageKey = "Site", 20))
+
+        HardwareFixture.fnSelectNode("Site HW")
+        subMenu("MusterReportToolStripMenuItem_Click", "tsmiMuster")
+        Dim frmD As frmMusterReportDialog = Application.OpenForms.OfType(Of frmMusterReportDialog).Single
+        frmD.btnCreate.PerformClick()
+        Dim frmR As frmMusterReport = Application.OpenForms.OfType(Of frmMusterReport).Single
+        Assert.Equal(gdtUsers.Select("FCard IN (0, 86)").Length, frmR.dgvMuster.Rows.Count)
+        frmR.Close()
+    End Sub
+
+    ''' <summary>A scheduled task added in frmTasks (Tools menu, 223/1): stored and listed.</summary>
+    <Fact>
+    Public Sub Tasks_Add()
+        subMenu("tsmiTASettings_Click", "tsmiScheduled_Tasks")
+        Dim frmT As frmTasks = AlveZo.My.MyProject.Forms.frmTasks
+        HardwareFixture.fnWait(Function() False, 1)
+        frmT.btnAdd.PerformClick()
+        frmT.txtName.Text = "Zadaca HW"
+        frmT.btnChange.PerformClick()
+        Assert.True(HardwareFixture.fnWait(Function() gdtTasks.Select("Name = 'Zadaca HW'").Any, 20), String.Join(" ", glistMessageForServer.Take(3)) & " [" & frmT.cbTask.Text & "|" & frmT.cbRepeat.Text & "|" & frmT.cbHour.Text & "|" & frmT.btnChange.Text & "] " & String.Join(" | ", fx.listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(6).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2)))))
+        Assert.Equal(1L, CLng(fx.fnStored("SELECT Tip FROM Tasks WHERE Name = 'Zadaca HW'")))
+        Assert.True(HardwareFixture.fnWait(Function() frmT.dgvTasks.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(0).Value) = "Zadaca HW"), 5))
+        frmT.Close()
+    End Sub
+
+    ''' <summary>Pending updates (224/53 from the Tools menu): the server's count arrives in the list.</summary>
+    <Fact>
+    Public Sub PendingUpdates_Shown()
+        subMenu("tsmiServerTasks_Click", "tsmiPendingUpdates")
+        Dim frmP As frmPendingUpdates = AlveZo.My.MyProject.Forms.frmPendingUpdates
+        Assert.True(HardwareFixture.fnWait(Function() frmP.dgvPendingUpdates.Rows.Count > 0, 20))
+        Assert.Equal(AlveZo.My.Resources.TotalPendingUpdates, frmP.dgvPendingUpdates(0, 0).Value)
+        frmP.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Readers memory status from the main menu (frmReadersMemory, 4/49 for all readers): the
+    ''' server's answer ends the wait and fills the list (no biometric reader here: empty).
+    ''' </summary>
+    <Fact>
+    Public Sub ReadersMemory_AnswerEndsTheWait()
+        subMenu("tsmiMemoryStatusMainMenu_Click", "tsmiMemoryStatusMainMenu")
+        Dim frmR As frmReadersMemory = AlveZo.My.MyProject.Forms.frmReadersMemory
+        frmR.btnRead.PerformClick()
+        Assert.True(frmR.lblTimeOut.Visible)
+        Assert.True(HardwareFixture.fnWait(Function() CStr(frmR.lblTimeOut.Tag) = "Stopped", 20))
+        Assert.True(HardwareFixture.fnWait(Function() frmR.btnRead.Enabled, 5))
+        Assert.Equal(0, frmR.dgvReaders.Rows.Count)
+        frmR.Close()
+    End Sub
+
+End Class
