@@ -48,6 +48,8 @@ Partial Public Class frmMain
         ' On Error Resume Next skips any failing step, and the rest of the start-up still runs.
         On Error Resume Next
         modControls.DoubleBuffered(tlpUserEvent, True)
+        subResourcesInitialization(mnuMain, enumTipKontroli.KontMenuStrip, Me.Name)
+        subResourcesInitialization(components, 7, Me.Name)
         subSetLanguageButton()
         tsslLogin.Text = My.Resources.NoOperatorLogged
         ' Resets all 51 login permission flags, indexes 0 through 50, to not allowed.
