@@ -199,6 +199,87 @@ Public Class ScreenJobTests
         Assert.Equal("Day", nodeWG.Nodes(strShift).Text)
     End Sub
 
+    ''' <summary>
+    ''' Deleting from the tree's menus after the question: a department (not the first, which both
+    ''' the client and the server keep), an operator, a shift, its
+    ''' workgroup and a T&amp;A holiday go from the database and, by the server's answers, from the tree.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeItems_Deleted()
+        gblnNew = True
+        For Each strName In {"Temp A", "Temp"}
+            Dim frmD As New frmDepartment
+            frmD.Show()
+            frmD.txtName.Text = strName
+            frmD.btnSave.PerformClick()
+            Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 1))
+        Next
+        Dim frmO As New frmOperator
+        frmO.Show()
+        frmO.txtName.Text = "Temp"
+        frmO.txtPassword.Text = "Gate#Pass1"
+        frmO.txtPasswordConfirm.Text = "Gate#Pass1"
+        frmO.btnNew.PerformClick()
+        Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 1))
+        Dim frmW As New frmWorkGroup
+        frmW.Show()
+        frmW.txtName.Text = "Temp"
+        frmW.btnSave.PerformClick()
+        Answer("subObrabotiWorkgroup", s.Session.ReceiveEvent(200, 1))
+        Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Temp'").Single
+        Selected(Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG))
+        Dim frmS As New frmShift
+        frmS.Show()
+        frmS.txtName.Text = "Temp"
+        frmS.btnSave.PerformClick()
+        Answer("subObrabotiShift", s.Session.ReceiveEvent(201, 1))
+        Dim frmH As New frmHolidaysTA
+        frmH.Show()
+        frmH.txtName.Text = "Temp"
+        frmH.dtpDate.Value = New Date(Now.Year, 12, 31)
+        frmH.btnChange.PerformClick()
+        Answer("subObrabotiTAHolidays", s.Session.ReceiveEvent(202, 1))
+
+        Dim tmr As Timer = fnAnswerYes()
+        For Each item In {("Department", "Departments", Main.tsmiDepartment_Delete, "subObrabotiDepartment", CByte(120)),
+                          ("Operators", "Operators", Main.tsmiDeleteOperator, "subObrabotiOperator", CByte(130)),
+                          ("Shifts", "", Main.tsmiShift_Delete, "subObrabotiShift", CByte(201)),
+                          ("Workgroups", "WorkGroups", Main.tsmiWorkgroup_Delete, "subObrabotiWorkgroup", CByte(200)),
+                          ("HolidaysTA", "HolidaysTA", Main.tsmiTAHolidaysItemDelete, "subObrabotiTAHolidays", CByte(202))}
+            Dim strRedBr As String = Stored("SELECT RedBr FROM " & item.Item1 & " WHERE Name = 'Temp'").Single
+            Dim nodes As TreeNodeCollection = If(item.Item2 = "", Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG).Nodes, If(Main.tvUsers.Nodes.ContainsKey(item.Item2), Main.tvUsers.Nodes(item.Item2).Nodes, Main.tvUsers.Nodes("T_A").Nodes(item.Item2).Nodes))
+            Selected(nodes(strRedBr))
+            item.Item3.PerformClick()
+            Answer(item.Item4, s.Session.ReceiveEvent(item.Item5, 3))
+            Assert.Empty(Stored("SELECT RedBr FROM " & item.Item1 & " WHERE Name = 'Temp'"))
+            Assert.False(nodes.ContainsKey(strRedBr), item.Item1)
+        Next
+        tmr.Stop()
+    End Sub
+
+    ''' <summary>Shift names: required and unique; a workgroup needs a name.</summary>
+    <Fact>
+    Public Sub ShiftAndWorkgroup_NamesChecked()
+        Dim row As DataRow = gdtShifts.NewRow
+        row("RedBr") = 66 : row("Name") = "Early" : row("WorkGroup") = 1
+        gdtShifts.Rows.Add(row)
+        gblnNew = True
+        Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes.Add("1", "Any")
+        Selected(Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes("1"))
+        Dim frmS As New frmShift
+        frmS.Show()
+        frmS.txtName.Text = "Early"
+        NothingSent(Sub() frmS.btnSave.PerformClick())
+        frmS.txtName.Text = ""
+        NothingSent(Sub() frmS.btnSave.PerformClick())
+        frmS.Close()
+        Dim frmW As New frmWorkGroup
+        frmW.Show()
+        frmW.txtName.Text = ""
+        NothingSent(Sub() frmW.btnSave.PerformClick())
+        frmW.Close()
+    End Sub
+
     ''' <summary>D5: a T&amp;A holiday for a workgroup is stored with its day and month.</summary>
     <Fact>
     Public Sub HolidayTA_Added()
