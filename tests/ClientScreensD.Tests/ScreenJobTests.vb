@@ -59,6 +59,23 @@ Public Class ScreenJobTests
         Return String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(4).Select(Function(r) String.Join(";", r.ItemArray.Skip(1).Take(3))))
     End Function
 
+    ''' <summary>Shows the screen, fills its name box, presses its button and hands the server's answer to the client.</summary>
+    Private Sub subSave(ByVal frm As Form, ByVal strName As String, ByVal btn As Button, ByVal bytObject As Byte, ByVal bytAction As Byte, ByVal strHandler As String)
+        frm.Show()
+        frm.Controls.Find("txtName", True)(0).Text = strName
+        btn.PerformClick()
+        Answer(strHandler, s.Session.ReceiveEvent(bytObject, bytAction))
+    End Sub
+
+    Private Sub subNewOperator(ByVal strName As String)
+        gblnNew = True
+        Dim frm As New frmOperator
+        frm.Show()
+        frm.txtPassword.Text = "Gate#Pass1"
+        frm.txtPasswordConfirm.Text = "Gate#Pass1"
+        subSave(frm, strName, frm.btnNew, 130, 1, "subObrabotiOperator")
+    End Sub
+
     ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
     Private Shared Function fnAnswerYes() As Timer
         Dim tmr As New Timer With {.Interval = 200}
@@ -87,10 +104,7 @@ Public Class ScreenJobTests
     Public Sub Department_AddedAndRenamed()
         gblnNew = True
         Dim frm As New frmDepartment
-        frm.Show()
-        frm.txtName.Text = "Sales"
-        frm.btnSave.PerformClick()
-        Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 1))
+        subSave(frm, "Sales", frm.btnSave, 120, 1, "subObrabotiDepartment")
         Dim strRedBr As String = Stored("SELECT RedBr FROM Department WHERE Name = 'Sales'").Single
         Dim node As TreeNode = Main.tvUsers.Nodes("Departments").Nodes(strRedBr)
         Assert.Equal("Sales", node.Text)
@@ -98,10 +112,7 @@ Public Class ScreenJobTests
         gblnNew = False
         Selected(node)
         frm = New frmDepartment
-        frm.Show()
-        frm.txtName.Text = "Sales EU"
-        frm.btnSave.PerformClick()
-        Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 2))
+        subSave(frm, "Sales EU", frm.btnSave, 120, 2, "subObrabotiDepartment")
         Assert.Equal({"Sales EU"}, Stored("SELECT Name FROM Department WHERE RedBr = " & strRedBr).ToArray)
         Assert.Equal("Sales EU", node.Text)
         Assert.Equal("Sales EU", gdtDepartments.Rows.Find(CInt(strRedBr))("Name").ToString)
@@ -126,13 +137,7 @@ Public Class ScreenJobTests
     <Fact>
     Public Sub Operator_Added()
         gblnNew = True
-        Dim frm As New frmOperator
-        frm.Show()
-        frm.txtName.Text = "Guard"
-        frm.txtPassword.Text = "Gate#Pass1"
-        frm.txtPasswordConfirm.Text = "Gate#Pass1"
-        frm.btnNew.PerformClick()
-        Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 1))
+        subNewOperator("Guard")
         Dim strRedBr As String = Stored("SELECT RedBr FROM Operators WHERE Name = 'Guard' AND Lozinka = 'Gate#Pass1'").Single
         Assert.Equal("Guard", Main.tvUsers.Nodes("Operators").Nodes(strRedBr).Text)
     End Sub
@@ -209,36 +214,18 @@ Public Class ScreenJobTests
         gblnNew = True
         For Each strName In {"Temp A", "Temp"}
             Dim frmD As New frmDepartment
-            frmD.Show()
-            frmD.txtName.Text = strName
-            frmD.btnSave.PerformClick()
-            Answer("subObrabotiDepartment", s.Session.ReceiveEvent(120, 1))
+            subSave(frmD, strName, frmD.btnSave, 120, 1, "subObrabotiDepartment")
         Next
-        Dim frmO As New frmOperator
-        frmO.Show()
-        frmO.txtName.Text = "Temp"
-        frmO.txtPassword.Text = "Gate#Pass1"
-        frmO.txtPasswordConfirm.Text = "Gate#Pass1"
-        frmO.btnNew.PerformClick()
-        Answer("subObrabotiOperator", s.Session.ReceiveEvent(130, 1))
+        subNewOperator("Temp")
         Dim frmW As New frmWorkGroup
-        frmW.Show()
-        frmW.txtName.Text = "Temp"
-        frmW.btnSave.PerformClick()
-        Answer("subObrabotiWorkgroup", s.Session.ReceiveEvent(200, 1))
+        subSave(frmW, "Temp", frmW.btnSave, 200, 1, "subObrabotiWorkgroup")
         Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Temp'").Single
         Selected(Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG))
         Dim frmS As New frmShift
-        frmS.Show()
-        frmS.txtName.Text = "Temp"
-        frmS.btnSave.PerformClick()
-        Answer("subObrabotiShift", s.Session.ReceiveEvent(201, 1))
+        subSave(frmS, "Temp", frmS.btnSave, 201, 1, "subObrabotiShift")
         Dim frmH As New frmHolidaysTA
-        frmH.Show()
-        frmH.txtName.Text = "Temp"
         frmH.dtpDate.Value = New Date(Now.Year, 12, 31)
-        frmH.btnChange.PerformClick()
-        Answer("subObrabotiTAHolidays", s.Session.ReceiveEvent(202, 1))
+        subSave(frmH, "Temp", frmH.btnChange, 202, 1, "subObrabotiTAHolidays")
 
         Dim tmr As Timer = fnAnswerYes()
         For Each item In {("Department", "Departments", Main.tsmiDepartment_Delete, "subObrabotiDepartment", CByte(120)),
