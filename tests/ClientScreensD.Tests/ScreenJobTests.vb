@@ -184,7 +184,7 @@ Public Class ScreenJobTests
         frm.cbUseTACodes.Checked = True
         frm.btnSave.PerformClick()
         Answer("subObrabotiWorkgroup", s.Session.ReceiveEvent(200, 1))
-        Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Office' AND TACodes <> 0").Single
+        Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Office' AND TACodes = 1").Single
         Dim nodeWG As TreeNode = Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG)
         Assert.NotNull(nodeWG)
 
@@ -242,6 +242,60 @@ Public Class ScreenJobTests
             Assert.False(nodes.ContainsKey(strRedBr), item.Item1)
         Next
         tmr.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Edits from the tree's properties: an operator's right, a workgroup's T&amp;A codes, a shift's
+    ''' start and a T&amp;A holiday's date are stored, and the server's answers reach the cached rows.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeItems_Edited()
+        subNewOperator("Clerk")
+        Dim strOp As String = Stored("SELECT RedBr FROM Operators WHERE Name = 'Clerk'").Single
+        gblnNew = False
+        Selected(Main.tvUsers.Nodes("Operators").Nodes(strOp))
+        Dim frmO As New frmOperator
+        frmO.Show()
+        Dim chk As CheckBox = frmO.gbAuthorisation.Controls.OfType(Of CheckBox).First
+        chk.Checked = True
+        subSave(frmO, "Clerk", frmO.btnChange, 130, 2, "subObrabotiOperator")
+        Assert.NotEqual(0, CInt(CType(gdtOperators.Rows.Find(CInt(strOp))("Dozvoli"), Byte())(CInt(chk.Tag))))
+        Assert.Equal({"FF"}, Stored("SELECT hex(substr(Dozvoli, " & (CInt(chk.Tag) + 1).ToString & ", 1)) FROM Operators WHERE RedBr = " & strOp).ToArray)
+
+        gblnNew = True
+        Dim frmW As New frmWorkGroup
+        subSave(frmW, "Late", frmW.btnSave, 200, 1, "subObrabotiWorkgroup")
+        Dim strWG As String = Stored("SELECT RedBr FROM Workgroups WHERE Name = 'Late'").Single
+        Dim nodeWG As TreeNode = Main.tvUsers.Nodes("T_A").Nodes("WorkGroups").Nodes(strWG)
+        Selected(nodeWG)
+        Dim frmS As New frmShift
+        subSave(frmS, "Late", frmS.btnSave, 201, 1, "subObrabotiShift")
+        Dim frmH As New frmHolidaysTA
+        frmH.dtpDate.Value = New Date(Now.Year, 11, 1)
+        subSave(frmH, "All Saints", frmH.btnChange, 202, 1, "subObrabotiTAHolidays")
+
+        gblnNew = False
+        frmW = New frmWorkGroup
+        frmW.Show()
+        frmW.cbUseTACodes.Checked = True
+        subSave(frmW, "Late", frmW.btnSave, 200, 2, "subObrabotiWorkgroup")
+        Assert.Equal({"True"}, Stored("SELECT TACodes FROM Workgroups WHERE RedBr = " & strWG).ToArray)
+        Dim strShift As String = Stored("SELECT RedBr FROM Shifts WHERE Name = 'Late'").Single
+        Selected(nodeWG.Nodes(strShift))
+        frmS = New frmShift
+        frmS.Show()
+        frmS.dtpStart.Value = frmS.dtpStart.MinDate.AddHours(14)
+        subSave(frmS, "Late", frmS.btnSave, 201, 2, "subObrabotiShift")
+        Assert.Equal(14, CDate(Stored("SELECT Start FROM Shifts WHERE RedBr = " & strShift).Single).Hour)
+        Assert.Equal(14, CDate(gdtShifts.Rows.Find(CInt(strShift))("Start")).Hour)
+        Dim strHol As String = Stored("SELECT RedBr FROM HolidaysTA WHERE Name = 'All Saints'").Single
+        Selected(Main.tvUsers.Nodes("T_A").Nodes("HolidaysTA").Nodes(strHol))
+        frmH = New frmHolidaysTA
+        frmH.Show()
+        frmH.dtpDate.Value = New Date(Now.Year, 11, 2)
+        subSave(frmH, "All Saints", frmH.btnChange, 202, 2, "subObrabotiTAHolidays")
+        Assert.Equal({"2|11"}, Stored("SELECT Den || '|' || Mesec FROM HolidaysTA WHERE RedBr = " & strHol).ToArray)
+        Assert.Equal(2, CInt(gdtHolidaysTA.Rows.Find(CInt(strHol))("Den")))
     End Sub
 
     ''' <summary>Shift names: required and unique; a workgroup needs a name.</summary>
