@@ -442,6 +442,13 @@ Public Class ScreenJobTests
     ''' <summary>D9: client parameters are taken and kept in the client's ini file.</summary>
     <Fact>
     Public Sub ClientParameters_Saved()
+        ' the ini table as the client's start makes it when there is no file yet
+        gdtIniFile = New DataTable With {.TableName = "Parameter"}
+        gdtIniFile.Columns.Add("Name") : gdtIniFile.Columns.Add("Value")
+        gdtIniFile.PrimaryKey = {gdtIniFile.Columns("Name")}
+        For Each strName In {"Language", "MaxEvents", "MinEvents", "SiteCodeFormat", "UseCache", "Webcam", "WebcamRes", "CardPrinter"}
+            gdtIniFile.Rows.Add(strName, "")
+        Next
         Dim frm As New frmClientParameters
         frm.Show()
         frm.txtMaxEvents.Text = "900"
@@ -450,6 +457,8 @@ Public Class ScreenJobTests
         frm.btnChange.PerformClick()
         Assert.Equal(900, gintDgvEventsMax)
         Assert.Equal(1, gintCardDisplayFormat)
+        Dim xml = XDocument.Load(IO.Path.Combine(My.Application.Info.DirectoryPath, "inifile.xml"))
+        Assert.Equal("900", xml.Descendants("Parameter").Single(Function(x) x.Element("Name").Value = "MaxEvents").Element("Value").Value)
     End Sub
 
     ''' <summary>D10: user detail captions edited from the users screen are stored per language.</summary>
