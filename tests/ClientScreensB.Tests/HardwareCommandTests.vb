@@ -169,4 +169,63 @@ Public Class HardwareCommandTests
         frmR.Close()
     End Sub
 
+    ''' <summary>
+    ''' Door, input and output renamed from their tree nodes' Properties (frmDoor 3/2, frmFI 5/2,
+    ''' frmFO 6/2): the server stores each name.
+    ''' </summary>
+    <Fact>
+    Public Sub DoorInputOutput_EditFromTree()
+        For Each job In {({"Doors", "Door", "tsmiDoorItemProperties_Click", "tsmiDoorItemProperties", "Vrata HW"}), ({"FI", "FI", "tsmiFreeInputProperties_Click", "tsmiFreeInputProperties", "Vlez HW"}),
+                         ({"FO", "FO", "tsmiFreeOutputProperties_Click", "tsmiFreeOutputProperties", "Izlez HW"})}
+            Dim dt As DataTable = If(job(0) = "Doors", gdtDoors, If(job(0) = "FI", gdtFI, gdtFO))
+            Dim intRedBr As Integer = fnSelect(dt, job(1))
+            subMenu(job(2), job(3))
+            HardwareFixture.fnWait(Function() False, 1)
+            Dim frm As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Name = If(job(0) = "Doors", "frmDoor", "frm" & job(0)))
+            CType(frm.Controls.Find("txtName", True)(0), TextBox).Text = job(4)
+            CType(frm.Controls.Find("btnChange", True)(0), Button).PerformClick()
+            Assert.True(HardwareFixture.fnWait(Function() job(4).Equals(fx.fnStored("SELECT Name FROM " & job(0) & " WHERE RedBr = " & intRedBr)), 20), job(0) & " " & String.Join(" | ", fx.listNotices))
+            If frm.Visible Then frm.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' What the site and task screens refuse before sending: a site name another site has (the
+    ''' form closes, nothing sent), a task name another task has (notice, nothing sent); the
+    ''' counter box takes digits only.
+    ''' </summary>
+    <Fact>
+    Public Sub Rules_DuplicateNamesAndCounterDigits()
+        HardwareFixture.fnSelectNode(AlveZo.My.MyProject.Forms.frmMain.tvSystem.Nodes("Sites").Text)
+        subMenu("tsmiSiteAddSite_Click", "tsmiSiteAddSite")
+        Dim frmS As frmSite = Application.OpenForms.OfType(Of frmSite).Single
+        frmS.txtName.Text = "Site HW"
+        glistMessageForServer.Clear()
+        frmS.btnNew.PerformClick()
+        Assert.Empty(glistMessageForServer)
+        Assert.False(frmS.Visible)
+
+        If Not gdtTasks.Select("Name = 'Zadaca HW'").Any Then Tasks_Add()
+        Dim frmT As frmTasks = AlveZo.My.MyProject.Forms.frmTasks
+        frmT.Show()
+        HardwareFixture.fnWait(Function() False, 1)
+        frmT.btnAdd.PerformClick()
+        frmT.txtName.Text = "Zadaca HW"
+        glistMessageForServer.Clear()
+        frmT.btnChange.PerformClick()
+        Assert.Empty(glistMessageForServer)
+        Assert.True(HardwareFixture.fnWait(Function() fx.listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.DuplicateTaskName)), 5))
+        frmT.Close()
+
+        Dim frmC As New frmSetCounter(intController)
+        Dim eA As New KeyPressEventArgs("a"c)
+        Dim e5 As New KeyPressEventArgs("5"c)
+        Dim mi = GetType(frmSetCounter).GetMethod("txtCounter_KeyPress", BindingFlags.Instance Or BindingFlags.NonPublic)
+        mi.Invoke(frmC, {frmC.txtCounter, eA})
+        mi.Invoke(frmC, {frmC.txtCounter, e5})
+        Assert.True(eA.Handled)
+        Assert.False(e5.Handled)
+        frmC.Dispose()
+    End Sub
+
 End Class
