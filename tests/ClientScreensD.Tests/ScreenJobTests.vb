@@ -392,6 +392,19 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
+    ''' <summary>A month's absences that arrive after another month was chosen are not shown.</summary>
+    <Fact>
+    Public Sub Leaves_AnswerForOtherMonthDropped()
+        Dim frm As frmLeaves = AlveZo.My.MyProject.Forms.frmLeaves
+        frm.Show()
+        frm.btnLoad.PerformClick()
+        frm.cboxMonth.Text = Format(If(Now.Month = 1, 2, 1), "00")
+        Answer("subObrabotiAllDayAbsence", s.Session.ReceiveEvent(203, 119))
+        Assert.False(frm.btnSave.Enabled)
+        Assert.True(frm.btnLoad.Enabled)
+        frm.Close()
+    End Sub
+
     ''' <summary>D7: a manual punch for a user's day is stored and comes back in the day's list.</summary>
     <Fact>
     Public Sub ManualPunch_Added()
