@@ -190,6 +190,34 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
+    ''' Renew access from frmUsers (115/2 with the user's RedBr and access level only): the
+    ''' server uploads the user again to the controller (ID 4321 = 225 16 0 0).
+    ''' </summary>
+    <Fact>
+    Public Sub Users_RenewAccess_UploadsTheUserAgain()
+        Dim frm As New frmUsers(0, Nothing, Nothing)
+        frm.Show()
+        Try
+            HardwareFixture.fnWait(Function() False, 1)
+            frm.btnNew.PerformClick()
+            frm.txtName.Text = "Renew HW"
+            frm.txtID.Text = "4321"
+            frm.btnNew.PerformClick()
+            Assert.True(HardwareFixture.fnWait(Function() gdtUsers.Select("Name = 'Renew HW'").Any, 20), String.Join(" | ", fx.listNotices))
+            Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 225 16 0 0", 0))
+            For Each dgvRow As DataGridViewRow In frm.dgvUsers.Rows
+                If dgvRow.Cells(0).Value.ToString = "Renew HW" Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
+            Next
+            HardwareFixture.fnWait(Function() False, 1)
+            Dim intFrom As Integer = fnLines()
+            frm.btnRenewAccess.PerformClick()
+            Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 225 16 0 0", intFrom))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' What the site and task screens refuse before sending: a site name another site has (the
     ''' form closes, nothing sent), a task name another task has (notice, nothing sent); the
     ''' counter box takes digits only.

@@ -29,7 +29,7 @@ Public Class HardwareFixture
         Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
             strOut = Path.GetDirectoryName(strOut)
         Loop
-        subCopyFolder(Path.Combine(strOut, "out", "Ikoni"), Path.Combine(My.Application.Info.DirectoryPath, "Ikoni"))
+        subCopyFolder(Path.Combine(strOut, "out", "Ikoni"), Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Ikoni"))
         ' The server runs once on a machine (single instance, also across network namespaces): a
         ' start while another run's server lives ends at once, and is tried again.
         Dim dateKraj As Date = Now.AddMinutes(15)
@@ -67,8 +67,8 @@ Public Class HardwareFixture
                                    End Sub
         tmrAnswer.Start()
 
-        ' No table cache from an earlier run (its tables may carry the same dates).
-        Dim strCache As String = Path.Combine(My.Application.Info.DirectoryPath, "Servers", "ScreensB")
+        ' No table cache from an earlier run (its tables may carry the same dates) in the client's folder.
+        Dim strCache As String = Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Servers", "ScreensB")
         If Directory.Exists(strCache) Then Directory.Delete(strCache, True)
         ' Connect from the main window's server menu (login, tables, trees).
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
