@@ -62,3 +62,11 @@ INSERT INTO Operators (RedBr, Name, Lozinka, Dozvoli, Style, Shadow, HideDoors, 
 -- The two access levels every part treats as built in: 1 unlimited, 2 no access.
 INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (1, 'Unlimited', '', '');
 INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (2, 'No access', '', '');
+
+-- The standard 26-bit card format (RedBr 1, the format a new reader gets), editable (Fixed 0).
+-- Data: 64 byte values, as frmWiegand reads them: 0 length 26; 1-12 parity location, start,
+-- stop for parities 1-4 (P1 at bit 1 over bits 2-13, P2 at bit 26 over bits 14-25); 13 parity
+-- types, one bit per parity (0 even, 1 odd: P1 even, P2 odd = 2); 14-15 fixed bits from/to (none);
+-- 16-47 bit positions of bit 0..7 of ID low (25-18), ID high (17-10), site low (9-2), site high
+-- (unused); 48-63 mask (all 0).
+INSERT INTO Wiegand (RedBr, Name, Data, Fixed) VALUES (1, 'Wiegand 26', '26,1,2,13,26,14,25,0,0,0,0,0,0,2,0,0,25,24,23,22,21,20,19,18,17,16,15,14,13,12,11,10,9,8,7,6,5,4,3,2,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0', 0);
