@@ -70,3 +70,8 @@ INSERT INTO AccessLevels (RedBr, Name, Tabela, Floors) VALUES (2, 'No access', '
 -- 16-47 bit positions of bit 0..7 of ID low (25-18), ID high (17-10), site low (9-2), site high
 -- (unused); 48-63 mask (all 0).
 INSERT INTO Wiegand (RedBr, Name, Data, Fixed) VALUES (1, 'Wiegand 26', '26,1,2,13,26,14,25,0,0,0,0,0,0,2,0,0,25,24,23,22,21,20,19,18,17,16,15,14,13,12,11,10,9,8,7,6,5,4,3,2,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0', 0);
+
+-- The two readers every part treats as built in (the screens list only readers above 2): the
+-- readers of manual punches, 1 in and 2 out.
+INSERT INTO Readers (RedBr, Name) VALUES (1, 'Manual punch in');
+INSERT INTO Readers (RedBr, Name) VALUES (2, 'Manual punch out');

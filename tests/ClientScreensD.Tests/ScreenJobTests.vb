@@ -409,12 +409,6 @@ Public Class ScreenJobTests
     <Fact>
     Public Sub ManualPunch_Added()
         Dim intUser As Integer = fnUser()
-        ' Punches are made on readers 1 (in) and 2 (out), which the blank database does not hold.
-        For Each intReader In {1, 2}
-            Dim rowReader As DataRow = gdtReaders.NewRow
-            rowReader("RedBr") = intReader : rowReader("Name") = "Manual " & intReader.ToString
-            gdtReaders.Rows.Add(rowReader)
-        Next
         Dim frm As frmManualPunch = AlveZo.My.MyProject.Forms.frmManualPunch
         frm.Show()
         frm.cboxUsers.SelectedItem = "Ana"

@@ -41,7 +41,7 @@ Public Class HardwareServer
                 "INSERT INTO Portals (RedBr, Name, Network, Com, IP, Port, ResponseTime) VALUES (1, 'Portal 1', 1, '', '127.0.0.1', 47101, 300), (2, 'Portal 2', 1, '', '127.0.0.1', 47102, 300);" &
                 "INSERT INTO Controllers (RedBr, Serial, Name, Portal, Pool, Type, Site, GlobalFire) VALUES (1, 100101001, 'Controller 1', 1, 1, 1, 1, 1), (2, 100101002, 'Controller 2', 2, 1, 1, 1, 0);" &
                 "INSERT INTO Doors (RedBr, Name, Controller, Door, LockTime) VALUES (1, 'Front door', 1, 1, 5);" &
-                "INSERT INTO Readers (RedBr, Serial, Name, Door, Controller, Reader) VALUES (1, '1', 'Front reader', 1, 1, 1);" &
+                "INSERT OR REPLACE INTO Readers (RedBr, Serial, Name, Door, Controller, Reader) VALUES (1, '1', 'Front reader', 1, 1, 1);" &
                 "INSERT INTO FI (RedBr, Name, Controller, FI) VALUES (1, 'Button', 1, 1);" &
                 "INSERT INTO FO (RedBr, Name, Controller, FO) VALUES (1, 'Siren', 1, 1);" &
                 "INSERT INTO Users (RedBr, Name, AccessLevel, Start, Stop, ID) VALUES (1, 'Ana Test', 1, '2020-01-01 00:00:00', '2030-01-01 00:00:00', 12345), (2, 'Bo Test', 1, '2020-01-01 00:00:00', '2030-01-01 00:00:00', 777);" &
