@@ -363,7 +363,7 @@ Partial Public Class frmKomunikacija
                         dtNastani.Rows.Add(rowPunch)
                         Dim strNastan As String = rowPunch("Nastan").ToString()
                         Dim strCitac As String = rowPunch("Citac").ToString()
-                        modFunkcii.subDatabaseUpdateNastaniManual(dtNastani, modDatabase.gaccdaNastaniManual, modDatabase.gsqldaNastaniManual)
+                        modFunkcii.subDatabaseUpdate(dtNastani, modDatabase.gaccdaNastaniManual, modDatabase.gsqldaNastaniManual)
                         modFunkcii.subWriteSistemEvent(intUser, 83001, modVarijabli.glistClients(intClientNowLoop).Operrator, datePunch.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & ", " & strNastan & ", " & strCitac, modVarijabli.glistClients(intClientNowLoop).OperatorName)
                     Case 22
                         ' Rows.Find needs a primary key, and this table is filled without one.

@@ -420,11 +420,10 @@ Public Class ScreenJobTests
         frm.cboxEvent.SelectedIndex = 0
         frm.btnAdd.PerformClick()
         Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
-        Assert.Equal(1, Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser & " AND Vreme = '" & Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss") & "'", s.Server.MonthFile).Count)
-        Assert.True(1 = frm.dgvEvents.Rows.Count, Logged())
-
-        frm.btnGetEvents.PerformClick()
-        Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
+        Dim lstRedBr = Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser & " AND Vreme = '" & Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss") & "'", s.Server.MonthFile)
+        Assert.Single(lstRedBr)
+        ' the new punch comes back with its RedBr, so it can be deleted at once
+        Assert.True(lstRedBr(0) = CStr(frm.dgvEvents(0, 0).Value) AndAlso frm.btnAdd.Enabled, Logged())
         Dim tmr As Timer = fnAnswerYes()
         GetType(frmManualPunch).GetMethod("dgvEvents_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.dgvEvents, New DataGridViewCellEventArgs(4, 0)})
         tmr.Stop()
