@@ -133,10 +133,17 @@ Partial Module modFunkcii
             Select Case gstrDBType
                 Case "Access"
                     Dim blnImaNovi As Boolean = Not IsNothing(dtTabela.GetChanges(DataRowState.Added))
+                    Dim arrNovi() As DataRow = dtTabela.Select("", "", DataViewRowState.Added)
                     accda.Update(dtTabela)
                     If blnImaNovi Then
-                        dtTabela.Clear()
-                        accda.Fill(dtTabela)
+                        ' samo novite redovi se citaat povtorno (so nivniot RedBr); ostanatite gi zadrzuvaat runtime kolonite
+                        If dtTabela.PrimaryKey.Length = 0 Then arrNovi = dtTabela.Select()
+                        For Each dr As DataRow In arrNovi : dtTabela.Rows.Remove(dr) : Next
+                        Dim dtProcitani As DataTable = dtTabela.Clone
+                        accda.Fill(dtProcitani)
+                        For Each dr As DataRow In dtProcitani.Rows
+                            If dtTabela.PrimaryKey.Length = 0 OrElse IsNothing(dtTabela.Rows.Find(dtProcitani.PrimaryKey.Select(Function(c) dr(c)).ToArray)) Then dtTabela.ImportRow(dr)
+                        Next
                     End If
                 Case Else
                     sqlda.Update(dtTabela)
