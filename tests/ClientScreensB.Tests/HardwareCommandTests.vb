@@ -46,12 +46,6 @@ Public Class HardwareCommandTests
         GetType(frmMain).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmM, {tsmi, EventArgs.Empty})
     End Sub
 
-    Private Function fnLines() As Integer
-        SyncLock fx.listStandInLines
-            Return fx.listStandInLines.Count
-        End SyncLock
-    End Function
-
     ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
     ''' (3/12-14, 6/15-17, 6/102-103): the controller gets each command for door/output 1.
@@ -60,14 +54,14 @@ Public Class HardwareCommandTests
     Public Sub DoorAndOutputCommands_FromTree()
         fnSelect(gdtDoors, "Door")
         For Each job In {({"tmsiDoorItemOpen_Click", "tsmiDoorItemOpen", "50"}), ({"tsmiDoorItemLock_Click", "tsmiDoorItemLock", "51"}), ({"tsmiDoorItemUnlock_Click", "tsmiDoorItemUnlock", "52"})}
-            Dim intFrom As Integer = fnLines()
+            Dim intFrom As Integer = fx.fnLines()
             subMenu(job(0), job(1))
             Assert.NotNull(fx.fnStandInGot("100101001 command " & job(2) & " data 1 answer 255", intFrom))
         Next
         fnSelect(gdtFO, "FO")
         For Each job In {({"tsmiFreeOutputActivate_Click", "tsmiFreeOutputActivate", "60"}), ({"tsmiFreeOutputEnable_Click", "tsmiFreeOutputEnable", "62"}), ({"tsmiFreeOutputDisable_Click", "tsmiFreeOutputDisable", "61"}),
                          ({"tsmiOutputON_Click", "tsmiOutputON", "64"}), ({"tsmiOutputOFF_Click", "tsmiOutputOFF", "65"})}
-            Dim intFrom As Integer = fnLines()
+            Dim intFrom As Integer = fx.fnLines()
             subMenu(job(0), job(1))
             Assert.NotNull(fx.fnStandInGot("100101001 command " & job(2) & " data 1 answer 255", intFrom))
         Next
@@ -84,14 +78,14 @@ Public Class HardwareCommandTests
     <Fact>
     Public Sub ControllerCommands_TimeAndCounter()
         HardwareFixture.fnSelectNode("Kontroler HW")
-        Dim intFrom As Integer = fnLines()
+        Dim intFrom As Integer = fx.fnLines()
         subMenu("tsmiControllerSetTime_Click", "tsmiControllerSetTime")
         Assert.NotNull(fx.fnStandInGot("100101001 command 90 data " & Now.Day.ToString, intFrom))
 
         subMenu("tsmiSetCounter_Click", "tsmiSetCounter")
         Dim frmC As frmSetCounter = Application.OpenForms.OfType(Of frmSetCounter).Single
         frmC.txtCounter.Text = "512"
-        intFrom = fnLines()
+        intFrom = fx.fnLines()
         frmC.btnSetCounter.PerformClick()
         Assert.NotNull(fx.fnStandInGot("100101001 command 78 data 0 2 answer 255", intFrom))
         frmC.Close()
@@ -209,7 +203,7 @@ Public Class HardwareCommandTests
                 If dgvRow.Cells(0).Value.ToString = "Renew HW" Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
             Next
             HardwareFixture.fnWait(Function() False, 1)
-            Dim intFrom As Integer = fnLines()
+            Dim intFrom As Integer = fx.fnLines()
             frm.btnRenewAccess.PerformClick()
             Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 225 16 0 0", intFrom))
         Finally

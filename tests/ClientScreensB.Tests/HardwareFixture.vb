@@ -103,6 +103,13 @@ Public Class HardwareFixture
         listStandIns.Add(proc)
     End Sub
 
+    ''' <summary>How many command lines the stand-in has printed so far (the intFrom of fnStandInGot).</summary>
+    Friend Function fnLines() As Integer
+        SyncLock listStandInLines
+            Return listStandInLines.Count
+        End SyncLock
+    End Function
+
     ''' <summary>Pumps the client until the stand-in got a command line starting with strStart (after line intFrom); returns it.</summary>
     Friend Function fnStandInGot(ByVal strStart As String, ByVal intFrom As Integer, Optional ByVal intSeconds As Integer = 30) As String
         Dim strLine As String = Nothing

@@ -17,12 +17,6 @@ Public Class ReaderJobsTests
         intController = CInt(gdtControlers.Select("Name = 'Kontroler HW'")(0)("RedBr"))
     End Sub
 
-    Private Function fnLines() As Integer
-        SyncLock fx.listStandInLines
-            Return fx.listStandInLines.Count
-        End SyncLock
-    End Function
-
     ''' <summary>
     ''' Delete expired users from all readers (main menu, 4/56): a biometric reader the stand-in
     ''' cannot be is needed for any to qualify, so the request goes with none and is answered as sent.
@@ -46,7 +40,7 @@ Public Class ReaderJobsTests
         Dim arrFile(16 + 64 - 1) As Byte
         arrFile(4) = 5
         GetType(frmFirmwareUpdate).GetField("byteQ", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frmF, arrFile)
-        Dim intFrom As Integer = fnLines()
+        Dim intFrom As Integer = fx.fnLines()
         frmF.btnUpload.PerformClick()
         Assert.False(frmF.Visible)
         Assert.NotNull(fx.fnStandInGot("100101001 command 100", intFrom))
