@@ -37,7 +37,10 @@ passed=0; failed=0
 for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)
   # The verdict is read from the results file: Mono's WinForms can crash in a finalizer as the runner exits.
-  timeout 1200 "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || true
+  # Each run in a session of its own: what it started and left behind (a server, a stand-in) ends with it.
+  sid=$(mktemp)
+  setsid -w bash -c 'echo $$ > "$0"; exec timeout 1200 "$@"' "$sid" "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || true
+  pkill -KILL -s "$(cat "$sid")" || true; rm -f "$sid"
   # A run that hung and was ended leaves no results: it counts as one failure.
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))
