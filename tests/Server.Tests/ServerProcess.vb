@@ -13,7 +13,8 @@ Public Class ServerProcess
     Public ReadOnly Folder As String
     Public ReadOnly Proc As Process
 
-    Public Sub New()
+    ''' <param name="strSistemSql">run on the copied NSistem before the start (e.g. a Sistem setting)</param>
+    Public Sub New(Optional ByVal strSistemSql As String = Nothing)
         Dim strOut As String = Path.GetDirectoryName(GetType(ServerProcess).Assembly.Location)
         Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
             strOut = Path.GetDirectoryName(strOut)
@@ -27,6 +28,7 @@ Public Class ServerProcess
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Path.Combine(Folder, "Database", Path.GetFileName(strFile)))
         Next
+        If strSistemSql IsNot Nothing Then Query(Path.Combine(Folder, "Database", "NSistem.accdb"), strSistemSql)
         ' the ports are fixed: wait while another server (another run) still holds them
         Dim dateSlobodno As Date = Now.AddSeconds(180)
         While PortInUse() AndAlso Now < dateSlobodno
