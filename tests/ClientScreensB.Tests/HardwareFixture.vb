@@ -35,7 +35,8 @@ Public Class HardwareFixture
         Dim dateKraj As Date = Now.AddMinutes(15)
         Do
             Try
-                Server = New ServerProcess
+                ' portal discovery (UDP "AYT??") goes to this machine, where the controller stand-in answers
+                Server = New ServerProcess("INSERT INTO Sistem (Parameter, Value1) VALUES ('PortalDiscoveryAddress', '127.0.0.1')")
                 Exit Do
             Catch ex As Exception When Now < dateKraj
                 Threading.Thread.Sleep(5000)
