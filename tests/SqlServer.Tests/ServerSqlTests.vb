@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports System.Net.Sockets
 Imports Mono.Data.Sqlite
 Imports Xunit
@@ -102,19 +103,25 @@ Public Class ServerSqlTests
         Return CType(CallFriend(Nothing, mtipFunkcii, "fnDecrypt", arr, arrKluc), Byte())
     End Function
 
+    ''' <summary>Admin's login on cl; the server's answer (0/10, session key, large-data port).</summary>
+    Private Function fnLogin(cl As TcpClient) As Byte()
+        cl.ReceiveTimeout = 20000
+        Dim lstLogin As New List(Of Byte) From {0, 28}
+        For Each strX In {"Admin", "admin", "SQLTEST"}
+            lstLogin.Add(CByte(strX.Length)) : lstLogin.AddRange(Text.Encoding.UTF8.GetBytes(strX))
+        Next
+        lstLogin.AddRange({1, 0, 0, 0})
+        Dim arrF = fnFrame(lstLogin, marrKluc)
+        cl.GetStream.Write(arrF, 0, arrF.Length)
+        Dim arrOdg = fnReceive(cl, marrKluc)
+        Assert.Equal(10, arrOdg(1))
+        Return arrOdg
+    End Function
+
     <Fact>
     Public Sub ConfigurationChange_AndTACalculation_AreStoredInTheSqlDatabase()
         Using cl As New TcpClient("127.0.0.1", 54321)
-            cl.ReceiveTimeout = 20000
-            Dim lstLogin As New List(Of Byte) From {0, 28}
-            For Each strX In {"Admin", "admin", "SQLTEST"}
-                lstLogin.Add(CByte(strX.Length)) : lstLogin.AddRange(Text.Encoding.UTF8.GetBytes(strX))
-            Next
-            lstLogin.AddRange({1, 0, 0, 0})
-            Dim arrF = fnFrame(lstLogin, marrKluc)
-            cl.GetStream.Write(arrF, 0, arrF.Length)
-            Dim arrOdg = fnReceive(cl, marrKluc)
-            Assert.Equal(10, arrOdg(1))
+            Dim arrOdg = fnLogin(cl)
             Dim arrSesija = arrOdg.Skip(2).Take(16).ToArray
             Using clGolemi As New TcpClient("127.0.0.1", BitConverter.ToInt32(arrOdg, 18))
                 Dim fnSend = Sub(lst As List(Of Byte))
@@ -167,6 +174,81 @@ Public Class ServerSqlTests
         Loop
         Assert.Equal({"100"}, srv.Sql.Query("NSistem", "SELECT LastChange FROM UsersShadow"))
         Assert.Equal({"123456"}, srv.Sql.Query("NSistem", "SELECT ID FROM Users WHERE Name = 'Shadow user'"))
+    End Sub
+
+    ''' <summary>
+    ''' Job Q1/C26 from the client (AlveZo) beside the SQL-mode server: the backup screen writes the
+    ''' .bak through the stand-in; the delete-events screen (system log and shrink ticked) sends
+    ''' 21/136 and the server deletes the old events and shrinks, answering 21/138, 139, 140.
+    ''' </summary>
+    <Fact>
+    Public Sub ClientBackup_AndDeleteEventsWithShrink_RunOnTheSqlDatabase()
+        Dim asmKlient = GetType(AlveZo.frmBackupDatabase).Assembly
+        Dim tipVar = asmKlient.GetType("AlveZo.modVarijabli"), tipMy = asmKlient.GetType("AlveZo.My.MyProject")
+        ' the client's start as AlveZo.exe: its folder (the tests' bin) holds the install's Database\NSistem.accdb
+        Dim objApp = tipMy.GetProperty("Application", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim t As Type = objApp.GetType
+        Do While t IsNot Nothing
+            For Each f In t.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly).Where(Function(x) x.FieldType Is GetType(ApplicationServices.AssemblyInfo))
+                f.SetValue(objApp, New ApplicationServices.AssemblyInfo(asmKlient))
+            Next
+            t = t.BaseType
+        Loop
+        For Each strM In {"CreateLiveEventsTable", "LoadEventsFromResources", "LoadIcons"}
+            CallFriend(objApp, objApp.GetType, strM)
+        Next
+        Dim strDb = Path.Combine(Path.GetDirectoryName(asmKlient.Location), "Database")
+        Directory.CreateDirectory(strDb)
+        File.Copy(Path.Combine(srv.Folder, "Database", "NSistem.accdb"), Path.Combine(strDb, "NSistem.accdb"), True)
+        SetField(Nothing, tipVar, "gstrDBType", "SQL")
+        Try
+            Using frm As New AlveZo.frmBackupDatabase
+                frm.Show()
+                CType(frm.Controls.Find("btnBackup", True)(0), Button).PerformClick()
+            End Using
+            Dim strBak = Directory.GetFiles(strDb, "MELNEZO SQL Backup *.bak").Single
+            Using con As New SqliteConnection("Data Source=" & strBak), cmd As New SqliteCommand("SELECT Name FROM Operators", con)
+                con.Open()
+                Assert.Equal("Admin", cmd.ExecuteScalar())
+            End Using
+
+            srv.Sql.Query("NSistem", "INSERT INTO Nastani (Vreme, Nastan, Korisnik) VALUES ('2020-01-15 10:00:00', 1, 99)")
+            srv.Sql.Query("NSistem", "INSERT INTO SystemEvents (Vreme, Event, Detail1) VALUES ('2020-01-15 10:00:00', 1, 'old')")
+            Using cl As New TcpClient("127.0.0.1", 54321)
+                Dim arrOdg = fnLogin(cl)
+                Dim clGolemi As New TcpClient("127.0.0.1", BitConverter.ToInt32(arrOdg, 18))
+                Array.Copy(arrOdg, 2, CType(FieldOf(Nothing, tipVar, "AESKey"), Byte()), 0, 16)
+                Dim objForms = tipMy.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+                SetField(objForms.GetType.GetProperty("frmKomunikacija").GetValue(objForms), asmKlient.GetType("AlveZo.frmKomunikacija"), "streamEvents", cl.GetStream)
+                ' the operator presses Yes on both warnings
+                Dim tmr As New Timer With {.Interval = 200}
+                AddHandler tmr.Tick, Sub()
+                                         For Each frmN In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "frmNotification").ToList
+                                             CType(frmN.Controls.Find("btnYes", True)(0), Button).PerformClick()
+                                         Next
+                                     End Sub
+                tmr.Start()
+                Using frm As New AlveZo.frmDeleteEvents
+                    frm.Show()
+                    For Each strC In {"CheckDeleteSystemLog", "CheckShrinkDatabase"}
+                        CType(frm.Controls.Find(strC, True)(0), CheckBox).Checked = True
+                    Next
+                    CType(frm.Controls.Find("btnDeleteEvents", True)(0), Button).PerformClick()
+                End Using
+                tmr.Dispose()
+                Dim lstOdg As New List(Of Byte)
+                Do Until lstOdg.Contains(140)
+                    Dim arr = fnReceive(cl, CType(FieldOf(Nothing, tipVar, "AESKey"), Byte()))
+                    If arr(0) = 21 Then lstOdg.Add(arr(1))
+                Loop
+                clGolemi.Close()
+                Assert.Equal({138, 139, 140}, lstOdg.Select(Function(b) CInt(b)))
+            End Using
+            Assert.Empty(srv.Sql.Query("NSistem", "SELECT Korisnik FROM Nastani WHERE Korisnik = 99"))
+            Assert.Empty(srv.Sql.Query("NSistem", "SELECT Detail1 FROM SystemEvents WHERE Detail1 = 'old'"))
+        Finally
+            Directory.Delete(strDb, True)
+        End Try
     End Sub
 
 End Class
