@@ -54,4 +54,26 @@ Public Class WebReportSqlTests
         End Using
     End Sub
 
+    ''' <summary>Job Q1/W1-W2: the hosted web report, its Sistem saying SQL, logs the operator in and shows an access report read from the SQL database.</summary>
+    <Fact>
+    Public Sub HostedWebReport_SqlMode_LogsInAndShowsAReport()
+        Using sql As New StandIn, site As New WebReportSite
+            For Each strSql In {"INSERT INTO Department (RedBr, Name) VALUES (1, 'Office')", "INSERT INTO Users (RedBr, Name, Department, Workgroup) VALUES (1, 'Ana Petrova', 1, 1)",
+                                "INSERT INTO Readers (RedBr, Name, AreaEnter, AreaExit) VALUES (3, 'Main entrance', 1, 0)", "INSERT INTO Doors (RedBr, Name) VALUES (1, 'Front door')", "INSERT INTO Areas (RedBr, Name) VALUES (1, 'Building')",
+                                "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES ('" & Now.ToString("yyyy-MM-dd") & " 07:55:00', 30, 1, 3, 1001, 1234, 1)"}
+                sql.Query("NSistem", strSql)
+            Next
+            site.subExecute("NSistem.accdb", "UPDATE Sistem SET Value1 = 'SQL' WHERE Parameter = 'DBType'", "UPDATE Sistem SET Value1 = '" & sql.Port & "' WHERE Parameter = 'SQLServerPort'")
+            Dim browser As New Browser(site)
+            browser.fnLogin("Admin", "admin")
+            Assert.Equal("/UserEvents.aspx", browser.strUrl)
+            Dim strDan As String = Now.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture)
+            Dim strPage As String = browser.fnPost("UserEvents.aspx", "ddlLanguage=1", "listUsers=1", "listDepartment=1", "tabBasic=0", "TabContainer1=0", "tcTAFilter=0", "ddlReaders=3", "ddlDoors=1", "ddlAreas=1",
+                                                   "txtCalendarFrom=" & strDan, "txtCalendarTo=" & strDan, "txtFromHour=00:00", "txtToHour=23:59", "__EVENTTARGET=lbAccessBasicFilter")
+            Assert.True(browser.strUrl = "/Report.aspx", strPage)
+            Assert.Contains("Single user report: Ana Petrova", strPage)
+            Assert.Contains("07:55", strPage)
+        End Using
+    End Sub
+
 End Class
