@@ -82,3 +82,6 @@ CREATE TABLE [UsersShadow] (
 );
 INSERT INTO [UsersShadow] SELECT * FROM [UsersShadowAccess];
 DROP TABLE [UsersShadowAccess];
+
+-- The SQL database's Sistem says SQL: clients take the mode from its DBType row (table 14).
+UPDATE [Sistem] SET [Value1] = 'SQL' WHERE [Parameter] = 'DBType';
