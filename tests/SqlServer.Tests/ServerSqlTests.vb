@@ -200,24 +200,30 @@ Public Class ServerSqlTests
         Dim strDb = Path.Combine(Path.GetDirectoryName(asmKlient.Location), "Database")
         Directory.CreateDirectory(strDb)
         File.Copy(Path.Combine(srv.Folder, "Database", "NSistem.accdb"), Path.Combine(strDb, "NSistem.accdb"), True)
-        SetField(Nothing, tipVar, "gstrDBType", "SQL")
+        srv.Sql.Query("NSistem", "INSERT INTO Nastani (Vreme, Nastan, Korisnik) VALUES ('2020-01-15 10:00:00', 1, 99)")
+        srv.Sql.Query("NSistem", "INSERT INTO SystemEvents (Vreme, Event, Detail1) VALUES ('2020-01-15 10:00:00', 1, 'old')")
         Try
-            Using frm As New AlveZo.frmBackupDatabase
-                frm.Show()
-                CType(frm.Controls.Find("btnBackup", True)(0), Button).PerformClick()
-            End Using
-            Dim strBak = Directory.GetFiles(strDb, "MELNEZO SQL Backup *.bak").Single
-            Using con As New SqliteConnection("Data Source=" & strBak), cmd As New SqliteCommand("SELECT Name FROM Operators", con)
-                con.Open()
-                Assert.Equal("Admin", cmd.ExecuteScalar())
-            End Using
-
-            srv.Sql.Query("NSistem", "INSERT INTO Nastani (Vreme, Nastan, Korisnik) VALUES ('2020-01-15 10:00:00', 1, 99)")
-            srv.Sql.Query("NSistem", "INSERT INTO SystemEvents (Vreme, Event, Detail1) VALUES ('2020-01-15 10:00:00', 1, 'old')")
             Using cl As New TcpClient("127.0.0.1", 54321)
-                Dim arrOdg = fnLogin(cl)
+                Dim arrOdg = fnLogin(cl), arrKluc = arrOdg.Skip(2).Take(16).ToArray
                 Dim clGolemi As New TcpClient("127.0.0.1", BitConverter.ToInt32(arrOdg, 18))
-                Array.Copy(arrOdg, 2, CType(FieldOf(Nothing, tipVar, "AESKey"), Byte()), 0, 16)
+                Array.Copy(arrKluc, CType(FieldOf(Nothing, tipVar, "AESKey"), Byte()), 16)
+                ' at login the client takes Sistem (20/14) and its DBType row (frmMain.subDisplayClient)
+                Dim arrF = fnFrame(New List(Of Byte) From {20, 14, 0, 0, 0, 0, 0, 0, 0, 0}, arrKluc)
+                cl.GetStream.Write(arrF, 0, arrF.Length)
+                Dim arrT = fnReceive(clGolemi, arrKluc)
+                Dim dtSistem = CType(CallFriend(Nothing, asmKlient.GetType("AlveZo.modFunkcii"), "fnDeSerializeAndDeCompressDATATABLE", arrT.Skip(6).Take(BitConverter.ToInt32(arrT, 2)).ToArray), DataTable)
+                SetField(Nothing, tipVar, "gstrDBType", dtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString())
+
+                Using frm As New AlveZo.frmBackupDatabase
+                    frm.Show()
+                    CType(frm.Controls.Find("btnBackup", True)(0), Button).PerformClick()
+                End Using
+                Dim strBak = Directory.GetFiles(strDb, "MELNEZO SQL Backup *.bak").Single
+                Using con As New SqliteConnection("Data Source=" & strBak), cmd As New SqliteCommand("SELECT Name FROM Operators", con)
+                    con.Open()
+                    Assert.Equal("Admin", cmd.ExecuteScalar())
+                End Using
+
                 Dim objForms = tipMy.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
                 SetField(objForms.GetType.GetProperty("frmKomunikacija").GetValue(objForms), asmKlient.GetType("AlveZo.frmKomunikacija"), "streamEvents", cl.GetStream)
                 ' the operator presses Yes on both warnings
@@ -238,7 +244,7 @@ Public Class ServerSqlTests
                 tmr.Dispose()
                 Dim lstOdg As New List(Of Byte)
                 Do Until lstOdg.Contains(140)
-                    Dim arr = fnReceive(cl, CType(FieldOf(Nothing, tipVar, "AESKey"), Byte()))
+                    Dim arr = fnReceive(cl, arrKluc)
                     If arr(0) = 21 Then lstOdg.Add(arr(1))
                 Loop
                 clGolemi.Close()
