@@ -13,8 +13,13 @@ Public Class ServerProcess
     Public ReadOnly Folder As String
     Public ReadOnly Proc As Process
 
+    ' a class fixture needs one public constructor without arguments
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
     ''' <param name="strSistemSql">run on the copied NSistem before the start (e.g. a Sistem setting)</param>
-    Public Sub New(Optional ByVal strSistemSql As String = Nothing)
+    Friend Sub New(ByVal strSistemSql As String)
         Dim strOut As String = Path.GetDirectoryName(GetType(ServerProcess).Assembly.Location)
         Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
             strOut = Path.GetDirectoryName(strOut)
