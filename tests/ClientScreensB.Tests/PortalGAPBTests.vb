@@ -25,6 +25,36 @@ Public Class PortalGAPBTests
     End Sub
 
     ''' <summary>
+    ''' Online setup of a found portal: "..." in the search window (1/46) opens frmSetupPortalOnline with
+    ''' the settings the server read from the portal's setup port; a web port changed there and sent
+    ''' (1/47) is stored by the portal and read back the next time.
+    ''' </summary>
+    <Fact>
+    Public Sub PortalSetupOnline_WrittenAndReadBack()
+        Dim intFrom As Integer = fx.fnLines
+        fx.subStartStandIn("47209=100101009")
+        fx.fnStandInGot("portal 127.0.0.1:47209", intFrom)
+        HardwareCommandTests.subMenu("tsmiSearchPortals_Click", "tsmiSearchPortals")
+        Dim frmS As frmSearchPortals = AlveZo.My.MyProject.Forms.frmSearchPortals
+        Dim fnSetup = Function() As frmSetupPortalOnline
+                          frmS.btnSearch.PerformClick()
+                          Assert.True(HardwareFixture.fnWait(Function() frmS.dgvIP.Rows.Count > 0 AndAlso frmS.btnSearch.Enabled, 40), String.Join(" | ", fx.listStandInLines))
+                          frmS.dgvIP.CurrentCell = frmS.dgvIP(5, 0)
+                          GetType(frmSearchPortals).GetMethod("dgvIP_CellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmS, {frmS.dgvIP, New DataGridViewCellEventArgs(5, 0)})
+                          Assert.True(HardwareFixture.fnWait(Function() Application.OpenForms.OfType(Of frmSetupPortalOnline).Any, 20), String.Join(" | ", fx.listNotices))
+                          Return Application.OpenForms.OfType(Of frmSetupPortalOnline).Single
+                      End Function
+        Dim frmP As frmSetupPortalOnline = fnSetup()
+        Assert.Equal("127.0.0.1 8000", String.Join(".", frmP.txtIP1.Text, frmP.txtIP2.Text, frmP.txtIP3.Text, frmP.txtIP4.Text) & " " & frmP.txtSetupPort.Text)
+        frmP.txtWebPort.Text = "8081"
+        frmP.btnSetup.PerformClick()
+        Assert.True(HardwareFixture.fnWait(Function() gdtLiveEvents.Select("colEvent LIKE '%" & AlveZo.My.Resources.SetupOK & "'").Any, 20))
+        Assert.Equal("8081", fnSetup().txtWebPort.Text)
+        Application.OpenForms.OfType(Of frmSetupPortalOnline).Single.Close()
+        frmS.Close()
+    End Sub
+
+    ''' <summary>
     ''' A GAPB group of two controllers made in frmGAPB (opened directly: the Free mode hides its
     ''' tree node) is stored by the server and comes back into gdtGAPB.
     ''' </summary>
