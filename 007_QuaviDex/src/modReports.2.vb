@@ -91,9 +91,9 @@ Partial Module modReports
             strTAEvent = ""
             gstrRepFilter = My.Resources.ResourceManager.GetString("repEvent" & Jazik) & ": "
             For Each strTAEvents_t As String In strTAEvents_tmp
-                ' Split of an empty string returns one empty element, so empty entries are skipped
-                ' rather than turned into ids.
-                If strTAEvents_t <> "" Then
+                ' An empty list comes back from fnSafeIdList as "NULL", which is skipped rather
+                ' than turned into an id.
+                If strTAEvents_t <> "NULL" Then
                     If strTAEvent.Length = 0 Then
                         ' The IN list is opened by the first real id and closed below only if one
                         ' was added. With ids 3 and 5 this gives " AND Nastani.TAEvent IN (3, 5)".

@@ -85,7 +85,7 @@ Partial Module modReports
         ' The day-code filter applies only when details are shown. It starts the WHERE clause or
         ' is joined to the user filter with AND.
         If blnShowDetails Then
-            If strCriteria5.Length > 0 Then
+            If strCriteria5 <> "NULL" Then
                 If strSelect.Length = 0 Then
                     strSelect = " WHERE Raboteno.Den IN (" & strCriteria5 & ")"
                 Else

@@ -15,8 +15,8 @@ Partial Module modReports
             Dim eventFilter As Boolean = CBool(allData(1))
             Dim timeFilter As Boolean = CBool(allData(2))
             Dim allUsers As String = allData(3)
-            ' Event ids are reduced to whole numbers before splitting. An empty field gives one
-            ' empty element, which the loop skips.
+            ' Event ids are reduced to whole numbers before splitting. An empty field gives
+            ' "NULL", which the loop skips.
             Dim allEvents As String() = Split(fnSafeIdList(allData(7)), ",")
             ' ParseExact with the invariant culture accepts a one- or two-digit month and day and
             ' a 24-hour time. Any other layout throws, and the caller gets Nothing.
@@ -62,7 +62,7 @@ Partial Module modReports
             If eventFilter = True Then
                 Deps = ""
                 For Each strEvent As String In allEvents
-                    If Not strEvent = "" Then
+                    If Not strEvent = "NULL" Then
                         If Deps.Length = 0 Then
                             Deps = " AND Nastani.TAEvent IN (" & strEvent
                         Else
@@ -156,7 +156,7 @@ Partial Module modReports
             If eventFilter = True Then
                 Deps = ""
                 For Each strEvent As String In allEvents
-                    If Not strEvent = "" Then
+                    If Not strEvent = "NULL" Then
                         If Deps.Length = 0 Then
                             Deps = " AND Nastani.TAEvent IN (" & strEvent
                         Else

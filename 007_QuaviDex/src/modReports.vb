@@ -450,7 +450,7 @@ Partial Module modReports
             strEventFilter = ""
             gstrRepFilter = My.Resources.ResourceManager.GetString("repEvent" & Jazik) & ": "
             For Each strTAEvent In arrTAEvents
-                If strTAEvent <> "" Then
+                If strTAEvent <> "NULL" Then
                     If strEventFilter.Length = 0 Then
                         strEventFilter = " AND Nastani.TAEvent IN (" & strTAEvent
                         ' Under On Error Resume Next, an event ID missing from gdtTAEvents makes
