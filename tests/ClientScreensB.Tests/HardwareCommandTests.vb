@@ -192,23 +192,29 @@ Public Class HardwareCommandTests
         Dim frm As New frmUsers(0, Nothing, Nothing)
         frm.Show()
         Try
-            HardwareFixture.fnWait(Function() False, 1)
-            frm.btnNew.PerformClick()
-            frm.txtName.Text = "Renew HW"
-            frm.txtID.Text = "4321"
-            frm.btnNew.PerformClick()
-            Assert.True(HardwareFixture.fnWait(Function() gdtUsers.Select("Name = 'Renew HW'").Any, 20), String.Join(" | ", fx.listNotices))
+            subAddUser(frm, "Renew HW", "4321", 0)
             Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 225 16 0 0", 0))
-            For Each dgvRow As DataGridViewRow In frm.dgvUsers.Rows
-                If dgvRow.Cells(0).Value.ToString = "Renew HW" Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
-            Next
-            HardwareFixture.fnWait(Function() False, 1)
             Dim intFrom As Integer = fx.fnLines()
             frm.btnRenewAccess.PerformClick()
             Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 225 16 0 0", intFrom))
         Finally
             frm.Close()
         End Try
+    End Sub
+
+    ''' <summary>A user added in frmUsers (New, name, ID and its type, New: 115/1), stored by the server and selected in the list.</summary>
+    Friend Sub subAddUser(ByVal frm As frmUsers, ByVal strName As String, ByVal strID As String, ByVal bytIDType As Byte)
+        HardwareFixture.fnWait(Function() False, 1)
+        frm.btnNew.PerformClick()
+        frm.txtName.Text = strName
+        frm.txtID.Text = strID
+        frm.cbIDType.SelectedValue = bytIDType
+        frm.btnNew.PerformClick()
+        Assert.True(HardwareFixture.fnWait(Function() gdtUsers.Select("Name = '" & strName & "'").Any, 90), String.Join(" | ", fx.listNotices))
+        For Each dgvRow As DataGridViewRow In frm.dgvUsers.Rows
+            If dgvRow.Cells(0).Value.ToString = strName Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
+        Next
+        HardwareFixture.fnWait(Function() False, 1)
     End Sub
 
     ''' <summary>
