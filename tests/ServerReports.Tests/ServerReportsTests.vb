@@ -84,8 +84,8 @@ Public Class ServerReportsTests
             Assert.Equal({"20"}, srv.Rows("2025 03", "SELECT LateMark FROM MasterDetails WHERE Korisnik = 1 AND Datum = '2025-03-04 00:00:00'"))
             ' each punch marked: shift start, shift end, exit, overtime end
             Assert.Equal({"1001", "1002", "1001", "1002", "1001", "1004", "1001", "1015", "0"}, srv.Rows("2025 03", "SELECT TAEvent FROM Nastani WHERE Korisnik = 1 ORDER BY RedBr"))
-            ' the short T&A report reads the result back for the client (by days, none picked: every day)
-            Dim dt = Report(cl, 33, "User|True|False|1|||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
+            ' the short T&A report reads the result back for the client
+            Dim dt = Report(cl, 33, "User|False|False|1|||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
             Dim rowAna = dt.Select("Korisnik = 1").Single
             Assert.Equal({1780, 15, 20, 120, 90, 1}, {"Worked", "Early", "Late", "Missing", "Overtime", "Vacation"}.Select(Function(k) CInt(rowAna(k))))
         End Using
