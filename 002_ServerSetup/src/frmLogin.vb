@@ -45,7 +45,7 @@ Public Class frmLogin
         ActiveControl = listOperator
     End Sub
 
-    Private Sub listOperator_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub listOperator_KeyUp(sender As Object, e As KeyEventArgs) Handles listOperator.KeyUp
         If e.KeyCode = 13 Then
             ActiveControl = txtPassword
         End If
