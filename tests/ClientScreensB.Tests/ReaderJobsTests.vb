@@ -30,20 +30,20 @@ Public Class ReaderJobsTests
 
     ''' <summary>
     ''' Firmware update of the controller (frmFirmwareUpdate from its tree menu, 10/2): the file the
-    ''' dialog would return is set past the dialog; the server sends the header packet (command 100).
+    ''' dialog would return is set past the dialog; the server sends header and block, puts the
+    ''' controller in run mode and answers 10/2/"O" with 255, shown as success in the live events.
     ''' </summary>
     <Fact>
-    Public Sub FirmwareUpdate_ServerSendsToController()
+    Public Sub FirmwareUpdate_ControllerUpdated()
         HardwareFixture.fnSelectNode("Kontroler HW")
         HardwareCommandTests.subMenu("tsmiController_Firmware_Uppdate_Click", "tsmiController_Firmware_Uppdate")
         Dim frmF As frmFirmwareUpdate = AlveZo.My.MyProject.Forms.frmFirmwareUpdate
         Dim arrFile(16 + 64 - 1) As Byte
         arrFile(4) = 5
         GetType(frmFirmwareUpdate).GetField("byteQ", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frmF, arrFile)
-        Dim intFrom As Integer = fx.fnLines()
         frmF.btnUpload.PerformClick()
         Assert.False(frmF.Visible)
-        Assert.NotNull(fx.fnStandInGot("100101001 command 100", intFrom))
+        Assert.True(HardwareFixture.fnWait(Function() gdtLiveEvents.Select("colEvent = '" & AlveZo.My.Resources.FirmwareSuccess & "'").Any, 120), String.Join(" | ", fx.listStandInLines.Skip(fx.fnLines() - 8)))
     End Sub
 
 End Class
