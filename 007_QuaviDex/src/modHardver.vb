@@ -48,7 +48,8 @@ Module modHardver
                 Else
                     Thread.Sleep(1)
                 End If
-            Loop Until Now > dateKraj OrElse (glistInData.Count >= intBytesOdgovor AndAlso Now > dateTisina)
+            ' edinecen bajt sto ne e "!" (potvrda 255 ili kod na greska) e celiot odgovor
+            Loop Until Now > dateKraj OrElse ((glistInData.Count >= intBytesOdgovor OrElse (glistInData.Count = 1 AndAlso glistInData(0) <> 33)) AndAlso Now > dateTisina)
         Catch ex As Exception
             subWriteLog(Reflection.MethodBase.GetCurrentMethod().Name & ", Exception: ," & ex.Message)
         End Try
