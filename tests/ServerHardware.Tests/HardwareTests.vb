@@ -73,6 +73,36 @@ Public Class HardwareJobTests
         Assert.Equal("1|1|1|12345", srv.WaitForRow("SELECT Korisnik || '|' || Vrata || '|' || Citac || '|' || ID FROM Nastani WHERE Nastan = 45"))
     End Sub
 
+    ''' <summary>S9: a scenario stored as the client stores it (56/1) with input 1 off (135) as its trigger:
+    ''' the live event releases door 1 and activates output 1 at the controller and pops the scenario at the clients (56/130).</summary>
+    <Fact>
+    Public Sub Job_ScenarioTriggeredByEvent_OpensDoorSwitchesOutputPopsAtClients()
+        Dim dt = srv.Client.GetTable(enumTableNames.Scenarios)
+        Dim row = dt.NewRow
+        For Each kol As DataColumn In dt.Columns
+            row(kol) = If(kol.DataType Is GetType(String), CObj("0"), 0)
+        Next
+        row("Name") = "Button released" : row("Enabled") = True : row("Event") = 135 : row("TriggerDevices") = "1"
+        row("OutputsAction") = 15 : row("Outputs") = "1" : row("DoorsAction") = 12 : row("Doors") = "1"
+        row("SendMessage") = True : row("MessageToAllOperators") = True : row("MessageText") = "Button released"
+        Dim arr = fnSerializeAndCompressDATAROW(row)
+        Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray   ' length, then the row
+        srv.Send(56, 1, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
+        Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 56 AndAlso a(1) = 1))
+        Dim dateKraj = Now.AddSeconds(30)
+        While Not ControllerOnline() AndAlso Now < dateKraj
+            Threading.Thread.Sleep(500)
+        End While
+        Threading.Thread.Sleep(1500)
+        srv.AddEvents("100101001, 0, 135, 1, 0")
+        ' 56, 130, scenario, operator 0 (an event), event, controller, door, reader, input 1
+        Dim arrS = srv.WaitForMessage(Function(a) a(0) = 56 AndAlso a(1) = 130)
+        Assert.NotNull(arrS)
+        Assert.Equal({0, 135, 1, 1}, {Int(arrS, 6), Int(arrS, 10), Int(arrS, 14), Int(arrS, 26)})
+        Assert.NotNull(srv.WaitForCommand("100101001 command 60 data 1 answer 255"))
+        Assert.NotNull(srv.WaitForCommand("100101001 command 50 data 1 answer 255"))
+    End Sub
+
     <Fact>
     Public Sub Frame_EventDecoding_DoorLockInputOutputReaderAndCardKinds()
         srv.AddEvents("100101001, 0, 128, 1, 0", "100101001, 0, 136, 1, 0", "100101001, 0, 134, 1, 0",
