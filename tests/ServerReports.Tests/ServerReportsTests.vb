@@ -93,6 +93,27 @@ Public Class ServerReportsTests
         End Using
     End Sub
 
+    ''' <summary>S7 job 3: an enabled daily automatic T&amp;A task (Tip 1) last done on Wed 5 March. The hourly tick can only be
+    ''' waited for, so it is called here as the timer calls it, on the server's tables: that day is calculated into Raboteno
+    ''' and LastPerformed moves on a day.</summary>
+    <Fact>
+    Public Sub ScheduledTask_AutomaticTA_HourlyTickCalculatesTheDay()
+        srv.Exec("NSistem", "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, LastPerformed) VALUES (4, 'AutoTA', 1, 1, 1, 6, '2025-03-05 06:00:01')")
+        srv.Exec("2025 03", "DELETE FROM Raboteno")
+        gstrDBType = "Access" : gstrDatabasePath = Path.Combine(srv.Folder, "Database") & "/"
+        subSetirajConnectionString()
+        gaccConnection.Open()
+        Assert.True(fnSetdaTasks())
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("tmrTACalculate_Tick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+            Assert.True(QuaviDex.My.MyProject.Forms.frmKomunikacija.threadScheduledTasks.Join(60000))
+        End Using
+        gaccConnection.Close()
+        ' Ana on Wed 5: in 08:00, out 14:00 (worked 360, missing 120); no other day calculated
+        Assert.Equal({"1|1|360|0", "1|5|120|0"}, srv.Rows("2025 03", "SELECT Korisnik, Kod, D5, D4 FROM Raboteno ORDER BY Korisnik, Kod"))
+        Assert.Equal({"2025-03-06 06:00:01"}, srv.Rows("NSistem", "SELECT CAST(LastPerformed AS TEXT) FROM Tasks WHERE RedBr = 4"))
+    End Sub
+
     <Fact>
     Public Sub TaskRunNow_SavesReport_AndMailsItThroughSmtp_RptlogRemoved()
         Using cl As New ServerClient
