@@ -45,7 +45,7 @@ Partial Public Class frmKomunikacija
                             Select Case comForItem
                                 Case 3
                                     If Not IsNothing(imgX) Then
-                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString) Then
+                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString & "|") Then
                                             objPctb = objControl
                                             objPctb.Image = imgX
                                         End If
@@ -53,7 +53,7 @@ Partial Public Class frmKomunikacija
                                 ' Type 4 is the only one that falls back to the user image when no
                                 ' image is given. Types 3, 5 and 6 keep their current image.
                                 Case 4
-                                    If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString) Then
+                                    If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString & "|") Then
                                         objPctb = objControl
 
                                         If Not IsNothing(imgX) Then
@@ -65,14 +65,14 @@ Partial Public Class frmKomunikacija
                                     End If
                                 Case 5
                                     If Not IsNothing(imgX) Then
-                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString) Then
+                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString & "|") Then
                                             objPctb = objControl
                                             objPctb.Image = imgX
                                         End If
                                     End If
                                 Case 6
                                     If Not IsNothing(imgX) Then
-                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString) Then
+                                        If strName.StartsWith("|" & comForItem.ToString & "|" & intRedBrItem.ToString & "|") Then
                                             objPctb = objControl
                                             objPctb.Image = imgX
                                         End If
@@ -82,8 +82,8 @@ Partial Public Class frmKomunikacija
                             ' Event 0 leaves every caption as it is.
                             If intEvent = 0 Then
                             Else
-                                ' Labels need an exact name match, while pictures only need the
-                                ' name to start with the key.
+                                ' Labels need an exact name match, while pictures need the name to
+                                ' start with the key and the "|" after it.
                                 If strName = "|" & comForItem.ToString & "|" & intRedBrItem.ToString Then
                                     ' Labels with a white background never get an event caption.
                                     If objControl.BackColor <> Color.White Then
