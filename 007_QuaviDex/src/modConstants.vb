@@ -23,12 +23,12 @@ Module modConstants
         Locked = 138
     End Enum
 
-    ''' <summary>Alarmot na vratata, so kodot na nastanot sto go postavil (Normal = Closed).</summary>
+    ''' <summary>Alarmot na vratata kako sto go cita klientot vo statusot (ikonata Door tip, vrata, brava, alarm).</summary>
     Friend Enum DoorAlarm As Byte
-        ForcedOpen = 129
-        LeftOpen_Alarm1 = 130
-        OpenTooLong_Alarm2 = 131
-        Normal = 133
+        Normal = 0
+        ForcedOpen = 1
+        LeftOpen_Alarm1 = 2
+        OpenTooLong_Alarm2 = 3
     End Enum
 
     Friend Enum InputState As Byte
