@@ -8,6 +8,10 @@ mkdir -p "$out/Ikoni"
 while read -r name; do
   [ -n "$name" ] && [ ! -f "$out/Ikoni/$name.ico" ] && cp Ikoni/blank.ico "$out/Ikoni/$name.ico"
 done < Ikoni/names.txt
+# door state icons Door<type><door 0-3><lock 0-3><alarm 0-3>, as the client names them from the events
+for n in {0..2}{0..3}{0..3}{0..3}; do
+  [ ! -f "$out/Ikoni/Door$n.ico" ] && cp Ikoni/blank.ico "$out/Ikoni/Door$n.ico"
+done
 # the ID type pictures of the users screen (idtype0..9.png, one per TokenTypes value): blank placeholders
 for i in 0 1 2 3 4 5 6 7 8 9; do
   [ ! -f "$out/Ikoni/idtype$i.png" ] && cp Ikoni/idtype.png "$out/Ikoni/idtype$i.png"
