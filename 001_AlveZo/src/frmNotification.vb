@@ -51,14 +51,15 @@ Public Class frmNotification
         btnYes.Text = My.Resources.strYes
         btnNo.Text = My.Resources.strNo
         btnCancel.Text = My.Resources.frmLeaves_btnCancel_Text
-        btnYes.Visible = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
         ' Visible reads False until the form shows, so No and the default button follow intButtons.
-        btnNo.Visible = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
+        Dim blnYesNo As Boolean = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
+        btnYes.Visible = blnYesNo
+        btnNo.Visible = blnYesNo
         btnCancel.Visible = (intButtons = NotificationDialogType.Yes_No_Cancel)
         btnOK.Visible = (intButtons = NotificationDialogType.OK)
         If intButtons = NotificationDialogType.OK Then
             AcceptButton = btnOK
-        ElseIf intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel Then
+        ElseIf blnYesNo Then
             AcceptButton = btnYes
         End If
 
