@@ -199,7 +199,7 @@ Public Class ReportJobTests
         frm.cboxReports.Text = "Gates"
         frm.btnLoad.PerformClick()
         Assert.True(frm.rb1.Checked)
-        Dim tmr As Timer = ScreenJobTests.fnAnswerYes()
+        Dim tmr As Timer = ScreenSession.fnAnswerYes()
         frm.btnDelete.PerformClick()
         tmr.Stop()
         Deliver("subCheckEventsDataIncoming", Function() Not frm.cboxReports.Items.Contains("Gates"))
@@ -270,7 +270,7 @@ Public Class ReportJobTests
         Dim frm As frmDeleteEvents = Application.OpenForms.OfType(Of frmDeleteEvents).Single
         CType(frm.Controls.Find("rbUsePeriod", True).Single, RadioButton).Checked = True
         CType(frm.Controls.Find("ComboMonths", True).Single, ComboBox).SelectedItem = "24"
-        Dim tmr As Timer = ScreenJobTests.fnAnswerYes()
+        Dim tmr As Timer = ScreenSession.fnAnswerYes()
         frm.btnDeleteEvents.PerformClick()
         tmr.Stop()
         Assert.True(frm.IsDisposed)

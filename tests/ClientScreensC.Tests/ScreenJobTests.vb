@@ -37,7 +37,7 @@ Public Class ScreenJobTests
         frm = New frmScenarios
         frm.Show()
         frm.listScenarios.SelectedIndex = 0
-        Dim tmr As Timer = fnAnswerYes()
+        Dim tmr As Timer = ScreenSession.fnAnswerYes()
         frm.btnDelete.PerformClick()
         tmr.Stop()
         s.Session.ReceiveEvent(56, 3)
@@ -199,17 +199,5 @@ Public Class ScreenJobTests
         Assert.Empty(glistMessageForServer)
         frm.Close()
     End Sub
-
-    ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
-    Friend Shared Function fnAnswerYes() As Timer
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
-                                     If f.btnYes.Visible Then f.btnYes.PerformClick()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
 
 End Class

@@ -56,6 +56,18 @@ Public Class ScreenSession
         Session.Dispose()
         Server.Dispose()
     End Sub
+
+    ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
+    Friend Shared Function fnAnswerYes() As Timer
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
+                                     If f.btnYes.Visible Then f.btnYes.PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
 End Class
 
 <CollectionDefinition("Screens")>

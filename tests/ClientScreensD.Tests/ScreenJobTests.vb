@@ -76,18 +76,6 @@ Public Class ScreenJobTests
         subSave(frm, strName, frm.btnNew, 130, 1, "subObrabotiOperator")
     End Sub
 
-    ''' <summary>Presses Yes on the client's question while the timer runs.</summary>
-    Private Shared Function fnAnswerYes() As Timer
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
-                                     If f.btnYes.Visible Then f.btnYes.PerformClick()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
-
     ''' <summary>Nothing went out: the send list was left as cleared.</summary>
     Private Shared Sub NothingSent(ByVal act As Action)
         glistMessageForServer.Clear()
@@ -227,7 +215,7 @@ Public Class ScreenJobTests
         frmH.dtpDate.Value = New Date(Now.Year, 12, 31)
         subSave(frmH, "Temp", frmH.btnChange, 202, 1, "subObrabotiTAHolidays")
 
-        Dim tmr As Timer = fnAnswerYes()
+        Dim tmr As Timer = ScreenSession.fnAnswerYes()
         For Each item In {("Department", "Departments", Main.tsmiDepartment_Delete, "subObrabotiDepartment", CByte(120)),
                           ("Operators", "Operators", Main.tsmiDeleteOperator, "subObrabotiOperator", CByte(130)),
                           ("Shifts", "", Main.tsmiShift_Delete, "subObrabotiShift", CByte(201)),
@@ -424,7 +412,7 @@ Public Class ScreenJobTests
         Assert.Single(lstRedBr)
         ' the new punch comes back with its RedBr, so it can be deleted at once
         Assert.True(lstRedBr(0) = CStr(frm.dgvEvents(0, 0).Value) AndAlso frm.btnAdd.Enabled, Logged())
-        Dim tmr As Timer = fnAnswerYes()
+        Dim tmr As Timer = ScreenSession.fnAnswerYes()
         GetType(frmManualPunch).GetMethod("dgvEvents_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.dgvEvents, New DataGridViewCellEventArgs(4, 0)})
         tmr.Stop()
         Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
@@ -482,15 +470,21 @@ Public Class ScreenJobTests
         frmU.Close()
     End Sub
 
-    ''' <summary>D11: mail settings saved; a test mail asked for and its result answered (no mail server here: failed).</summary>
-    <Fact>
-    Public Sub MailSettings_SavedAndTested()
+    ''' <summary>The mail settings screen shown, with the sender and the mail server filled in.</summary>
+    Private Shared Function fnMailSettings() As frmMailSettings
         Dim frm As New frmMailSettings
         frm.Show()
         frm.chbAutomatic.Checked = False
         frm.txtMELNEZOEmail.Text = "alarm@example.org"
         frm.txtMELNEZOPassword.Text = "secret"
         frm.txtSMTPServer.Text = "127.0.0.1"
+        Return frm
+    End Function
+
+    ''' <summary>D11: mail settings saved; a test mail asked for and its result answered (no mail server here: failed).</summary>
+    <Fact>
+    Public Sub MailSettings_SavedAndTested()
+        Dim frm As frmMailSettings = fnMailSettings()
         frm.txtSMTPPort.Text = "2525"
         frm.txtMailTo.Text = "boss@example.org"
         frm.btnSendTestMessage.PerformClick()
@@ -504,12 +498,7 @@ Public Class ScreenJobTests
     ''' <summary>A test mail needs valid addresses and a server; nothing is sent otherwise.</summary>
     <Fact>
     Public Sub MailSettings_TestFieldsChecked()
-        Dim frm As New frmMailSettings
-        frm.Show()
-        frm.chbAutomatic.Checked = False
-        frm.txtMELNEZOEmail.Text = "alarm@example.org"
-        frm.txtMELNEZOPassword.Text = "secret"
-        frm.txtSMTPServer.Text = "127.0.0.1"
+        Dim frm As frmMailSettings = fnMailSettings()
         frm.txtMailTo.Text = "not an address"
         NothingSent(Sub() frm.btnSendTestMessage.PerformClick())
         frm.txtMailTo.Text = "boss@example.org"
