@@ -41,6 +41,9 @@ for dll in tests/*/bin/*.Tests.dll; do
   sid=$(mktemp)
   setsid -w bash -c 'echo $$ > "$0"; exec timeout 1200 "$@"' "$sid" "${xvfb[@]}" mono "$runner" "$dll" -noappdomain -xml "$xml" || true
   pkill -KILL -s "$(cat "$sid")" || true; rm -f "$sid"
+  # The server's fixed client ports stay taken while its closed connections wait out TIME-WAIT
+  # (Mono's listener binds without SO_REUSEADDR): the next run's server would fail to start.
+  for i in $(seq 90); do ss -Htan '( sport = :54321 or sport = :54322 )' | grep -q . || break; sleep 1; done
   # A run that hung and was ended leaves no results: it counts as one failure.
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9 || true)
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-1}))

@@ -34,9 +34,10 @@ Public Class ServerProcess
             File.Copy(strFile, Path.Combine(Folder, "Database", Path.GetFileName(strFile)))
         Next
         If strSistemSql IsNot Nothing Then Query(Path.Combine(Folder, "Database", "NSistem.accdb"), strSistemSql)
-        ' the ports are fixed: wait while another server (another run) still holds them
+        ' the ports are fixed: wait while another server (another run) still holds them, or its
+        ' closed connections still wait out TIME-WAIT (Mono's listener binds without SO_REUSEADDR)
         Dim dateSlobodno As Date = Now.AddSeconds(180)
-        While PortInUse() AndAlso Now < dateSlobodno
+        While (PortInUse() OrElse Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpConnections.Any(Function(c) c.LocalEndPoint.Port = 54321 OrElse c.LocalEndPoint.Port = 54322)) AndAlso Now < dateSlobodno
             Threading.Thread.Sleep(1000)
         End While
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
