@@ -17,7 +17,7 @@ Module modProtocol
     ''' <summary>
     ''' Kluchot so koj se kriptira najavata (0/28) i odgovorot na serverot, pred da se dobie AESKEY na sesijata.
     ''' </summary>
-    Friend ReadOnly AES_KEY_Predefined() As Byte = {&H4D, &H45, &H4C, &H4E, &H45, &H5A, &H4F, &H21, &H53, &H65, &H72, &H76, &H65, &H72, &H31, &H37}
+    Friend ReadOnly AES_KEY_Predefined() As Byte = {&H3A, &H91, &H07, &HC4, &H5E, &H12, &HB8, &H6F, &HD3, &H29, &H74, &HE0, &H1B, &H8C, &H55, &HA6}
     Friend ReadOnly AES_IV() As Byte = {&H58, &H36, &HDE, &H41, 8, &H2D, &H13, 8, &H43, 23, &HC8, &H90, 78, 10, 100, &H6E}
 
     Friend Const glngSekundaTick As Long = 10000000

@@ -212,6 +212,21 @@ Partial Module modReports
         Call subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
 
+    ''' <summary>
+    ''' Keeps only entries that parse as Integer, written back in canonical form. For example, "
+    ''' 05,x,7" becomes "5,7". Empty or fully invalid input returns "".
+    ''' </summary>
+    Private Function fnSafeIntegerList(ByVal strList As String) As String
+        Dim lstValues As New List(Of String)
+        For Each strValue As String In Split(strList, ",")
+            Dim intValue As Integer
+            If Integer.TryParse(strValue, intValue) Then
+                lstValues.Add(intValue.ToString)
+            End If
+        Next
+        Return Join(lstValues.ToArray, ",")
+    End Function
+
 #End Region 'TAShort
 
 

@@ -465,6 +465,16 @@ Partial Module modReports
         End Try
     End Function
 
+    'keeps only whole-number ids of a comma separated list, for use in SQL IN lists
+    Private Function fnSqlSafeIdList(ByVal strIds As String) As String
+        Dim ids As New List(Of String)
+        For Each strId As String In Split(strIds, ",")
+            Dim lngId As Long
+            If Long.TryParse(Trim(strId), NumberStyles.Integer, CultureInfo.InvariantCulture, lngId) Then ids.Add(lngId.ToString(CultureInfo.InvariantCulture))
+        Next
+        Return Join(ids.ToArray, ",")
+    End Function
+
 #End Region
 
 End Module

@@ -517,4 +517,19 @@ Partial Module modReports
         subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
     End Sub
 
+    ''' <summary>
+    ''' Keeps only items that parse as integers and rejoins them without spaces: " 3, x,12" gives
+    ''' "3,12", and nothing valid gives "". This keeps the IN lists numeric.
+    ''' </summary>
+    Private Function fnNumericIdList(strList As String) As String
+        Dim lstValues As New List(Of String)
+        Dim intValue As Integer
+        For Each strItem As String In Split(strList, ",")
+            If Integer.TryParse(strItem.Trim(), System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture, intValue) Then
+                lstValues.Add(intValue.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            End If
+        Next
+        Return Join(lstValues.ToArray, ",")
+    End Function
+
 End Module

@@ -390,6 +390,22 @@ Public Class ClientTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' C30: AlveZo.exe.config maps ROCKEY2.DLL to the key stand-in of the install folder, so the
+    ''' dongle search answers "no key" (the client runs Free) instead of failing to load the library.
+    ''' </summary>
+    <Fact>
+    Public Sub USBDongle_NoKeyFound()
+        Dim strBin As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        Dim strOut As String = strBin
+        Do Until File.Exists(Path.Combine(strOut, "out", "libRockey2.so"))
+            strOut = Path.GetDirectoryName(strOut)
+        Loop
+        File.Copy(Path.Combine(strOut, "out", "libRockey2.so"), Path.Combine(strBin, "libRockey2.so"), True)
+        Assert.Equal(0, modRockey.fnFindRockeys(False))
+        Assert.False(modRockey.fnHasLicensedRockey(False))
+    End Sub
+
     ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
     Private Shared Function fnDiag() As String
         Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2))))
