@@ -83,10 +83,12 @@ Partial Class frmTAReport
         Me.gbReports.Text = "Reports"
         Me.flpReports.Dock = System.Windows.Forms.DockStyle.Fill
         Me.flpReports.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
+        Me.flpReports.Location = New System.Drawing.Point(3, 16)
+        Me.flpReports.Size = New System.Drawing.Size(154, 541)
         Me.flpReports.Name = "flpReports"
         Me.flpReports.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnDetailed, Me.btnShort, Me.btnMonthlyAbsent, Me.btnEvents, Me.btnManualEvents, Me.btnFirstLast, Me.btnMaster, Me.btnInOut, Me.btnSummary, Me.btnAttendance, Me.btnAbsences2, Me.btnMaster2, Me.btnMasterShifts})
         For Each btnX As System.Windows.Forms.Button In Me.flpReports.Controls
-            btnX.Size = New System.Drawing.Size(145, 36)
+            btnX.Size = New System.Drawing.Size(145, 34)
         Next
         Me.btnDetailed.Name = "btnDetailed"
         Me.btnDetailed.Text = "Detailed"

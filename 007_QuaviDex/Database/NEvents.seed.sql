@@ -394,3 +394,6 @@ INSERT INTO TAEvents (RedBr, L1) VALUES (2001, 'Absence 1');
 INSERT INTO TAEvents (RedBr, L1) VALUES (2002, 'Absence 2');
 INSERT INTO TAEvents (RedBr, L1) VALUES (2003, 'Absence 3');
 INSERT INTO TAEvents (RedBr, L1) VALUES (2004, 'Absence 4');
+-- The other languages have no texts of their own: each takes the English one.
+UPDATE Events SET L2 = L1, L3 = L1, L4 = L1, L5 = L1, L6 = L1, L7 = L1, L8 = L1, L9 = L1, L10 = L1, L11 = L1, L12 = L1, L13 = L1, L14 = L1, L15 = L1, L16 = L1, L17 = L1, L18 = L1, L19 = L1, L20 = L1;
+UPDATE TAEvents SET L2 = L1, L3 = L1, L4 = L1, L5 = L1, L6 = L1, L7 = L1, L8 = L1, L9 = L1, L10 = L1, L11 = L1, L12 = L1, L13 = L1, L14 = L1, L15 = L1, L16 = L1, L17 = L1, L18 = L1, L19 = L1, L20 = L1;

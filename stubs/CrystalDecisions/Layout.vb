@@ -16,6 +16,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Friend Class TableSpec
         Public Name As String = ""
         Public Columns As New List(Of ColumnSpec)
+        Public Links As New List(Of String)  ' tables the rows are linked to: a row whose linked row is missing is left out
+        Public Count As String = ""          ' text object printed as a header line with the number of rows
     End Class
 
     Friend Class ReportLayout
@@ -60,6 +62,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
                             For Each strSpec As String In strValue.Split(","c)
                                 If strSpec.Trim() <> "" Then tbl.Columns.Add(fnColumn(strSpec.Trim()))
                             Next
+                        ElseIf strKey = "Links" Then
+                            tbl.Links.AddRange(strValue.Split(","c).Select(Function(x) x.Trim()))
+                        ElseIf strKey = "Count" Then
+                            tbl.Count = strValue
                         End If
                 End Select
             Next
@@ -109,6 +115,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 For Each col As ColumnSpec In tbl.Columns
                     If col.Caption <> "" Then setCaptions.Add(col.Caption)
                 Next
+                If tbl.Count <> "" Then setCaptions.Add(tbl.Count)
             Next
             Title = lay.Title
             If lay.Title <> "" Then Header.Add(lay.Title)
@@ -156,6 +163,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 For Each dr As DataRow In dt.Rows
                     If dr.RowState = DataRowState.Deleted Then Continue For
                     Dim arr(lstCols.Count - 1) As String
+                    Dim blnLinked As Boolean = True
                     For i As Integer = 0 To lstCols.Count - 1
                         Dim col As ColumnSpec = lstCols(i)
                         Dim obj As Object = dr(col.Column)
@@ -163,12 +171,17 @@ Namespace CrystalDecisions.CrystalReports.Engine
                             Dim drLookup As DataRow = Nothing
                             If dicLookups(col.LookupTable & "." & col.LookupKey).TryGetValue(fnFormat(obj), drLookup) AndAlso drLookup.Table.Columns.Contains(col.LookupField) Then
                                 obj = drLookup(col.LookupField)
+                            ElseIf ds.Tables.Contains(col.LookupTable) Then
+                                ' No row: an empty field, and a row linked to that table is left out.
+                                obj = Nothing
+                                If tbl.Links.Contains(col.LookupTable, StringComparer.OrdinalIgnoreCase) Then blnLinked = False
                             End If
                         End If
                         arr(i) = fnFormat(obj)
                     Next
-                    rt.Rows.Add(arr)
+                    If blnLinked Then rt.Rows.Add(arr)
                 Next
+                If tbl.Count <> "" AndAlso dicText.ContainsKey(tbl.Count) Then Header.Add(dicText(tbl.Count) & ": " & rt.Rows.Count)
                 Tables.Add(rt)
             Next
         End Sub
