@@ -142,11 +142,30 @@ Public Class ReportJobTests
     Public Sub EvacuationReport_Viewer()
         AddRow(gdtSites, "RedBr", 8, "Name", "HQ")
         AddRow(gdtAreas, "RedBr", 9, "Name", "Hall", "Site", 8)
-        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "LastArea", 9)
+        AddRow(gdtDepartments, "RedBr", 4, "Name", "Office")
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "LastArea", 9, "Department", 4)
+        AddRow(gdtUsers, "RedBr", 2, "Name", "Bojan")
         Dim frm As frmEvacuation = AlveZo.My.MyProject.Forms.frmEvacuation
         Dim strText = Report(frm, frm.btnChange, strKanal:="subCheckEventsDataIncoming")
         Assert.Contains("HQ", strText)
-        Assert.Matches("Ana +0 +Hall", strText)
+        ' the department by name (none for Bojan), and the count of users listed
+        Assert.Matches("Ana +Office +Hall", strText)
+        Assert.Matches("Bojan +Unknown", strText)
+        Assert.Contains(AlveZo.My.Resources.repEvacuationAreaCount & ": 2", strText)
+    End Sub
+
+    ''' <summary>C24 T&amp;A detailed: each item of the server's Raboteno rows named from the T&amp;A texts (worked time and leave alike).</summary>
+    <Fact>
+    Public Sub TADetailedReport_ItemNames()
+        AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
+        s.Server.Query(s.Server.MonthFile, "INSERT INTO Raboteno (Korisnik, Kod, D1) VALUES (1, 9, 30), (1, 31, 1)")
+        Dim frm As New frmTAReport
+        Dim strText = Report(frm, frm.btnDetailed, Sub()
+                                                       frm.dtpFromDate.Value = New Date(Today.Year, Today.Month, 1)
+                                                       frm.dtpToDate.Value = Today
+                                                   End Sub)
+        Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(9)("Description").ToString & " +30", strText)
+        Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(31)("Description").ToString & " +1", strText)
     End Sub
 
     ''' <summary>C22 ID: the users' IDs with access level, made in the client.</summary>

@@ -187,6 +187,19 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
+    ''' <summary>C24 T&amp;A: all 13 report buttons lie inside the report panel and the window.</summary>
+    <Fact>
+    Public Sub TAReport_EveryButtonShown()
+        Dim frm As New frmTAReport
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal(13, frm.flpReports.Controls.Count)
+        For Each btn As Button In frm.flpReports.Controls
+            Assert.True(btn.Visible AndAlso frm.flpReports.ClientRectangle.Contains(btn.Bounds) AndAlso frm.ClientRectangle.Contains(frm.RectangleToClient(btn.RectangleToScreen(btn.ClientRectangle))), btn.Name)
+        Next
+        frm.Close()
+    End Sub
+
     ''' <summary>A T&amp;A report with the start after the end is not asked for.</summary>
     <Fact>
     Public Sub TAReport_DateRangeChecked()

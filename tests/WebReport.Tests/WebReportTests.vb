@@ -96,6 +96,19 @@ Public Class WebReportTests
     End Sub
 
     <Fact>
+    Public Sub DepartmentReportsListOnlyThatDepartmentsRows()
+        Dim browser As Browser = fnOperator()
+        ' The events are read for every user; the report keeps those of the department's users (Ana, Office).
+        Dim strPage As String = fnReport(browser, "lbAccessBasicFilter", "tabBasic=1")
+        Assert.Contains("07:55", strPage)
+        Assert.DoesNotContain("Bojan Ristov", strPage)
+        Assert.DoesNotContain("Factory", strPage)
+        strPage = fnReport(browser, "lblSummary", "tabBasic=1", "listDepartment=2")
+        Assert.Contains("T&A summary department report: Factory", strPage)
+        Assert.DoesNotContain("Ana Petrova", strPage)
+    End Sub
+
+    <Fact>
     Public Sub FirstLastAndInOutReportsListTheirRows()
         Dim browser As Browser = fnOperator()
         ' Ana's first and last registration of the 3rd, then her in and out times with the minutes worked.
@@ -142,7 +155,10 @@ Public Class WebReportTests
         Assert.Contains("src=""Images/en.png""", browser.strPage)
         browser.fnPost("UserEvents.aspx", arrFilter.Where(Function(f) Not f.StartsWith("ddlLanguage=")).Concat({"ddlLanguage=6", "__EVENTTARGET=ddlLanguage"}).ToArray())
         Assert.Contains("src=""Images/de.png""", browser.strPage)
-        Assert.Contains("Dezember", fnReport(browser, "lbAccessBasicFilter", "ddlLanguage=6"))
+        Dim strPage As String = fnReport(browser, "lbAccessBasicFilter", "ddlLanguage=6")
+        Assert.Contains("Dezember", strPage)
+        ' the event names in that language's column (the English text where there is no other)
+        Assert.Contains("Door opened with ID", strPage)
     End Sub
 
     <Fact>
