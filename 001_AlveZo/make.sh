@@ -16,6 +16,8 @@ done
 for i in 0 1 2 3 4 5 6 7 8 9; do
   [ ! -f "$out/Ikoni/idtype$i.png" ] && cp Ikoni/idtype.png "$out/Ikoni/idtype$i.png"
 done
+# the About box background (Intro.png beside the client): a blank placeholder
+[ -f "$out/Intro.png" ] || cp Ikoni/idtype.png "$out/Intro.png"
 # Sounds\ (the sounds a scenario plays; the scenario screen lists the folder): a silent placeholder.
 mkdir -p "$out/Sounds"
 [ -f "$out/Sounds/Silence.wav" ] || printf 'RIFF\x24\x00\x00\x00WAVEfmt \x10\x00\x00\x00\x01\x00\x01\x00\x40\x1f\x00\x00\x40\x1f\x00\x00\x01\x00\x08\x00data\x00\x00\x00\x00' > "$out/Sounds/Silence.wav"

@@ -31,7 +31,8 @@ Public Class TimeCell
     End Sub
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' MyBase (DataGridViewTextBoxCell) is not called: under Mono it puts its own text box in the grid in place of
+        ' the picker; the grid gives the picker the cell's style and value itself
         Dim ctl As DateTimePickerEditingControl = CType(DataGridView.EditingControl, DateTimePickerEditingControl)
         ctl.Format = DateTimePickerFormat.Custom
         ctl.CustomFormat = "HH:mm"

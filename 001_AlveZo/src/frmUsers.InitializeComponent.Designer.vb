@@ -672,20 +672,17 @@ Partial Class frmUsers
         Me.picFoto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.picFoto.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.picFoto.ContextMenuStrip = Me.cmsImage
-        Me.picFoto.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
         Me.FlowLayoutPanel7.AutoSize = True
         Me.FlowLayoutPanel7.WrapContents = False
         Me.FlowLayoutPanel7.Location = New System.Drawing.Point(450, 212)
         Me.FlowLayoutPanel7.Controls.Add(Me.btnSetFoto)
         Me.FlowLayoutPanel7.Controls.Add(Me.btnUnsetFoto)
         Me.FlowLayoutPanel7.Controls.Add(Me.btnWebcam)
-        Me.FlowLayoutPanel7.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
         Me.btnSetFoto.Size = New System.Drawing.Size(40, 32)
         Me.btnUnsetFoto.Size = New System.Drawing.Size(40, 32)
         Me.btnWebcam.Size = New System.Drawing.Size(40, 32)
         Me.btnRenewAccess.AutoSize = True
         Me.btnRenewAccess.Location = New System.Drawing.Point(450, 256)
-        Me.btnRenewAccess.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
         Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(8, 480)
         Me.Label6.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left
