@@ -672,7 +672,7 @@ Partial Class frmUsers
         Me.picFoto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.picFoto.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.picFoto.ContextMenuStrip = Me.cmsImage
-        Me.FlowLayoutPanel7.AutoSize = True
+        Me.FlowLayoutPanel7.Size = New System.Drawing.Size(140, 38)
         Me.FlowLayoutPanel7.WrapContents = False
         Me.FlowLayoutPanel7.Location = New System.Drawing.Point(450, 212)
         Me.FlowLayoutPanel7.Controls.Add(Me.btnSetFoto)
@@ -685,7 +685,6 @@ Partial Class frmUsers
         Me.btnRenewAccess.Location = New System.Drawing.Point(450, 256)
         Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(8, 480)
-        Me.Label6.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left
         Me.tabBasic.Controls.Add(Me.picFoto)
         Me.tabBasic.Controls.Add(Me.FlowLayoutPanel7)
         Me.tabBasic.Controls.Add(Me.btnRenewAccess)
