@@ -33,6 +33,24 @@ Public Class UsersScreenTests
     End Sub
 
     ''' <summary>
+    ''' The photo box, its three buttons and Renew access lie inside the Basic tab, uncovered, where a
+    ''' user can click them.
+    ''' </summary>
+    <Fact>
+    Public Sub Users_PhotoAndRenewInsideBasicTab()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            Dim rctTab As Rectangle = frm.tabBasic.ClientRectangle
+            For Each ctl As Control In {frm.picFoto, frm.btnSetFoto.Parent, frm.btnRenewAccess}
+                Assert.True(rctTab.Contains(ctl.Bounds), ctl.Name & " " & ctl.Bounds.ToString & " outside " & rctTab.ToString)
+            Next
+            Assert.False(frm.btnSetFoto.Parent.Bounds.IntersectsWith(frm.btnRenewAccess.Bounds))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A user added (115/1), edited (115/2: only what changed) and deleted (115/3 after the
     ''' question): the server stores each, and its answers update the list and gdtUsers.
     ''' </summary>

@@ -148,6 +148,61 @@ Public Class ControllerScreenTests
     End Sub
 
     ''' <summary>
+    ''' A time zone's Begin cell edited in its time picker, as a double-click opens it (Mono's text box
+    ''' cell must not take the picker's place): the new time is stored.
+    ''' </summary>
+    <Fact>
+    Public Sub Controller_TimeZoneEditedInPicker()
+        fnAddController("Kontroler T", "05-06-07-001")
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler T'").Any), fnDiag())
+        Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler T") IsNot Nothing), fnDiag())
+        Dim frmE As New frmEWS(False, Nothing)
+        frmE.Show()
+        Dim ctlTab As Control = frmE.dgvTZ
+        Do Until TypeOf ctlTab Is TabPage : ctlTab = ctlTab.Parent : Loop
+        CType(ctlTab.Parent, TabControl).SelectedTab = CType(ctlTab, TabPage)
+        HardwareFixture.fnWait(Function() False, 1)
+        frmE.dgvTZ.CurrentCell = frmE.dgvTZ(2, 0)
+        Assert.True(frmE.dgvTZ.BeginEdit(True))
+        Dim dtp As DateTimePickerEditingControl = Assert.IsType(Of DateTimePickerEditingControl)(frmE.dgvTZ.EditingControl)
+        dtp.Value = dtp.Value.Date.AddHours(8.5)
+        Assert.True(frmE.dgvTZ.EndEdit())
+        frmE.btnChange.PerformClick()
+        Assert.True(fnPump(Function() CStr(fx.fnStored("SELECT TZ FROM Controllers WHERE Name = 'Kontroler T'")).Contains(",08:30,23:59,")), fnDiag())
+    End Sub
+
+    ''' <summary>
+    ''' The reader types Info.txt lists reach the reader screen: a Gen2 type offers the Gen2 setup button,
+    ''' a biometric type the biometric tab.
+    ''' </summary>
+    <Fact>
+    Public Sub Reader_Gen2AndBiometricTypes()
+        fnAddController("Kontroler G", "04-05-06-002")
+        Dim tnReader As TreeNode = Nothing
+        Assert.True(fnPump(Function()
+                               Dim tnController As TreeNode = HardwareFixture.fnSelectNode("Kontroler G")
+                               If tnController Is Nothing Then Return False
+                               tnReader = tnController.Nodes.Cast(Of TreeNode).SelectMany(Function(tn) tn.Nodes.Cast(Of TreeNode)).FirstOrDefault
+                               Return tnReader IsNot Nothing
+                           End Function), fnDiag())
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        frmM.tvSystem.SelectedNode = tnReader
+        GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
+        Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
+        Try
+            HardwareFixture.fnWait(Function() False, 1)
+            frmR.cbType.SelectedValue = 52
+            Assert.Equal(52, CInt(frmR.cbType.SelectedValue))
+            Assert.True(frmR.btnConfigGen2Reader.Visible)
+            frmR.cbType.SelectedValue = 3
+            Assert.Equal(3, CInt(frmR.cbType.SelectedValue))
+            Assert.NotNull(frmR.tabReader.TabPages("tabBiometric"))
+        Finally
+            frmR.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The reader the server made for a new controller, edited from its tree node's Properties
     ''' (frmReader, 4/2 with what changed): the server stores the new name.
     ''' </summary>
