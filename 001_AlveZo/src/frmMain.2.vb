@@ -21,4 +21,8 @@ Partial Public Class frmMain
         My.Settings.Save()
         gblnKRAJ = True
     End Sub
+
+    Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Application.Exit()
+    End Sub
 End Class

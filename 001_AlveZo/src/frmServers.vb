@@ -34,6 +34,9 @@ Public Class frmServers
         btnDelete.Visible = dgvServers.RowCount > 0
         btnEdit.Visible = dgvServers.RowCount > 0
         btnClearCache.Enabled = False
+        ' Mono raises the first row's CellEnter while the grid is filled (before blnFormLoaded),
+        ' not when the grid takes the focus: the selected row is shown here.
+        subFillParameters()
     End Sub
 
     Private Sub dgvServers_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgvServers.CellEnter

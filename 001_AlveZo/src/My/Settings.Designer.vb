@@ -85,6 +85,16 @@ Namespace My
                 Me("AutoCheckPeriod") = value
             End Set
         End Property
+
+        ' Mono's settings provider writes a value that was never set (still its default, or never
+        ' read) as empty, which the next start reads back as "": each value is set to itself first,
+        ' so it is written out as it is.
+        Public Overrides Sub Save()
+            For Each value As Global.System.Configuration.SettingsPropertyValue In Me.PropertyValues
+                value.PropertyValue = value.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
     End Class
 End Namespace
 
