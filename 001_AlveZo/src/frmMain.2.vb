@@ -23,6 +23,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-        Application.Exit()
+        ' The program ends with its main form. Under Mono the message loop's quit is posted to the
+        ' main window as it is destroyed and is lost, so the process would stay: End stops it.
+        End
     End Sub
 End Class

@@ -103,7 +103,7 @@ Partial Public Class frmMain
 
 	Private Sub WebReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmiWebReport.Click
 		Try
-			System.Diagnostics.Process.Start(String.Format("{0}\WebServerManager.exe", My.Application.Info.DirectoryPath), gstrLanguageNumber)
+			System.Diagnostics.Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "WebServerManager.exe"), gstrLanguageNumber)
 		Catch
 		End Try
 	End Sub

@@ -70,7 +70,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
     Private Sub tsmiCardDesign_Click(sender As Object, e As EventArgs) Handles tsmiCardDesign.Click
         Try
-            Process.Start(My.Application.Info.DirectoryPath & "\Card designer.exe")
+            Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "Card designer.exe"))
         Catch ex As Exception
             ' The exception is logged to the event table instead of being shown to the operator.
             Call subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)

@@ -30,8 +30,9 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C2: a server added, edited, made default and saved to srv.txt (compressed table), its
-    ''' cache folder cleared after the question, then deleted.
+    ''' C2: a server added, shown with its fields when the list opens again, edited, made default
+    ''' and saved to srv.txt (compressed table), its cache folder cleared after the question, then
+    ''' deleted.
     ''' </summary>
     <Fact>
     Public Sub Servers_AddEditDefaultSaveClearCacheDelete()
@@ -43,6 +44,7 @@ Public Class ClientTests
             Dim frm As New frmServers
             frm.Show()
             frm.btnNew.PerformClick()
+            Assert.Equal(AlveZo.My.Resources.OK, frm.btnNew.Text)
             frm.txtName.Text = "TestSrv" : frm.txtIP.Text = "127.0.0.1" : frm.txtPort.Text = "54321"
             frm.btnNew.PerformClick()
             frm.btnSave.PerformClick()
@@ -50,7 +52,7 @@ Public Class ClientTests
 
             frm = New frmServers
             frm.Show()
-            subPickRow(frm)
+            Assert.Equal({"TestSrv", "54321"}, {frm.txtName.Text, frm.txtPort.Text})
             frm.btnEdit.PerformClick()
             frm.txtName.Text = "TestSrv2" : frm.txtPort.Text = "54400"
             frm.btnEdit.PerformClick()
@@ -62,7 +64,7 @@ Public Class ClientTests
 
             frm = New frmServers
             frm.Show()
-            subPickRow(frm)
+            Assert.True(frm.btnClearCache.Enabled)
             Directory.CreateDirectory(strCache)
             frm.btnClearCache.PerformClick()
             Assert.False(Directory.Exists(strCache))
@@ -320,6 +322,68 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
+    ''' C1: the settings saved as the client closes read back as they were on the next start (the
+    ''' update check takes the period as a number).
+    ''' </summary>
+    <Fact>
+    Public Sub Settings_SavedAtCloseReadBackOnNextStart()
+        ' Mono keeps the settings of the program (here the test runner) in its company's folder.
+        Dim asmProgram As Reflection.Assembly = Reflection.Assembly.GetEntryAssembly()
+        Dim strCompany As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), DirectCast(Attribute.GetCustomAttribute(asmProgram, GetType(Reflection.AssemblyCompanyAttribute)), Reflection.AssemblyCompanyAttribute).Company)
+        Dim subDeleteSaved = Sub()
+                                 If Not Directory.Exists(strCompany) Then Return
+                                 For Each strFolder In Directory.GetDirectories(strCompany, Path.GetFileName(asmProgram.Location) & "_*")
+                                     Directory.Delete(strFolder, True)
+                                 Next
+                             End Sub
+        subDeleteSaved()
+        Try
+            Assert.Equal("7", AlveZo.My.Settings.AutoCheckPeriod)
+            AlveZo.My.Settings.Save()
+            Dim settingsNext As New AlveZo.My.MySettings
+            Assert.Equal(7.0, CDbl(settingsNext.AutoCheckPeriod))
+            Assert.Equal({"True", "148", "True"}, {settingsNext.ShowUserEventIcon.ToString, settingsNext.EventUserImageHeigth.ToString, settingsNext.ShowHardwareEventIcon.ToString})
+        Finally
+            subDeleteSaved()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' C29, behind the licence check (Free greys both items): the Web report manager and the Card
+    ''' designer start from the client's folder as programs of that folder and stay open.
+    ''' </summary>
+    <Fact>
+    Public Sub MainMenu_WebReportManagerAndCardDesignerStart()
+        subStartClient()
+        Dim strOut As String = strProgramFolder
+        Do Until File.Exists(Path.Combine(strOut, "out", "Card designer.exe"))
+            strOut = Path.GetDirectoryName(strOut)
+        Loop
+        Dim listCopied As New List(Of String)
+        For Each strFile In {"WebServerManager.exe", "WebServerManager.exe.config", "UWS.dll", "Card designer.exe", "Card designer.exe.config"}
+            If Not File.Exists(Path.Combine(strProgramFolder, strFile)) Then
+                File.Copy(Path.Combine(strOut, "out", strFile), Path.Combine(strProgramFolder, strFile))
+                listCopied.Add(Path.Combine(strProgramFolder, strFile))
+            End If
+        Next
+        Dim frm As New frmMain
+        Dim fnStarted = Function(strExe As String) Directory.GetDirectories("/proc").Where(Function(d) File.Exists(d & "/cmdline") AndAlso File.ReadAllText(d & "/cmdline").Contains(Path.Combine(strProgramFolder, strExe))).Select(Function(d) CInt(Path.GetFileName(d))).ToList
+        Try
+            For Each strHandler In {"WebReportToolStripMenuItem_Click", "tsmiCardDesign_Click"}
+                GetType(frmMain).GetMethod(strHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+            Next
+            Threading.Thread.Sleep(10000)
+            Assert.NotEmpty(fnStarted("WebServerManager.exe"))
+            Assert.NotEmpty(fnStarted("Card designer.exe"))
+        Finally
+            For Each intPid In fnStarted("WebServerManager.exe").Concat(fnStarted("Card designer.exe"))
+                Process.GetProcessById(intPid).Kill()
+            Next
+            listCopied.ForEach(AddressOf subDelete)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Licence levels: the server's 0 is Free, and Free keeps from the operator what the code keeps
     ''' from the restricted levels (web report, scheduled tasks, scenarios, card printing and design,
     ''' site fire), whatever the rights.
@@ -408,11 +472,6 @@ Public Class ClientTests
             If Not proc.HasExited Then proc.Kill()
             proc.WaitForExit(10000)
         End Using
-    End Sub
-
-    ''' <summary>The operator picks the server row (the grid's CellEnter; Mono raises none for the first row at load).</summary>
-    Private Shared Sub subPickRow(ByVal frm As frmServers)
-        GetType(frmServers).GetMethod("subFillParameters", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
     End Sub
 
     Private Shared Sub subLoadToolbars(ByVal frm As frmMain)
