@@ -21,4 +21,10 @@ Partial Public Class frmMain
         My.Settings.Save()
         gblnKRAJ = True
     End Sub
+
+    Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' The program ends with its main form. Under Mono the message loop's quit is posted to the
+        ' main window as it is destroyed and is lost, so the process would stay: End stops it.
+        End
+    End Sub
 End Class
