@@ -148,6 +148,9 @@ Partial Module modFunkcii
                 Case Else
                     sqlda.Update(dtTabela)
             End Select
+            ' datumot na promenata na tabelata (klientot ja vcituva povtorno namesto od kesot); Users si gi vodi svoite
+            Dim intTabela As Integer = Array.IndexOf(garrTableNames, dtTabela.TableName)
+            If intTabela >= 0 AndAlso intTabela <> enumTableNames.Users Then garrTablesDate(intTabela) = Now.ToOADate : fnWriteTableChangeDateToFile()
         Catch ex As Exception
             subWriteLog(Reflection.MethodBase.GetCurrentMethod().Name & ", " & dtTabela.TableName & ", Exception: ," & ex.Message)
             dtTabela.RejectChanges()
