@@ -207,11 +207,6 @@ Public Class ClientTests
         subStartClient()
         Using srv As ServerProcess = fnStartServer()
             Dim strCache As String = Path.Combine(srv.Folder, "Servers", "Local")
-            Dim dtIni As New DataTable("Parameter")
-            dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
-            dtIni.Rows.Add("Language", "1")
-            dtIni.WriteXml(Path.Combine(srv.Folder, "inifile.xml"))
-
             subRunClient(srv.Folder, "wrong", 25)
             Assert.False(File.Exists(Path.Combine(strCache, "Tables.tmr")))
 
@@ -223,6 +218,39 @@ Public Class ClientTests
             subRunClient(srv.Folder, "admin", 60, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
             Assert.Equal(dateSites, File.GetLastWriteTime(Path.Combine(strCache, "15.tla")))
             Assert.True(File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' C3 cache against the real server: a department added through the server after the client's
+    ''' login moves the table's change date, so the next login of AlveZo.exe receives the table
+    ''' again (3.tla holds the new row) and still takes the unchanged Sites (15.tla) from the cache.
+    ''' </summary>
+    <Fact>
+    Public Sub Login_TableChangedOnServer_LoadedFresh()
+        subStartClient()
+        Using srv As ServerProcess = fnStartServer()
+            Dim strCache As String = Path.Combine(srv.Folder, "Servers", "Local")
+            subRunClient(srv.Folder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
+            Dim dateSites As Date = File.GetLastWriteTime(Path.Combine(strCache, "15.tla"))
+
+            Using cl As New ServerClient
+                Assert.Equal(10, cl.Login("Admin", "admin")(1))
+                Dim row As DataRow = cl.GetTable(3).NewRow
+                row("RedBr") = 0 : row("Name") = "Cache department"
+                Dim arrRow() As Byte = fnSerializeAndCompressDATAROW(row)
+                Dim payload As New List(Of Byte) From {120, 1, CByte(arrRow.Length And &HFF), CByte(arrRow.Length >> 8)}
+                payload.AddRange(arrRow)
+                cl.Send(payload)
+                Assert.True(srv.WaitForSystemEvent(65001))
+            End Using
+
+            Dim strDept As String = Path.Combine(strCache, "3.tla")
+            subRunClient(srv.Folder, "admin", 60, Function() File.GetLastWriteTime(strDept) > dateSites)
+            Dim arrTla() As Byte = File.ReadAllBytes(strDept)
+            Dim dt As DataTable = fnDeSerializeAndDeCompressDATATABLE(arrTla.Take(arrTla.Length - 1).ToArray)
+            Assert.Contains("Cache department", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
+            Assert.Equal(dateSites, File.GetLastWriteTime(Path.Combine(strCache, "15.tla")))
         End Using
     End Sub
 
@@ -395,11 +423,15 @@ Public Class ClientTests
         Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2))))
     End Function
 
-    ''' <summary>Runs AlveZo.exe with one default server (loopback, Admin) until fnDone or the time is up.</summary>
+    ''' <summary>Runs AlveZo.exe (inifile.xml in English, so no first-start notice) with one default server (loopback, Admin) until fnDone or the time is up.</summary>
     Private Shared Sub subRunClient(ByVal strFolder As String, ByVal strPassword As String, ByVal intSeconds As Integer, Optional ByVal fnDone As Func(Of Boolean) = Nothing)
         gdtServersFile.Clear()
         gdtServersFile.Rows.Add({"Local", "127.0.0.1", "54321", "True", "Admin", strPassword, "True"})
         File.WriteAllBytes(Path.Combine(strFolder, "srv.txt"), fnSerializeAndCompressDATATABLE(gdtServersFile))
+        Dim dtIni As New DataTable("Parameter")
+        dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
+        dtIni.Rows.Add("Language", "1")
+        dtIni.WriteXml(Path.Combine(strFolder, "inifile.xml"))
         Dim psi As New ProcessStartInfo("mono", "AlveZo.exe") With {.WorkingDirectory = strFolder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Using proc As Process = Process.Start(psi)
