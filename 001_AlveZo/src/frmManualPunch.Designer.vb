@@ -136,6 +136,8 @@ Partial Class frmManualPunch
         Me.dgvEvents.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.dgvEvents.Location = New System.Drawing.Point(3, 51)
         Me.dgvEvents.Name = "dgvEvents"
+        ' rows as high as the 12 pt text (Mono draws nothing in a default 22-pixel row)
+        Me.dgvEvents.RowTemplate.Height = 28
         Me.dgvEvents.Size = New System.Drawing.Size(840, 302)
         Me.dgvEvents.TabIndex = 5
         '
