@@ -49,7 +49,17 @@ Partial Public Class frmMain
         On Error Resume Next
         modControls.DoubleBuffered(tlpUserEvent, True)
         subResourcesInitialization(mnuMain, enumTipKontroli.KontMenuStrip, Me.Name)
+        ' Mono's ContextMenuStrip(IContainer) does not add itself to components: the form's menus are
+        ' added here (one already there is left as it is), so the line below translates them.
+        For Each fiMenu As Reflection.FieldInfo In GetType(frmMain).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If TypeOf fiMenu.GetValue(Me) Is ContextMenuStrip Then components.Add(CType(fiMenu.GetValue(Me), ContextMenuStrip))
+        Next
         subResourcesInitialization(components, 7, Me.Name)
+        ' The toolbar camera buttons drop this menu down; a click in the events grid's camera column plays
+        ' the event's video.
+        cmsCameraFromToolstrip.ImageList = ilIkoni
+        subAddCameraItems(cmsCameraFromToolstrip)
+        IndexOfcolCameraImage = sfdgvEvents.Columns.IndexOf(sfdgvEvents.Columns("colCameraImage"))
         subSetLanguageButton()
         tsslLogin.Text = My.Resources.NoOperatorLogged
         ' Resets all 51 login permission flags, indexes 0 through 50, to not allowed.
