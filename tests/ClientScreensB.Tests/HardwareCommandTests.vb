@@ -46,6 +46,13 @@ Public Class HardwareCommandTests
         GetType(frmMain).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmM, {tsmi, EventArgs.Empty})
     End Sub
 
+    ''' <summary>C3 trees: the right-click menus show their texts, not their item names (frmMain_Load translates the form's context menus).</summary>
+    <Fact>
+    Public Sub TreeMenus_ShowTheirTexts()
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Assert.Equal({AlveZo.My.Resources.frmMain_tsmiAccessLevelAddAL_Text, AlveZo.My.Resources.frmMain_tsmiALProperties_Text}, {frmM.tsmiAccessLevelAddAL.Text, frmM.tsmiALProperties.Text})
+    End Sub
+
     ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
     ''' (3/12-14, 6/15-17, 6/102-103): the controller gets each command for door/output 1.

@@ -13,16 +13,25 @@ Public Class MapLiveTests
 
     Public Sub New(ByVal _fx As HardwareFixture)
         fx = _fx
-        strEvents = Path.Combine(fx.strServerFolder, "MapEvents.txt")
-        If File.Exists(strEvents) Then Return
-        File.WriteAllText(strEvents, "")
-        fx.subStartStandIn("--events MapEvents.txt --udp 8017 47217=100101017")
-        ControllerScreenTests.subAddPortal("Portal Map", 47217)
-        ControllerScreenTests.fnAddController("Kontroler Map", "10-01-01-017", "Portal Map")
-        Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler Map'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler Map") IsNot Nothing, 30))
+        strEvents = fnEventsController(fx, "Map", 17)
+    End Sub
+
+    ''' <summary>
+    ''' "Kontroler " + strName (serial 1001010nn) behind "Portal " + strName (port 472nn) on a stand-in
+    ''' of its own whose events come from strName + "Events.txt" (made once); returns that file.
+    ''' </summary>
+    Friend Shared Function fnEventsController(ByVal fx As HardwareFixture, ByVal strName As String, ByVal intNo As Integer) As String
+        Dim strFile As String = Path.Combine(fx.strServerFolder, strName & "Events.txt")
+        If File.Exists(strFile) Then Return strFile
+        File.WriteAllText(strFile, "")
+        fx.subStartStandIn(String.Format("--events {0}Events.txt --udp {1} {2}=1001010{3:00}", strName, 8000 + intNo, 47200 + intNo, intNo))
+        ControllerScreenTests.subAddPortal("Portal " & strName, 47200 + intNo)
+        ControllerScreenTests.fnAddController("Kontroler " & strName, "10-01-01-0" & intNo.ToString("00"), "Portal " & strName)
+        Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler " & strName & "'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler " & strName) IsNot Nothing, 30))
         ' events stamped after the server has read the new controller's clock are live ones
         HardwareFixture.fnWait(Function() False, 3)
-    End Sub
+        Return strFile
+    End Function
 
     ''' <summary>
     ''' A map with door 1 and output 1 on it (Maps menu, frmMapSetup, 60/1) opened from its tree
