@@ -188,7 +188,7 @@ Partial Public Class frmKomunikacija
                         End If
 
                     ' For these events the door number is in Item 13.
-                    Case DoorStatus.Open, DoorStatus.ForcedOpen, DoorStatus.LeftOpen_Alarm1, DoorStatus.OpenTooLong_Alarm2, DoorStatus.Closed, LockStatus.Unlocked, LockStatus.Blocked, LockStatus.Locked, 150, 151, 152, 154, 153
+                    Case 128, 129, 130, 131, 133, 136, 137, 138, 150, 151, 152, 154, 153
 
                         'get the name and the index of the door
                         rowDoorO = gdtDoors.Select("Controller = " + rowConNowLoop.Item("RedBr").ToString + " And Door = " + glistInData.Item(13).ToString).FirstOrDefault
@@ -199,29 +199,29 @@ Partial Public Class frmKomunikacija
                             'update door status
                             If rowConNowLoop.Item("OnlineTime") < dateVremeO Then
                                 Select Case intEventO
-                                    Case DoorStatus.Open
+                                    Case 128
                                         rowDoorO.Item("DoorStatus") = DoorStatus.Open
-                                    Case DoorStatus.ForcedOpen
+                                    Case 129
                                         ' ForcedOpen sets both the open state and the alarm.
                                         ' LeftOpen and OpenTooLong only raise the alarm and leave
                                         ' DoorStatus as it was, and Closed clears the alarm back
                                         ' to Normal.
                                         rowDoorO.Item("DoorStatus") = DoorStatus.Open
                                         rowDoorO.Item("Alarm") = DoorAlarm.ForcedOpen
-                                    Case DoorStatus.LeftOpen_Alarm1
+                                    Case 130
                                         rowDoorO.Item("Alarm") = DoorAlarm.LeftOpen_Alarm1
-                                    Case DoorStatus.OpenTooLong_Alarm2
+                                    Case 131
                                         rowDoorO.Item("Alarm") = DoorAlarm.OpenTooLong_Alarm2
-                                    Case DoorStatus.Closed
+                                    Case 133
                                         rowDoorO.Item("DoorStatus") = DoorStatus.Closed
                                         rowDoorO.Item("Alarm") = DoorAlarm.Normal
-                                    Case LockStatus.Unlocked
+                                    Case 136
                                         rowDoorO.Item("LockStatus") = LockStatus.Unlocked
-                                    Case LockStatus.Blocked
+                                    Case 137
                                         rowDoorO.Item("LockStatus") = LockStatus.Blocked
                                     ' Codes 150 and 153 are stored as Locked, 151 and 152 as
                                     ' Unlocked, and 154 as Blocked.
-                                    Case LockStatus.Locked, 150
+                                    Case 138, 150
                                         rowDoorO.Item("LockStatus") = LockStatus.Locked
                                     Case 151, 152
                                         rowDoorO.Item("LockStatus") = LockStatus.Unlocked
@@ -246,7 +246,7 @@ Partial Public Class frmKomunikacija
                             End If
                         End If
 
-                    Case LockStatus.AutoUnlocked
+                    Case 132
 
                         'get the name and the index of the door
                         rowDoorO = gdtDoors.Select("Controller = " + rowConNowLoop.Item("RedBr").ToString + " And Door = " + glistInData.Item(13).ToString).FirstOrDefault
@@ -273,7 +273,7 @@ Partial Public Class frmKomunikacija
                             End If
                         End If
 
-                    Case InputState.InputON, InputState.InputOFF, InputState.FireON, InputState.FireOFF
+                    Case 134, 135, 180, 181
 
                         'update input status
                         rowFIO = gdtFI.Select("Controller = " + rowConNowLoop.Item("RedBr").ToString + " And FI = " + glistInData.Item(13).ToString).FirstOrDefault
@@ -285,19 +285,19 @@ Partial Public Class frmKomunikacija
                             'update inputs data
                             If rowConNowLoop.Item("OnlineTime") < dateVremeO Then
                                 Select Case intEventO
-                                    Case InputState.InputON
+                                    Case 134
                                         rowFIO.Item("Status") = InputState.InputON
-                                    Case InputState.InputOFF
+                                    Case 135
                                         rowFIO.Item("Status") = InputState.InputOFF
-                                    Case InputState.FireON
+                                    Case 180
                                         rowFIO.Item("Status") = InputState.FireON
-                                    Case InputState.FireOFF
+                                    Case 181
                                         rowFIO.Item("Status") = InputState.FireOFF
                                 End Select
                             End If
                         End If
 
-                    Case OutputState.OutputON, OutputState.AlternateOFF_State2, 141, OutputState.OutputOFF, OutputState.AlternateON_State4, OutputState.Disabled
+                    Case 139, 143, 141, 140, 149, 142
 
                         'get fo and store the status
                         rowFoO = gdtFO.Select("Controller = " + rowConNowLoop.Item("RedBr").ToString + " And FO = " + glistInData.Item(13).ToString).FirstOrDefault
@@ -312,11 +312,11 @@ Partial Public Class frmKomunikacija
                                     ' Code 141 is stored as OutputON and both alternate states as
                                     ' OutputOFF, so these events leave Status as ON, OFF or
                                     ' Disabled.
-                                    Case OutputState.OutputON, 141
+                                    Case 139, 141
                                         rowFoO.Item("Status") = OutputState.OutputON
-                                    Case OutputState.AlternateOFF_State2, OutputState.OutputOFF, OutputState.AlternateON_State4
+                                    Case 143, 140, 149
                                         rowFoO.Item("Status") = OutputState.OutputOFF
-                                    Case OutputState.Disabled
+                                    Case 142
                                         rowFoO.Item("Status") = OutputState.Disabled
                                 End Select
                             End If

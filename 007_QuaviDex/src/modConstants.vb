@@ -1,29 +1,26 @@
 ''' <summary>
-''' Konstanti na serverot: sostojbi na vrati, vlezovi, izlezi i site (vrednostite na sostojbite se
-''' kodovite na nastanite od kontrolerot), indeksite na tabelite vo garrTableNames, tipovite na
-''' promenite vo UsersShadow, video sistemite i odredistata na izvestaite.
+''' Konstanti na serverot: sostojbi na vrati, vlezovi, izlezi i site, indeksite na tabelite vo
+''' garrTableNames, tipovite na promenite vo UsersShadow, video sistemite i odredistata na izvestaite.
 ''' </summary>
 Module modConstants
 
-    ''' <summary>Nastani 128-133 za vratata (132 e AutoUnlocked vo LockStatus).</summary>
+    ''' <summary>
+    ''' Sostojbite kako sto gi cita klientot vo redovite i vo statusot (ikonite Door tip, vrata, brava, alarm;
+    ''' Input i Output so sostojbata), kako sto gi postavuva i klientot od nastanite 128-181.
+    ''' </summary>
     Friend Enum DoorStatus As Byte
         Unknown = 0
-        Open = 128
-        ForcedOpen = 129
-        LeftOpen_Alarm1 = 130
-        OpenTooLong_Alarm2 = 131
-        Closed = 133
+        Open = 1
+        Closed = 2
     End Enum
 
     Friend Enum LockStatus As Byte
         Unknown = 0
-        AutoUnlocked = 132
-        Unlocked = 136
-        Blocked = 137
-        Locked = 138
+        Locked = 1
+        Unlocked = 2
+        Blocked = 3
     End Enum
 
-    ''' <summary>Alarmot na vratata kako sto go cita klientot vo statusot (ikonata Door tip, vrata, brava, alarm).</summary>
     Friend Enum DoorAlarm As Byte
         Normal = 0
         ForcedOpen = 1
@@ -33,19 +30,17 @@ Module modConstants
 
     Friend Enum InputState As Byte
         Unknown = 0
-        InputON = 134
-        InputOFF = 135
-        FireON = 180
-        FireOFF = 181
+        InputON = 1
+        InputOFF = 2
+        FireON = 3
+        FireOFF = 4
     End Enum
 
     Friend Enum OutputState As Byte
         Unknown = 0
-        OutputON = 139
-        OutputOFF = 140
-        Disabled = 142
-        AlternateOFF_State2 = 143
-        AlternateON_State4 = 149
+        OutputON = 1
+        OutputOFF = 2
+        Disabled = 3
     End Enum
 
     ''' <summary>FireState na site: 0-2 bez pozar, 253-255 pozar, 128 nepostaveno.</summary>
