@@ -26,7 +26,7 @@ done
 for p in tests/*/*.*proj; do
   dotnet build "$p" -nologo -v q -clp:ErrorsOnly
 done
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
+runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
 export MONO_IOMAP=all
 # The card and report print tests print through CUPS, to the PDF queue that run.sh sets up as well.
 pgrep -x cupsd >/dev/null || cupsd

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Microsoft.VisualBasic.ApplicationServices
 
 ''' <summary>
@@ -16,6 +17,27 @@ Friend Module ClientProgram
             Next
             t = t.BaseType
         Loop
+    End Sub
+
+    ''' <summary>
+    ''' What the client reads beside itself (Ikoni\, Sounds\, ...) copied from out/ into its own
+    ''' folder, as installed: no test depends on what an earlier run left there.
+    ''' </summary>
+    Friend Sub subBesideClient(ParamArray arrFolders() As String)
+        Dim strClient As String = Path.GetDirectoryName(GetType(AlveZo.frmMain).Assembly.Location)
+        Dim strOut As String = strClient
+        Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
+            strOut = Path.GetDirectoryName(strOut)
+        Loop
+        For Each strFolder In arrFolders
+            Dim strFrom As String = Path.Combine(strOut, "out", strFolder)
+            For Each strDir In Directory.GetDirectories(strFrom, "*", SearchOption.AllDirectories).Append(strFrom)
+                Directory.CreateDirectory(strDir.Replace(strFrom, Path.Combine(strClient, strFolder)))
+            Next
+            For Each strFile In Directory.GetFiles(strFrom, "*", SearchOption.AllDirectories)
+                File.Copy(strFile, strFile.Replace(strFrom, Path.Combine(strClient, strFolder)), True)
+            Next
+        Next
     End Sub
 
     ''' <summary>

@@ -19,11 +19,6 @@ Public Class ScreensAFixture
     Friend ReadOnly listNotices As New List(Of String)
 
     Public Sub New()
-        Dim strOut As String = Path.GetDirectoryName(GetType(ScreensAFixture).Assembly.Location)
-        Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
-            strOut = Path.GetDirectoryName(strOut)
-        Loop
-        strOut = Path.Combine(strOut, "out")
         srv = fnStartServer()
         strServerFolder = srv.Folder
         ' The server keeps users' text logs in TextLogs\ of its folder and does not make it.
@@ -33,8 +28,8 @@ Public Class ScreensAFixture
         ' would give its own version, which the server refuses, and its own folder).
         subAsClientProgram()
         ' The client's own folder: icons and ID type pictures as installed.
+        subBesideClient("Ikoni")
         Dim strProgram As String = Path.GetDirectoryName(GetType(frmUsers).Assembly.Location)
-        CopyFolder(Path.Combine(strOut, "Ikoni"), Path.Combine(strProgram, "Ikoni"))
         ' No table cache of an earlier run: every table comes from this server.
         If Directory.Exists(Path.Combine(strProgram, "Servers", "ScreensA")) Then Directory.Delete(Path.Combine(strProgram, "Servers", "ScreensA"), True)
 
@@ -73,18 +68,6 @@ Public Class ScreensAFixture
         AlveZo.My.MyProject.Forms.frmKomunikacija.fnSendCommandToServer()
         AlveZo.My.MyProject.Forms.frmKomunikacija.tmrEvents.Enabled = True
         If Not fnWait(Function() gdtUsers IsNot Nothing AndAlso gdtDesktopRType IsNot Nothing AndAlso gdtDesktopRType.Rows.Count > 0, 60) Then Throw New Exception("tables not loaded")
-    End Sub
-
-    Private Shared Sub CopyFolder(ByVal strFrom As String, ByVal strTo As String)
-        Directory.CreateDirectory(strTo)
-        For Each strDir In Directory.GetDirectories(strFrom, "*", SearchOption.AllDirectories)
-            Directory.CreateDirectory(strDir.Replace(strFrom, strTo))
-        Next
-        For Each strFile In Directory.GetFiles(strFrom, "*", SearchOption.AllDirectories)
-            If strFile.EndsWith(".log") OrElse strFile.EndsWith(".tsk") Then Continue For
-            Dim strTarget As String = strFile.Replace(strFrom, strTo)
-            If Not File.Exists(strTarget) Then File.Copy(strFile, strTarget)
-        Next
     End Sub
 
     ''' <summary>Pumps the client's messages until the condition holds or the time is up.</summary>

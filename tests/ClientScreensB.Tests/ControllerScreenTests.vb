@@ -175,8 +175,8 @@ Public Class ControllerScreenTests
         HardwareFixture.fnWait(Function() False, 1)
         frmR.txtName.Text = "Vlez D"
         frmR.btnChange.PerformClick()
-        Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = " & intReader.ToString))), fnDiag())
-        Assert.Equal(CLng(intController), CLng(fx.fnStored("SELECT Controller FROM Readers WHERE RedBr = " & intReader.ToString)))
+        Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = ?", intReader))), fnDiag())
+        Assert.Equal(CLng(intController), CLng(fx.fnStored("SELECT Controller FROM Readers WHERE RedBr = ?", intReader)))
     End Sub
 
     ''' <summary>A portal added from the Portals node (frmPortal, 1/1): the server stores it.</summary>

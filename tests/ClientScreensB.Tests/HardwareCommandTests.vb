@@ -178,7 +178,7 @@ Public Class HardwareCommandTests
             Dim frm As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Name = If(job(0) = "Doors", "frmDoor", "frm" & job(0)))
             CType(frm.Controls.Find("txtName", True)(0), TextBox).Text = job(4)
             CType(frm.Controls.Find("btnChange", True)(0), Button).PerformClick()
-            Assert.True(HardwareFixture.fnWait(Function() job(4).Equals(fx.fnStored("SELECT Name FROM " & job(0) & " WHERE RedBr = " & intRedBr)), 20), job(0) & " " & String.Join(" | ", fx.listNotices))
+            Assert.True(HardwareFixture.fnWait(Function() job(4).Equals(fx.fnStored("SELECT Name FROM " & job(0) & " WHERE RedBr = ?", intRedBr)), 20), job(0) & " " & String.Join(" | ", fx.listNotices))
             If frm.Visible Then frm.Close()
         Next
     End Sub

@@ -25,11 +25,7 @@ Public Class HardwareFixture
     End Property
 
     Public Sub New()
-        Dim strOut As String = Path.GetDirectoryName(GetType(HardwareFixture).Assembly.Location)
-        Do Until File.Exists(Path.Combine(strOut, "out", "MELNEZO Server.exe"))
-            strOut = Path.GetDirectoryName(strOut)
-        Loop
-        subCopyFolder(Path.Combine(strOut, "out", "Ikoni"), Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Ikoni"))
+        subBesideClient("Ikoni")
         ' The server runs once on a machine (single instance, also across network namespaces): a
         ' start while another run's server lives ends at once, and is tried again.
         Dim dateKraj As Date = Now.AddMinutes(15)
@@ -44,10 +40,7 @@ Public Class HardwareFixture
         Loop
 
         ' The client reports its own version at login (the runner's would be refused as another one).
-        Dim appClient As Object = AlveZo.My.MyProject.Application
-        For Each fi In GetType(Microsoft.VisualBasic.ApplicationServices.ApplicationBase).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            If fi.FieldType Is GetType(Microsoft.VisualBasic.ApplicationServices.AssemblyInfo) Then fi.SetValue(appClient, New Microsoft.VisualBasic.ApplicationServices.AssemblyInfo(GetType(frmMain).Assembly))
-        Next
+        subAsClientProgram()
         Dim app As New AlveZo.My.MyApplication
         app.CreateLiveEventsTable()
         app.LoadEventsFromResources()
@@ -77,18 +70,6 @@ Public Class HardwareFixture
         GetType(frmMain).GetMethod("tsmiConnectToServer_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("ScreensB"))})
         If Not fnWait(Function() gintLogin = 1 AndAlso gdtControlers IsNot Nothing AndAlso frmM.tvSystem.Nodes.ContainsKey("Portals"), 60) Then Throw New Exception("no login: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
         fnWait(Function() False, 2)
-    End Sub
-
-    Private Shared Sub subCopyFolder(ByVal strFrom As String, ByVal strTo As String)
-        Directory.CreateDirectory(strTo)
-        For Each strDir In Directory.GetDirectories(strFrom, "*", SearchOption.AllDirectories)
-            Directory.CreateDirectory(strDir.Replace(strFrom, strTo))
-        Next
-        For Each strFile In Directory.GetFiles(strFrom, "*", SearchOption.AllDirectories)
-            If strFile.EndsWith(".log") OrElse strFile.EndsWith(".tsk") Then Continue For
-            Dim strTarget As String = strFile.Replace(strFrom, strTo)
-            If Not File.Exists(strTarget) Then File.Copy(strFile, strTarget)
-        Next
     End Sub
 
     ''' <summary>The controller stand-in for "PORT=SERIAL" (in the server's folder); the commands it got are collected.</summary>
@@ -135,12 +116,15 @@ Public Class HardwareFixture
         Return True
     End Function
 
-    ''' <summary>One value the server stored in its NSistem database.</summary>
-    Friend Function fnStored(ByVal strSql As String) As Object
+    ''' <summary>One value the server stored in its NSistem database; the values of the query's ? in order.</summary>
+    Friend Function fnStored(ByVal strSql As String, ParamArray arrValues() As Object) As Object
         Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(strServerFolder, "Database", "NSistem.accdb"))
             con.Open()
             Using cmd = con.CreateCommand()
                 cmd.CommandText = strSql
+                For Each objValue In arrValues
+                    cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = objValue})
+                Next
                 Return cmd.ExecuteScalar()
             End Using
         End Using

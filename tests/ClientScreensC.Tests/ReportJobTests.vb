@@ -16,12 +16,7 @@ Public Class ReportJobTests
     Public Sub New(ByVal session As ScreenSession)
         s = session
         s.Reload()
-        ' the client reads its layouts from Reports\ of its own folder (the runner's here)
-        Dim strReports As String = Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "Reports")
-        Directory.CreateDirectory(strReports)
-        For Each strFile In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(ReportJobTests).Assembly.Location), "Reports"))
-            File.Copy(strFile, Path.Combine(strReports, Path.GetFileName(strFile)), True)
-        Next
+        ' the client reads its layouts from Reports\ of its own folder: the build puts them beside it (vbproj)
     End Sub
 
     ''' <summary>The client's receive of one channel ("subCheckLargeDataIncoming" or "subCheckEventsDataIncoming") on the session's sockets, until fnDone (default: a report window is open) or 20 s.</summary>
@@ -84,8 +79,8 @@ Public Class ReportJobTests
         Return dr
     End Function
 
-    Private Sub AddEvent(ByVal intNastan As Integer, ByVal strPolinja As String, ByVal strVrednosti As String)
-        s.Server.Query(s.Server.MonthFile, "INSERT INTO Nastani (Vreme, Nastan, " & strPolinja & ") VALUES ('" & Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss") & "', " & intNastan & ", " & strVrednosti & ")")
+    Private Sub AddEvent(ByVal intNastan As Integer, ByVal strPolinja As String, ParamArray arrVrednosti() As Object)
+        s.Server.Query(s.Server.MonthFile, "INSERT INTO Nastani (Vreme, Nastan, " & strPolinja & ") VALUES (?, ?" & String.Concat(arrVrednosti.Select(Function(o) ", ?")) & ")", {Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss"), intNastan}.Concat(arrVrednosti).ToArray)
     End Sub
 
     ''' <summary>C22 access: all users' events to the viewer (names looked up), exported from it as CSV.</summary>
@@ -93,7 +88,7 @@ Public Class ReportJobTests
     Public Sub AccessReport_ViewerAndExport()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
         AddRow(gdtReaders, "RedBr", 5, "Name", "Gate in")
-        AddEvent(32, "Korisnik, Citac, Vrata", "1, 5, 1")
+        AddEvent(32, "Korisnik, Citac, Vrata", 1, 5, 1)
         Dim frm As New frmReportAccess
         Dim strCsv As String = Path.Combine(s.Server.Folder, "access.csv")
         Dim strText = Report(frm, frm.btnShow, strExport:=strCsv)
@@ -116,7 +111,7 @@ Public Class ReportJobTests
     Public Sub IOReport_DoorEvents()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
         AddRow(gdtDoors, "RedBr", 4, "Name", "Back door", "Controller", 3, "Door", 1)
-        AddEvent(128, "Vrata, Controller", "4, 3")
+        AddEvent(128, "Vrata, Controller", 4, 3)
         Dim frm As New frmIOReports
         Dim strText = Report(frm, frm.btnShow, Sub()
                                                    frm.tabFilter.SelectedTab = frm.tabDoors
@@ -130,7 +125,7 @@ Public Class ReportJobTests
     Public Sub HardwareReport_Viewer()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
         AddRow(gdtReaders, "RedBr", 5, "Name", "Gate in")
-        AddEvent(3, "Controller, Citac", "3, 5")
+        AddEvent(3, "Controller, Citac", 3, 5)
         Dim frm As New frmHardwareReport
         Dim strText = Report(frm, frm.btnShow)
         Assert.Contains("Ctrl A", strText)
@@ -243,7 +238,7 @@ Public Class ReportJobTests
     <Fact>
     Public Sub Backup_ZipOfNSistemAndMonths()
         gstrDBType = gdtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString
-        ' client and server share one install folder: its Database is the client's (the runner's here)
+        ' client and server share one install folder: its Database is the client's
         Dim strDb As String = Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "Database")
         Directory.CreateDirectory(strDb)
         File.Copy(s.NSistem, Path.Combine(strDb, "NSistem.accdb"), True)
@@ -312,7 +307,7 @@ Public Class ReportJobTests
                               End Sub)
     End Function
 
-    ''' <summary>The install's template.xls beside the client (the runner's folder here) and a fresh folder to save into.</summary>
+    ''' <summary>The install's template.xls beside the client and a fresh folder to save into.</summary>
     Private Function fnExportFolder() As String
         File.Copy(Path.Combine(s.Server.Folder, "template.xls"), Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "template.xls"), True)
         Dim strFolder As String = Path.Combine(s.Server.Folder, "Export" & Guid.NewGuid.ToString("N"))

@@ -16,8 +16,8 @@ Public Class ScreenJobTests
         s.Reload()
     End Sub
 
-    Private Function Stored(ByVal strSQL As String) As List(Of String)
-        Return s.Server.Query(s.NSistem, strSQL)
+    Private Function Stored(ByVal strSQL As String, ParamArray arrValues() As Object) As List(Of String)
+        Return s.Server.Query(s.NSistem, strSQL, arrValues)
     End Function
 
     ''' <summary>C18: a new scenario (input-on trigger, door unlock action) is stored; deleting it removes it.</summary>
@@ -75,7 +75,7 @@ Public Class ScreenJobTests
         frm.btnChange.PerformClick()
         s.Session.ReceiveEvent(60, 1)
         Dim strMap As String = Stored("SELECT RedBr FROM Maps WHERE Name = 'Ground floor'").Single
-        Assert.Equal({"3|41|1"}, Stored("SELECT Item || '|' || ItemRedBr || '|' || ShowName FROM MapDetails WHERE MapRedBr = " & strMap).ToArray)
+        Assert.Equal({"3|41|1"}, Stored("SELECT Item || '|' || ItemRedBr || '|' || ShowName FROM MapDetails WHERE MapRedBr = ?", CInt(strMap)).ToArray)
 
         s.Reload()
         frm = New frmMapSetup(CInt(strMap))
@@ -86,7 +86,7 @@ Public Class ScreenJobTests
         Dim arr As Byte() = s.Session.ReceiveEvent(60, 2)
         Dim rowSent As DataRow = fnDeSerializeAndDeCompressDATAROW(arr.Skip(10).Take(BitConverter.ToInt32(arr, 6)).ToArray, gdtMaps)
         Assert.Equal("Ground floor east", rowSent("Name").ToString)
-        Assert.Equal(1, Stored("SELECT RedBr FROM MapDetails WHERE MapRedBr = " & strMap).Count)
+        Assert.Equal(1, Stored("SELECT RedBr FROM MapDetails WHERE MapRedBr = ?", CInt(strMap)).Count)
     End Sub
 
     ''' <summary>A map needs a name; nothing is sent without one.</summary>

@@ -17,6 +17,9 @@ Public Class ScreenSession
     Public ReadOnly Session As New ServerClient
 
     Public Sub New()
+        ' The client's folder is its own assembly's (not the runner's), with what its screens read there.
+        subAsClientProgram()
+        subBesideClient("Ikoni", "Sounds")
         Dim app As New AlveZo.My.MyApplication
         app.CreateLiveEventsTable()
         app.LoadEventsFromResources()
@@ -29,7 +32,6 @@ Public Class ScreenSession
         gstrLanguageNumber = "1"
         If glistTimeZones.Count = 0 Then CreateTimeZonesList()
         gstrIDTypes_ENGLISH = Enumerable.Range(0, 7).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("ID_type_" & i, Globalization.CultureInfo.CreateSpecificCulture("en-US"))).ToArray
-        Directory.CreateDirectory(Path.Combine(My.Application.Info.DirectoryPath, "Sounds"))
         Reload()
     End Sub
 

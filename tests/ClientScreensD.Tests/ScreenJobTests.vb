@@ -43,8 +43,8 @@ Public Class ScreenJobTests
         Return dt
     End Function
 
-    Private Function Stored(ByVal strSQL As String, Optional ByVal strFile As String = Nothing) As List(Of String)
-        Return s.Server.Query(If(strFile, s.NSistem), strSQL)
+    Private Function Stored(ByVal strSQL As String, ParamArray arrValues() As Object) As List(Of String)
+        Return s.Server.Query(s.NSistem, strSQL, arrValues)
     End Function
 
     ''' <summary>Hands a server frame to the client's handler, as frmKomunikacija.3's dispatcher does.</summary>
@@ -101,7 +101,7 @@ Public Class ScreenJobTests
         Selected(node)
         frm = New frmDepartment
         subSave(frm, "Sales EU", frm.btnSave, 120, 2, "subObrabotiDepartment")
-        Assert.Equal({"Sales EU"}, Stored("SELECT Name FROM Department WHERE RedBr = " & strRedBr).ToArray)
+        Assert.Equal({"Sales EU"}, Stored("SELECT Name FROM Department WHERE RedBr = ?", CInt(strRedBr)).ToArray)
         Assert.Equal("Sales EU", node.Text)
         Assert.Equal("Sales EU", gdtDepartments.Rows.Find(CInt(strRedBr))("Name").ToString)
     End Sub
@@ -248,7 +248,7 @@ Public Class ScreenJobTests
         chk.Checked = True
         subSave(frmO, "Clerk", frmO.btnChange, 130, 2, "subObrabotiOperator")
         Assert.NotEqual(0, CInt(CType(gdtOperators.Rows.Find(CInt(strOp))("Dozvoli"), Byte())(CInt(chk.Tag))))
-        Assert.Equal({"FF"}, Stored("SELECT hex(substr(Dozvoli, " & (CInt(chk.Tag) + 1).ToString & ", 1)) FROM Operators WHERE RedBr = " & strOp).ToArray)
+        Assert.Equal({"FF"}, Stored("SELECT hex(substr(Dozvoli, ?, 1)) FROM Operators WHERE RedBr = ?", CInt(chk.Tag) + 1, CInt(strOp)).ToArray)
 
         gblnNew = True
         Dim frmW As New frmWorkGroup
@@ -267,14 +267,14 @@ Public Class ScreenJobTests
         frmW.Show()
         frmW.cbUseTACodes.Checked = True
         subSave(frmW, "Late", frmW.btnSave, 200, 2, "subObrabotiWorkgroup")
-        Assert.Equal({"True"}, Stored("SELECT TACodes FROM Workgroups WHERE RedBr = " & strWG).ToArray)
+        Assert.Equal({"True"}, Stored("SELECT TACodes FROM Workgroups WHERE RedBr = ?", CInt(strWG)).ToArray)
         Dim strShift As String = Stored("SELECT RedBr FROM Shifts WHERE Name = 'Late'").Single
         Selected(nodeWG.Nodes(strShift))
         frmS = New frmShift
         frmS.Show()
         frmS.dtpStart.Value = frmS.dtpStart.MinDate.AddHours(14)
         subSave(frmS, "Late", frmS.btnSave, 201, 2, "subObrabotiShift")
-        Assert.Equal(14, CDate(Stored("SELECT Start FROM Shifts WHERE RedBr = " & strShift).Single).Hour)
+        Assert.Equal(14, CDate(Stored("SELECT Start FROM Shifts WHERE RedBr = ?", CInt(strShift)).Single).Hour)
         Assert.Equal(14, CDate(gdtShifts.Rows.Find(CInt(strShift))("Start")).Hour)
         Dim strHol As String = Stored("SELECT RedBr FROM HolidaysTA WHERE Name = 'All Saints'").Single
         Selected(Main.tvUsers.Nodes("T_A").Nodes("HolidaysTA").Nodes(strHol))
@@ -282,7 +282,7 @@ Public Class ScreenJobTests
         frmH.Show()
         frmH.dtpDate.Value = New Date(Now.Year, 11, 2)
         subSave(frmH, "All Saints", frmH.btnChange, 202, 2, "subObrabotiTAHolidays")
-        Assert.Equal({"2|11"}, Stored("SELECT Den || '|' || Mesec FROM HolidaysTA WHERE RedBr = " & strHol).ToArray)
+        Assert.Equal({"2|11"}, Stored("SELECT Den || '|' || Mesec FROM HolidaysTA WHERE RedBr = ?", CInt(strHol)).ToArray)
         Assert.Equal(2, CInt(gdtHolidaysTA.Rows.Find(CInt(strHol))("Den")))
     End Sub
 
@@ -376,7 +376,7 @@ Public Class ScreenJobTests
         frm.btnVacation.PerformClick()
         frm.btnSave.PerformClick()
         Assert.True(s.Server.WaitForSystemEvent(82002), Logged())
-        Assert.Equal({"2003"}, Stored("SELECT D3 FROM Odsastva WHERE Korisnik = " & intUser, s.Server.MonthFile).ToArray)
+        Assert.Equal({"2003"}, s.Server.Query(s.Server.MonthFile, "SELECT D3 FROM Odsastva WHERE Korisnik = ?", intUser).ToArray)
         frm.Close()
     End Sub
 
@@ -408,7 +408,7 @@ Public Class ScreenJobTests
         frm.cboxEvent.SelectedIndex = 0
         frm.btnAdd.PerformClick()
         Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
-        Dim lstRedBr = Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser & " AND Vreme = '" & Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss") & "'", s.Server.MonthFile)
+        Dim lstRedBr = s.Server.Query(s.Server.MonthFile, "SELECT RedBr FROM Nastani WHERE Korisnik = ? AND Vreme = ?", intUser, Now.Date.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss"))
         Assert.Single(lstRedBr)
         ' the new punch comes back with its RedBr, so it can be deleted at once
         Assert.True(lstRedBr(0) = CStr(frm.dgvEvents(0, 0).Value) AndAlso frm.btnAdd.Enabled, Logged())
@@ -416,7 +416,7 @@ Public Class ScreenJobTests
         GetType(frmManualPunch).GetMethod("dgvEvents_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.dgvEvents, New DataGridViewCellEventArgs(4, 0)})
         tmr.Stop()
         Answer("subObrabotiManualPunch", s.Session.ReceiveEvent(204, 118))
-        Assert.Empty(Stored("SELECT RedBr FROM Nastani WHERE Korisnik = " & intUser, s.Server.MonthFile))
+        Assert.Empty(s.Server.Query(s.Server.MonthFile, "SELECT RedBr FROM Nastani WHERE Korisnik = ?", intUser))
         Assert.Equal(0, frm.dgvEvents.Rows.Count)
         frm.Close()
     End Sub
@@ -451,7 +451,7 @@ Public Class ScreenJobTests
         frm.btnChange.PerformClick()
         Assert.Equal(900, gintDgvEventsMax)
         Assert.Equal(1, gintCardDisplayFormat)
-        Dim xml = XDocument.Load(IO.Path.Combine(My.Application.Info.DirectoryPath, "inifile.xml"))
+        Dim xml = XDocument.Load(IO.Path.Combine(AlveZo.My.MyProject.Application.Info.DirectoryPath, "inifile.xml"))
         Assert.Equal("900", xml.Descendants("Parameter").Single(Function(x) x.Element("Name").Value = "MaxEvents").Element("Value").Value)
     End Sub
 

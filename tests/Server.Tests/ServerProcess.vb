@@ -68,12 +68,15 @@ Public Class ServerProcess
         End Get
     End Property
 
-    ''' <summary>Values of one column of a query on a database file of the server.</summary>
-    Public Function Query(ByVal strFile As String, ByVal strSQL As String) As List(Of String)
+    ''' <summary>Values of one column of a query on a database file of the server; the values of its ? in order.</summary>
+    Public Function Query(ByVal strFile As String, ByVal strSQL As String, ParamArray arrValues() As Object) As List(Of String)
         Dim lista As New List(Of String)
         Using conn As New SqliteConnection("Data Source=" & strFile)
             conn.Open()
             Using cmd As New SqliteCommand(strSQL, conn)
+                For Each objValue In arrValues
+                    cmd.Parameters.Add(New SqliteParameter With {.Value = objValue})
+                Next
                 Using rdr = cmd.ExecuteReader()
                     While rdr.Read()
                         lista.Add(Convert.ToString(rdr(0)))
@@ -88,7 +91,7 @@ Public Class ServerProcess
     Public Function WaitForSystemEvent(ByVal intEvent As Integer, Optional ByVal intSekundi As Integer = 20) As Boolean
         Dim dateKraj As Date = Now.AddSeconds(intSekundi)
         Do
-            If Query(MonthFile, "SELECT Event FROM SystemEvents WHERE Event = " & intEvent.ToString).Count > 0 Then Return True
+            If Query(MonthFile, "SELECT Event FROM SystemEvents WHERE Event = ?", intEvent).Count > 0 Then Return True
             Threading.Thread.Sleep(250)
         Loop While Now < dateKraj
         Return False

@@ -48,21 +48,19 @@ Public Class ReportServer
              "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (2, 'AnaAccess', 'Users|None|False|False|1|0|||||00:00|23:59', 1)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (3, 'SavedAccess', 3, 0, 1, 6, '', 2, 10, 1)",
              "INSERT INTO Sites (RedBr, Name) VALUES (1, 'HQ')",
-             "INSERT INTO Scenarios (RedBr, Name, Enabled, SendMail, MailAddress, RunExe, ExeFile, ExeArguments, SendMessage, MessageToAllOperators, MessageText) " &
-             "VALUES (1, 'Alarm', 1, 1, 'guard@test.local', 1, '/usr/bin/touch', '" & Path.Combine(Folder, "scenario-ran") & "', 1, 1, 'Alarm at the gate')",
              "UPDATE Sistem SET Value1 = 'server@test.local' WHERE Parameter = 'mail_Address'",
-             "UPDATE Sistem SET Value1 = '127.0.0.1' WHERE Parameter = 'mail_SMTP_Server'",
-             "UPDATE Sistem SET Value1 = '" & Mail.Port.ToString & "' WHERE Parameter = 'mail_SMTP_Port'")
+             "UPDATE Sistem SET Value1 = '127.0.0.1' WHERE Parameter = 'mail_SMTP_Server'")
+        ExecWith("NSistem", "INSERT INTO Scenarios (RedBr, Name, Enabled, SendMail, MailAddress, RunExe, ExeFile, ExeArguments, SendMessage, MessageToAllOperators, MessageText) " &
+                 "VALUES (1, 'Alarm', 1, 1, 'guard@test.local', 1, '/usr/bin/touch', ?, 1, 1, 'Alarm at the gate')", Path.Combine(Folder, "scenario-ran"))
+        ExecWith("NSistem", "UPDATE Sistem SET Value1 = ? WHERE Parameter = 'mail_SMTP_Port'", Mail.Port.ToString)
         ' Ana: Mon 3 early 15, Tue 4 late 20, Wed 5 leaves at 14:00, Thu 6 stays to 17:30, Fri 7 absent
-        Dim lista As New List(Of String)
         For Each strPunch In {"03 07:45,5", "03 16:00,6", "04 08:20,5", "04 16:00,6", "05 08:00,5", "05 14:00,6", "06 08:00,5", "06 17:30,6", "03 08:10,7"}
             Dim arr = strPunch.Split(","c)
-            lista.Add("INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES ('2025-03-" & arr(0) & ":00', 32, 1, " & arr(1) & ", 1)")
+            ExecWith("2025 03", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES (?, 32, 1, ?, 1)", "2025-03-" & arr(0) & ":00", CInt(arr(1)))
         Next
-        lista.Add("INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES ('2025-03-03 09:00:00', 32, 2, 5, 1)")
-        ' Ana's vacation (2003) on Mon 10, set by the client's all-day absences
-        lista.Add("INSERT INTO Odsastva (Korisnik, D10) VALUES (1, 2003)")
-        Exec("2025 03", lista.ToArray)
+        ' Boris's one punch; Ana's vacation (2003) on Mon 10, set by the client's all-day absences
+        Exec("2025 03", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES ('2025-03-03 09:00:00', 32, 2, 5, 1)",
+             "INSERT INTO Odsastva (Korisnik, D10) VALUES (1, 2003)")
 
         ' another server (another test run) may hold the fixed ports for a while
         Dim dateSlobodno As Date = Now.AddMinutes(3)
@@ -100,13 +98,19 @@ Public Class ReportServer
     End Function
 
     Public Sub Exec(ByVal strDb As String, ParamArray arrSQL() As String)
-        Using conn As New SqliteConnection("Data Source=" & Db(strDb))
+        For Each strSQL In arrSQL
+            ExecWith(strDb, strSQL)
+        Next
+    End Sub
+
+    ''' <summary>One statement on a database file of the server; the values of its ? in order.</summary>
+    Public Sub ExecWith(ByVal strDb As String, ByVal strSQL As String, ParamArray arrValues() As Object)
+        Using conn As New SqliteConnection("Data Source=" & Db(strDb)), cmd As New SqliteCommand(strSQL, conn)
             conn.Open()
-            For Each strSQL In arrSQL
-                Using cmd As New SqliteCommand(strSQL, conn)
-                    cmd.ExecuteNonQuery()
-                End Using
+            For Each objValue In arrValues
+                cmd.Parameters.Add(New SqliteParameter With {.Value = objValue})
             Next
+            cmd.ExecuteNonQuery()
         End Using
     End Sub
 

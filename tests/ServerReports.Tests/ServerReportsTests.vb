@@ -238,7 +238,7 @@ Public Class ServerReportsTests
     Public Sub TaskRunNow_AccessTemplate_SavedReport()
         Dim datJuce As Date = Now.AddDays(-1)
         If Not File.Exists(srv.Db(datJuce.ToString("yyyy MM"))) Then File.Copy(srv.Db("Nastani"), srv.Db(datJuce.ToString("yyyy MM")))
-        srv.Exec(datJuce.ToString("yyyy MM"), "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES ('" & datJuce.ToString("yyyy-MM-dd") & " 10:00:00', 32, 1, 5, 1)")
+        srv.ExecWith(datJuce.ToString("yyyy MM"), "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata) VALUES (?, 32, 1, 5, 1)", datJuce.ToString("yyyy-MM-dd") & " 10:00:00")
         Using cl As New ServerClient
             Assert.Equal(10, cl.Login("Admin", "admin")(1))
             cl.Send(Framed(223, 58, 3))

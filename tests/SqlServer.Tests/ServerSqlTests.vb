@@ -36,14 +36,7 @@ Public Class SqlModeServer
         For Each strFile In Directory.GetFiles(Path.Combine(strOut, "Blank Database"))
             File.Copy(strFile, Path.Combine(Folder, "Database", Path.GetFileName(strFile)))
         Next
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(Folder, "Database", "NSistem.accdb"))
-            con.Open()
-            For Each strSet In {"Value1 = 'SQL' WHERE Parameter = 'DBType'", "Value1 = '" & Sql.Port & "' WHERE Parameter = 'SQLServerPort'", "Value1 = 'NSistem' WHERE Parameter = 'InitialCatalog'"}
-                Using cmd As New SqliteCommand("UPDATE Sistem SET " & strSet, con)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+        Sql.subSqlModeIn(Path.Combine(Folder, "Database", "NSistem.accdb"))
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
@@ -153,15 +146,15 @@ Public Class ServerSqlTests
                 lstTA.AddRange(BitConverter.GetBytes(arrPeriod.Length)) : lstTA.AddRange(arrPeriod)
                 fnSend(lstTA)
 
-                Dim strMaster As String = "SELECT InTime FROM MasterDetails WHERE Korisnik = 1 AND Datum = '" & dateDen.ToString("yyyy-MM-dd HH:mm:ss") & "'"
+                Dim strMaster As String = "SELECT InTime FROM MasterDetails WHERE Korisnik = 1 AND Datum = @p0"
                 Dim dateKraj As Date = Now.AddSeconds(40)
-                Do While srv.Sql.Query("NSistem", strMaster).Count = 0 AndAlso Now < dateKraj
+                Do While srv.Sql.Query("NSistem", strMaster, dateDen.ToString("yyyy-MM-dd HH:mm:ss")).Count = 0 AndAlso Now < dateKraj
                     Threading.Thread.Sleep(500)
                 Loop
                 Assert.Contains("SQL department", srv.Sql.Query("NSistem", "SELECT Name FROM Department"))
                 Assert.Equal(2, srv.Sql.Query("NSistem", "SELECT Vreme FROM Nastani WHERE Korisnik = 1").Count)
-                Assert.Equal({dateDen.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss")}, srv.Sql.Query("NSistem", strMaster))
-                Assert.NotEmpty(srv.Sql.Query("NSistem", "SELECT Kod FROM Raboteno WHERE Korisnik = 1 AND Godina = " & dateDen.Year & " AND Mesec = " & dateDen.Month))
+                Assert.Equal({dateDen.AddHours(8).ToString("yyyy-MM-dd HH:mm:ss")}, srv.Sql.Query("NSistem", strMaster, dateDen.ToString("yyyy-MM-dd HH:mm:ss")))
+                Assert.NotEmpty(srv.Sql.Query("NSistem", "SELECT Kod FROM Raboteno WHERE Korisnik = 1 AND Godina = @p0 AND Mesec = @p1", dateDen.Year, dateDen.Month))
             End Using
         End Using
     End Sub

@@ -53,10 +53,13 @@ Public Class StandIn
         Return "Data Source=127.0.0.1," & Port & ";Initial Catalog=" & strDatabase & ";User ID=sa;Password=sa;Pooling=False"
     End Function
 
-    ''' <summary>Runs a statement on a database; the first column of its rows.</summary>
-    Public Function Query(strDatabase As String, strSql As String) As List(Of String)
+    ''' <summary>Runs a statement on a database (its values as @p0, @p1, ...); the first column of its rows.</summary>
+    Public Function Query(strDatabase As String, strSql As String, ParamArray arrValues() As Object) As List(Of String)
         Dim lista As New List(Of String)
         Using con As New SqlConnection(ConnectionString(strDatabase)), cmd As New SqlCommand(strSql, con)
+            For i = 0 To arrValues.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, arrValues(i))
+            Next
             con.Open()
             Using rdr = cmd.ExecuteReader()
                 While rdr.Read()
@@ -66,6 +69,20 @@ Public Class StandIn
         End Using
         Return lista
     End Function
+
+    ''' <summary>An install's NSistem (Access file) set to SQL mode on this stand-in's port, catalog NSistem.</summary>
+    Public Sub subSqlModeIn(strNSistem As String)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strNSistem)
+            con.Open()
+            For Each arrSet In {({"DBType", "SQL"}), ({"SQLServerPort", Port.ToString}), ({"InitialCatalog", "NSistem"})}
+                Using cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE Sistem SET Value1 = ? WHERE Parameter = ?", con)
+                    cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = arrSet(1)})
+                    cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = arrSet(0)})
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not mProc.HasExited Then mProc.Kill()

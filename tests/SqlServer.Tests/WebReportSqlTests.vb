@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Mono.Data.Sqlite
 Imports Xunit
 
 ''' <summary>Runs the web report's LoadTables service in a domain whose base is the web report's bin folder.</summary>
@@ -27,14 +26,7 @@ Public Class WebReportSqlTests
             For Each strName In {"NSistem.accdb", "NEvents.accdb"}
                 File.Copy(Path.Combine(strBlank, strName), Path.Combine(strDb, strName))
             Next
-            Using con As New SqliteConnection("Data Source=" & Path.Combine(strDb, "NSistem.accdb"))
-                con.Open()
-                For Each strSet In {"Value1 = 'SQL' WHERE Parameter = 'DBType'", "Value1 = '" & sql.Port & "' WHERE Parameter = 'SQLServerPort'", "Value1 = 'NSistem' WHERE Parameter = 'InitialCatalog'"}
-                    Using cmd As New SqliteCommand("UPDATE Sistem SET " & strSet, con)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
+            sql.subSqlModeIn(Path.Combine(strDb, "NSistem.accdb"))
             Dim strTests As String = Path.GetDirectoryName(GetType(WebTablesProbe).Assembly.Location)
             For Each strName In {"Web_report.dll", "SqlServer.Tests.dll"}
                 File.Copy(Path.Combine(strTests, strName), Path.Combine(strBin, strName))
@@ -59,11 +51,11 @@ Public Class WebReportSqlTests
     Public Sub HostedWebReport_SqlMode_LogsInAndShowsAReport()
         Using sql As New StandIn, site As New WebReportSite
             For Each strSql In {"INSERT INTO Department (RedBr, Name) VALUES (1, 'Office')", "INSERT INTO Users (RedBr, Name, Department, Workgroup) VALUES (1, 'Ana Petrova', 1, 1)",
-                                "INSERT INTO Readers (RedBr, Name, AreaEnter, AreaExit) VALUES (3, 'Main entrance', 1, 0)", "INSERT INTO Doors (RedBr, Name) VALUES (1, 'Front door')", "INSERT INTO Areas (RedBr, Name) VALUES (1, 'Building')",
-                                "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES ('" & Now.ToString("yyyy-MM-dd") & " 07:55:00', 30, 1, 3, 1001, 1234, 1)"}
+                                "INSERT INTO Readers (RedBr, Name, AreaEnter, AreaExit) VALUES (3, 'Main entrance', 1, 0)", "INSERT INTO Doors (RedBr, Name) VALUES (1, 'Front door')", "INSERT INTO Areas (RedBr, Name) VALUES (1, 'Building')"}
                 sql.Query("NSistem", strSql)
             Next
-            site.subExecute("NSistem.accdb", "UPDATE Sistem SET Value1 = 'SQL' WHERE Parameter = 'DBType'", "UPDATE Sistem SET Value1 = '" & sql.Port & "' WHERE Parameter = 'SQLServerPort'")
+            sql.Query("NSistem", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (@p0, 30, 1, 3, 1001, 1234, 1)", Now.ToString("yyyy-MM-dd") & " 07:55:00")
+            sql.subSqlModeIn(Path.Combine(site.strDatabase, "NSistem.accdb"))
             Dim browser As New Browser(site)
             browser.fnLogin("Admin", "admin")
             Assert.Equal("/UserEvents.aspx", browser.strUrl)
