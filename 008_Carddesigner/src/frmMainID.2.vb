@@ -418,6 +418,17 @@ Partial Public Class frmMainID
         End Try
     End Sub
 
+    Private Sub tbPreview_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
+        Try
+            If Not Equals(e.Button.Tag, 0) Then Exit Sub
+            ' The preview left its own controller on the document: the card goes to the printer.
+            PrintDocument1.PrintController = New Drawing.Printing.StandardPrintController
+            PrintDocument1.Print()
+        Catch ex As Exception
+            MsgBox("Error in Print menu " + vbNewLine + ex.Message)
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Font properties"

@@ -751,6 +751,7 @@ Partial Class frmMainID
         '
         'tstextLabelText
         '
+        Me.tstextLabelText.AutoSize = False
         Me.tstextLabelText.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.tstextLabelText.MaxLength = 200
         Me.tstextLabelText.Name = "tstextLabelText"

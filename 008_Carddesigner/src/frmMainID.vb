@@ -135,6 +135,13 @@ Partial Public Class frmMainID
         For Each tp As ToolStripMenuItem In tsdropbuttonAddUserItem.DropDownItems.OfType(Of ToolStripMenuItem)()
             AddHandler tp.Click, AddressOf tsmiAddUserItem_Click
         Next
+        ' Mono's print preview has a ToolBar whose Print button (Tag 0) only writes "do print here".
+        For Each tbPreview As ToolBar In PrintPreviewDialog1.Controls.OfType(Of ToolBar)()
+            AddHandler tbPreview.ButtonClick, AddressOf tbPreview_ButtonClick
+        Next
+
+        ' Mono sizes a toolbar text box to its text (none at start, so it is not seen): it keeps its designed width.
+        tstextLabelText.TextBox.MinimumSize = tstextLabelText.Size
 
         subClearItemPropertiesDisplay()
 
