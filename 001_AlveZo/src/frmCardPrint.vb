@@ -97,6 +97,9 @@ Public Class frmCardPrint
 
         Try
             If MsgBox(My.Resources.PrintCardQuestion, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                ' The preview leaves its own controller on the document (under Mono it printed into the preview
+                ' again and disposed the pages the preview shows): the card goes to the printer.
+                PrintPreviewControl1.Document.PrintController = New StandardPrintController
                 PrintPreviewControl1.Document.Print()
             End If
         Catch ex
@@ -240,7 +243,8 @@ Public Class frmCardPrint
                             colorFore = Color.FromArgb(row("FontForeColor"))
                             rect = New Rectangle(row("Left") / FaktorNaZgolemuvanje, row("Top") / FaktorNaZgolemuvanje, row("Width") / FaktorNaZgolemuvanje, row("Height") / FaktorNaZgolemuvanje)
 
-                            Dim sf As New StringFormat()
+                            ' NoClip: Mono's printer output clips a text to its box in the wrong units and drops it.
+                            Dim sf As New StringFormat(StringFormatFlags.NoClip)
                             Select Case row("TextAlign")
                                 Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                                     sf.Alignment = StringAlignment.Near
@@ -277,7 +281,7 @@ Public Class frmCardPrint
 
                             colorFore = Color.FromArgb(row("FontForeColor"))
                             rect = New Rectangle(row("Left") / FaktorNaZgolemuvanje, row("Top") / FaktorNaZgolemuvanje, row("Width") / FaktorNaZgolemuvanje, row("Height") / FaktorNaZgolemuvanje)
-                            Dim sf As New StringFormat()
+                            Dim sf As New StringFormat(StringFormatFlags.NoClip)
                             Select Case row("TextAlign")
                                 Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                                     sf.Alignment = StringAlignment.Near
@@ -302,7 +306,7 @@ Public Class frmCardPrint
 
                             strTxt = row("Text").ToString
 
-                            Dim sf As New StringFormat()
+                            Dim sf As New StringFormat(StringFormatFlags.NoClip)
                             Select Case row("TextAlign")
                                 Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                                     sf.Alignment = StringAlignment.Near

@@ -154,7 +154,8 @@ Partial Public Class frmMainID
                         borderColor = Color.FromArgb(dRow("FontForeColor"))
                         rectangle1 = New Rectangle(dRow("Left") / FaktorNaZgolemuvanje, dRow("Top") / FaktorNaZgolemuvanje, dRow("Width") / FaktorNaZgolemuvanje, dRow("Height") / FaktorNaZgolemuvanje)
                         text = dRow("Text").ToString
-                        Dim stringformat As New StringFormat()
+                        ' NoClip: Mono's printer output clips a text to its box in the wrong units and drops it.
+                        Dim stringformat As New StringFormat(StringFormatFlags.NoClip)
                         ' DirectCast needs the stored value to be boxed as an Integer. The
                         ' vertical part of the alignment is ignored, because LineAlignment is
                         ' always Center.
@@ -194,7 +195,7 @@ Partial Public Class frmMainID
                         text = Format(Now, DateTimeSTR)
                         borderColor = Color.FromArgb(dRow("FontForeColor"))
                         rectangle1 = New Rectangle(dRow("Left") / FaktorNaZgolemuvanje, dRow("Top") / FaktorNaZgolemuvanje, dRow("Width") / FaktorNaZgolemuvanje, dRow("Height") / FaktorNaZgolemuvanje)
-                        Dim stringformat As New StringFormat()
+                        Dim stringformat As New StringFormat(StringFormatFlags.NoClip)
                         Select Case DirectCast(dRow("TextAlign"), Integer)
                             Case System.Drawing.ContentAlignment.TopLeft, System.Drawing.ContentAlignment.MiddleLeft, System.Drawing.ContentAlignment.BottomLeft
                                 stringformat.Alignment = StringAlignment.Near
