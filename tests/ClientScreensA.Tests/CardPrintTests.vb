@@ -56,6 +56,37 @@ Public Class CardPrintTests
             Assert.NotEmpty(pages)
             Dim bmp As New Bitmap(pages(0).Image)
             Assert.True(Enumerable.Range(0, bmp.Width).Any(Function(x) Enumerable.Range(0, bmp.Height).Any(Function(y) bmp.GetPixel(x, y).ToArgb <> Color.White.ToArgb AndAlso bmp.GetPixel(x, y).A > 0)))
+
+            ' Print, Yes: the card goes to the printer (a print file here), past the controller the
+            ' preview leaves on the document, and the preview still paints its pages.
+            frm.PrintPreviewControl1.InvalidatePreview()
+            frm.PrintPreviewControl1.DrawToBitmap(New Bitmap(300, 300), New Rectangle(0, 0, 300, 300))
+            Dim strPrintFile As String = Path.Combine(Path.GetTempPath, "cardprint-" & Guid.NewGuid.ToString("N") & ".ps")
+            frm.PrintDocument1.PrinterSettings.PrintToFile = True
+            frm.PrintDocument1.PrinterSettings.PrintFileName = strPrintFile
+            ' message boxes: Yes where asked, any other (an error) closed and kept
+            Dim listErrors As New List(Of String)
+            Dim tmrYes As New Timer With {.Interval = 200}
+            AddHandler tmrYes.Tick, Sub()
+                                        For Each frmMsg In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
+                                            Dim btnYes As Button = frmMsg.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                            If btnYes IsNot Nothing Then btnYes.PerformClick() Else listErrors.Add(frmMsg.Text) : frmMsg.Close()
+                                        Next
+                                    End Sub
+            tmrYes.Start()
+            Try
+                frm.tsbuttonPrint.PerformClick()
+                frm.PrintPreviewControl1.DrawToBitmap(New Bitmap(300, 300), New Rectangle(0, 0, 300, 300))
+            Finally
+                tmrYes.Dispose()
+            End Try
+            Assert.Empty(listErrors)
+            Assert.True(File.Exists(strPrintFile))
+            Dim strPage As String = File.ReadAllText(strPrintFile)
+            File.Delete(strPrintFile)
+            ' the page's text as the PostScript shows it, glyph strings joined
+            strPage = String.Concat(Text.RegularExpressions.Regex.Matches(strPage.Substring(strPage.IndexOf("%%Page: 1")), "\(([^)]*)\)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value))
+            Assert.Contains("Print User", strPage)
         Finally
             frm.Close()
             File.Delete(strFile)
