@@ -236,4 +236,44 @@ Public Class CardDesignerTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TextItem_TextBox_ShowsOnTheTextToolbar()
+        Using frm As New frmMainID
+            frm.Show()
+            frm.tsbuttonfreetext.PerformClick()
+            Application.DoEvents()
+            ' Mono sized it to its text, empty at the start: 1 pixel wide, not to be seen or clicked
+            Assert.Equal(250, frm.tstextLabelText.TextBox.Width)
+            Assert.Equal("Enter text here", frm.tstextLabelText.TextBox.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreviewPrintButton_PrintsTheLayout()
+        Dim strPrintFile As String = Path.Combine(Path.GetTempPath(), "cdprint-" & Guid.NewGuid.ToString("N") & ".ps")
+        Using frm As frmMainID = fnNewDesigner()
+            frm.tsbuttonfreetext.PerformClick()
+            frm.tstextLabelText.Text = "Printed text"
+            ' lower on the card, where Mono's printer output dropped a clipped text
+            frm.spanelFront.Controls("FreeText_tabFront0").Top = 200
+            ' the preview shows, then its Print button is pressed (the printer writing a file) and the
+            ' preview closed
+            Dim tbPreview As ToolBar = frm.PrintPreviewDialog1.Controls.OfType(Of ToolBar).Single
+            AddHandler frm.PrintPreviewDialog1.Shown, Sub()
+                                                          Application.DoEvents()
+                                                          frm.PrintDocument1.PrinterSettings.PrintToFile = True
+                                                          frm.PrintDocument1.PrinterSettings.PrintFileName = strPrintFile
+                                                          GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tbPreview, {New ToolBarButtonClickEventArgs(tbPreview.Buttons(0))})
+                                                          frm.PrintPreviewDialog1.Close()
+                                                      End Sub
+            frm.tsbuttonPrintPreview.PerformClick()
+        End Using
+        Assert.True(File.Exists(strPrintFile))
+        Dim strPage As String = File.ReadAllText(strPrintFile)
+        File.Delete(strPrintFile)
+        ' the page's text as the PostScript shows it, glyph strings joined
+        strPage = String.Concat(Text.RegularExpressions.Regex.Matches(strPage.Substring(strPage.IndexOf("%%Page: 1")), "\(([^)]*)\)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value))
+        Assert.Contains("Printed text", strPage)
+    End Sub
+
 End Class
