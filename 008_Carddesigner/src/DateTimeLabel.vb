@@ -6,6 +6,11 @@
 Public Class DateTimeLabel
     Inherits Label
 
+    ' Drawn as DataLabel is (see there): with a selection border, still with its text.
+    Public Sub New()
+        Me.UseCompatibleTextRendering = True
+    End Sub
+
     Private _DataItem As String
     <System.ComponentModel.Browsable(True)> _
     Public Property DataItem As String

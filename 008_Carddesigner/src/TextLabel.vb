@@ -23,6 +23,9 @@ Public Class TextLabel
 
         'This call is required by the Component Designer.
         InitializeComponent()
+        ' Drawn with DrawString as the card prints: Mono's other text drawing leaves out a line its
+        ' box is short of, and the selection border takes 2 pixels off a box sized to the text.
+        Me.UseCompatibleTextRendering = True
 
     End Sub
 
