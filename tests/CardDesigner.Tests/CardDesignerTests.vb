@@ -269,11 +269,7 @@ Public Class CardDesignerTests
             frm.tsbuttonPrintPreview.PerformClick()
         End Using
         Assert.True(File.Exists(strPrintFile))
-        Dim strPage As String = File.ReadAllText(strPrintFile)
-        File.Delete(strPrintFile)
-        ' the page's text as the PostScript shows it, glyph strings joined
-        strPage = String.Concat(Text.RegularExpressions.Regex.Matches(strPage.Substring(strPage.IndexOf("%%Page: 1")), "\(([^)]*)\)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value))
-        Assert.Contains("Printed text", strPage)
+        Assert.Contains("Printed text", fnPrintedText(strPrintFile))
     End Sub
 
 End Class

@@ -82,11 +82,7 @@ Public Class CardPrintTests
             End Try
             Assert.Empty(listErrors)
             Assert.True(File.Exists(strPrintFile))
-            Dim strPage As String = File.ReadAllText(strPrintFile)
-            File.Delete(strPrintFile)
-            ' the page's text as the PostScript shows it, glyph strings joined
-            strPage = String.Concat(Text.RegularExpressions.Regex.Matches(strPage.Substring(strPage.IndexOf("%%Page: 1")), "\(([^)]*)\)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value))
-            Assert.Contains("Print User", strPage)
+            Assert.Contains("Print User", fnPrintedText(strPrintFile))
         Finally
             frm.Close()
             File.Delete(strFile)
