@@ -55,6 +55,21 @@ Partial Public Class frmMain
             If TypeOf fiMenu.GetValue(Me) Is ContextMenuStrip Then components.Add(CType(fiMenu.GetValue(Me), ContextMenuStrip))
         Next
         subResourcesInitialization(components, 7, Me.Name)
+        ' subResourcesInitialization(Me, 0, ...) stops at the form's TableLayoutPanel: its panes and the
+        ' details panel go in by name, the tool strips' items and the events grid's columns alike here.
+        subResourcesInitialization(scMain, enumTipKontroli.KontSplitContainer, Me.Name)
+        subResourcesInitialization(tlpUserEvent, enumTipKontroli.KontPanel, Me.Name)
+        Dim strTemp As String
+        For Each tsX As ToolStrip In {tsTop, tsBottom, tsLeft, tsRight, ssStatus}
+            For Each tsiX As ToolStripItem In tsX.Items
+                strTemp = My.Resources.ResourceManager.GetString(Me.Name & "_" & tsiX.Name & "_Text")
+                If Not IsNothing(strTemp) Then tsiX.Text = strTemp
+            Next
+        Next
+        For Each colX As GridColumn In sfdgvEvents.Columns
+            strTemp = My.Resources.ResourceManager.GetString(Me.Name & "_" & colX.MappingName & "_HeaderText")
+            If Not IsNothing(strTemp) Then colX.HeaderText = strTemp
+        Next
         ' The toolbar camera buttons drop this menu down; a click in the events grid's camera column plays
         ' the event's video.
         cmsCameraFromToolstrip.ImageList = ilIkoni
