@@ -46,11 +46,13 @@ Public Class HardwareCommandTests
         GetType(frmMain).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmM, {tsmi, EventArgs.Empty})
     End Sub
 
-    ''' <summary>C3 trees: the right-click menus show their texts, not their item names (frmMain_Load translates the form's context menus).</summary>
+    ''' <summary>C3 trees and main window: the right-click menus, the toolbar and the events grid's headers show their texts, not their control names (frmMain_Load translates them).</summary>
     <Fact>
-    Public Sub TreeMenus_ShowTheirTexts()
+    Public Sub TreeMenusToolbarAndEventsGrid_ShowTheirTexts()
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         Assert.Equal({AlveZo.My.Resources.frmMain_tsmiAccessLevelAddAL_Text, AlveZo.My.Resources.frmMain_tsmiALProperties_Text}, {frmM.tsmiAccessLevelAddAL.Text, frmM.tsmiALProperties.Text})
+        Assert.Empty(frmM.tsTop.Items.Cast(Of ToolStripItem).Where(Function(tsi) tsi.Text = tsi.Name))
+        Assert.Empty(frmM.sfdgvEvents.Columns.Where(Function(col) col.HeaderText = col.MappingName))
     End Sub
 
     ''' <summary>
