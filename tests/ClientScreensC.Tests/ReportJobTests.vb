@@ -103,7 +103,7 @@ Public Class ReportJobTests
         Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
         Dim strText = Report(frm, frm.btnShow)
         Assert.Contains("System events", strText)
-        Assert.Matches("Event 20001 .* Admin", strText)
+        Assert.Matches("Operator logged in .* Admin", strText)
     End Sub
 
     ''' <summary>C22 IO: a door's events of one controller to the viewer, the door named.</summary>
@@ -117,7 +117,7 @@ Public Class ReportJobTests
                                                    frm.tabFilter.SelectedTab = frm.tabDoors
                                                    frm.dgvDoors(0, 0).Value = True
                                                End Sub)
-        Assert.Matches("Back door +Event 128", strText)
+        Assert.Matches("Back door +Door open", strText)
     End Sub
 
     ''' <summary>C22 hardware: one controller's reader events to the viewer, the reader named.</summary>
@@ -129,7 +129,7 @@ Public Class ReportJobTests
         Dim frm As New frmHardwareReport
         Dim strText = Report(frm, frm.btnShow)
         Assert.Contains("Ctrl A", strText)
-        Assert.Matches("Gate in +Event 3", strText)
+        Assert.Matches("Gate in +Controller event 3", strText)
     End Sub
 
     ''' <summary>C22 evacuation: the site's users with their last area (from the server's answer), to the viewer.</summary>
