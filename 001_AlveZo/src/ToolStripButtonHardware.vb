@@ -14,4 +14,13 @@ Public Class ToolStripButtonHardware
         ButtonType = _ButtonType
         RedBr = ItemRedBr
     End Sub
+
+    ''' <summary>
+    ''' The buttons of one kind share one drop-down menu: the button dropping it down owns it, as on .NET
+    ''' (Mono leaves it with the last button given it, maybe one since deleted).
+    ''' </summary>
+    Protected Overrides Sub OnDropDownShow(e As EventArgs)
+        DropDown.OwnerItem = Me
+        MyBase.OnDropDownShow(e)
+    End Sub
 End Class

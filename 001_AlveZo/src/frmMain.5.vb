@@ -510,7 +510,7 @@ End Sub
 Private Sub tsmiCamera_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
     Try
 
-        ' Only ItemClickedType is set here. Menus not listed leave it unchanged.
+        ' ItemClickedType is set here, and a toolbar camera button's number. Menus not listed leave it unchanged.
         Select Case CType(CType(sender, ToolStripItem).GetCurrentParent(), ContextMenuStrip).Name
             Case "cmsDoorItem", "cmsDoorFromToolstrip"
                 ItemClickedType = 3
@@ -518,6 +518,9 @@ Private Sub tsmiCamera_DropDownItemClicked(sender As Object, e As ToolStripItemC
                 ItemClickedType = 4
             Case "cmsCamera", "cmsCameraFromToolstrip"
                 ItemClickedType = 25
+                ' The toolbar button that dropped the menu down gives the camera: the strip's ItemClicked does not
+                ' come for a button in the strip's overflow.
+                If TypeOf cmsCameraFromToolstrip.OwnerItem Is ToolStripButtonHardware Then ItemClickedRedBr = CType(cmsCameraFromToolstrip.OwnerItem, ToolStripButtonHardware).RedBr
         End Select
 
 

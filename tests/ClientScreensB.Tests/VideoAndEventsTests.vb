@@ -68,15 +68,20 @@ Public Class VideoAndEventsTests
             Assert.Equal({"rtsp://op:pw@127.0.0.1:7001/cam-9?pos=" & lngPos}, fnVideos().Select(Function(f) f.fnStreamAddress))
             fnVideos().Single.Close()
 
-            Dim btn As New ToolStripButtonHardware("tsbh_25_91", TreeHardware.NetworkObjectCameraNode, 91)
+            ' The button lies in the strip's overflow, and the camera button that took the shared menu last
+            ' was deleted. Clicked as the mouse does, the menu opens and paints and its live video plays.
+            rowCam = gdtCameras.NewRow : rowCam("RedBr") = 92 : rowCam("ID") = "cam-8" : rowCam("VideoSystem") = 90 : rowCam("Name") = "Door cam"
+            gdtCameras.Rows.Add(rowCam)
+            Dim btn As New ToolStripButtonHardware("tsbh_25_91", TreeHardware.NetworkObjectCameraNode, 91) With {.Overflow = ToolStripItemOverflow.Always}
             frmM.subAddButtonInToolstrip(btn, frmM.tsLeft)
-            ' the click on the button (the strip's ItemClicked, which PerformClick does not raise here) opens its menu
-            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM.tsLeft, {New ToolStripItemClickedEventArgs(btn)})
-            btn.ShowDropDown()
+            Dim btnGone As New ToolStripButtonHardware("tsbh_25_92", TreeHardware.NetworkObjectCameraNode, 92)
+            frmM.subAddButtonInToolstrip(btnGone, frmM.tsLeft)
+            frmM.listToolstripButtonsHardware.Remove(btnGone) : frmM.tsLeft.Items.Remove(btnGone)
+            subClick(frmM.tsLeft, frmM.tsLeft.OverflowButton)
+            subClick(frmM.tsLeft.OverflowButton.DropDown, btn)
             Dim tsmiCamera As ToolStripMenuItem = btn.DropDownItems.OfType(Of ToolStripMenuItem).Single
-            tsmiCamera.ShowDropDown()
-            tsmiCamera.DropDownItems(0).PerformClick()
-            btn.HideDropDown()
+            subClick(btn.DropDown, tsmiCamera)
+            subClick(tsmiCamera.DropDown, tsmiCamera.DropDownItems(0))
             Assert.Equal({"rtsp://op:pw@127.0.0.1:7001/cam-9"}, fnVideos().Select(Function(f) f.fnStreamAddress))
         Finally
             fnVideos().ForEach(Sub(f) f.Close())
@@ -85,6 +90,14 @@ Public Class VideoAndEventsTests
                 frmM.listToolstripButtonsHardware.Remove(btn)
             Next
         End Try
+    End Sub
+
+    ''' <summary>A left click on an item of a strip or menu: the mouse moved onto it, pressed and released.</summary>
+    Private Shared Sub subClick(ByVal ts As ToolStrip, ByVal tsi As ToolStripItem)
+        For Each strOn In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(strOn, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ts, {New MouseEventArgs(If(strOn = "OnMouseMove", MouseButtons.None, MouseButtons.Left), 1, tsi.Bounds.X + tsi.Width \ 2, tsi.Bounds.Y + tsi.Height \ 2, 0)})
+        Next
+        Application.DoEvents()
     End Sub
 
 End Class
