@@ -213,7 +213,7 @@ Public Class frmTasks
 
                     rowReport = gdtReports.Rows.Find(rowTaskSelected("Report"))
                     If Not IsNothing(rowReport) Then
-                        cbReport.SelectedValue = rowReport("RedBr").ToString
+                        cbReport.SelectedValue = rowReport("RedBr")
                     End If
 
                     Select Case rowTaskSelected("Tip").ToString

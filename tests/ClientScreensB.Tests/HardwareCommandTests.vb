@@ -144,6 +144,27 @@ Public Class HardwareCommandTests
         frmT.Close()
     End Sub
 
+    ''' <summary>A report task, stored with the second of two saved reports, shows that report when it is opened again.</summary>
+    <Fact>
+    Public Sub Tasks_ReportShownOnReopening()
+        For Each intReport In {76, 77}
+            Dim rowR As DataRow = gdtReports.NewRow : rowR("RedBr") = intReport : rowR("Name") = "Report " & intReport : gdtReports.Rows.Add(rowR)
+        Next
+        subMenu("tsmiTASettings_Click", "tsmiScheduled_Tasks")
+        Dim frmT As frmTasks = AlveZo.My.MyProject.Forms.frmTasks
+        frmT.btnAdd.PerformClick()
+        frmT.txtName.Text = "Report task HW" : frmT.cbTask.Text = AlveZo.My.Resources.Tasks3 : frmT.cbReport.Text = "Report 77"
+        frmT.btnChange.PerformClick()
+        Assert.True(HardwareFixture.fnWait(Function() gdtTasks.Select("Name = 'Report task HW' AND Report = 77").Any, 20))
+        frmT.Close()
+        subMenu("tsmiTASettings_Click", "tsmiScheduled_Tasks")
+        frmT = AlveZo.My.MyProject.Forms.frmTasks
+        frmT.dgvTasks.CurrentCell = Nothing
+        frmT.dgvTasks.CurrentCell = frmT.dgvTasks.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "Report task HW").Cells(0)
+        Assert.Equal("Report 77", frmT.cbReport.Text)
+        frmT.Close()
+    End Sub
+
     ''' <summary>Pending updates (224/53 from the Tools menu): the server's count arrives in the list.</summary>
     <Fact>
     Public Sub PendingUpdates_Shown()
