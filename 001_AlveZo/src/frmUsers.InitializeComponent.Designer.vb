@@ -614,6 +614,7 @@ Partial Class frmUsers
         Me.cboxSingleEntry.AutoSize = True
         Me.flpTA.AutoSize = True
         Me.flpTA.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
+        Me.flpTA.WrapContents = False
         Me.flpTA.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.rb40.Tag = "40"
         Me.rb40.AutoSize = True

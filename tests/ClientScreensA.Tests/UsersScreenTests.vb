@@ -51,6 +51,28 @@ Public Class UsersScreenTests
     End Sub
 
     ''' <summary>
+    ''' The buttons in the last row of the backup, delete events and client parameters screens, and the
+    ''' last T&amp;A card option of the users screen, lie whole inside their box, as high as their text.
+    ''' </summary>
+    <Fact>
+    Public Sub ButtonsAndTAOption_ShownWhole()
+        Dim frmU As frmUsers = fnOpenUsers(1)
+        Dim frmB As New frmBackupDatabase, frmD As New frmDeleteEvents, frmP As New frmClientParameters
+        For Each frm As Form In {frmB, frmD, frmP}
+            frm.Show()
+        Next
+        Try
+            For Each ctl As Control In {frmB.btnBackup, frmB.btnHelp, frmD.btnDeleteEvents, frmD.btnHelp, frmP.btnChange, frmP.btnHelp, frmU.rb47}
+                Assert.True(ctl.Parent.ClientRectangle.Contains(ctl.Bounds) AndAlso ctl.Height >= TextRenderer.MeasureText(ctl.Text, ctl.Font).Height, ctl.Name & " " & ctl.Bounds.ToString & " in " & ctl.Parent.ClientRectangle.ToString)
+            Next
+        Finally
+            For Each frm As Form In {frmB, frmD, frmP, frmU}
+                frm.Close()
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A user added (115/1), edited (115/2: only what changed) and deleted (115/3 after the
     ''' question): the server stores each, and its answers update the list and gdtUsers.
     ''' </summary>
