@@ -17,7 +17,7 @@ Public Class ClientTests
     Public Sub Start_LoadsEventsFromResourcesAndLogsEvents()
         subStartClient()
         Assert.True(gdtEvents.Rows.Count > 100)
-        Assert.Equal("Access granted", gdtEvents.Rows.Find(55)("Description"))
+        Assert.Equal("Access granted (55)", gdtEvents.Rows.Find(55)("Description"))
         Assert.Equal("Yes", AlveZo.My.Resources.strYes)
 
         subAddEventToTable(Now, "Server", "Started", 0, "Admin")

@@ -20,23 +20,25 @@ Public Class ScreenJobTests
         Return s.Server.Query(s.NSistem, strSQL, arrValues)
     End Function
 
-    ''' <summary>C18: a new scenario (input-on trigger, door unlock action) is stored; deleting it removes it.</summary>
+    ''' <summary>C18: a new scenario (access-granted trigger, door unlock action) is stored and reopens with its own event; deleting it removes it.</summary>
     <Fact>
     Public Sub Scenario_SavedThenDeleted()
         Dim frm As New frmScenarios
         frm.Show()
         frm.btnNew.PerformClick()
         frm.txtName.Text = "Fire exit"
+        frm.comboEvent.SelectedItem = frm.comboEvent.Items.Cast(Of modControls.CheckListItem).First(Function(i) i.RedBr = 52)
         frm.rbDoorActionEnable.Checked = True
         frm.btnSave.PerformClick()
         s.Session.ReceiveEvent(56, 1)
-        Assert.Equal({"134|14"}, Stored("SELECT Event || '|' || DoorsAction FROM Scenarios WHERE Name = 'Fire exit'").ToArray)
+        Assert.Equal({"52|14"}, Stored("SELECT Event || '|' || DoorsAction FROM Scenarios WHERE Name = 'Fire exit'").ToArray)
         frm.Close()
 
         s.Reload()
         frm = New frmScenarios
         frm.Show()
         frm.listScenarios.SelectedIndex = 0
+        Assert.Equal(52, DirectCast(frm.comboEvent.SelectedItem, modControls.CheckListItem).RedBr)
         Dim tmr As Timer = ScreenSession.fnAnswerYes()
         frm.btnDelete.PerformClick()
         tmr.Stop()
