@@ -212,6 +212,7 @@ userTaskDone:
                                                 ' the deadline is moved forward on every failure.
                                                 If Not blnBiometryLastUpdateFailed Then rowReaderTask("LastTimeFailed") = True
                                                 lngLastTimeFailedBiometry = Now.Ticks + lngRetryTimeForBiometryUpdate
+                                                subWriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & ", " & rowReaderTask("Name").ToString & ": no response")
                                             End If
 
                                             ' On failure, move on to a task for another device or

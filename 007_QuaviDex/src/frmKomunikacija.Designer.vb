@@ -9,6 +9,14 @@ Partial Public Class frmKomunikacija
         KeepAliveTimer = BitConverter.GetBytes(1).Concat(BitConverter.GetBytes(5000)).Concat(BitConverter.GetBytes(1000)).ToArray
         lngBeaconWaitTime = 30 * glngSekundaTick
         lngRetryTimeForBiometryUpdate = 30 * glngSekundaTick
+        ' ramkite do digitalniot citac preku kontrolerot (komanda &H15, paket &H40 ... &HA, kako kaj
+        ' subCalibrateSensor): Wq + ID + R brise go ID-to (&H16, golemina i flag 0); Ws + ID + Wy
+        ' vnesuva sablon (&H07, golemina 384, flag &H71): dolzina 399 = 1 + 13 + 384 + 1, a
+        ' &H40 + 7 + &H80 + 1 + &H71 = 313, pocetokot na checksum-ot vo fnAddUserToReader
+        Wq = {&HE, 0, &H15, &H40, &H16}
+        R = {0, 0, 0, 0, 0}
+        Ws = {&H8F, 1, &H15, &H40, 7}
+        Wy = {&H80, 1, 0, 0, &H71}
         listMessageForConnections = New List(Of Byte)
         listVideoEvents = New List(Of stVideoEvent)
         listPendingUpdates = New List(Of stPendingUpdate)
