@@ -455,6 +455,8 @@ Partial Public Class frmKomunikacija
 
                     'update the Controller time
                     Dim blnOnline As Boolean = rowConNowLoop.Item("OnlineTime") < dateVremeO
+                    ' a live event of a door, input or output has set its state above
+                    If blnOnline AndAlso intDoorO + intFIO + intFOO > 0 Then subStatesChanged()
 
                     If glistClients.Count > 0 Then
                         ' A failure while building or sending the client message is logged here

@@ -155,6 +155,7 @@ Partial Public Class frmKomunikacija
                             End If
                         End If
                     Next
+                    subStatesChanged()
                     ' FireState must be stored before subCheckFireStatusOfEWS_WhenIsOnlineAgain
                     ' runs, because that routine reads the controller state from this column.
                     rowC("FireState") = CByte(glistInData(16))

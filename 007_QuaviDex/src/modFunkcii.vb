@@ -171,6 +171,17 @@ Partial Module modFunkcii
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Redovite na Doors, FI i FO gi nosat i sostojbite sto gi javil kontrolerot (DoorStatus,
+    ''' LockStatus, Alarm, Status): nova sostojba gi pomestuva nivnite datumi na promena, pa
+    ''' sledna najava na klientot gi zema od serverot, a ne od kesot so starite sostojbi.
+    ''' </summary>
+    Friend Sub subStatesChanged()
+        For intTabela As Integer = enumTableNames.Doors To enumTableNames.FO
+            garrTablesDate(intTabela) = Now.ToOADate
+        Next
+    End Sub
+
     ''' <summary>Datumite na poslednite promeni na tabelite (garrTablesDate), eden red po tabela.</summary>
     Friend Function fnWriteTableChangeDateToFile() As Boolean
         Try

@@ -103,6 +103,32 @@ Public Class HardwareJobTests
         Assert.NotNull(srv.WaitForCommand("100101001 command 50 data 1 answer 255"))
     End Sub
 
+    ''' <summary>
+    ''' S2/S5: after door open (128), output on (139) and input on (134) a login finds the change dates of
+    ''' Doors, FI and FO moved (a client takes them from the server, not its cache) and gets those states in them.
+    ''' </summary>
+    <Fact>
+    Public Sub Job_LoginAfterStateEvents_TakesDoorInputOutputStatesFresh()
+        Dim dateKraj = Now.AddSeconds(30)
+        While Not ControllerOnline() AndAlso Now < dateKraj
+            Threading.Thread.Sleep(500)
+        End While
+        Threading.Thread.Sleep(1500)
+        Dim arrPred() As Byte
+        Using cl As New ServerClient
+            arrPred = cl.Login("WebServer", "webserver")
+        End Using
+        srv.AddEvents("100101001, 0, 128, 1, 0", "100101001, 0, 139, 1, 0", "100101001, 0, 134, 1, 0")
+        Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 255 AndAlso a.Length >= 50 AndAlso a(15) = 134))
+        Using cl As New ServerClient
+            Dim arrPosle = cl.Login("WebServer", "webserver")
+            ' the change date of table i is at 30 + 8 * i: Doors 4, FI 5, FO 6
+            Assert.All({4, 5, 6}, Sub(i) Assert.True(BitConverter.ToDouble(arrPosle, 30 + 8 * i) > BitConverter.ToDouble(arrPred, 30 + 8 * i)))
+            ' door 1 open, input 1 on, output 1 on (1 each)
+            Assert.Equal({1, 1, 1}, {cl.GetTable(4).Select("RedBr = 1")(0)("DoorStatus"), cl.GetTable(5).Select("RedBr = 1")(0)("Status"), cl.GetTable(6).Select("RedBr = 1")(0)("Status")}.Select(Function(o) CInt(o)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Frame_EventDecoding_DoorLockInputOutputReaderAndCardKinds()
         srv.AddEvents("100101001, 0, 128, 1, 0", "100101001, 0, 136, 1, 0", "100101001, 0, 134, 1, 0",
