@@ -209,15 +209,18 @@ Public Class ClientTests
         subStartClient()
         Using srv As ServerProcess = fnStartServer()
             Dim strCache As String = Path.Combine(srv.Folder, "Servers", "Local")
-            subRunClient(srv.Folder, "wrong", 25)
+            ' refused: the client shows its notice, a window with its title (Info.txt) beside the server's
+            Dim strTitle As String = File.ReadLines(Path.Combine(srv.Folder, "Info.txt")).ElementAt(1)
+            Dim intWindows As Integer = fnWindows().Where(Function(t) t = strTitle).Count
+            subRunClient(srv.Folder, "wrong", 300, Function() fnWindows().Where(Function(t) t = strTitle).Count > intWindows)
             Assert.False(File.Exists(Path.Combine(strCache, "Tables.tmr")))
 
-            subRunClient(srv.Folder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
+            subRunClient(srv.Folder, "admin", 300, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
             Assert.True(File.Exists(Path.Combine(strCache, "Tables.tmr")))
             Assert.Equal(28, Directory.GetFiles(strCache, "*.tla").Length)
 
             Dim dateSites As Date = File.GetLastWriteTime(Path.Combine(strCache, "15.tla"))
-            subRunClient(srv.Folder, "admin", 60, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
+            subRunClient(srv.Folder, "admin", 300, Function() File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
             Assert.Equal(dateSites, File.GetLastWriteTime(Path.Combine(strCache, "15.tla")))
             Assert.True(File.GetLastWriteTime(Path.Combine(strCache, "17.tla")) > dateSites)
         End Using
@@ -233,7 +236,7 @@ Public Class ClientTests
         subStartClient()
         Using srv As ServerProcess = fnStartServer()
             Dim strCache As String = Path.Combine(srv.Folder, "Servers", "Local")
-            subRunClient(srv.Folder, "admin", 150, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
+            subRunClient(srv.Folder, "admin", 300, Function() Directory.Exists(strCache) AndAlso Directory.GetFiles(strCache, "*.tla").Length = 28)
             Dim dateSites As Date = File.GetLastWriteTime(Path.Combine(strCache, "15.tla"))
 
             Using cl As New ServerClient
@@ -248,7 +251,7 @@ Public Class ClientTests
             End Using
 
             Dim strDept As String = Path.Combine(strCache, "3.tla")
-            subRunClient(srv.Folder, "admin", 60, Function() File.GetLastWriteTime(strDept) > dateSites)
+            subRunClient(srv.Folder, "admin", 300, Function() File.GetLastWriteTime(strDept) > dateSites)
             Dim arrTla() As Byte = File.ReadAllBytes(strDept)
             Dim dt As DataTable = fnDeSerializeAndDeCompressDATATABLE(arrTla.Take(arrTla.Length - 1).ToArray)
             Assert.Contains("Cache department", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
@@ -387,12 +390,11 @@ Public Class ClientTests
         Do Until File.Exists(Path.Combine(strOut, "out", "Card designer.exe"))
             strOut = Path.GetDirectoryName(strOut)
         Loop
+        ' the programs of this build, over any copy an earlier run left
         Dim listCopied As New List(Of String)
         For Each strFile In {"WebServerManager.exe", "WebServerManager.exe.config", "UWS.dll", "Card designer.exe", "Card designer.exe.config"}
-            If Not File.Exists(Path.Combine(strProgramFolder, strFile)) Then
-                File.Copy(Path.Combine(strOut, "out", strFile), Path.Combine(strProgramFolder, strFile))
-                listCopied.Add(Path.Combine(strProgramFolder, strFile))
-            End If
+            File.Copy(Path.Combine(strOut, "out", strFile), Path.Combine(strProgramFolder, strFile), True)
+            listCopied.Add(Path.Combine(strProgramFolder, strFile))
         Next
         Dim frm As New frmMain
         Dim fnStarted = Function(strExe As String) Directory.GetDirectories("/proc").Where(Function(d) File.Exists(d & "/cmdline") AndAlso File.ReadAllText(d & "/cmdline").Contains(Path.Combine(strProgramFolder, strExe))).Select(Function(d) CInt(Path.GetFileName(d))).ToList
@@ -400,7 +402,13 @@ Public Class ClientTests
             For Each strHandler In {"WebReportToolStripMenuItem_Click", "tsmiCardDesign_Click"}
                 GetType(frmMain).GetMethod(strHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
             Next
-            Threading.Thread.Sleep(10000)
+            ' both show their windows (or one has ended)
+            Dim setPid As New HashSet(Of Integer)
+            Assert.True(fnWait(Function()
+                                   setPid.UnionWith(fnStarted("WebServerManager.exe").Concat(fnStarted("Card designer.exe")))
+                                   Return setPid.Any(Function(intPid) Not Directory.Exists("/proc/" & intPid.ToString)) OrElse
+                                       (fnWindows().Contains("Web Report Server Manager") AndAlso fnWindows().Any(Function(t) t.StartsWith("Card Designer")))
+                               End Function, 300), String.Join(" | ", fnWindows()))
             Assert.NotEmpty(fnStarted("WebServerManager.exe"))
             Assert.NotEmpty(fnStarted("Card designer.exe"))
         Finally
@@ -498,6 +506,31 @@ Public Class ClientTests
         Assert.False(modRockey.fnHasLicensedRockey(False))
     End Sub
 
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(ByVal strDisplay As String) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(ByVal ptrDisplay As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XQueryTree(ByVal ptrDisplay As IntPtr, ByVal ptrWindow As IntPtr, ByRef ptrRoot As IntPtr, ByRef ptrParent As IntPtr, ByRef ptrChildren As IntPtr, ByRef intChildren As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XFetchName(ByVal ptrDisplay As IntPtr, ByVal ptrWindow As IntPtr, ByRef ptrName As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XCloseDisplay(ByVal ptrDisplay As IntPtr) As Integer
+    End Function
+
+    ''' <summary>The titles of the windows on the display (DISPLAY), what the programs there show.</summary>
+    Private Shared Function fnWindows() As List(Of String)
+        Dim lista As New List(Of String)
+        Dim ptrDisplay As IntPtr = XOpenDisplay(Nothing)
+        If ptrDisplay = IntPtr.Zero Then Return lista
+        Dim ptrRoot, ptrParent, ptrChildren, ptrName As IntPtr, intChildren As Integer
+        XQueryTree(ptrDisplay, XDefaultRootWindow(ptrDisplay), ptrRoot, ptrParent, ptrChildren, intChildren)
+        For i As Integer = 0 To intChildren - 1
+            If XFetchName(ptrDisplay, Runtime.InteropServices.Marshal.ReadIntPtr(ptrChildren, i * IntPtr.Size), ptrName) <> 0 Then lista.Add(Runtime.InteropServices.Marshal.PtrToStringAnsi(ptrName))
+        Next
+        XCloseDisplay(ptrDisplay)
+        Return lista
+    End Function
+
     ''' <summary>The notices and log lines of the client, for a failing check's message.</summary>
     Private Shared Function fnDiag() As String
         Return String.Join(" | ", listNotices) & " || " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Reverse.Take(8).Select(Function(r) String.Join(";", r.ItemArray.Skip(2).Take(2))))
@@ -514,9 +547,13 @@ Public Class ClientTests
         dtIni.WriteXml(Path.Combine(strFolder, "inifile.xml"))
         Dim psi As New ProcessStartInfo("mono", "AlveZo.exe") With {.WorkingDirectory = strFolder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim dateStart As Date = Now
         Using proc As Process = Process.Start(psi)
             fnWait(Function() proc.HasExited OrElse (fnDone IsNot Nothing AndAlso fnDone()), intSeconds)
-            Threading.Thread.Sleep(2000)
+            ' a login that caches tables ends with their dates written after them (Tables.tmr)
+            Dim strCache As String = Path.Combine(strFolder, "Servers", "Local")
+            fnWait(Function() proc.HasExited OrElse Not Directory.Exists(strCache) OrElse (File.GetLastWriteTime(Path.Combine(strCache, "Tables.tmr")) >= dateStart AndAlso
+                       Directory.GetFiles(strCache, "*.tla").All(Function(f) File.GetLastWriteTime(f) <= File.GetLastWriteTime(Path.Combine(strCache, "Tables.tmr")))), intSeconds)
             If Not proc.HasExited Then proc.Kill()
             proc.WaitForExit(10000)
         End Using

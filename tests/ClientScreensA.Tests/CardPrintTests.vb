@@ -32,7 +32,7 @@ Public Class CardPrintTests
         Dim frmU As New frmUsers(0, Nothing, Nothing)
         frmU.Show()
         Try
-            ScreensAFixture.fnWait(Function() False, 1)
+            Assert.True(ScreensAFixture.fnWait(Function() frmU.Visible, 20))
             frmU.btnNew.PerformClick()
             frmU.txtName.Text = "Print User"
             frmU.txtID.Text = "6161"
@@ -45,7 +45,7 @@ Public Class CardPrintTests
         Dim frm As New frmCardPrint
         frm.Show()
         Try
-            ScreensAFixture.fnWait(Function() False, 1)
+            Assert.True(ScreensAFixture.fnWait(Function() frm.Visible AndAlso frm.tscomboDesign.Items.Count > 0, 20))
             Assert.Contains("ScreensA card", frm.tscomboDesign.Items.Cast(Of Object).Select(Function(o) o.ToString))
             frm.tscomboDesign.SelectedItem = frm.tscomboDesign.Items.Cast(Of Object).First(Function(o) o.ToString = "ScreensA card")
             frm.tscomboUser.SelectedItem = frm.tscomboUser.Items.Cast(Of Object).First(Function(o) o.ToString = "Print User")

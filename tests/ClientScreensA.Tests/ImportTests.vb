@@ -42,7 +42,7 @@ Public Class ImportTests
         frm.strFilePath = strFile
         frm.Show()
         Try
-            ScreensAFixture.fnWait(Function() False, 1)
+            Assert.True(ScreensAFixture.fnWait(Function() frm.Visible, 20))
             frm.chbName.Checked = True
             frm.chbID.Checked = True
             frm.chbDetail2.Checked = True

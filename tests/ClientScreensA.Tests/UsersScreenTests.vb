@@ -17,7 +17,7 @@ Public Class UsersScreenTests
     Private Shared Function fnOpenUsers(ByVal intGroup As Integer) As frmUsers
         Dim frm As New frmUsers(intGroup, Nothing, Nothing)
         frm.Show()
-        ScreensAFixture.fnWait(Function() False, 1)
+        Assert.True(ScreensAFixture.fnWait(Function() frm.Visible, 20))
         Return frm
     End Function
 
@@ -29,7 +29,7 @@ Public Class UsersScreenTests
         For Each dgvRow As DataGridViewRow In frm.dgvUsers.Rows
             If dgvRow.Cells(0).Value.ToString = strName Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
         Next
-        ScreensAFixture.fnWait(Function() False, 1)
+        Assert.True(ScreensAFixture.fnWait(Function() frm.txtName.Text = strName, 20), frm.txtName.Text)
     End Sub
 
     ''' <summary>

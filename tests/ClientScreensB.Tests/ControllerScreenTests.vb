@@ -29,7 +29,7 @@ Public Class ControllerScreenTests
         gblnNew = True
         Dim frm = AlveZo.My.MyProject.Forms.frmPortal
         frm.Show()
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(fnPump(Function() frm.Visible))
         frm.txtName.Text = strName
         frm.txtIP.Text = "127.0.0.1"
         frm.txtIPPort.Text = If(intPort = 0, 4001 + glistPortals.Count, intPort).ToString
@@ -42,7 +42,7 @@ Public Class ControllerScreenTests
         Assert.NotNull(HardwareFixture.fnSelectNode(strPortal))
         Dim frm As New frmEWS(True, strSerial)
         frm.Show()
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(fnPump(Function() frm.Visible AndAlso frm.dgvTZ.Rows.Count > 0))
         frm.txtName.Text = strName
         glistMessageForServer.Clear()
         frm.btnChange.PerformClick()
@@ -64,8 +64,7 @@ Public Class ControllerScreenTests
         Assert.True(fnPump(Function() HardwareFixture.fnSelectNode("Kontroler B") IsNot Nothing), fnDiag())
         Dim frmE As New frmEWS(False, Nothing)
         frmE.Show()
-        HardwareFixture.fnWait(Function() False, 1)
-        Assert.Equal("Kontroler B", frmE.txtName.Text)
+        Assert.True(fnPump(Function() frmE.Visible AndAlso frmE.txtName.Text = "Kontroler B"), frmE.txtName.Text)
         frmE.txtName.Text = "Kontroler B2"
         frmE.dgvTZ(1, 0).Value = "Rabotno"
         frmE.dgvHolidays(1, 0).Value = "Nova godina"
@@ -107,12 +106,12 @@ Public Class ControllerScreenTests
         frm.btnChange.PerformClick()
         Assert.Empty(glistMessageForServer)
         Assert.Same(frm.tabHolidays, frm.tabEWS.SelectedTab)
+        Assert.True(fnPump(Function() fx.listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.RangeHolidayError))), fnDiag())
 
         frm.dgvHR("colHREnd", 0).Value = New Date(2025, 12, 31)
         frm.btnChange.PerformClick()
         Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler S'").Any), fnDiag())
         Assert.Contains("12/30/2025,12/31/2025", CStr(fx.fnStored("SELECT Holidays FROM Controllers WHERE Name = 'Kontroler S'")))
-        Assert.Contains(fx.listNotices, Function(n) n.Contains(AlveZo.My.Resources.RangeHolidayError))
     End Sub
 
     ''' <summary>
@@ -126,7 +125,7 @@ Public Class ControllerScreenTests
         Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler C2'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler C1") IsNot Nothing), fnDiag())
         Dim frmE As New frmEWS(False, Nothing)
         frmE.Show()
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(fnPump(Function() frmE.Visible AndAlso frmE.txtName.Text = "Kontroler C1"), frmE.txtName.Text)
         frmE.dgvTZ(1, 1).Value = "Smena"
         frmE.btnChange.PerformClick()
         Assert.True(fnPump(Function() CStr(gdtControlers.Select("Name = 'Kontroler C1'")(0)("TZName2")) = "Smena"), fnDiag())
@@ -161,7 +160,7 @@ Public Class ControllerScreenTests
         Dim ctlTab As Control = frmE.dgvTZ
         Do Until TypeOf ctlTab Is TabPage : ctlTab = ctlTab.Parent : Loop
         CType(ctlTab.Parent, TabControl).SelectedTab = CType(ctlTab, TabPage)
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(fnPump(Function() frmE.dgvTZ.Visible AndAlso frmE.dgvTZ.Rows.Count > 0))
         frmE.dgvTZ.CurrentCell = frmE.dgvTZ(2, 0)
         Assert.True(frmE.dgvTZ.BeginEdit(True))
         Dim dtp As DateTimePickerEditingControl = Assert.IsType(Of DateTimePickerEditingControl)(frmE.dgvTZ.EditingControl)
@@ -190,7 +189,7 @@ Public Class ControllerScreenTests
         GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
         Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
         Try
-            HardwareFixture.fnWait(Function() False, 1)
+            Assert.True(fnPump(Function() frmR.Visible AndAlso frmR.cbType.Items.Count > 0))
             frmR.cbType.SelectedValue = 52
             Assert.Equal(52, CInt(frmR.cbType.SelectedValue))
             Assert.True(frmR.btnConfigGen2Reader.Visible)
@@ -227,7 +226,7 @@ Public Class ControllerScreenTests
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
         Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(fnPump(Function() frmR.Visible AndAlso frmR.cbType.Items.Count > 0))
         frmR.txtName.Text = "Vlez D"
         frmR.btnChange.PerformClick()
         Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = ?", intReader))), fnDiag())

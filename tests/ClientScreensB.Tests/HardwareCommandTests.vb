@@ -134,7 +134,7 @@ Public Class HardwareCommandTests
     Public Sub Tasks_Add()
         subMenu("tsmiTASettings_Click", "tsmiScheduled_Tasks")
         Dim frmT As frmTasks = AlveZo.My.MyProject.Forms.frmTasks
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(HardwareFixture.fnWait(Function() frmT.Visible, 20))
         frmT.btnAdd.PerformClick()
         frmT.txtName.Text = "Zadaca HW"
         frmT.btnChange.PerformClick()
@@ -181,8 +181,11 @@ Public Class HardwareCommandTests
             Dim dt As DataTable = If(job(0) = "Doors", gdtDoors, If(job(0) = "FI", gdtFI, gdtFO))
             Dim intRedBr As Integer = fnSelect(dt, job(1))
             subMenu(job(2), job(3))
-            HardwareFixture.fnWait(Function() False, 1)
-            Dim frm As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Name = If(job(0) = "Doors", "frmDoor", "frm" & job(0)))
+            Dim frm As Form = Nothing
+            Assert.True(HardwareFixture.fnWait(Function()
+                                                   frm = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Name = If(job(0) = "Doors", "frmDoor", "frm" & job(0)) AndAlso f.Visible)
+                                                   Return frm IsNot Nothing
+                                               End Function, 20), job(0))
             CType(frm.Controls.Find("txtName", True)(0), TextBox).Text = job(4)
             CType(frm.Controls.Find("btnChange", True)(0), Button).PerformClick()
             Assert.True(HardwareFixture.fnWait(Function() job(4).Equals(fx.fnStored("SELECT Name FROM " & job(0) & " WHERE RedBr = ?", intRedBr)), 20), job(0) & " " & String.Join(" | ", fx.listNotices))
@@ -211,7 +214,7 @@ Public Class HardwareCommandTests
 
     ''' <summary>A user added in frmUsers (New, name, ID and its type, New: 115/1), stored by the server and selected in the list.</summary>
     Friend Sub subAddUser(ByVal frm As frmUsers, ByVal strName As String, ByVal strID As String, ByVal bytIDType As Byte)
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(HardwareFixture.fnWait(Function() frm.Visible, 20))
         frm.btnNew.PerformClick()
         frm.txtName.Text = strName
         frm.txtID.Text = strID
@@ -221,7 +224,7 @@ Public Class HardwareCommandTests
         For Each dgvRow As DataGridViewRow In frm.dgvUsers.Rows
             If dgvRow.Cells(0).Value.ToString = strName Then frm.dgvUsers.CurrentCell = dgvRow.Cells(0)
         Next
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(HardwareFixture.fnWait(Function() frm.txtName.Text = strName, 20), frm.txtName.Text)
     End Sub
 
     ''' <summary>
@@ -243,7 +246,7 @@ Public Class HardwareCommandTests
         If Not gdtTasks.Select("Name = 'Zadaca HW'").Any Then Tasks_Add()
         Dim frmT As frmTasks = AlveZo.My.MyProject.Forms.frmTasks
         frmT.Show()
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(HardwareFixture.fnWait(Function() frmT.Visible, 20))
         frmT.btnAdd.PerformClick()
         frmT.txtName.Text = "Zadaca HW"
         glistMessageForServer.Clear()

@@ -69,7 +69,8 @@ Public Class HardwareFixture
         frmM.Show()
         GetType(frmMain).GetMethod("tsmiConnectToServer_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("ScreensB"))})
         If Not fnWait(Function() gintLogin = 1 AndAlso gdtControlers IsNot Nothing AndAlso frmM.tvSystem.Nodes.ContainsKey("Portals"), 60) Then Throw New Exception("no login: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
-        fnWait(Function() False, 2)
+        ' the login ends with the trees enabled and the loading window faded out
+        If Not fnWait(Function() frmM.tvSystem.Enabled AndAlso Not Application.OpenForms.OfType(Of frmLoading).Any, 60) Then Throw New Exception("the loading window stays")
     End Sub
 
     ''' <summary>The controller stand-in for "PORT=SERIAL" (in the server's folder); the commands it got are collected.</summary>

@@ -28,8 +28,12 @@ Public Class MapLiveTests
         ControllerScreenTests.subAddPortal("Portal " & strName, 47200 + intNo)
         ControllerScreenTests.fnAddController("Kontroler " & strName, "10-01-01-0" & intNo.ToString("00"), "Portal " & strName)
         Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler " & strName & "'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler " & strName) IsNot Nothing, 30))
-        ' events stamped after the server has read the new controller's clock are live ones
-        HardwareFixture.fnWait(Function() False, 3)
+        ' events stamped after the server has read the new controller's clock are live ones: it reads
+        ' the clock, then the status it sends shows (door 1 closed); the clock counts whole seconds
+        Dim strDoor As String = "Controller = " & gdtControlers.Select("Name = 'Kontroler " & strName & "'")(0)("RedBr").ToString & " AND Door = 1 AND DoorStatus = 2"
+        Assert.True(HardwareFixture.fnWait(Function() gdtDoors.Select(strDoor).Any, 120), String.Join(" | ", fx.listNotices))
+        Dim dateStatus As Date = Now
+        HardwareFixture.fnWait(Function() Now > dateStatus.AddSeconds(1), 5)
         Return strFile
     End Function
 
@@ -72,8 +76,6 @@ Public Class MapLiveTests
             frmMp.tsmiFreeOutputActivate.PerformClick()
             frmMp.cmsOutput.Close()
             Assert.NotNull(fx.fnStandInGot("100101017 command 60 data 1 answer 255", intFrom))
-            ' the event the controller reports, stamped after the server's status read that follows the command
-            HardwareFixture.fnWait(Function() False, 2)
             File.AppendAllText(strEvents, "100101017, 0, 139, 1, 0" & vbLf)
             Assert.True(HardwareFixture.fnWait(Function() pb.Image IsNot img AndAlso lblEvent.Text.Contains(AlveZo.My.Resources.ResourceManager.GetString("EventX139")), 30), lblEvent.Text)
         Finally

@@ -29,7 +29,7 @@ Public Class RollingCodeTests
         frmM.tvSystem.SelectedNode = frmM.tvSystem.Nodes.Find(intReader.ToString, True)(0)
         GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
         Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
-        HardwareFixture.fnWait(Function() False, 1)
+        Assert.True(HardwareFixture.fnWait(Function() frmR.Visible AndAlso frmR.cbType.Items.Count > 0, 20))
         frmR.cbType.SelectedValue = 48
         frmR.btnChange.PerformClick()
         Assert.True(HardwareFixture.fnWait(Function() CInt(gdtReaders.Rows.Find(intReader)("Type")) = 48, 20), String.Join(" | ", fx.listNotices))

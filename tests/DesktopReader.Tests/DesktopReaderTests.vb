@@ -32,20 +32,20 @@ Public Class DesktopReaderTests
     Private Shared Function fnAnswer(ByVal rdr As Reader, ByVal reports As List(Of Byte()), ByVal frames As List(Of Byte())) As Thread
         Dim typDelegate As Type = GetType(Reader).GetNestedType("ReadInputReportDelegate", BindingFlags.NonPublic)
         Dim callback As AsyncCallback = DirectCast([Delegate].CreateDelegate(GetType(AsyncCallback), rdr, GetType(Reader).GetMethod("GetInputReportData", BindingFlags.NonPublic Or BindingFlags.Instance)), AsyncCallback)
+        ' the library waits for a report once it has sent its request and set the end of its wait
+        Dim lngWait As Long = CLng(fnField(rdr, "lngEventTimer"))
         Dim thr As New Thread(
             Sub()
-                Thread.Sleep(200)
                 For Each bytReport As Byte() In reports
-                    Dim dtEnd As Date = Now.AddSeconds(3)
-                    While CBool(fnField(rdr, "CommunicationSuccess")) AndAlso Now < dtEnd
+                    Dim dtEnd As Date = Now.AddSeconds(60)
+                    While CLng(fnField(rdr, "lngEventTimer")) = lngWait AndAlso Now < dtEnd
                         Thread.Sleep(5)
                     End While
-                    Thread.Sleep(20)
+                    lngWait = CLng(fnField(rdr, "lngEventTimer"))
                     frames.Add(DirectCast(DirectCast(fnField(rdr, "outputReportBuffer"), Byte()).Clone, Byte()))
                     Dim made As New MadeReport With {.Report = bytReport}
                     Dim dlg As [Delegate] = [Delegate].CreateDelegate(typDelegate, made, "Read")
                     typDelegate.GetMethod("BeginInvoke").Invoke(dlg, New Object() {Nothing, Nothing, Nothing, False, New Byte(64) {}, False, callback, dlg})
-                    Thread.Sleep(100)
                 Next
             End Sub)
         thr.IsBackground = True

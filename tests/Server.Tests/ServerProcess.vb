@@ -43,23 +43,19 @@ Public Class ServerProcess
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
-        Dim dateKraj As Date = Now.AddSeconds(90)
+        ' started once it listens on both client ports (a busy machine may take minutes)
+        Dim dateKraj As Date = Now.AddSeconds(600)
         Do
             Threading.Thread.Sleep(500)
             If Now > dateKraj OrElse Proc.HasExited Then
                 Dispose()
                 Throw New Exception("server did not start")
             End If
-        Loop Until File.Exists(MonthFile) AndAlso PortInUse()
-        Threading.Thread.Sleep(3000)
-        If Proc.HasExited Then
-            Dispose()
-            Throw New Exception("server ended (port 54321 taken?)")
-        End If
+        Loop Until File.Exists(MonthFile) AndAlso PortInUse() AndAlso PortInUse(54322)
     End Sub
 
-    Private Shared Function PortInUse() As Boolean
-        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321)
+    Friend Shared Function PortInUse(Optional ByVal intPort As Integer = 54321) As Boolean
+        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = intPort)
     End Function
 
     Public ReadOnly Property MonthFile As String

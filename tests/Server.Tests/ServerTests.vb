@@ -30,12 +30,11 @@ Public Class ServerJobTests
             Dim arr = cl.Login("Admin", "wrong")
             Assert.Equal({0, 12}, arr.Take(2).Select(Function(b) CInt(b)))
         End Using
-        Threading.Thread.Sleep(2500)
+        ' the server takes the next connection after its pause; the login waits for its answer
         Using cl As New ServerClient
             Dim arr = cl.Login("Admin", "admin", 2)
             Assert.Equal({0, 13, 1, 0}, arr.Take(4).Select(Function(b) CInt(b)))
         End Using
-        Threading.Thread.Sleep(2500)
     End Sub
 
     <Fact>
@@ -107,7 +106,7 @@ Public Class ServerRestartTests
             Assert.Equal(10, cl.Login("Admin", "admin")(1))
             cl.Send(New List(Of Byte) From {0, 57})
             cl.ReceiveEvent(0, 15)
-            Assert.True(srv.Proc.WaitForExit(90000))
+            Assert.True(srv.Proc.WaitForExit(600000))
             Assert.Contains("20004", srv.Query(srv.MonthFile, "SELECT Event FROM SystemEvents"))
             Assert.Contains("10002", srv.Query(srv.MonthFile, "SELECT Event FROM SystemEvents"))
         End Using

@@ -63,7 +63,7 @@ Public Class HardwareServer
             Do
                 Threading.Thread.Sleep(500)
             Loop Until proc.HasExited OrElse Now > dateKraj OrElse
-                       (PortOwnedBy(proc.Id, 54321) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")))
+                       (PortOwnedBy(proc.Id, 54321) AndAlso PortOwnedBy(proc.Id, 54322) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")))
             If Not proc.HasExited AndAlso PortOwnedBy(proc.Id, 54321) Then Exit Do
             If Not proc.HasExited Then proc.Kill()
             If Now > dateKraj Then
@@ -71,7 +71,6 @@ Public Class HardwareServer
                 Throw New Exception("server did not start")
             End If
         Loop
-        Threading.Thread.Sleep(3000)
         Client = New ServerClient
         If Client.Login("Admin", "admin")(1) <> 10 Then Throw New Exception("no login")
     End Sub
@@ -96,16 +95,21 @@ Public Class HardwareServer
     Private Function Start(ByVal strExe As String, ByVal strArgs As String) As Process
         Dim psi As New ProcessStartInfo("mono", """" & strExe & """ " & strArgs) With {.WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' the single-instance pipe of this server lives in its own folder, not beside other servers'
+        psi.EnvironmentVariables("TMPDIR") = Folder
         Dim proc = Process.Start(psi)
         listProc.Add(proc)
         Return proc
     End Function
 
+    ''' <summary>Another server in this network namespace (a server in another one holds its own ports).</summary>
     Private Function OtherServerRuns() As Boolean
         If Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = 54321) Then Return True
+        Dim strNet As String = New Mono.Unix.UnixSymbolicLinkInfo("/proc/self/ns/net").ContentsPath
         For Each strDir In Directory.GetDirectories("/proc")
             Try
                 If File.ReadAllText(strDir & "/cmdline").Contains("MELNEZO Server.exe") AndAlso
+                        New Mono.Unix.UnixSymbolicLinkInfo(strDir & "/ns/net").ContentsPath = strNet AndAlso
                         Not listProc.Any(Function(pr) "/proc/" & pr.Id.ToString = strDir) Then Return True
             Catch
             End Try

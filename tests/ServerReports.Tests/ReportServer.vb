@@ -79,18 +79,12 @@ Public Class ReportServer
         ' the single-instance pipe of this server lives in its own folder, not beside other servers' in /tmp
         psi.EnvironmentVariables("TMPDIR") = Folder
         Proc = Process.Start(psi)
-        Dim dateKraj As Date = Now.AddSeconds(90)
-        Do
+        ' started once it listens on both client ports (no probe connection, which the server would keep waiting on)
+        Dim dateKraj As Date = Now.AddSeconds(600)
+        Do Until ServerProcess.PortInUse() AndAlso ServerProcess.PortInUse(54322)
             Threading.Thread.Sleep(500)
-            Try
-                Using tcp As New TcpClient("127.0.0.1", 54321)
-                End Using
-                Exit Do
-            Catch ex As SocketException
-                If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
-            End Try
+            If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
         Loop
-        Threading.Thread.Sleep(6000)
     End Sub
 
     Public Function Db(ByVal strName As String) As String

@@ -132,7 +132,10 @@ Public Class ServerReportsTests
             Assert.NotNull(strMail)
             Assert.Contains("Subject: " & strIme, strMail)
             Assert.Matches("To: .*boss@test\.local.*hr@test\.local", strMail)
-            Threading.Thread.Sleep(1000)
+            dateKraj = Now.AddSeconds(60)
+            Do Until Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")).Length = 0 OrElse Now > dateKraj
+                Threading.Thread.Sleep(250)
+            Loop
             Assert.Empty(Directory.GetFiles(Path.Combine(srv.Folder, "MailReports")))
         End Using
     End Sub
@@ -211,10 +214,10 @@ Public Class ServerReportsTests
                 cl.Send(Framed(223, 58, 1))
                 Dim strMail = Path.Combine(srv.Folder, "MailReports")
                 Dim dateKraj = Now.AddSeconds(20)
-                Do Until Directory.GetFiles(strMail, "*.rptlog").Length > 0 OrElse Now > dateKraj
+                ' the .rptlog as the server wrote it: its five lines
+                Do Until Directory.GetFiles(strMail, "*.rptlog").Any(Function(f) File.ReadAllLines(f).Length = 5) OrElse Now > dateKraj
                     Threading.Thread.Sleep(250)
                 Loop
-                Threading.Thread.Sleep(2000)
                 Dim arrRedovi = File.ReadAllLines(Directory.GetFiles(strMail, "*.rptlog").Single)
                 Dim strIme = "SystemLog_" & Now.AddDays(-1).ToString("dd.MM.yyyy") & "_" & Now.AddDays(-1).ToString("dd.MM.yyyy")
                 Assert.Equal({"send", "boss@test.local,hr@test.local", strIme, QuaviDex.My.Resources.MailMessage1}, arrRedovi.Take(4))

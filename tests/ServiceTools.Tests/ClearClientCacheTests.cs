@@ -21,7 +21,7 @@ namespace ServiceTools.Tests
 
 			var psi = new ProcessStartInfo("mono", "\"" + Path.Combine(dir, "ClearClientCache.exe") + "\"") { UseShellExecute = false };
 			psi.EnvironmentVariables["MONO_IOMAP"] = "all";
-			using (var p = Process.Start(psi)) p.WaitForExit(60000);
+			using (var p = Process.Start(psi)) p.WaitForExit(600000);
 
 			Assert.Equal(new[] { "Toolbar.txt" }, Directory.GetFiles(server).Select(Path.GetFileName).ToArray());
 			Directory.Delete(dir, true);

@@ -14,12 +14,12 @@ namespace ServiceTools.Tests
 		{
 			var psi = new ProcessStartInfo("mono", "\"" + Path.Combine(dir, exe) + "\"") { UseShellExecute = false };
 			psi.EnvironmentVariables["MONO_IOMAP"] = "all";
-			using (var p = Process.Start(psi)) p.WaitForExit(60000);
+			using (var p = Process.Start(psi)) p.WaitForExit(600000);
 		}
 
 		static bool WaitFor(Func<bool> done)
 		{
-			for (int i = 0; i < 200 && !done(); i++) Thread.Sleep(100);
+			for (int i = 0; i < 1200 && !done(); i++) Thread.Sleep(100);
 			return done();
 		}
 

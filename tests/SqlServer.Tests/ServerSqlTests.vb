@@ -40,18 +40,12 @@ Public Class SqlModeServer
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
-        Dim dateKraj As Date = Now.AddSeconds(90)
+        ' started once it listens on both client ports (no probe connection, which the server would keep waiting on)
+        Dim dateKraj As Date = Now.AddSeconds(600)
         Do Until Started OrElse Proc.HasExited OrElse Now > dateKraj
             Threading.Thread.Sleep(500)
-            Try
-                Using tcp As New TcpClient("127.0.0.1", 54321)
-                End Using
-                Started = True
-            Catch ex As SocketException
-            End Try
+            Started = {54321, 54322}.All(Function(intPort) Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = intPort))
         Loop
-        ' the probe connection is dropped by the server after its 3 + 2 s wait
-        Threading.Thread.Sleep(6000)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -139,7 +133,8 @@ Public Class ServerSqlTests
                     lstP.AddRange(BitConverter.GetBytes(1)) : lstP.AddRange(BitConverter.GetBytes(dateP.Year))
                     lstP.AddRange({CByte(dateP.Month), CByte(dateP.Day), CByte(dateP.Hour), CByte(dateP.Minute), 0, 30, 1})
                     fnSend(lstP)
-                    Threading.Thread.Sleep(1500)
+                    ' the server's answer (204/118, the day's punches) before the next punch
+                    Do Until fnReceive(cl, arrSesija)(0) = 204 : Loop
                 Next
                 Dim arrPeriod = Text.Encoding.UTF8.GetBytes(dateDen.AddDays(-2).ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture) & "|" & dateDen.AddDays(7).ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture))
                 Dim lstTA As New List(Of Byte) From {11}

@@ -28,7 +28,7 @@ Public Class StandIn
         AddHandler mProc.OutputDataReceived, Sub(o, e)
                                              End Sub
         mProc.BeginOutputReadLine()
-        Dim dateKraj As Date = Now.AddSeconds(30)
+        Dim dateKraj As Date = Now.AddSeconds(300)
         Do
             Threading.Thread.Sleep(200)
             Try

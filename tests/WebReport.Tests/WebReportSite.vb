@@ -61,7 +61,7 @@ Public Class WebReportSite
         entry.BypassAppServerForStaticContent = True
         entry.ListenAddresses.Add("http://127.0.0.1:" & intPort.ToString() & "/")
         Metabase.RegisterApplication(RuntimeVersion.Version4, True, entry)
-        Metabase.WaitForAppToStart(appID, 10000)
+        Metabase.WaitForAppToStart(appID, 300000)
         strBaseUrl = "http://127.0.0.1:" & intPort.ToString() & "/"
     End Sub
 

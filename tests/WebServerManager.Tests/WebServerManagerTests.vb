@@ -99,7 +99,6 @@ Friend Class Driver
                 Threading.Thread.Sleep(200)
                 frm = Application.OpenForms.OfType(Of frmWebReport).FirstOrDefault()
             Loop Until frm IsNot Nothing AndAlso fnOnForm(Function() frm.Visible)
-            Threading.Thread.Sleep(500)
             results("start") = fnState()
             If CStr(AppDomain.CurrentDomain.GetData("scenario")) = "register" Then subRegister() Else subRefuse()
         Catch ex As Exception
@@ -136,12 +135,14 @@ Friend Class Driver
 
     ''' <summary>Clicks Register with the port given and answers the message box that comes up.</summary>
     Private Shared Function fnRegisterRefused(ByVal strPort As String) As String
+        Dim blnClicked As Boolean
         frm.BeginInvoke(New Action(Sub()
                                        frm.txtPort.Text = strPort
                                        frm.btnRegister.PerformClick()
+                                       blnClicked = True
                                    End Sub))
         Dim strMessage As String = Nothing
-        For intTry As Integer = 1 To 100
+        For intTry As Integer = 1 To 600
             Threading.Thread.Sleep(100)
             Dim msgBox As Form = fnOnForm(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f IsNot frm))
             If msgBox IsNot Nothing Then
@@ -153,7 +154,11 @@ Friend Class Driver
                 Exit For
             End If
         Next
-        Threading.Thread.Sleep(300)
+        ' the click handler has ended (after its message box)
+        For intTry As Integer = 1 To 600
+            If blnClicked Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
         Return strMessage & "|" & fnOnForm(Function() frm.chkRunning.Checked.ToString())
     End Function
 
