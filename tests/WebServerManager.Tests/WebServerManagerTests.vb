@@ -95,10 +95,11 @@ Friend Class Driver
 
     Private Shared Sub subDrive()
         Try
+            ' the window shows, and what its load puts there (the Register button's picture): the window is visible before that
             Do
                 Threading.Thread.Sleep(200)
                 frm = Application.OpenForms.OfType(Of frmWebReport).FirstOrDefault()
-            Loop Until frm IsNot Nothing AndAlso fnOnForm(Function() frm.Visible)
+            Loop Until frm IsNot Nothing AndAlso fnOnForm(Function() frm.Visible AndAlso frm.btnRegister.Image IsNot Nothing)
             results("start") = fnState()
             If CStr(AppDomain.CurrentDomain.GetData("scenario")) = "register" Then subRegister() Else subRefuse()
         Catch ex As Exception
