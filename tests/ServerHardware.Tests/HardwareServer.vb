@@ -73,6 +73,8 @@ Public Class HardwareServer
         Loop
         Client = New ServerClient
         If Client.Login("Admin", "admin")(1) <> 10 Then Throw New Exception("no login")
+        ' the tests command controller 1 through its portal: the server has connected to it (31002)
+        If WaitForRow("SELECT Event FROM SystemEvents WHERE Event = 31002 AND ItemRedBr = 1", 120) Is Nothing Then Throw New Exception("portal 1 not connected")
     End Sub
 
     Public ReadOnly Property EventsFile As String
