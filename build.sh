@@ -31,8 +31,10 @@ export MONO_IOMAP=all
 # The card and report print tests print through CUPS, to the PDF queue that run.sh sets up as well.
 pgrep -x cupsd >/dev/null || cupsd
 lpstat -d 2>/dev/null | grep -q PDF || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null; lpadmin -d PDF; }
-# Tests that create forms need a display: under Xvfb when there is none.
-xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a)
+# Tests that create forms need a display: under Xvfb when there is none. -noreset: by default Xvfb resets
+# when its last client leaves, and a Mono program's first connection (libgdiplus reading the DPI) leaves
+# just before WinForms connects, which a busy machine lets fall into the reset ("Could not open display").
+xvfb=(); [ -n "${DISPLAY:-}" ] || xvfb=(xvfb-run -a -s "-screen 0 1280x1024x24 -noreset")
 passed=0; failed=0
 for dll in tests/*/bin/*.Tests.dll; do
   xml=$(mktemp)

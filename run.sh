@@ -21,6 +21,7 @@ if command -v cupsd >/dev/null; then
   lpstat -d 2>/dev/null | grep -q PDF || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null; lpadmin -d PDF; }
 fi
 if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then
-  exec xvfb-run -a mono "$exe" "$@"
+  # -noreset: see build.sh (a reset as the program's first X connection closes drops its next one)
+  exec xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" mono "$exe" "$@"
 fi
 exec mono "$exe" "$@"

@@ -89,7 +89,7 @@ Namespace Global.System.ServiceProcess
         Friend Shared Sub subStart(s As ServiceEntry)
             If Not File.Exists(s.ExePath) Then Throw New InvalidOperationException("Cannot start service " & s.Name & ": " & s.ExePath & " not found.")
             Dim psi As New ProcessStartInfo("/bin/sh") With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(s.ExePath)}
-            psi.Arguments = "-c 'if command -v xvfb-run >/dev/null; then exec setsid xvfb-run -a mono ""$SERVICE_EXE""; else exec setsid mono ""$SERVICE_EXE""; fi >>""$SERVICE_LOG"" 2>&1 </dev/null'"
+            psi.Arguments = "-c 'if command -v xvfb-run >/dev/null; then exec setsid xvfb-run -a -s ""-screen 0 1280x1024x24 -noreset"" mono ""$SERVICE_EXE""; else exec setsid mono ""$SERVICE_EXE""; fi >>""$SERVICE_LOG"" 2>&1 </dev/null'"
             psi.EnvironmentVariables("SERVICE_EXE") = s.ExePath
             psi.EnvironmentVariables("SERVICE_LOG") = Path.Combine(FolderPath, s.Name & " service.log")
             psi.EnvironmentVariables("MONO_IOMAP") = "all"
