@@ -112,12 +112,14 @@ Public Class ReportJobTests
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
         AddRow(gdtDoors, "RedBr", 4, "Name", "Back door", "Controller", 3, "Door", 1)
         AddEvent(128, "Vrata, Controller", 4, 3)
+        AddEvent(153, "Vrata, Controller", 4, 3)
         Dim frm As New frmIOReports
         Dim strText = Report(frm, frm.btnShow, Sub()
                                                    frm.tabFilter.SelectedTab = frm.tabDoors
                                                    frm.dgvDoors(0, 0).Value = True
                                                End Sub)
         Assert.Matches("Back door +Door open", strText)
+        Assert.Matches("Back door +Door locked \(153\)", strText)
     End Sub
 
     ''' <summary>C22 hardware: one controller's reader events to the viewer, the reader named.</summary>
@@ -163,6 +165,17 @@ Public Class ReportJobTests
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(31)("Description").ToString & " +1", strText)
     End Sub
 
+    ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>
+    <Fact>
+    Public Sub TASummaryReport_DayCounts()
+        Dim frm As New frmTAReport
+        Dim strText = Report(frm, frm.btnSummary, Sub()
+                                                      frm.dtpFromDate.Value = New Date(Today.Year, Today.Month, 1)
+                                                      frm.dtpToDate.Value = Today
+                                                  End Sub)
+        Assert.Contains(AlveZo.My.Resources.frmTAReport_rb2_Text & " : Total = " & Today.Day & " |", strText)
+    End Sub
+
     ''' <summary>C22 ID: the users' IDs with access level, made in the client.</summary>
     <Fact>
     Public Sub IDReport_Viewer()
@@ -189,6 +202,7 @@ Public Class ReportJobTests
         Dim arrPrije As String() = fnNovi()
         Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing, blnPrint:=True)
         Assert.Matches("True +Ana", strText)
+        Assert.Contains("Muster report: HQ", strText)
         Dim dateKraj As Date = Now.AddSeconds(20)
         While fnNovi().Except(arrPrije).Count = 0 AndAlso Now < dateKraj
             Threading.Thread.Sleep(250)
