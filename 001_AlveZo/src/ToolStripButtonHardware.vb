@@ -17,10 +17,13 @@ Public Class ToolStripButtonHardware
 
     ''' <summary>
     ''' The buttons of one kind share one drop-down menu: the button dropping it down owns it, as on .NET
-    ''' (Mono leaves it with the last button given it, maybe one since deleted).
+    ''' (Mono leaves it with the last button given it, maybe one since deleted), and its item is the one the
+    ''' menu's Opening and commands act on (ItemClickedRedBr), from the strip and from its overflow alike (the
+    ''' strip's ItemClicked does not come for a button in the overflow).
     ''' </summary>
     Protected Overrides Sub OnDropDownShow(e As EventArgs)
         DropDown.OwnerItem = Me
+        frmMain.ItemClickedRedBr = RedBr
         MyBase.OnDropDownShow(e)
     End Sub
 End Class

@@ -404,14 +404,6 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
         e.Effect = DragDropEffects.Copy
     End Sub
 
-    Private Sub tsLeft_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tsBottom.ItemClicked, tsLeft.ItemClicked, tsRight.ItemClicked
-        Try
-            ' Only hardware buttons set ItemClickedRedBr. For any other item the cast fails and
-            ' the previous value is kept, and the quick report uses that value.
-            ItemClickedRedBr = CType(e.ClickedItem, ToolStripButtonHardware).RedBr
-        Catch
-        End Try
-    End Sub
     Private Sub tsbtnScenario_Click(sender As Object, e As EventArgs)
         Try
             Dim tsmiSender As ToolStripButtonHardware = sender
@@ -510,7 +502,7 @@ End Sub
 Private Sub tsmiCamera_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
     Try
 
-        ' ItemClickedType is set here, and a toolbar camera button's number. Menus not listed leave it unchanged.
+        ' ItemClickedType is set here. Menus not listed leave it unchanged.
         Select Case CType(CType(sender, ToolStripItem).GetCurrentParent(), ContextMenuStrip).Name
             Case "cmsDoorItem", "cmsDoorFromToolstrip"
                 ItemClickedType = 3
@@ -518,9 +510,6 @@ Private Sub tsmiCamera_DropDownItemClicked(sender As Object, e As ToolStripItemC
                 ItemClickedType = 4
             Case "cmsCamera", "cmsCameraFromToolstrip"
                 ItemClickedType = 25
-                ' The toolbar button that dropped the menu down gives the camera: the strip's ItemClicked does not
-                ' come for a button in the strip's overflow.
-                If TypeOf cmsCameraFromToolstrip.OwnerItem Is ToolStripButtonHardware Then ItemClickedRedBr = CType(cmsCameraFromToolstrip.OwnerItem, ToolStripButtonHardware).RedBr
         End Select
 
 
@@ -529,10 +518,14 @@ Private Sub tsmiCamera_DropDownItemClicked(sender As Object, e As ToolStripItemC
 End Sub
 
 
+    Private Sub tvSystem_MouseDown(sender As Object, e As MouseEventArgs) Handles tvSystem.MouseDown, tvUsers.MouseDown
+        ' A right-clicked node of either tree is selected as the button goes down, before its menu opens
+        ' (Mono opens it before NodeMouseClick): the menu's Opening and its commands use SelectedNode.
+        Dim tv As TreeView = sender
+        If e.Button = MouseButtons.Right AndAlso tv.GetNodeAt(e.Location) IsNot Nothing Then tv.SelectedNode = tv.GetNodeAt(e.Location)
+    End Sub
+
     Private Sub tvSystem_NodeMouseClick(sender As Object, e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvSystem.NodeMouseClick
-        ' Selecting the node on any mouse button makes SelectedNode, used by the delete and
-        ' polling commands, refer to the right-clicked node.
-        tvSystem.SelectedNode = e.Node
         ' This assumes every tree node is a TreeNodeHardware. There is no Try here.
         Dim tnhSender As TreeNodeHardware = e.Node
         ItemClickedRedBr = tnhSender.RedBr

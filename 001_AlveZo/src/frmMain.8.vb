@@ -407,13 +407,6 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub tvUsers_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvUsers.NodeMouseClick
-        Dim nodeClicked As TreeNode = e.Node
-        ' A TreeView does not move the selection on right-click by default; selecting here makes
-        ' the context menu act on the clicked node.
-        tvUsers.SelectedNode = nodeClicked
-    End Sub
-
     Private Sub tvUsers_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvUsers.NodeMouseDoubleClick
         ' Errors are skipped so a failed form open does not stop the handler.
         On Error Resume Next

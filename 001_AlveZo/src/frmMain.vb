@@ -11,7 +11,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private ReadOnly listEventDetails As List(Of stEventDetails)
     Private intDisplayedEvent As Integer
-    Private ItemClickedRedBr As Integer
+    Friend ItemClickedRedBr As Integer
     Private ItemClickedType As Integer
     ''' <summary>
     ''' This field is not declared WithEvents, so no Handles clause can bind to it. Handlers for

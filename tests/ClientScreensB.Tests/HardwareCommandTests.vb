@@ -76,6 +76,72 @@ Public Class HardwareCommandTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A right click on a tree node with another node selected acts on the node clicked (Mono opens its menu
+    ''' before NodeMouseClick): output 2's menu, with the Outputs folder selected, turns output 2 on (6/64); the
+    ''' WebServer operator's menu, with the Operators node selected, offers its delete, not the password change.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeMenus_ActOnTheRightClickedNode()
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim tnOutput As TreeNode = HardwareFixture.fnSelectNode("Kontroler HW").Nodes("FO").Nodes(gdtFO.Select("Controller = " & intController & " AND FO = 2")(0)("RedBr").ToString)
+        frmM.tvSystem.SelectedNode = tnOutput.Parent
+        Dim intFrom As Integer = fx.fnLines()
+        subRightClick(frmM.tvSystem, tnOutput)
+        VideoAndEventsTests.subClick(frmM.cmsFreeOutput, frmM.tsmiOutputON)
+        Assert.NotNull(fx.fnStandInGot("100101001 command 64 data 2 answer 255", intFrom))
+
+        Dim tnOperator As TreeNode = frmM.tvUsers.Nodes("Operators").Nodes.Cast(Of TreeNode).First(Function(tn) tn.Text = "WebServer")
+        frmM.tvUsers.SelectedNode = tnOperator.Parent
+        subRightClick(frmM.tvUsers, tnOperator)
+        Assert.Equal({True, False}, {frmM.tsmiDeleteOperator.Visible, frmM.tsmiChangeOperatorPassword.Visible})
+        frmM.cmsOperator.Close()
+    End Sub
+
+    ''' <summary>A right click on a tree node as Mono gives it: the button goes down, then the tree opens the node's menu (WM_CONTEXTMENU at the mouse).</summary>
+    Private Shared Sub subRightClick(ByVal tv As TreeView, ByVal tn As TreeNode)
+        tn.EnsureVisible()
+        Dim pt As New Point(tn.Bounds.X + tn.Bounds.Width \ 2, tn.Bounds.Y + tn.Bounds.Height \ 2)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, pt.X, pt.Y, 0)})
+        Dim ptScreen As Point = tv.PointToScreen(pt)
+        GetType(TreeView).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tv, {Message.Create(tv.Handle, &H7B, tv.Handle, New IntPtr(ptScreen.Y << 16 Or ptScreen.X))})
+    End Sub
+
+    ''' <summary>
+    ''' Door and output commands from hardware toolbar buttons reach the button's own device, from the strip and
+    ''' from its overflow (the strip's ItemClicked does not come there): output 1 on (6/64) from the strip, then
+    ''' door 2 open (3/12) and output 2 off (6/65) from the overflow.
+    ''' </summary>
+    <Fact>
+    Public Sub ToolbarButtons_CommandTheirOwnDevice_AlsoFromTheOverflow()
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim fnButton = Function(dt As DataTable, strNumber As String, intType As Integer, blnOverflow As Boolean) As ToolStripButtonHardware
+                           Dim intRedBr As Integer = CInt(dt.Select("Controller = " & intController & " AND " & strNumber)(0)("RedBr"))
+                           Dim btn As New ToolStripButtonHardware("tsbh_" & intType & "_" & intRedBr, intType, intRedBr) With {.Overflow = If(blnOverflow, ToolStripItemOverflow.Always, ToolStripItemOverflow.Never)}
+                           frmM.subAddButtonInToolstrip(btn, frmM.tsLeft)
+                           Return btn
+                       End Function
+        Dim jobs = {Tuple.Create(fnButton(gdtFO, "FO = 1", TreeHardware.OutputNode, False), frmM.tsmiOutputONFromToolbar, "64 data 1"),
+                    Tuple.Create(fnButton(gdtDoors, "Door = 2", TreeHardware.DoorNode, True), frmM.tsmiDoorOpenFromToolstrip, "50 data 2"),
+                    Tuple.Create(fnButton(gdtFO, "FO = 2", TreeHardware.OutputNode, True), frmM.tsmiOutputOFFFromToolbar, "65 data 2")}
+        Try
+            For Each job In jobs
+                Dim intFrom As Integer = fx.fnLines()
+                Dim blnOverflow As Boolean = job.Item1.Overflow = ToolStripItemOverflow.Always
+                ' the overflow is opened where it is not open still (Mono leaves it open after a command from it)
+                If blnOverflow AndAlso Not frmM.tsLeft.OverflowButton.DropDown.Visible Then VideoAndEventsTests.subClick(frmM.tsLeft, frmM.tsLeft.OverflowButton)
+                VideoAndEventsTests.subClick(If(blnOverflow, frmM.tsLeft.OverflowButton.DropDown, frmM.tsLeft), job.Item1)
+                VideoAndEventsTests.subClick(job.Item1.DropDown, job.Item2)
+                Assert.NotNull(fx.fnStandInGot("100101001 command " & job.Item3 & " answer 255", intFrom))
+            Next
+        Finally
+            For Each job In jobs
+                frmM.tsLeft.Items.Remove(job.Item1) : frmM.listToolstripButtonsHardware.Remove(job.Item1)
+            Next
+            frmM.tsLeft.OverflowButton.DropDown.Close()
+        End Try
+    End Sub
+
     Private Function fnLiveEvent(ByVal strText As String) As Boolean
         Return gdtLiveEvents.Rows.Cast(Of DataRow).Any(Function(r) r("colEvent").ToString.Contains(strText))
     End Function

@@ -93,7 +93,7 @@ Public Class VideoAndEventsTests
     End Sub
 
     ''' <summary>A left click on an item of a strip or menu: the mouse moved onto it, pressed and released.</summary>
-    Private Shared Sub subClick(ByVal ts As ToolStrip, ByVal tsi As ToolStripItem)
+    Friend Shared Sub subClick(ByVal ts As ToolStrip, ByVal tsi As ToolStripItem)
         For Each strOn In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
             GetType(Control).GetMethod(strOn, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ts, {New MouseEventArgs(If(strOn = "OnMouseMove", MouseButtons.None, MouseButtons.Left), 1, tsi.Bounds.X + tsi.Width \ 2, tsi.Bounds.Y + tsi.Height \ 2, 0)})
         Next
