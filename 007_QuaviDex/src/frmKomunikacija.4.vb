@@ -107,6 +107,7 @@ Partial Public Class frmKomunikacija
                                         Select Case intEventO
                                             Case 45 To 50
                                                 rowDoorO.Item("LockStatus") = LockStatus.Unlocked
+                                                subStatesChanged()
 
                                                 ' Open events take the camera from the reader row
                                                 ' and carry the reader and user names. Door events
@@ -230,6 +231,7 @@ Partial Public Class frmKomunikacija
                                     Case 153
                                         rowDoorO.Item("LockStatus") = LockStatus.Locked
                                 End Select
+                                subStatesChanged()
 
                                 Dim intCamera As Integer = rowDoorO.Item("Camera")
                                 If intCamera <> 0 Then
@@ -258,6 +260,7 @@ Partial Public Class frmKomunikacija
                             If rowConNowLoop.Item("OnlineTime") < dateVremeO Then
                                 ' AutoUnlocked is stored as a plain Unlocked lock status.
                                 rowDoorO.Item("LockStatus") = LockStatus.Unlocked
+                                subStatesChanged()
 
                                 Dim intCamera As Integer = rowDoorO.Item("Camera")
                                 If intCamera <> 0 Then
@@ -294,6 +297,7 @@ Partial Public Class frmKomunikacija
                                     Case 181
                                         rowFIO.Item("Status") = InputState.FireOFF
                                 End Select
+                                subStatesChanged()
                             End If
                         End If
 
@@ -319,6 +323,7 @@ Partial Public Class frmKomunikacija
                                     Case 142
                                         rowFoO.Item("Status") = OutputState.Disabled
                                 End Select
+                                subStatesChanged()
                             End If
                         End If
 
@@ -431,6 +436,7 @@ Partial Public Class frmKomunikacija
                                 ' Item 17 is the output number, and Item 18 is written unchanged
                                 ' as the output Status, only for live events.
                                 rowFoO.Item("Status") = glistInData.Item(18)
+                                subStatesChanged()
                             End If
 
                         End If
@@ -455,8 +461,6 @@ Partial Public Class frmKomunikacija
 
                     'update the Controller time
                     Dim blnOnline As Boolean = rowConNowLoop.Item("OnlineTime") < dateVremeO
-                    ' a live event of a door, input or output has set its state above
-                    If blnOnline AndAlso intDoorO + intFIO + intFOO > 0 Then subStatesChanged()
 
                     If glistClients.Count > 0 Then
                         ' A failure while building or sending the client message is logged here

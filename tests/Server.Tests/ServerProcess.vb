@@ -43,7 +43,7 @@ Public Class ServerProcess
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
-        ' started once it listens on both client ports (a busy machine may take minutes)
+        ' started once it listens on both client ports itself (not another server; a busy machine may take minutes)
         Dim dateKraj As Date = Now.AddSeconds(600)
         Do
             Threading.Thread.Sleep(500)
@@ -51,11 +51,32 @@ Public Class ServerProcess
                 Dispose()
                 Throw New Exception("server did not start")
             End If
-        Loop Until File.Exists(MonthFile) AndAlso PortInUse() AndAlso PortInUse(54322)
+        Loop Until File.Exists(MonthFile) AndAlso PortOwnedBy(Proc.Id, 54321) AndAlso PortOwnedBy(Proc.Id, 54322)
     End Sub
 
     Friend Shared Function PortInUse(Optional ByVal intPort As Integer = 54321) As Boolean
         Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = intPort)
+    End Function
+
+    ''' <summary>True when the process listens on the port (other server runs use the same fixed port).</summary>
+    Friend Shared Function PortOwnedBy(ByVal intPid As Integer, ByVal intPort As Integer) As Boolean
+        Dim strPort As String = ":" & intPort.ToString("X4") & " "
+        Dim listInode As New List(Of String)
+        For Each strFile In {"/proc/net/tcp", "/proc/net/tcp6"}
+            If Not File.Exists(strFile) Then Continue For
+            For Each strL In File.ReadAllLines(strFile).Skip(1)
+                Dim p() As String = strL.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                If (p(1) & " ").EndsWith(strPort) AndAlso p(3) = "0A" Then listInode.Add("socket:[" & p(9) & "]")
+            Next
+        Next
+        Try
+            For Each strFd In Directory.GetFiles("/proc/" & intPid.ToString & "/fd")
+                Dim info As New Mono.Unix.UnixSymbolicLinkInfo(strFd)
+                If listInode.Contains(info.ContentsPath) Then Return True
+            Next
+        Catch
+        End Try
+        Return False
     End Function
 
     Public ReadOnly Property MonthFile As String

@@ -63,8 +63,8 @@ Public Class HardwareServer
             Do
                 Threading.Thread.Sleep(500)
             Loop Until proc.HasExited OrElse Now > dateKraj OrElse
-                       (PortOwnedBy(proc.Id, 54321) AndAlso PortOwnedBy(proc.Id, 54322) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")))
-            If Not proc.HasExited AndAlso PortOwnedBy(proc.Id, 54321) Then Exit Do
+                       (ServerProcess.PortOwnedBy(proc.Id, 54321) AndAlso ServerProcess.PortOwnedBy(proc.Id, 54322) AndAlso File.Exists(Path.Combine(Folder, "Database", Format(Now, "yyyy MM") & ".accdb")))
+            If Not proc.HasExited AndAlso ServerProcess.PortOwnedBy(proc.Id, 54321) Then Exit Do
             If Not proc.HasExited Then proc.Kill()
             If Now > dateKraj Then
                 Dispose()
@@ -116,27 +116,6 @@ Public Class HardwareServer
             Catch
             End Try
         Next
-        Return False
-    End Function
-
-    ''' <summary>True when the process listens on the port (other server runs use the same fixed port).</summary>
-    Private Shared Function PortOwnedBy(ByVal intPid As Integer, ByVal intPort As Integer) As Boolean
-        Dim strPort As String = ":" & intPort.ToString("X4") & " "
-        Dim listInode As New List(Of String)
-        For Each strFile In {"/proc/net/tcp", "/proc/net/tcp6"}
-            If Not File.Exists(strFile) Then Continue For
-            For Each strL In File.ReadAllLines(strFile).Skip(1)
-                Dim p() As String = strL.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                If (p(1) & " ").EndsWith(strPort) AndAlso p(3) = "0A" Then listInode.Add("socket:[" & p(9) & "]")
-            Next
-        Next
-        Try
-            For Each strFd In Directory.GetFiles("/proc/" & intPid.ToString & "/fd")
-                Dim info As New Mono.Unix.UnixSymbolicLinkInfo(strFd)
-                If listInode.Contains(info.ContentsPath) Then Return True
-            Next
-        Catch
-        End Try
         Return False
     End Function
 

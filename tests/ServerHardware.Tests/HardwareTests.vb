@@ -50,15 +50,25 @@ Public Class HardwareJobTests
         Return False
     End Function
 
+    ''' <summary>
+    ''' Waits until controller 1's events reach the clients live (255): only an event later than the clock read of
+    ''' its going online counts (OnlineTime &lt; event time, whole seconds), so a reader event (204) is handed over
+    ''' until one comes live.
+    ''' </summary>
+    Private Sub WaitForLiveEvents()
+        Dim dateKraj = Now.AddSeconds(90)
+        Do
+            srv.AddEvents("100101001, 0, 204, 0, 1")
+            Dim arr = srv.WaitForMessage(Function(a) (a(0) = 255 OrElse a(0) = 252) AndAlso a.Length >= 50 AndAlso a(15) = 204)
+            If arr IsNot Nothing AndAlso arr(0) = 255 Then Exit Sub
+        Loop While Now < dateKraj
+        Throw New Exception("the events of controller 1 do not come live")
+    End Sub
+
     <Fact>
     Public Sub Job_PolledEvent_StoredInNastani_AndPushedLiveWithUserAndDoor()
-        ' shown online once polled (its clock read: events after it are live)
-        Dim dateKraj = Now.AddSeconds(30)
-        While Not ControllerOnline() AndAlso Now < dateKraj
-            Threading.Thread.Sleep(500)
-        End While
+        WaitForLiveEvents()
         Assert.True(ControllerOnline())
-        Threading.Thread.Sleep(1500)
         srv.AddEvents("100101001, 12345, 45, 1, 1")
         ' 255 live, date, controller, user, event, door, ID, reader, FI, FO, 4 bytes, 6 bytes, portal
         Dim arr = srv.WaitForMessage(Function(a) (a(0) = 255 OrElse a(0) = 252) AndAlso a.Length >= 50 AndAlso a(15) = 45)
@@ -89,11 +99,7 @@ Public Class HardwareJobTests
         Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray   ' length, then the row
         srv.Send(56, 1, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
         Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 56 AndAlso a(1) = 1))
-        Dim dateKraj = Now.AddSeconds(30)
-        While Not ControllerOnline() AndAlso Now < dateKraj
-            Threading.Thread.Sleep(500)
-        End While
-        Threading.Thread.Sleep(1500)
+        WaitForLiveEvents()
         srv.AddEvents("100101001, 0, 135, 1, 0")
         ' 56, 130, scenario, operator 0 (an event), event, controller, door, reader, input 1
         Dim arrS = srv.WaitForMessage(Function(a) a(0) = 56 AndAlso a(1) = 130)
@@ -104,29 +110,30 @@ Public Class HardwareJobTests
     End Sub
 
     ''' <summary>
-    ''' S2/S5: after door open (128), output on (139) and input on (134) a login finds the change dates of
-    ''' Doors, FI and FO moved (a client takes them from the server, not its cache) and gets those states in them.
+    ''' S2/S5: a swipe (40, Ana at the front door's reader) leaves the change dates of Doors, FI and FO as they were
+    ''' (a client's next login keeps its cache); door open (128), output on (139) and input on (134) move them
+    ''' (the login takes the tables from the server), which hold those states.
     ''' </summary>
     <Fact>
-    Public Sub Job_LoginAfterStateEvents_TakesDoorInputOutputStatesFresh()
-        Dim dateKraj = Now.AddSeconds(30)
-        While Not ControllerOnline() AndAlso Now < dateKraj
-            Threading.Thread.Sleep(500)
-        End While
-        Threading.Thread.Sleep(1500)
-        Dim arrPred() As Byte
-        Using cl As New ServerClient
-            arrPred = cl.Login("WebServer", "webserver")
-        End Using
+    Public Sub Job_StateEventsMoveDoorInputOutputDates_ASwipeDoesNot()
+        ' the change date of table i is at 30 + 8 * i of the login answer: Doors 4, FI 5, FO 6
+        Dim fnDates = Function()
+                          Using cl As New ServerClient
+                              Dim arrLogin = cl.Login("WebServer", "webserver")
+                              Return {4, 5, 6}.Select(Function(i) BitConverter.ToDouble(arrLogin, 30 + 8 * i)).ToArray
+                          End Using
+                      End Function
+        WaitForLiveEvents()
+        Dim arrPred = fnDates()
+        srv.AddEvents("100101001, 12345, 40, 1, 1")
+        Dim arr = srv.WaitForMessage(Function(a) (a(0) = 255 OrElse a(0) = 252) AndAlso a.Length >= 50 AndAlso a(15) = 40)
+        Assert.Equal({255, 1}, {arr(0), Int(arr, 16)})   ' live, front door
+        Assert.Equal(arrPred, fnDates())
         srv.AddEvents("100101001, 0, 128, 1, 0", "100101001, 0, 139, 1, 0", "100101001, 0, 134, 1, 0")
         Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 255 AndAlso a.Length >= 50 AndAlso a(15) = 134))
-        Using cl As New ServerClient
-            Dim arrPosle = cl.Login("WebServer", "webserver")
-            ' the change date of table i is at 30 + 8 * i: Doors 4, FI 5, FO 6
-            Assert.All({4, 5, 6}, Sub(i) Assert.True(BitConverter.ToDouble(arrPosle, 30 + 8 * i) > BitConverter.ToDouble(arrPred, 30 + 8 * i)))
-            ' door 1 open, input 1 on, output 1 on (1 each)
-            Assert.Equal({1, 1, 1}, {cl.GetTable(4).Select("RedBr = 1")(0)("DoorStatus"), cl.GetTable(5).Select("RedBr = 1")(0)("Status"), cl.GetTable(6).Select("RedBr = 1")(0)("Status")}.Select(Function(o) CInt(o)))
-        End Using
+        Assert.True(fnDates().Zip(arrPred, Function(p, d) p > d).All(Function(b) b))
+        ' door 1 open, input 1 on, output 1 on (1 each)
+        Assert.Equal({1, 1, 1}, {srv.Client.GetTable(4).Select("RedBr = 1")(0)("DoorStatus"), srv.Client.GetTable(5).Select("RedBr = 1")(0)("Status"), srv.Client.GetTable(6).Select("RedBr = 1")(0)("Status")}.Select(Function(o) CInt(o)))
     End Sub
 
     <Fact>

@@ -79,9 +79,9 @@ Public Class ReportServer
         ' the single-instance pipe of this server lives in its own folder, not beside other servers' in /tmp
         psi.EnvironmentVariables("TMPDIR") = Folder
         Proc = Process.Start(psi)
-        ' started once it listens on both client ports (no probe connection, which the server would keep waiting on)
+        ' started once it listens on both client ports itself (no probe connection, which the server would keep waiting on)
         Dim dateKraj As Date = Now.AddSeconds(600)
-        Do Until ServerProcess.PortInUse() AndAlso ServerProcess.PortInUse(54322)
+        Do Until ServerProcess.PortOwnedBy(Proc.Id, 54321) AndAlso ServerProcess.PortOwnedBy(Proc.Id, 54322)
             Threading.Thread.Sleep(500)
             If Now > dateKraj OrElse Proc.HasExited Then Throw New Exception("server did not start")
         Loop
