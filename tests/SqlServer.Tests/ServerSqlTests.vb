@@ -40,11 +40,11 @@ Public Class SqlModeServer
         Dim psi As New ProcessStartInfo("mono", """MELNEZO Server.exe""") With {.WorkingDirectory = Folder, .UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Proc = Process.Start(psi)
-        ' started once it listens on both client ports (no probe connection, which the server would keep waiting on)
+        ' started once it listens on both client ports itself (no probe connection, which the server would keep waiting on)
         Dim dateKraj As Date = Now.AddSeconds(600)
         Do Until Started OrElse Proc.HasExited OrElse Now > dateKraj
             Threading.Thread.Sleep(500)
-            Started = {54321, 54322}.All(Function(intPort) Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties.GetActiveTcpListeners.Any(Function(ep) ep.Port = intPort))
+            Started = {54321, 54322}.All(Function(intPort) ServerProcess.PortOwnedBy(Proc.Id, intPort))
         Loop
     End Sub
 
