@@ -153,6 +153,8 @@ Public Class frmTasks
         blnFormLoaded = True
         ' Test starts hidden. The task-type handler sets its visibility once a row is filled in.
         btnTest.Visible = False
+        ' The row selected on opening gets no CellEnter under Mono: its task is filled in here.
+        subFillParameters()
 
     End Sub
 

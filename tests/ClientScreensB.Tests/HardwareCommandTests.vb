@@ -146,7 +146,10 @@ Public Class HardwareCommandTests
         frmT.Close()
     End Sub
 
-    ''' <summary>A report task, stored with the second of two saved reports, shows that report when it is opened again.</summary>
+    ''' <summary>
+    ''' A report task, stored with the second of two saved reports, shows that report when it is opened again;
+    ''' the reopened screen shows the task of the row it selects without a click.
+    ''' </summary>
     <Fact>
     Public Sub Tasks_ReportShownOnReopening()
         For Each intReport In {76, 77}
@@ -161,6 +164,7 @@ Public Class HardwareCommandTests
         frmT.Close()
         subMenu("tsmiTASettings_Click", "tsmiScheduled_Tasks")
         frmT = AlveZo.My.MyProject.Forms.frmTasks
+        Assert.Equal(CStr(frmT.dgvTasks.CurrentRow.Cells(0).Value), frmT.txtName.Text)
         frmT.dgvTasks.CurrentCell = Nothing
         frmT.dgvTasks.CurrentCell = frmT.dgvTasks.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "Report task HW").Cells(0)
         Assert.Equal("Report 77", frmT.cbReport.Text)
