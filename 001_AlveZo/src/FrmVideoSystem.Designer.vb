@@ -54,7 +54,6 @@ Partial Class frmVideoSystem
         '
         'tlpVideo
         '
-        Me.tlpVideo.AutoScroll = True
         Me.tlpVideo.AutoSize = True
         Me.tlpVideo.ColumnCount = 3
         Me.tlpVideo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())

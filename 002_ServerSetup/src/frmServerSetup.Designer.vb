@@ -383,7 +383,6 @@ Partial Class frmServerSetup
         '
         'gbDatabaseSetup
         '
-        Me.gbDatabaseSetup.AutoSize = True
         Me.gbDatabaseSetup.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.gbDatabaseSetup.Controls.Add(Me.TableLayoutPanel4)
         Me.gbDatabaseSetup.Dock = System.Windows.Forms.DockStyle.Fill
@@ -591,6 +590,7 @@ Partial Class frmServerSetup
         Me.FlowLayoutPanel3.Controls.Add(Me.lblLargeDataPort)
         Me.FlowLayoutPanel3.Controls.Add(Me.txtServerPortLD)
         Me.FlowLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.FlowLayoutPanel3.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
         Me.FlowLayoutPanel3.Location = New System.Drawing.Point(3, 3)
         Me.FlowLayoutPanel3.Name = "FlowLayoutPanel3"
         Me.FlowLayoutPanel3.Size = New System.Drawing.Size(108, 91)

@@ -51,22 +51,25 @@ Public Class UsersScreenTests
     End Sub
 
     ''' <summary>
-    ''' The buttons in the last row of the backup, delete events and client parameters screens, and the
-    ''' last T&amp;A card option of the users screen, lie whole inside their box, as high as their text.
+    ''' The buttons in the last row of the backup, delete events and client parameters screens, New and ?
+    ''' of a new operator, Demo of a new video system, the update window's buttons, and the last T&amp;A
+    ''' card option of the users screen, lie whole inside their box, as high as their text.
     ''' </summary>
     <Fact>
     Public Sub ButtonsAndTAOption_ShownWhole()
         Dim frmU As frmUsers = fnOpenUsers(1)
-        Dim frmB As New frmBackupDatabase, frmD As New frmDeleteEvents, frmP As New frmClientParameters
-        For Each frm As Form In {frmB, frmD, frmP}
+        gblnNew = True
+        Dim frmB As New frmBackupDatabase, frmD As New frmDeleteEvents, frmP As New frmClientParameters, frmO As New frmOperator, frmV As New frmVideoSystem(0), frmN As New frmUpdate
+        For Each frm As Form In {frmB, frmD, frmP, frmO, frmV, frmN}
             frm.Show()
         Next
         Try
-            For Each ctl As Control In {frmB.btnBackup, frmB.btnHelp, frmD.btnDeleteEvents, frmD.btnHelp, frmP.btnChange, frmP.btnHelp, frmU.rb47}
+            For Each ctl As Control In {frmB.btnBackup, frmB.btnHelp, frmD.btnDeleteEvents, frmD.btnHelp, frmP.btnChange, frmP.btnHelp, frmO.btnNew, frmO.btnHelp, frmV.btnDemo, frmN.btnClose, frmN.ButtonOpenDownloadFolder, frmN.btnCheck, frmU.rb47}
                 Assert.True(ctl.Parent.ClientRectangle.Contains(ctl.Bounds) AndAlso ctl.Height >= TextRenderer.MeasureText(ctl.Text, ctl.Font).Height, ctl.Name & " " & ctl.Bounds.ToString & " in " & ctl.Parent.ClientRectangle.ToString)
             Next
         Finally
-            For Each frm As Form In {frmB, frmD, frmP, frmU}
+            gblnNew = False
+            For Each frm As Form In {frmB, frmD, frmP, frmO, frmV, frmN, frmU}
                 frm.Close()
             Next
         End Try

@@ -100,6 +100,8 @@ Public Class ServerSetupTests
 
     ' Job 2: SQL with custom settings is saved into the Sistem rows, read back on the next start and
     ' joined into the connection string; the test connection reports failure when nothing listens.
+    ' The window at its opening size shows Save Settings with SQL chosen, and Start, Stop and Remove
+    ' with every word of their captions.
     <Fact>
     Public Sub SavedSqlSettingsAreReadBackAndTestConnectionFailsWhenNothingListens()
         fnNewInstall()
@@ -108,8 +110,13 @@ Public Class ServerSetupTests
         Dim strPort As String = CType(lsn.LocalEndpoint, Net.IPEndPoint).Port.ToString()
         lsn.Stop()
         Using frm As New frmServerSetup
-            subLogin(frm)
+            fnAnswering(Sub() frm.Show(), "admin")
             frm.rbSQLDB.Checked = True
+            Application.DoEvents()
+            Assert.True(frm.ClientRectangle.Contains(frm.RectangleToClient(frm.btnSave.RectangleToScreen(frm.btnSave.ClientRectangle))), frm.btnSave.Bounds.ToString)
+            For Each btn As Button In {frm.btnStart, frm.btnStop, frm.btnRemove}
+                Assert.True(btn.Text.Split(" "c).All(Function(w) TextRenderer.MeasureText(w, btn.Font).Width <= btn.Width), btn.Name & " " & btn.Bounds.ToString)
+            Next
             frm.rbSQL_Server.Checked = True
             frm.txtSQL_IPAddress.Text = "127.0.0.1"
             frm.txtSQL_Port.Text = strPort
