@@ -56,6 +56,36 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
+    ''' C4/C5/C12/C14/C21/C24/C28 screens as they open (system parameters, users and function cards, access
+    ''' level, controller, reader, I/O and T&amp;A reports, firmware update): no label, box, option or tab
+    ''' shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", a card's number), and
+    ''' no grid column its name for a header.
+    ''' </summary>
+    <Fact>
+    Public Sub Screens_ShowNoControlNames()
+        Dim rxBare As New Text.RegularExpressions.Regex("^(Label|Group ?box) ?\d+$|^(Lbl|Frm) ")
+        Dim fnAll As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(fnAll(x)))
+        Dim listBare As New List(Of String)
+        ' the controller and reader screens open on the tree node selected before them
+        For Each fnForm As Func(Of Form) In New Func(Of Form)() {Function() New frmSistemParameters, Function() New frmUsers(0, Nothing, Nothing), Function() New frmUsers(2, Nothing, Nothing),
+                                             Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
+                                             Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
+                                             Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader)}
+            Dim frm As Form = fnForm()
+            frm.Show()
+            Try
+                Assert.True(HardwareFixture.fnWait(Function() frm.Visible, 20), frm.Name)
+                listBare.AddRange(fnAll(frm).Where(Function(c) rxBare.IsMatch(c.Text) OrElse (TypeOf c Is RadioButton AndAlso c.Text = CStr(c.Tag))).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
+                listBare.AddRange(fnAll(frm).OfType(Of DataGridView).SelectMany(Function(dgv) dgv.Columns.Cast(Of DataGridViewColumn)).Where(Function(col) col.Visible AndAlso col.HeaderText = col.Name AndAlso col.Name Like "*[a-z][A-Z]*").Select(Function(col) frm.Name & "." & col.Name))
+            Finally
+                frm.Close()
+            End Try
+        Next
+        Assert.True(listBare.Count = 0, String.Join(" | ", listBare))
+    End Sub
+
+    ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
     ''' (3/12-14, 6/15-17, 6/102-103): the controller gets each command for door/output 1.
     ''' </summary>
