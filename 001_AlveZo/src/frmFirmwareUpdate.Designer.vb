@@ -52,7 +52,7 @@ Partial Class frmFirmwareUpdate
         Me.btnBrowse.ForeColor = System.Drawing.Color.Black
         Me.btnBrowse.Location = New System.Drawing.Point(563, 61)
         Me.btnBrowse.Name = "btnBrowse"
-        Me.btnBrowse.Size = New System.Drawing.Size(91, 23)
+        Me.btnBrowse.Size = New System.Drawing.Size(91, 25)
         Me.btnBrowse.TabIndex = 2
         Me.btnBrowse.Text = "Browse"
         Me.btnBrowse.UseVisualStyleBackColor = True

@@ -41,8 +41,8 @@ Public Class frmShowSettings
         ' Byte 23 holds the gain in bits 1-0 and the cutoff frequency in bits 3-2.
         stmp = stmp & String.Format("{0}Mifare Rx Cutoff freq: {1}", vbCrLf, frmX.RxCutoffFreq.Find(Function(kvp) kvp.Value = ((SettingList(23) >> 2) And &H3)).Key)
         ' Byte 24 splits into nibbles, so &H3A shows threshold 3 and phase threshold 10.
-        stmp = stmp & String.Format("{0}Mifare Treshold: {1}", vbCrLf, SettingList(24) >> 4)
-        stmp = stmp & String.Format("{0}Mifare Phase Treshold: {1}", vbCrLf, SettingList(24) And &HF)
+        stmp = stmp & String.Format("{0}Mifare Threshold: {1}", vbCrLf, SettingList(24) >> 4)
+        stmp = stmp & String.Format("{0}Mifare Phase Threshold: {1}", vbCrLf, SettingList(24) And &HF)
         stmp = stmp & String.Format("{0}Bluetooth: {1}", vbCrLf, If(SettingList(25) = 0, "OFF", "ON"))
 
         '*** OSDP

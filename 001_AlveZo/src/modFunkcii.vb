@@ -141,7 +141,7 @@ Module modFunkcii
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                         Case "SplitContainer" : subResourcesInitialization(ctrX, enumTipKontroli.KontSplitContainer, strImeForma)
                     End Select
@@ -161,7 +161,7 @@ Module modFunkcii
                             Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                             Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                             Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                            Case "Panel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                            Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                             Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                         End Select
                     Next
@@ -181,7 +181,7 @@ Module modFunkcii
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                     End Select
                 Next
@@ -230,7 +230,7 @@ Module modFunkcii
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                     End Select
                 Next
@@ -261,7 +261,7 @@ Module modFunkcii
                             Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                             Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                             Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                            Case "Panel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                            Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                             Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                             Case "SplitContainer" : subResourcesInitialization(ctrX, enumTipKontroli.KontSplitContainer, strImeForma)
                         End Select
