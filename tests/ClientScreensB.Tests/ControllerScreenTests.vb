@@ -202,8 +202,11 @@ Public Class ControllerScreenTests
     End Sub
 
     ''' <summary>
-    ''' The reader the server made for a new controller, edited from its tree node's Properties
-    ''' (frmReader, 4/2 with what changed): the server stores the new name.
+    ''' The reader the server made for a new controller, as a restarted client has it (the row the
+    ''' server stored, not the one the add message made), edited from its tree node's Properties
+    ''' (frmReader, 4/2 with what changed): it opens with a reader type, the Wiegand format, users
+    ''' required and APB reset time, and the server stores the new name. The new door and output
+    ''' are stored enabled with their lock and ON times.
     ''' </summary>
     <Fact>
     Public Sub Reader_Edit()
@@ -222,15 +225,26 @@ Public Class ControllerScreenTests
                            End Function))
         AlveZo.My.MyProject.Forms.frmMain.tvSystem.SelectedNode = tnReader
         Dim intReader As Integer = CInt(tnReader.Name)
+        Dim dtStored As New DataTable
+        Using da As New Mono.Data.Sqlite.SqliteDataAdapter("SELECT * FROM Readers WHERE RedBr = " & intReader, "Data Source=" & IO.Path.Combine(fx.strServerFolder, "Database", "NSistem.accdb"))
+            da.Fill(dtStored)
+        End Using
+        For Each col As DataColumn In dtStored.Columns
+            gdtReaders.Rows.Find(intReader)(col.ColumnName) = dtStored.Rows(0)(col)
+        Next
 
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         GetType(frmMain).GetMethod("tsmiReaderItemProperties_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, EventArgs.Empty})
         Dim frmR As frmReader = AlveZo.My.MyProject.Forms.frmReader
         Assert.True(fnPump(Function() frmR.Visible AndAlso frmR.cbType.Items.Count > 0))
+        Assert.Equal({1, 1}, {CInt(frmR.cbType.SelectedValue), CInt(frmR.cbWiegand.SelectedValue)})
+        Assert.Equal("1", frmR.cboxUsersRequired.Text)
+        Assert.Equal(New Date(2010, 1, 1), frmR.dtpAPB.Value)
         frmR.txtName.Text = "Vlez D"
         frmR.btnChange.PerformClick()
         Assert.True(fnPump(Function() "Vlez D".Equals(fx.fnStored("SELECT Name FROM Readers WHERE RedBr = ?", intReader))), fnDiag())
         Assert.Equal(CLng(intController), CLng(fx.fnStored("SELECT Controller FROM Readers WHERE RedBr = ?", intReader)))
+        Assert.Equal("1 3 3", fx.fnStored("SELECT Enable || ' ' || LockTime || ' ' || (SELECT Vreme FROM FO WHERE Controller = ? AND FO = 1) FROM Doors WHERE Controller = ? AND Door = 1", intController, intController))
     End Sub
 
     ''' <summary>A portal added from the Portals node (frmPortal, 1/1): the server stores it.</summary>
