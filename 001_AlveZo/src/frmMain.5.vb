@@ -522,7 +522,8 @@ End Sub
         ' A right-clicked node of either tree is selected as the button goes down, before its menu opens
         ' (Mono opens it before NodeMouseClick): the menu's Opening and its commands use SelectedNode.
         Dim tv As TreeView = sender
-        If e.Button = MouseButtons.Right AndAlso tv.GetNodeAt(e.Location) IsNot Nothing Then tv.SelectedNode = tv.GetNodeAt(e.Location)
+        Dim tnClicked As TreeNode = tv.GetNodeAt(e.Location)
+        If e.Button = MouseButtons.Right AndAlso tnClicked IsNot Nothing Then tv.SelectedNode = tnClicked
     End Sub
 
     Private Sub tvSystem_NodeMouseClick(sender As Object, e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvSystem.NodeMouseClick
