@@ -465,14 +465,12 @@ Partial Public Class frmMain
         Try
             ' drG is the door ID taken from the tree node's Name.
             Dim drG As Integer = CInt(tvSystem.SelectedNode.Name)
-            ' noControl is True when the door is absent from glistNoControlDoors, that is, when
-            ' the door can be opened, locked and unlocked.
-            Dim noControl As Boolean = glistNoControlDoors.Contains(drG) = False 'Ima kontrola pance 
-            ' Only items that are already visible are touched, so an item hidden for lack of
-            ' permission is never shown by this handler.
-            If tsmiDoorItemOpen.Visible Then tsmiDoorItemOpen.Visible = noControl
-            If tsmiDoorItemLock.Visible Then tsmiDoorItemLock.Visible = noControl
-            If tsmiDoorItemUnlock.Visible Then tsmiDoorItemUnlock.Visible = noControl
+            ' noControl is True when the operator's rights give the door commands and the door is
+            ' absent from glistNoControlDoors, that is, when the door can be opened, locked and unlocked.
+            Dim noControl As Boolean = blnDoorOpenLockUnlock AndAlso glistNoControlDoors.Contains(drG) = False 'Ima kontrola pance 
+            tsmiDoorItemOpen.Visible = noControl
+            tsmiDoorItemLock.Visible = noControl
+            tsmiDoorItemUnlock.Visible = noControl
         Catch
         End Try
     End Sub
@@ -480,10 +478,10 @@ Partial Public Class frmMain
         Try
             ' This is the toolstrip variant: it checks ItemClickedRedBr instead of the tree
             ' selection.
-            Dim noControl As Boolean = glistNoControlDoors.Contains(ItemClickedRedBr) = False 'Ima kontrola pance 
-            If tsmiDoorOpenFromToolstrip.Visible Then tsmiDoorOpenFromToolstrip.Visible = noControl
-            If tsmiDoorLockFromToolstrip.Visible Then tsmiDoorLockFromToolstrip.Visible = noControl
-            If tsmiDoorUnlockFromToolstrip.Visible Then tsmiDoorUnlockFromToolstrip.Visible = noControl
+            Dim noControl As Boolean = blnDoorOpenLockUnlock AndAlso glistNoControlDoors.Contains(ItemClickedRedBr) = False 'Ima kontrola pance 
+            tsmiDoorOpenFromToolstrip.Visible = noControl
+            tsmiDoorLockFromToolstrip.Visible = noControl
+            tsmiDoorUnlockFromToolstrip.Visible = noControl
         Catch
         End Try
     End Sub

@@ -66,27 +66,25 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmsFreeOutput_Opening(sender As Object, e As CancelEventArgs) Handles cmsFreeOutput.Opening
-        ' blnHide is True when the output is not in glistNoControlOutpus, so its control items
-        ' stay visible. Each item is only changed when it is already visible. This handler can
-        ' therefore hide items but never shows one again, and an item hidden here stays hidden on
-        ' later openings unless something else makes it visible.
-        Dim blnHide = Not glistNoControlOutpus.Contains(CInt(tvSystem.SelectedNode.Name))
-        If tsmiFreeOutputActivate.Visible Then tsmiFreeOutputActivate.Visible = blnHide
-        If tsmiFreeOutputDisable.Visible Then tsmiFreeOutputDisable.Visible = blnHide
-        If tsmiFreeOutputEnable.Visible Then tsmiFreeOutputEnable.Visible = blnHide
-        If tsmiOutputON.Visible Then tsmiOutputON.Visible = blnHide
-        If tsmiOutputOFF.Visible Then tsmiOutputOFF.Visible = blnHide
+        ' blnHide is True when the operator's rights give the output commands and the output is not
+        ' in glistNoControlOutpus: the control items are shown or hidden on every opening.
+        Dim blnHide = blnOutputEnableDisableActivate AndAlso Not glistNoControlOutpus.Contains(CInt(tvSystem.SelectedNode.Name))
+        tsmiFreeOutputActivate.Visible = blnHide
+        tsmiFreeOutputDisable.Visible = blnHide
+        tsmiFreeOutputEnable.Visible = blnHide
+        tsmiOutputON.Visible = blnHide
+        tsmiOutputOFF.Visible = blnHide
     End Sub
 
     Private Sub cmsOutputFromToolbar_Opening(sender As Object, e As CancelEventArgs) Handles cmsOutputFromToolbar.Opening
         ' Same rule as the tree menu, checked against ItemClickedRedBr instead of the selected
         ' node.
-        Dim blnHide = Not glistNoControlOutpus.Contains(ItemClickedRedBr)
-        If tsmiOutputActivateFromToolbar.Visible Then tsmiOutputActivateFromToolbar.Visible = blnHide
-        If tsmiOutputDisableFromToolbar.Visible Then tsmiOutputDisableFromToolbar.Visible = blnHide
-        If tsmiOutputEnableFromToolbar.Visible Then tsmiOutputEnableFromToolbar.Visible = blnHide
-        If tsmiOutputOFFFromToolbar.Visible Then tsmiOutputOFFFromToolbar.Visible = blnHide
-        If tsmiOutputONFromToolbar.Visible Then tsmiOutputONFromToolbar.Visible = blnHide
+        Dim blnHide = blnOutputEnableDisableActivate AndAlso Not glistNoControlOutpus.Contains(ItemClickedRedBr)
+        tsmiOutputActivateFromToolbar.Visible = blnHide
+        tsmiOutputDisableFromToolbar.Visible = blnHide
+        tsmiOutputEnableFromToolbar.Visible = blnHide
+        tsmiOutputOFFFromToolbar.Visible = blnHide
+        tsmiOutputONFromToolbar.Visible = blnHide
     End Sub
 
     Private Sub tsmiFreeOutputProperties_Click(sender As Object, e As EventArgs) Handles tsmiFreeOutputProperties.Click

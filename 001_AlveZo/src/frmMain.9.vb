@@ -303,7 +303,7 @@ Partial Public Class frmMain
 
         tsmiDoorItemProperties.Visible = gblnLoginDozvoli(1)
 
-        Dim blnDoorOpenLockUnlock = gblnLoginDozvoli(1) Or gblnLoginDozvoli(8)
+        blnDoorOpenLockUnlock = gblnLoginDozvoli(1) Or gblnLoginDozvoli(8)
         tsmiDoorItemOpen.Visible = blnDoorOpenLockUnlock
         tsmiDoorItemLock.Visible = blnDoorOpenLockUnlock
         tsmiDoorItemUnlock.Visible = blnDoorOpenLockUnlock
@@ -314,7 +314,7 @@ Partial Public Class frmMain
         'Free Outputs Menu
         tsmiFreeOutputProperties.Visible = gblnLoginDozvoli(1)
 
-        Dim blnOutputEnableDisableActivate = gblnLoginDozvoli(1) Or gblnLoginDozvoli(8)
+        blnOutputEnableDisableActivate = gblnLoginDozvoli(1) Or gblnLoginDozvoli(8)
         tsmiFreeOutputEnable.Visible = blnOutputEnableDisableActivate
         tsmiFreeOutputDisable.Visible = blnOutputEnableDisableActivate
         tsmiFreeOutputActivate.Visible = blnOutputEnableDisableActivate

@@ -13,6 +13,8 @@ Partial Public Class frmMain
     Private intDisplayedEvent As Integer
     Friend ItemClickedRedBr As Integer
     Private ItemClickedType As Integer
+    ' The operator's rights to the door and output commands (subEnableMenu), kept for the menus' Opening.
+    Private blnDoorOpenLockUnlock, blnOutputEnableDisableActivate As Boolean
     ''' <summary>
     ''' This field is not declared WithEvents, so no Handles clause can bind to it. Handlers for
     ''' these buttons, and for any other plain field here, must be attached with AddHandler.

@@ -178,6 +178,41 @@ Public Class HardwareCommandTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' C13/C15 an operator's "not controlled" door 2 and output 2 (glistNoControlDoors/glistNoControlOutpus, read at login):
+    ''' their tree and toolbar menus offer none of the door's or output's commands, while door 1 and output 1, opened before and
+    ''' after them, offer all of them (every opening follows the lists and the operator's rights).
+    ''' </summary>
+    <Fact>
+    Public Sub NoControlDoorAndOutput_MenusOfferNoCommands()
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim tnC As TreeNode = HardwareFixture.fnSelectNode("Kontroler HW")
+        Dim fnRedBr = Function(dt As DataTable, strNumber As String) CInt(dt.Select("Controller = " & intController & " AND " & strNumber)(0)("RedBr"))
+        glistNoControlDoors.Add(fnRedBr(gdtDoors, "Door = 2")) : glistNoControlOutpus.Add(fnRedBr(gdtFO, "FO = 2"))
+        Try
+            For Each intNumber In {1, 2, 1}
+                For Each blnDoor In {True, False}
+                    Dim intRedBr As Integer = fnRedBr(If(blnDoor, gdtDoors, gdtFO), If(blnDoor, "Door = ", "FO = ") & intNumber)
+                    Dim cms As ContextMenuStrip = If(blnDoor, frmM.cmsDoorItem, frmM.cmsFreeOutput)
+                    subRightClick(frmM.tvSystem, If(blnDoor, tnC, tnC.Nodes("FO")).Nodes(intRedBr.ToString))
+                    Dim listOffered As List(Of Boolean) = If(blnDoor, {frmM.tsmiDoorItemOpen, frmM.tsmiDoorItemLock, frmM.tsmiDoorItemUnlock},
+                        {frmM.tsmiFreeOutputEnable, frmM.tsmiFreeOutputDisable, frmM.tsmiFreeOutputActivate, frmM.tsmiOutputON, frmM.tsmiOutputOFF}).Select(Function(t) t.Available).ToList
+                    cms.Close()
+                    Dim btn As New ToolStripButtonHardware("tsbh_" & If(blnDoor, TreeHardware.DoorNode, TreeHardware.OutputNode) & "_" & intRedBr, If(blnDoor, TreeHardware.DoorNode, TreeHardware.OutputNode), intRedBr)
+                    frmM.subAddButtonInToolstrip(btn, frmM.tsLeft)
+                    VideoAndEventsTests.subClick(frmM.tsLeft, btn)
+                    listOffered.AddRange(If(blnDoor, {frmM.tsmiDoorOpenFromToolstrip, frmM.tsmiDoorLockFromToolstrip, frmM.tsmiDoorUnlockFromToolstrip},
+                        {frmM.tsmiOutputEnableFromToolbar, frmM.tsmiOutputDisableFromToolbar, frmM.tsmiOutputActivateFromToolbar, frmM.tsmiOutputONFromToolbar, frmM.tsmiOutputOFFFromToolbar}).Select(Function(t) t.Available))
+                    btn.DropDown.Close()
+                    frmM.tsLeft.Items.Remove(btn) : frmM.listToolstripButtonsHardware.Remove(btn)
+                    Assert.True(listOffered.All(Function(b) b = (intNumber = 1)), If(blnDoor, "door ", "output ") & intNumber & ": " & String.Join(" ", listOffered))
+                Next
+            Next
+        Finally
+            glistNoControlDoors.Clear() : glistNoControlOutpus.Clear()
+        End Try
+    End Sub
+
     Private Function fnLiveEvent(ByVal strText As String) As Boolean
         Return gdtLiveEvents.Rows.Cast(Of DataRow).Any(Function(r) r("colEvent").ToString.Contains(strText))
     End Function
