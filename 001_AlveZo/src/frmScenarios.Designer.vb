@@ -388,7 +388,7 @@ Partial Class frmScenarios
         Me.tlpTriggerDevice.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerDevice.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerDevice.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpTriggerDevice.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpTriggerDevice.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpTriggerDevice.Size = New System.Drawing.Size(227, 231)
         Me.tlpTriggerDevice.TabIndex = 53
         '
@@ -558,7 +558,7 @@ Partial Class frmScenarios
         Me.tlpTriggerUsers.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerUsers.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerUsers.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpTriggerUsers.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpTriggerUsers.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpTriggerUsers.Size = New System.Drawing.Size(227, 231)
         Me.tlpTriggerUsers.TabIndex = 54
         '
@@ -656,7 +656,7 @@ Partial Class frmScenarios
         Me.tlpTriggerOperators.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerOperators.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpTriggerOperators.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpTriggerOperators.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpTriggerOperators.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpTriggerOperators.Size = New System.Drawing.Size(227, 231)
         Me.tlpTriggerOperators.TabIndex = 55
         '
@@ -793,7 +793,7 @@ Partial Class frmScenarios
         Me.tlpOutputs.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpOutputs.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpOutputs.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpOutputs.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpOutputs.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpOutputs.Size = New System.Drawing.Size(678, 168)
         Me.tlpOutputs.TabIndex = 20
         '
@@ -953,7 +953,7 @@ Partial Class frmScenarios
         Me.tlpDoors.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpDoors.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpDoors.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpDoors.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpDoors.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpDoors.Size = New System.Drawing.Size(678, 168)
         Me.tlpDoors.TabIndex = 24
         '
@@ -1106,7 +1106,7 @@ Partial Class frmScenarios
         Me.tlpMail.RowCount = 3
         Me.tlpMail.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpMail.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpMail.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpMail.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpMail.Size = New System.Drawing.Size(678, 168)
         Me.tlpMail.TabIndex = 36
         '
@@ -1211,7 +1211,7 @@ Partial Class frmScenarios
         Me.tlpRunExe.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpRunExe.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpRunExe.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpRunExe.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpRunExe.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpRunExe.Size = New System.Drawing.Size(684, 174)
         Me.tlpRunExe.TabIndex = 33
         '
@@ -1268,7 +1268,7 @@ Partial Class frmScenarios
         Me.btnBrowseExeFile.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnBrowseExeFile.Location = New System.Drawing.Point(3, 29)
         Me.btnBrowseExeFile.Name = "btnBrowseExeFile"
-        Me.btnBrowseExeFile.Size = New System.Drawing.Size(150, 23)
+        Me.btnBrowseExeFile.Size = New System.Drawing.Size(150, 25)
         Me.btnBrowseExeFile.TabIndex = 26
         Me.btnBrowseExeFile.Text = "btnBrowseExeFile"
         Me.btnBrowseExeFile.UseVisualStyleBackColor = False
@@ -1512,7 +1512,7 @@ Partial Class frmScenarios
         Me.tlpOperatorMessage.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tlpOperatorMessage.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
         Me.tlpOperatorMessage.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpOperatorMessage.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.tlpOperatorMessage.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 31.0!))
         Me.tlpOperatorMessage.Size = New System.Drawing.Size(684, 174)
         Me.tlpOperatorMessage.TabIndex = 0
         '

@@ -90,6 +90,7 @@ Partial Class frmTAReport
         For Each btnX As System.Windows.Forms.Button In Me.flpReports.Controls
             btnX.Size = New System.Drawing.Size(145, 34)
         Next
+        Me.btnFirstLast.Size = New System.Drawing.Size(145, 36) ' its text takes two lines under Mono's wider font
         Me.btnDetailed.Name = "btnDetailed"
         Me.btnDetailed.Text = "Detailed"
         Me.btnShort.Name = "btnShort"

@@ -56,31 +56,47 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
-    ''' C4/C5/C12/C14/C16/C21/C24/C28 screens as they open (system parameters, users and function cards, access
-    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB) and the door, reader, T&amp;A
-    ''' holiday and GAPB tree menus: no label, box, option, tab or item shows a bare control or resource name
+    ''' C4/C5/C12/C14/C16/C18/C21/C24/C28 screens as they open (system parameters, users and function cards, access
+    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB, scenarios) and the door, reader,
+    ''' T&amp;A holiday and GAPB tree menus: no label, box, option, tab or item shows a bare control or resource name
     ''' ("Label 6", "Group box 1", "Lbl ...", "Door item lock", a card's number, a Macedonian word), no grid
-    ''' column its name for a header, no button a text too tall for it (Mono then draws none), and the
-    ''' T&amp;A report's buttons in their flow panel show their resource texts.
+    ''' column its name for a header, no button (on any tab) a caption that Mono draws blank or cut at its size,
+    ''' and the T&amp;A report's buttons in their flow panel show their resource texts.
     ''' </summary>
     <Fact>
     Public Sub Screens_ShowNoControlNames()
         Dim rxBare As New Text.RegularExpressions.Regex("^(Label|Group ?box) ?\d+$|^(Lbl|Frm) |\bitem\b|^(Ime|Kontroleri|citaci)$")
         Dim fnAll As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(fnAll(x)))
         Dim listBare As New List(Of String)
+        ' the dark pixels of a caption as Mono draws it on a button of c's width at a height: fewer than on a tall one when cut or blank
+        Dim fnInk As Func(Of Control, Integer, Integer) = Function(c, intHeight)
+                                                              Using btn As New Button With {.Text = c.Text, .Font = c.Font, .Size = New Size(c.Width, intHeight)}, bmp As New Bitmap(c.Width, intHeight)
+                                                                  Using g As Graphics = Graphics.FromImage(bmp)
+                                                                      g.Clear(Color.White)
+                                                                      GetType(Button).GetMethod("OnPaint", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(btn, {New PaintEventArgs(g, btn.ClientRectangle)})
+                                                                  End Using
+                                                                  Return Enumerable.Range(4, c.Width - 8).Sum(Function(x) Enumerable.Range(4, intHeight - 8).Count(Function(y) bmp.GetPixel(x, y).GetBrightness < 0.5))
+                                                              End Using
+                                                          End Function
+        Dim fnCut As Func(Of Control, Boolean) = Function(c) TypeOf c Is Button AndAlso c.Visible AndAlso c.Text <> "" AndAlso fnInk(c, c.Height) < fnInk(c, 200)
         ' the controller and reader screens open on the tree node selected before them
         For Each fnForm As Func(Of Form) In New Func(Of Form)() {Function() New frmSistemParameters, Function() New frmUsers(0, Nothing, Nothing), Function() New frmUsers(2, Nothing, Nothing),
                                              Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
                                              Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
                                              Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
-                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0)}
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmScenarios}
             Dim frm As Form = fnForm()
             frm.Show()
             Try
                 Assert.True(HardwareFixture.fnWait(Function() frm.Visible, 20), frm.Name)
                 listBare.AddRange(fnAll(frm).Where(Function(c) rxBare.IsMatch(c.Text) OrElse (TypeOf c Is RadioButton AndAlso c.Text = CStr(c.Tag)) OrElse
-                                                   (TypeOf c Is Button AndAlso c.Visible AndAlso c.Text <> "" AndAlso c.Height < c.Font.Height + 9) OrElse
+                                                   fnCut(c) OrElse
                                                    (TypeOf c.Parent Is FlowLayoutPanel AndAlso TypeOf frm Is frmTAReport AndAlso c.Text <> AlveZo.My.Resources.ResourceManager.GetString("frmTAReport_" & c.Name & "_Text"))).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
+                ' every tab page shown in turn: the buttons on a tab not shown are not Visible
+                For Each tp As TabPage In fnAll(frm).OfType(Of TabPage).ToList
+                    DirectCast(tp.Parent, TabControl).SelectedTab = tp
+                    listBare.AddRange(fnAll(tp).Where(fnCut).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
+                Next
                 listBare.AddRange(fnAll(frm).OfType(Of DataGridView).SelectMany(Function(dgv) dgv.Columns.Cast(Of DataGridViewColumn)).Where(Function(col) col.Visible AndAlso col.HeaderText = col.Name AndAlso col.Name Like "*[a-z][A-Z]*").Select(Function(col) frm.Name & "." & col.Name))
             Finally
                 frm.Close()

@@ -25,7 +25,7 @@ Public Class HardwareFixture
     End Property
 
     Public Sub New()
-        subBesideClient("Ikoni")
+        subBesideClient("Ikoni", "Sounds")
         ' The server runs once on a machine (single instance, also across network namespaces): a
         ' start while another run's server lives ends at once, and is tried again.
         Dim dateKraj As Date = Now.AddMinutes(15)
