@@ -22,7 +22,7 @@ Public Class frmIOReports
 
         ' This call is required by the designer.
         InitializeComponent()
-        Me.Text = My.Resources.FOReport
+        Me.Text = My.Resources.IOReports
         groupTime.Text = My.Resources.frmIOReports_GroupBox1_Text
         lblFrom.Text = My.Resources.repFrom
         btnDay.Text = My.Resources.frmIOReports_btnDay_Text

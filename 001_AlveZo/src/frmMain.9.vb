@@ -57,7 +57,7 @@ Partial Public Class frmMain
             tvUsers.Nodes.Add("Reports", My.Resources.Reports, "Reports", "Reports")
             tvUsers.Nodes("Reports").Nodes.Add("ReportID", My.Resources.repID, "IDCard", "IDCard")
             tvUsers.Nodes("Reports").Nodes.Add("AccessReport", My.Resources.Access, "Access", "Access")
-            tvUsers.Nodes("Reports").Nodes.Add("IOReports", My.Resources.FOReport, "Output2", "Output2")
+            tvUsers.Nodes("Reports").Nodes.Add("IOReports", My.Resources.IOReports, "Output2", "Output2")
             tvUsers.Nodes("Reports").Nodes.Add("HardwareReports", My.Resources.HardwareReport, "Controler1", "Controler1")
             tvUsers.Nodes("Reports").Nodes.Add("EvacuationReport", My.Resources.EvacuationReport, "Fire", "Fire")
             tvUsers.Nodes("Reports").Nodes.Add("SystemReport", My.Resources.SystemReport, "Sistem", "Sistem")

@@ -33,7 +33,7 @@ Partial Public Class frmUserEvents
         ' Codes from 2001 upward map by Kod - 2001, so 2001 gives AbsentSeek and 2004 gives
         ' AbsentNotPaid. Any Kod from 2000 to 2000 + 0 or above 2004, or above 13 and below 2000,
         ' raises an index error at the lookup below.
-        Dim strFAbsentRows() As String = {"AbsentSeek", "AbsentVacation", "AbsentOfficial", "AbsentNotPaid"}
+        Dim strFAbsentRows() As String = {"AbsentSeek", "AbsentOfficial", "AbsentVacation", "AbsentNotPaid"}
 
 
         sessionFill()

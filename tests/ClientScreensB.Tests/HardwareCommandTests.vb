@@ -57,15 +57,15 @@ Public Class HardwareCommandTests
 
     ''' <summary>
     ''' C4/C5/C12/C14/C16/C21/C24/C28 screens as they open (system parameters, users and function cards, access
-    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB) and the door, reader, T&amp;A
+    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB, QR settings) and the door, reader, T&amp;A
     ''' holiday and GAPB tree menus: no label, box, option, tab or item shows a bare control or resource name
-    ''' ("Label 6", "Group box 1", "Lbl ...", "Door item lock", a card's number, a Macedonian word), no grid
+    ''' ("Label 6", "Group box 1", "Lbl ...", "Door item lock", "QR help", a card's number, a Macedonian word), no grid
     ''' column its name for a header, no button a text too tall for it (Mono then draws none), and the
     ''' T&amp;A report's buttons in their flow panel show their resource texts.
     ''' </summary>
     <Fact>
     Public Sub Screens_ShowNoControlNames()
-        Dim rxBare As New Text.RegularExpressions.Regex("^(Label|Group ?box) ?\d+$|^(Lbl|Frm) |\bitem\b|^(Ime|Kontroleri|citaci)$")
+        Dim rxBare As New Text.RegularExpressions.Regex("^(Label|Group ?box) ?\d+$|^(Lbl|Frm) |\bitem\b|^(Ime|Kontroleri|citaci)$|^\w+ help$")
         Dim fnAll As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(fnAll(x)))
         Dim listBare As New List(Of String)
         ' the controller and reader screens open on the tree node selected before them
@@ -73,7 +73,7 @@ Public Class HardwareCommandTests
                                              Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
                                              Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
                                              Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
-                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0)}
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmQRCode}
             Dim frm As Form = fnForm()
             frm.Show()
             Try

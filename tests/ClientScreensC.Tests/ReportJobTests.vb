@@ -122,6 +122,17 @@ Public Class ReportJobTests
         Assert.Matches("Back door +Door locked \(153\)", strText)
     End Sub
 
+    ''' <summary>C22 IO: the inputs and the outputs report are each titled with what it lists.</summary>
+    <Fact>
+    Public Sub IOReport_InputsAndOutputsTitles()
+        AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
+        For Each job In {({"tabFI", AlveZo.My.Resources.FIReport}), ({"tabFO", AlveZo.My.Resources.FOReport})}
+            Dim frm As New frmIOReports
+            Dim strText = Report(frm, frm.btnShow, Sub() frm.tabFilter.SelectedTab = frm.tabFilter.TabPages(job(0)))
+            Assert.Contains("Ctrl A - " & job(1), strText)
+        Next
+    End Sub
+
     ''' <summary>C22 hardware: one controller's reader events to the viewer, the reader named.</summary>
     <Fact>
     Public Sub HardwareReport_Viewer()
@@ -163,6 +174,13 @@ Public Class ReportJobTests
                                                    End Sub)
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(9)("Description").ToString & " +30", strText)
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(31)("Description").ToString & " +1", strText)
+    End Sub
+
+    ''' <summary>C24 T&amp;A codes: the server's texts (NEvents, which its mailed reports and the web report print) name every code as the client's T&amp;A items do.</summary>
+    <Fact>
+    Public Sub TACodes_NamedAsTheClientNamesThem()
+        Assert.Equal(gdtTAEvents.Select("", "RedBr").Select(Function(r) r("RedBr").ToString & " " & r("Description").ToString),
+                     s.Server.Query(Path.Combine(s.Server.Folder, "Database", "NEvents.accdb"), "SELECT RedBr || ' ' || L1 FROM TAEvents ORDER BY RedBr"))
     End Sub
 
     ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>

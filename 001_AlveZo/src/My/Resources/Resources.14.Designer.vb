@@ -176,6 +176,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property IOReports() As String
+            Get
+                Return ResourceManager.GetString("IOReports", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property UpdatePROXUSBXS() As String
             Get
                 Return ResourceManager.GetString("UpdatePROXUSBXS", resourceCulture)
