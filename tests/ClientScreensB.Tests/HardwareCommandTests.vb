@@ -84,7 +84,7 @@ Public Class HardwareCommandTests
                                              Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
                                              Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
                                              Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
-                                            Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmScenarios, Function() New frmQRCode}
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmScenarios, Function() New frmQRCode}
             Dim frm As Form = fnForm()
             frm.Show()
             Try
