@@ -191,6 +191,8 @@ Partial Public Class frmGen2_Setup
         TxResidualCarrier = fnNumberList(0, 31)
         RxGain = fnNumberList(0, 3)
         RxCutoffFreq = fnNumberList(0, 3)
+        ' The Bluetooth power item is the settings byte 17 itself (SetDefaults selects item 0, LoadSetting item n for byte n)
+        ComboBLE.Items.AddRange(fnNumberList(0, 255).Select(Function(kvp) CObj(kvp.Key)).ToArray)
 
         ComboMifareMode.DataSource = New BindingSource(MifareModes, Nothing)
         ComboMifareMode.DisplayMember = "Key"
@@ -243,6 +245,7 @@ Partial Public Class frmGen2_Setup
 
     Private Sub frmGen2_Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
+            subResourcesInitialization(Me, 0, Me.Name)
             Text = ReaderName
             btnConnectToDevice.Text = connectToDeviceText
             SetDefaults()

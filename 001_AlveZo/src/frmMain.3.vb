@@ -55,7 +55,7 @@ Partial Public Class frmMain
             If TypeOf fiMenu.GetValue(Me) Is ContextMenuStrip Then components.Add(CType(fiMenu.GetValue(Me), ContextMenuStrip))
         Next
         subResourcesInitialization(components, 7, Me.Name)
-        ' subResourcesInitialization(Me, 0, ...) stops at the form's TableLayoutPanel: its panes and the
+        ' subResourcesInitialization(Me, 0, ...) stops at the form's ToolStripContainer: its panes and the
         ' details panel go in by name, the tool strips' items and the events grid's columns alike here.
         subResourcesInitialization(scMain, enumTipKontroli.KontSplitContainer, Me.Name)
         subResourcesInitialization(tlpUserEvent, enumTipKontroli.KontPanel, Me.Name)

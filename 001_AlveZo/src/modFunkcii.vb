@@ -132,16 +132,16 @@ Module modFunkcii
                 If Not IsNothing(strTemp) Then ff.Text = strTemp
                 For Each ctrX As Control In ff.Controls
                     Select Case ctrX.GetType.Name
-                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "TextBox"
+                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel", "TextBox"
                             strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & ctrX.Name & "_Text")
                             If Not IsNothing(strTemp) Then ctrX.Text = strTemp
-                        Case "TabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
+                        Case "TabControl", "MaterialTabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
                         Case "GroupBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontGroupBox, strImeForma)
                         Case "DataGridView" : subResourcesInitialization(ctrX, enumTipKontroli.KontDataGrid, strImeForma)
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel", "TableLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                         Case "SplitContainer" : subResourcesInitialization(ctrX, enumTipKontroli.KontSplitContainer, strImeForma)
                     End Select
@@ -152,16 +152,16 @@ Module modFunkcii
                     tbPage.Text = My.Resources.ResourceManager.GetString(strImeForma & "_" & tbPage.Name & "_Text")
                     For Each ctrX As Control In tbPage.Controls
                         Select Case ctrX.GetType.Name
-                            Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel"
+                            Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel"
                                 strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & ctrX.Name & "_Text")
                                 If Not IsNothing(strTemp) Then ctrX.Text = strTemp
-                            Case "TabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
+                            Case "TabControl", "MaterialTabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
                             Case "GroupBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontGroupBox, strImeForma)
                             Case "DataGridView" : subResourcesInitialization(ctrX, enumTipKontroli.KontDataGrid, strImeForma)
                             Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                             Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                             Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                            Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                            Case "Panel", "FlowLayoutPanel", "TableLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                             Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                         End Select
                     Next
@@ -172,16 +172,16 @@ Module modFunkcii
                 If Not IsNothing(strTemp) Then gb.Text = strTemp
                 For Each ctrX As Control In gb.Controls
                     Select Case ctrX.GetType.Name
-                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel"
+                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel"
                             strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & ctrX.Name & "_Text")
                             If Not IsNothing(strTemp) Then ctrX.Text = strTemp
-                        Case "TabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
+                        Case "TabControl", "MaterialTabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
                         Case "GroupBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontGroupBox, strImeForma)
                         Case "DataGridView" : subResourcesInitialization(ctrX, enumTipKontroli.KontDataGrid, strImeForma)
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel", "TableLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                     End Select
                 Next
@@ -221,16 +221,16 @@ Module modFunkcii
                 Dim mypanel As Panel = obj
                 For Each ctrX As Control In mypanel.Controls
                     Select Case ctrX.GetType.Name
-                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel"
+                        Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel"
                             strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & ctrX.Name & "_Text")
                             If Not IsNothing(strTemp) Then ctrX.Text = strTemp
-                        Case "TabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
+                        Case "TabControl", "MaterialTabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
                         Case "GroupBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontGroupBox, strImeForma)
                         Case "DataGridView" : subResourcesInitialization(ctrX, enumTipKontroli.KontDataGrid, strImeForma)
                         Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                         Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                         Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                        Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                        Case "Panel", "FlowLayoutPanel", "TableLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                         Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                     End Select
                 Next
@@ -252,16 +252,16 @@ Module modFunkcii
                     ' process controls in SplitterPanel
                     For Each ctrX As Control In spanel.Controls
                         Select Case ctrX.GetType.Name
-                            Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel"
+                            Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel"
                                 strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & ctrX.Name & "_Text")
                                 If Not IsNothing(strTemp) Then ctrX.Text = strTemp
-                            Case "TabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
+                            Case "TabControl", "MaterialTabControl" : subResourcesInitialization(ctrX, enumTipKontroli.KontTabControl, strImeForma)
                             Case "GroupBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontGroupBox, strImeForma)
                             Case "DataGridView" : subResourcesInitialization(ctrX, enumTipKontroli.KontDataGrid, strImeForma)
                             Case "MenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStrip, strImeForma)
                             Case "ToolStripMenuItem" : subResourcesInitialization(ctrX, enumTipKontroli.KontMenuStripItem, strImeForma)
                             Case "ContextMenuStrip" : subResourcesInitialization(ctrX, enumTipKontroli.KontContextMenuStrip, strImeForma)
-                            Case "Panel", "FlowLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
+                            Case "Panel", "FlowLayoutPanel", "TableLayoutPanel" : subResourcesInitialization(ctrX, enumTipKontroli.KontPanel, strImeForma)
                             Case "ComboBox" : subResourcesInitialization(ctrX, enumTipKontroli.KontComboBox, strImeForma)
                             Case "SplitContainer" : subResourcesInitialization(ctrX, enumTipKontroli.KontSplitContainer, strImeForma)
                         End Select

@@ -57,9 +57,10 @@ Public Class HardwareCommandTests
 
     ''' <summary>
     ''' C4/C5/C12/C14/C16/C21/C24/C28 screens as they open (system parameters, users and function cards, access
-    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB) and the door, reader, T&amp;A
-    ''' holiday and GAPB tree menus: no label, box, option, tab or item shows a bare control or resource name
-    ''' ("Label 6", "Group box 1", "Lbl ...", "Door item lock", a card's number, a Macedonian word), no grid
+    ''' level, controller, reader, Gen2 reader setup, PROX USB XS desk reader, I/O and T&amp;A reports, firmware
+    ''' update, GAPB) and the door, reader, T&amp;A holiday and GAPB tree menus: no label, box, option, tab or item
+    ''' shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", "lblSerialPort", "Door item
+    ''' lock", a card's number, a Macedonian word), no grid
     ''' column its name for a header, no button a text too tall for it (Mono then draws none), and the
     ''' T&amp;A report's buttons in their flow panel show their resource texts.
     ''' </summary>
@@ -73,12 +74,14 @@ Public Class HardwareCommandTests
                                              Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
                                              Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
                                              Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
-                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0)}
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0),
+                                             Function() New frmGen2_Setup("Gen2 reader 52", 52, 5, 1, 0), Function() fnDeskReaderGen2()}
             Dim frm As Form = fnForm()
             frm.Show()
             Try
                 Assert.True(HardwareFixture.fnWait(Function() frm.Visible, 20), frm.Name)
                 listBare.AddRange(fnAll(frm).Where(Function(c) rxBare.IsMatch(c.Text) OrElse (TypeOf c Is RadioButton AndAlso c.Text = CStr(c.Tag)) OrElse
+                                                   ((TypeOf c Is Label OrElse TypeOf c Is ButtonBase OrElse TypeOf c Is TabPage) AndAlso c.Text = c.Name AndAlso c.Name Like "*[a-z][A-Z]*") OrElse
                                                    (TypeOf c Is Button AndAlso c.Visible AndAlso c.Text <> "" AndAlso c.Height < c.Font.Height + 9) OrElse
                                                    (TypeOf c.Parent Is FlowLayoutPanel AndAlso TypeOf frm Is frmTAReport AndAlso c.Text <> AlveZo.My.Resources.ResourceManager.GetString("frmTAReport_" & c.Name & "_Text"))).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
                 listBare.AddRange(fnAll(frm).OfType(Of DataGridView).SelectMany(Function(dgv) dgv.Columns.Cast(Of DataGridViewColumn)).Where(Function(col) col.Visible AndAlso col.HeaderText = col.Name AndAlso col.Name Like "*[a-z][A-Z]*").Select(Function(col) frm.Name & "." & col.Name))
@@ -90,6 +93,13 @@ Public Class HardwareCommandTests
         listBare.AddRange({frmM.cmsDoorItem, frmM.cmsReaderItem, frmM.cmsTAHolidays, frmM.cmsTAHolidaysItem, frmM.cmsGAPB}.SelectMany(Function(cms) cms.Items.Cast(Of ToolStripItem)).Where(Function(tsi) rxBare.IsMatch(tsi.Text)).Select(Function(tsi) tsi.Name & " " & tsi.Text))
         Assert.True(listBare.Count = 0, String.Join(" | ", listBare))
     End Sub
+
+    ''' <summary>The PROX USB XS window as the users screen opens it, its reader configuration page left shut (it asks the reader, absent here).</summary>
+    Private Shared Function fnDeskReaderGen2() As Form
+        Dim frmD As New DeskReaderGen2(New frmUsers(0, Nothing, Nothing))
+        frmD.PanelMain.Tag = "ReaderConfiguration"
+        Return frmD
+    End Function
 
     ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
