@@ -57,11 +57,12 @@ Public Class HardwareCommandTests
 
     ''' <summary>
     ''' C4/C5/C12/C14/C16/C18/C21/C24/C28 screens as they open (system parameters, users and function cards, access
-    ''' level, controller, reader, I/O and T&amp;A reports, firmware update, GAPB, scenarios, QR settings) and the door,
-    ''' reader, T&amp;A holiday and GAPB tree menus: no label, box, option, tab or item shows a bare control or resource
-    ''' name ("Label 6", "Group box 1", "Lbl ...", "Door item lock", "QR help", a card's number, a Macedonian word), no
-    ''' grid column its name for a header, no button (on any tab) a caption that Mono draws blank or cut at its size,
-    ''' and the T&amp;A report's buttons in their flow panel show their resource texts.
+    ''' level, controller, reader, Gen2 reader setup, PROX USB XS desk reader, I/O and T&amp;A reports, firmware update,
+    ''' GAPB, scenarios, QR settings) and the door, reader, T&amp;A holiday and GAPB tree menus: no label, box, option,
+    ''' tab or item shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", "lblSerialPort", "Door
+    ''' item lock", "QR help", a card's number, a Macedonian word), no grid column its name for a header, no button (on
+    ''' any tab) a caption that Mono draws blank or cut at its size, and the T&amp;A report's buttons in their flow panel
+    ''' show their resource texts.
     ''' </summary>
     <Fact>
     Public Sub Screens_ShowNoControlNames()
@@ -84,12 +85,14 @@ Public Class HardwareCommandTests
                                              Function() New frmAccessLevel(True), Function() New frmTAReport, Function() AlveZo.My.MyProject.Forms.frmIOReports,
                                              Function() If(HardwareFixture.fnSelectNode("Kontroler HW") Is Nothing, Nothing, New frmEWS(False, Nothing)),
                                              Function() AlveZo.My.MyProject.Forms.frmFirmwareUpdate,
-                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmScenarios, Function() New frmQRCode}
+                                             Function() If(fnSelect(gdtReaders, "Reader") = 0, Nothing, AlveZo.My.MyProject.Forms.frmReader), Function() New frmGAPB(0), Function() New frmScenarios, Function() New frmQRCode,
+                                             Function() New frmGen2_Setup("Gen2 reader 52", 52, 5, 1, 0), Function() fnDeskReaderGen2()}
             Dim frm As Form = fnForm()
             frm.Show()
             Try
                 Assert.True(HardwareFixture.fnWait(Function() frm.Visible, 20), frm.Name)
                 listBare.AddRange(fnAll(frm).Where(Function(c) rxBare.IsMatch(c.Text) OrElse (TypeOf c Is RadioButton AndAlso c.Text = CStr(c.Tag)) OrElse
+                                                   ((TypeOf c Is Label OrElse TypeOf c Is ButtonBase OrElse TypeOf c Is TabPage) AndAlso c.Text = c.Name AndAlso c.Name Like "*[a-z][A-Z]*") OrElse
                                                    fnCut(c) OrElse
                                                    (TypeOf c.Parent Is FlowLayoutPanel AndAlso TypeOf frm Is frmTAReport AndAlso c.Text <> AlveZo.My.Resources.ResourceManager.GetString("frmTAReport_" & c.Name & "_Text"))).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
                 ' every tab page shown in turn: the buttons on a tab not shown are not Visible
@@ -106,6 +109,13 @@ Public Class HardwareCommandTests
         listBare.AddRange({frmM.cmsDoorItem, frmM.cmsReaderItem, frmM.cmsTAHolidays, frmM.cmsTAHolidaysItem, frmM.cmsGAPB}.SelectMany(Function(cms) cms.Items.Cast(Of ToolStripItem)).Where(Function(tsi) rxBare.IsMatch(tsi.Text)).Select(Function(tsi) tsi.Name & " " & tsi.Text))
         Assert.True(listBare.Count = 0, String.Join(" | ", listBare))
     End Sub
+
+    ''' <summary>The PROX USB XS window as the users screen opens it, its reader configuration page left shut (it asks the reader, absent here).</summary>
+    Private Shared Function fnDeskReaderGen2() As Form
+        Dim frmD As New DeskReaderGen2(New frmUsers(0, Nothing, Nothing))
+        frmD.PanelMain.Tag = "ReaderConfiguration"
+        Return frmD
+    End Function
 
     ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
