@@ -18,9 +18,9 @@ Module modMain
 
     ''' <summary>Kolonite na TAShort: Korisnik i kodovite 1-13 na Raboteno.</summary>
     Friend ReadOnly strVreminja() As String = {"Korisnik", "Worked", "Early", "Late", "LateBreak", "Missing", "MissingIn", "MissingOut", "OfficialLeave",
-                                               "Overtime", "OvertimeOfficial", "PrivateLeave", "StayAfter", "Break"}
+                                               "Overtime", "OvertimeOfficial", "Private", "StayAfter", "Pauza"}
     ''' <summary>Odsustvata, kodovi 2001-2004.</summary>
-    Friend ReadOnly strVreminjaOdsastva() As String = {"Sick", "Official", "Vacation", "NotPaid"}
+    Friend ReadOnly strVreminjaOdsastva() As String = {"AbsentSeek", "AbsentOfficial", "AbsentVacation", "AbsentNotPaid"}
 
     ''' <summary>Go podgotvuva serverot; False koga NSistem ne moze da se procita.</summary>
     Friend Function fnStartServer() As Boolean

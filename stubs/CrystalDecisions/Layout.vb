@@ -142,9 +142,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 Next
                 Dim rt As New RenderedTable With {.Name = tbl.Name}
                 For Each col As ColumnSpec In lstCols
-                    Dim strCaption As String = ""
-                    If col.Caption <> "" AndAlso dicText.ContainsKey(col.Caption) Then strCaption = dicText(col.Caption)
-                    rt.Headers.Add(If(strCaption <> "", strCaption, col.Column))
+                    rt.Headers.Add(If(col.Caption <> "" AndAlso dicText.ContainsKey(col.Caption), dicText(col.Caption), col.Column))
                 Next
                 ' Lookups: the row of the named table whose key column (RedBr unless named) equals the value.
                 Dim dicLookups As New Dictionary(Of String, Dictionary(Of String, DataRow))

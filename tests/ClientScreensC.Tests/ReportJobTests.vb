@@ -58,6 +58,15 @@ Public Class ReportJobTests
         Return strText
     End Function
 
+    ''' <summary>A T&amp;A report of this month (1st to today) from the T&amp;A screen's button.</summary>
+    Private Function TAReport(ByVal fnButton As Func(Of frmTAReport, Button)) As String
+        Dim frm As New frmTAReport
+        Return Report(frm, fnButton(frm), Sub()
+                                              frm.dtpFromDate.Value = New Date(Today.Year, Today.Month, 1)
+                                              frm.dtpToDate.Value = Today
+                                          End Sub)
+    End Function
+
     ''' <summary>A row of a cached table with every column given a plain value, then the named ones.</summary>
     Private Shared Function AddRow(ByVal dt As DataTable, ParamArray arrValues() As Object) As DataRow
         Dim dr As DataRow = dt.NewRow
@@ -167,13 +176,18 @@ Public Class ReportJobTests
     Public Sub TADetailedReport_ItemNames()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
         s.Server.Query(s.Server.MonthFile, "INSERT INTO Raboteno (Korisnik, Kod, D1) VALUES (1, 9, 30), (1, 31, 1)")
-        Dim frm As New frmTAReport
-        Dim strText = Report(frm, frm.btnDetailed, Sub()
-                                                       frm.dtpFromDate.Value = New Date(Today.Year, Today.Month, 1)
-                                                       frm.dtpToDate.Value = Today
-                                                   End Sub)
+        Dim strText = TAReport(Function(frm) frm.btnDetailed)
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(9)("Description").ToString & " +30", strText)
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(31)("Description").ToString & " +1", strText)
+    End Sub
+
+    ''' <summary>C24 T&amp;A short: the server's sums headed by the client's text of each code (TAWorked).</summary>
+    <Fact>
+    Public Sub TAShortReport_CodeCaptions()
+        Dim strText = TAReport(Function(frm) frm.btnShort)
+        Dim strHeader = strText.Split(ChrW(10)).Select(Function(l) l.TrimEnd()).Single(Function(l) l.StartsWith(AlveZo.My.Resources.repUser & " "))
+        Dim listKodovi = Enumerable.Range(1, 13).Concat(Enumerable.Range(2001, 4)).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("TAWorked" & i))
+        Assert.Equal({AlveZo.My.Resources.repUser, AlveZo.My.Resources.repDay}.Concat(listKodovi), Text.RegularExpressions.Regex.Split(strHeader, " {2,}"))
     End Sub
 
     ''' <summary>C24 T&amp;A codes: the server's texts (NEvents, which its mailed reports and the web report print) name every code as the client's T&amp;A items do.</summary>
@@ -186,11 +200,7 @@ Public Class ReportJobTests
     ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>
     <Fact>
     Public Sub TASummaryReport_DayCounts()
-        Dim frm As New frmTAReport
-        Dim strText = Report(frm, frm.btnSummary, Sub()
-                                                      frm.dtpFromDate.Value = New Date(Today.Year, Today.Month, 1)
-                                                      frm.dtpToDate.Value = Today
-                                                  End Sub)
+        Dim strText = TAReport(Function(frm) frm.btnSummary)
         Assert.Contains(AlveZo.My.Resources.frmTAReport_rb2_Text & " : Total = " & Today.Day & " |", strText)
     End Sub
 

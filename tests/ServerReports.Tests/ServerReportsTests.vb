@@ -87,7 +87,7 @@ Public Class ServerReportsTests
             ' the short T&A report reads the result back for the client
             Dim dt = Report(cl, 33, "User|False|False|1|||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025")
             Dim rowAna = dt.Select("Korisnik = 1").Single
-            Assert.Equal({1780, 15, 20, 120, 90, 1}, {"Worked", "Early", "Late", "Missing", "Overtime", "Vacation"}.Select(Function(k) CInt(rowAna(k))))
+            Assert.Equal({1780, 15, 20, 120, 90, 1}, {"Worked", "Early", "Late", "Missing", "Overtime", "AbsentVacation"}.Select(Function(k) CInt(rowAna(k))))
             ' the T&A events report, event filter on and no event picked: every marked punch of Ana
             Assert.Equal(8, Report(cl, 35, "User|True|False|1|||||3/1/2025 00:00|3/31/2025 23:59|3/1/2025|3/31/2025").Rows.Count)
         End Using

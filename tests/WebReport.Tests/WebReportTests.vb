@@ -174,6 +174,17 @@ Public Class WebReportTests
         Assert.True(listItems.Count = 38 AndAlso listOther.Count = 0, String.Join(" | ", listOther))
     End Sub
 
+    ''' <summary>W2: the short T&amp;A report heads each code's column with the code's text, as the filter page's periods name them, and names the day kind.</summary>
+    <Fact>
+    Public Sub TAShortReportHeadsEachCodeWithItsText()
+        Dim browser As Browser = fnOperator()
+        Dim listPeriods = Text.RegularExpressions.Regex.Matches(browser.fnGet("UserEvents.aspx"), "value=""(\d+)"" /><label for=""cblPeriods_\d+"">([^<]*)<").Cast(Of Text.RegularExpressions.Match).OrderBy(Function(m) CInt(m.Groups(1).Value)).Select(Function(m) m.Groups(2).Value)
+        Dim strPage As String = fnReport(browser, "lbTAShort")
+        Dim listHeaders = Text.RegularExpressions.Regex.Matches(strPage, "<th>([^<]*)</th>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal({"User", "Day"}.Concat(listPeriods), listHeaders)
+        Assert.Contains("<td>Ana Petrova</td><td>Working day</td><td>490</td>", strPage)
+    End Sub
+
     <Fact>
     Public Sub LoadTablesServiceReturnsTheTables()
         Dim request As HttpWebRequest = CType(WebRequest.Create(site.strBaseUrl & "LoadTables.asmx"), HttpWebRequest)
