@@ -590,8 +590,8 @@ L0:
             Dim frmNotification As New frmNotification(0, My.Resources.DisconnectByBeacon, NotificationDialogType.OK, False, Nothing)
         End If
 
-        Application.DoEvents()
-
+        ' No DoEvents in this tick, nor while it reads a frame: a click run from inside the tick would
+        ' wait for its server reply while no tick can read it.
         tmrEvents.Enabled = Not gblnKRAJ
     End Sub
 

@@ -37,12 +37,11 @@ Partial Public Class frmKomunikacija
 
                     If intEvents_Tick > 0 Then
                         lngEventTimer = Now.Ticks + lngEventWaitTime
-                        ' Polls for the 4 length bytes while DoEvents keeps the form responsive.
+                        ' Polls for the 4 length bytes.
                         ' On timeout the start byte has already been consumed and the frame is
                         ' abandoned.
                         Do
                             Thread.Sleep(1)
-                            Application.DoEvents()
                             If tcpclientEvents.Available > 3 Then Exit Do
                         Loop While Now.Ticks <= lngEventTimer
 
@@ -61,7 +60,6 @@ Partial Public Class frmKomunikacija
                                 ' off.
                                 Do
                                     Thread.Sleep(1)
-                                    Application.DoEvents()
                                     If ArrivedDataEvents <> tcpclientEvents.Available Then
                                         ArrivedDataEvents = tcpclientEvents.Available
                                         lngEventTimer = Now.Ticks + lngEventWaitTime
@@ -278,7 +276,6 @@ Partial Public Class frmKomunikacija
                         Dim lngEventTimerX As Long = Now.Ticks + 5 * glngSekundaTick
                         Do
                             Thread.Sleep(1)
-                            Application.DoEvents()
                             If tcpClientLargeData.Available > 3 Then Exit Do
                         Loop While Now.Ticks <= lngEventTimerX
 
@@ -292,7 +289,6 @@ Partial Public Class frmKomunikacija
                                 Dim ArrivedDataLargeData As Integer = tcpClientLargeData.Available
                                 Do
                                     Thread.Sleep(1)
-                                    Application.DoEvents()
                                     If ArrivedDataLargeData <> tcpClientLargeData.Available Then
                                         ArrivedDataLargeData = tcpClientLargeData.Available
                                         lngEventTimerX = Now.Ticks + 30 * glngSekundaTick

@@ -19,34 +19,15 @@ Public Class ImportTests
 
     <Fact>
     Public Sub Import_UsersFromExcel()
-        Dim strFile As String = Path.Combine(fx.strServerFolder, "import.xls")
-        Dim wb As HSSFWorkbook
-        Using fs As New FileStream(Path.Combine(fx.strServerFolder, "template.xls"), FileMode.Open, FileAccess.Read)
-            wb = New HSSFWorkbook(fs)
-        End Using
-        Dim sheet = wb.GetSheetAt(0)
-        Dim header = sheet.GetRow(0)
-        Dim row = sheet.CreateRow(1)
-        For i As Integer = 0 To header.LastCellNum - 1
-            Select Case header.GetCell(i).StringCellValue
-                Case "User" : row.CreateCell(i).SetCellValue("Imported One")
-                Case "ID" : row.CreateCell(i).SetCellValue("8801")
-                Case "Job Title" : row.CreateCell(i).SetCellValue("Welder")
-            End Select
-        Next
-        Using fs As New FileStream(strFile, FileMode.Create)
-            wb.Write(fs)
-        End Using
-
-        Dim frm As frmImport = AlveZo.My.MyProject.Forms.frmImport
-        frm.strFilePath = strFile
-        frm.Show()
+        Dim frm As frmImport = fnCheckedImport("import.xls", Function(intRow, strColumn)
+                                                                 Select Case strColumn
+                                                                     Case "User" : Return "Imported One"
+                                                                     Case "ID" : Return "8801"
+                                                                     Case "Job Title" : Return "Welder"
+                                                                 End Select
+                                                                 Return Nothing
+                                                             End Function, 1, Function(f) f.chbDetail2)
         Try
-            Assert.True(ScreensAFixture.fnWait(Function() frm.Visible, 20))
-            frm.chbName.Checked = True
-            frm.chbID.Checked = True
-            frm.chbDetail2.Checked = True
-            frm.btnCheckData.PerformClick()
             Assert.True(frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells("User").Value.ToString = "Imported One"), fx.fnDiag())
             Dim strState As String = $"import={frm.btnImport.Enabled} " & String.Join(";", frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value?.ToString & "=" & r.Cells(1).Value?.ToString))
             frm.btnImport.PerformClick()
@@ -57,5 +38,70 @@ Public Class ImportTests
             frm.Close()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Three users with employee IDs, Import clicked as a user's click arrives: queued while the
+    ''' events timer runs, which Mono runs first, so the click is taken inside its tick. Every user is
+    ''' answered at once (not after the 30 s wait) and its row turns Added.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_ClickQueuedWhileEventsTimerRuns()
+        Dim frm As frmImport = fnCheckedImport("import3.xls", Function(intRow, strColumn)
+                                                                  Select Case strColumn
+                                                                      Case "User" : Return "Queued " & intRow
+                                                                      Case "ID" : Return (8810 + intRow).ToString
+                                                                      Case "Employee ID" : Return "Q" & intRow
+                                                                  End Select
+                                                                  Return Nothing
+                                                              End Function, 3, Function(f) f.chbDetail1)
+        Try
+            Dim fnActions = Function() String.Join(";", frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(AlveZo.My.Resources.Action).Value?.ToString))
+            Assert.Equal("Add;Add;Add", fnActions())
+            Dim dateStart As Date = Now
+            ' Queued, as a user's click is, and taken at the next pump, when the 1 ms events timer is due.
+            frm.BeginInvoke(New MethodInvoker(AddressOf frm.btnImport.PerformClick))
+            Threading.Thread.Sleep(20)
+            Assert.True(ScreensAFixture.fnWait(Function() fnActions() = "Added;Added;Added", 20), fnActions() & fx.fnDiag())
+            Assert.True((Now - dateStart).TotalSeconds < 20, (Now - dateStart).ToString)
+            Assert.Equal(3L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name LIKE 'Queued %' AND Detail1 LIKE 'Q_'")))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' frmImport shown for strName beside the server, made from the install's template.xls (rows 1 to
+    ''' intRows, each cell the value fnCell gives for its row and column header, Nothing leaves it
+    ''' empty), with User, ID and the fnDetail box ticked and the data checked.
+    ''' </summary>
+    Private Function fnCheckedImport(ByVal strName As String, ByVal fnCell As Func(Of Integer, String, String), ByVal intRows As Integer, ByVal fnDetail As Func(Of frmImport, CheckBox)) As frmImport
+        Dim strFile As String = Path.Combine(fx.strServerFolder, strName)
+        Dim wb As HSSFWorkbook
+        Using fs As New FileStream(Path.Combine(fx.strServerFolder, "template.xls"), FileMode.Open, FileAccess.Read)
+            wb = New HSSFWorkbook(fs)
+        End Using
+        Dim sheet = wb.GetSheetAt(0)
+        Dim header = sheet.GetRow(0)
+        For intRow As Integer = 1 To intRows
+            Dim row = sheet.CreateRow(intRow)
+            For i As Integer = 0 To header.LastCellNum - 1
+                Dim strValue As String = fnCell(intRow, header.GetCell(i).StringCellValue)
+                If strValue IsNot Nothing Then row.CreateCell(i).SetCellValue(strValue)
+            Next
+        Next
+        Using fs As New FileStream(strFile, FileMode.Create)
+            wb.Write(fs)
+        End Using
+
+        Dim frm As frmImport = AlveZo.My.MyProject.Forms.frmImport
+        frm.strFilePath = strFile
+        frm.Show()
+        Assert.True(ScreensAFixture.fnWait(Function() frm.Visible, 20))
+        frm.chbName.Checked = True
+        frm.chbID.Checked = True
+        fnDetail(frm).Checked = True
+        frm.btnCheckData.PerformClick()
+        Return frm
+    End Function
 
 End Class
