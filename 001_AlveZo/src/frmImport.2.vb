@@ -24,6 +24,9 @@ Partial Public Class frmImport
 
     Private Sub frmImport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call subFillDefaults()
+        ' With no MELNEZO license (value 0), workgroups stay disabled, as in the users screen.
+        chbWorkgroup.Enabled = MELNEZOLicense <> 0
+        cbWorkgroup.Enabled = MELNEZOLicense <> 0
 
         xlsConnection = New OleDbConnection
         xlsdaExcel = New OleDbDataAdapter

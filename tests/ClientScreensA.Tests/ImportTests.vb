@@ -70,6 +70,37 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
+    ''' Free mode (no key) keeps workgroups out as the users screen does: the Workgroup box and default
+    ''' are not offered, and three users whose rows name a workgroup are imported without one, each
+    ''' row Added.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_FreeModeOffersNoWorkgroup()
+        Dim blnOffered As Boolean = True
+        Dim frm As frmImport = fnCheckedImport("importwg.xls", Function(intRow, strColumn)
+                                                                   Select Case strColumn
+                                                                       Case "User" : Return "Grouped " & intRow
+                                                                       Case "ID" : Return (8820 + intRow).ToString
+                                                                       Case "Workgroup" : Return "Night crew"
+                                                                   End Select
+                                                                   Return Nothing
+                                                               End Function, 3, Function(f)
+                                                                                    blnOffered = f.chbWorkgroup.Enabled OrElse f.cbWorkgroup.Enabled
+                                                                                    Return f.chbDetail1
+                                                                                End Function)
+        Try
+            Assert.False(blnOffered)
+            Dim fnActions = Function() String.Join(";", frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(AlveZo.My.Resources.Action).Value?.ToString))
+            frm.btnImport.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fnActions() = "Added;Added;Added", 20), fnActions() & fx.fnDiag())
+            Assert.Equal(0L, CLng(fx.fnStored("SELECT COUNT(*) FROM Workgroups WHERE Name = 'Night crew'")))
+            Assert.Equal(0L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name LIKE 'Grouped %' AND Workgroup <> 0")))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' frmImport shown for strName beside the server, made from the install's template.xls (rows 1 to
     ''' intRows, each cell the value fnCell gives for its row and column header, Nothing leaves it
     ''' empty), with User, ID and the fnDetail box ticked and the data checked.
