@@ -265,18 +265,13 @@ Partial Public Class frmUsers
             USBReader = New DesktopReader.Reader
             AddHandler USBReader.USBEvent, AddressOf USBEventHandler
 
-            ' In Win32_DeviceChangeEvent, EventType 2 is device arrival and 3 is removal. Where there
-            ' is no WMI the watchers stay off and the load goes on (the desk reader finds itself).
-            Try
-                ArrivalQuery = New System.Management.WqlEventQuery("Select * from Win32_DeviceChangeEvent WHERE EventType = 2")
-                ArrivalWatcher = New System.Management.ManagementEventWatcher(ArrivalQuery)
-                ArrivalWatcher.Start()
-                RemovalQuery = New System.Management.WqlEventQuery("Select * from Win32_DeviceChangeEvent WHERE EventType = 3")
-                RemovalWatcher = New System.Management.ManagementEventWatcher(RemovalQuery)
-                RemovalWatcher.Start()
-            Catch ex As Exception
-                subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
-            End Try
+            ' In Win32_DeviceChangeEvent, EventType 2 is device arrival and 3 is removal.
+            ArrivalQuery = New System.Management.WqlEventQuery("Select * from Win32_DeviceChangeEvent WHERE EventType = 2")
+            ArrivalWatcher = New System.Management.ManagementEventWatcher(ArrivalQuery)
+            ArrivalWatcher.Start()
+            RemovalQuery = New System.Management.WqlEventQuery("Select * from Win32_DeviceChangeEvent WHERE EventType = 3")
+            RemovalWatcher = New System.Management.ManagementEventWatcher(RemovalQuery)
+            RemovalWatcher.Start()
 
             displayports()
             DesktopReaderIN_OUT()

@@ -695,7 +695,7 @@ Partial Public Class frmUsers
                 End Try
             Next
         Catch ex As Exception
-            ' No WMI (or no serial port): the XS reader counts as absent.
+            ' A failed search: the XS reader counts as absent.
         End Try
     End Sub
 

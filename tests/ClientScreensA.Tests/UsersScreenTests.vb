@@ -218,12 +218,15 @@ Public Class UsersScreenTests
     End Sub
 
     ''' <summary>
-    ''' The desk reader (004 on its stand-in, no device) is shown absent and its actions say so.
+    ''' The desk reader (004 on its stand-in, no device) is shown absent and its actions say so. The
+    ''' screen's load (device watchers, serial port search) logs no error line in the events grid.
     ''' </summary>
     <Fact>
     Public Sub DeskReader_ShownAbsent()
+        Dim dateFrom As Date = Now
         Dim frm As frmUsers = fnOpenUsers(0)
         Try
+            Assert.Empty(gdtLiveEvents.Rows.Cast(Of DataRow).Where(Function(r) CDate(r("colLocalTime")) >= dateFrom AndAlso CInt(r("colBackColor")) = -3730043).Select(Function(r) r("colDevice").ToString & ": " & r("colEvent").ToString))
             Assert.Equal(AlveZo.My.Resources.DesktopReaderNotFound, frm.lblDesktopReader.Text)
             Assert.Null(frm.pbDesktopReader.Image)
             Assert.False(frm.btnReadCardID.Enabled)
