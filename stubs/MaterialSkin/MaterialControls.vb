@@ -114,6 +114,19 @@ Namespace MaterialSkin.Controls
         Inherits TabControl
         Public Property Depth As Integer
         Public Property MouseState As MouseState
+
+        ' Mono's TabControl sizes its pages to its display area on a Font change also before its window
+        ' exists (a size change does so only after), so the designer's Font line left the pages at the
+        ' area of a new 200 x 100 control, and ResumeLayout(False) measured their anchored controls from
+        ' it: until the window exists the pages keep their own bounds.
+        Protected Overrides Sub OnFontChanged(e As EventArgs)
+            Dim arrBounds() As Rectangle = TabPages.Cast(Of TabPage).Select(Function(tp) tp.Bounds).ToArray
+            MyBase.OnFontChanged(e)
+            If IsHandleCreated Then Return
+            For i As Integer = 0 To arrBounds.Length - 1
+                TabPages(i).Bounds = arrBounds(i)
+            Next
+        End Sub
     End Class
 
     ' A strip of tab headers for a MaterialTabControl: one header per tab page, the selected one

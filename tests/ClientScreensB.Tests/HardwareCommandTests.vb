@@ -61,7 +61,8 @@ Public Class HardwareCommandTests
     ''' GAPB, scenarios, QR settings) and the door, reader, T&amp;A holiday and GAPB tree menus: no label, box, option,
     ''' tab or item shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", "lblSerialPort", "Door
     ''' item lock", "QR help", a card's number, a Macedonian word), no grid column its name for a header, no button (on
-    ''' any tab) a caption that Mono draws blank or cut at its size, and the T&amp;A report's buttons in their flow panel
+    ''' any tab) a caption that Mono draws blank or cut at its size, no control held to a tab page's bottom or right edge
+    ''' outside its page (the Gen2 setup's Update firmware button), and the T&amp;A report's buttons in their flow panel
     ''' show their resource texts.
     ''' </summary>
     <Fact>
@@ -99,6 +100,8 @@ Public Class HardwareCommandTests
                 For Each tp As TabPage In fnAll(frm).OfType(Of TabPage).ToList
                     DirectCast(tp.Parent, TabControl).SelectedTab = tp
                     listBare.AddRange(fnAll(tp).Where(fnCut).Select(Function(c) frm.Name & "." & c.Name & " " & c.Text))
+                    ' and no control held to the page's bottom or right edge lies outside the page
+                    listBare.AddRange(tp.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso (c.Anchor And (AnchorStyles.Bottom Or AnchorStyles.Right)) <> 0 AndAlso Not tp.ClientRectangle.Contains(c.Bounds)).Select(Function(c) frm.Name & "." & c.Name & " outside " & tp.Name & " " & c.Bounds.ToString))
                 Next
                 listBare.AddRange(fnAll(frm).OfType(Of DataGridView).SelectMany(Function(dgv) dgv.Columns.Cast(Of DataGridViewColumn)).Where(Function(col) col.Visible AndAlso col.HeaderText = col.Name AndAlso col.Name Like "*[a-z][A-Z]*").Select(Function(col) frm.Name & "." & col.Name))
             Finally
