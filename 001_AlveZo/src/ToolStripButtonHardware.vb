@@ -26,4 +26,26 @@ Public Class ToolStripButtonHardware
         frmMain.ItemClickedRedBr = RedBr
         MyBase.OnDropDownShow(e)
     End Sub
+
+    ''' <summary>
+    ''' The name stands a word a line under the image. Mono keeps a strip laid out across at the height it
+    ''' was given, whatever its items need, so the bottom strip showed only the name's last line: on its
+    ''' strip (not in the overflow), or renamed there, the button raises a lower strip to its own height.
+    ''' </summary>
+    Protected Overrides Sub OnParentChanged(oldParent As ToolStrip, newParent As ToolStrip)
+        MyBase.OnParentChanged(oldParent, newParent)
+        subFitStrip()
+    End Sub
+
+    Protected Overrides Sub OnTextChanged(e As EventArgs)
+        MyBase.OnTextChanged(e)
+        subFitStrip()
+    End Sub
+
+    Private Sub subFitStrip()
+        Dim ts As ToolStrip = Parent
+        If ts Is Nothing OrElse ts IsNot Owner Then Exit Sub
+        Dim intHeight As Integer = GetPreferredSize(Size.Empty).Height + Margin.Vertical + ts.Padding.Vertical
+        If ts.Height < intHeight Then ts.Height = intHeight
+    End Sub
 End Class

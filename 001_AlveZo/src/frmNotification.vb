@@ -20,15 +20,16 @@ End Enum
 
 ''' <summary>
 ''' Notice or question to the operator: (type, text, [buttons], [autoClose], [owner/image]).
+''' Without buttons a question offers Yes and No, any other notice OK.
 ''' ShowDialog returns Yes/No/Cancel/OK after the button pressed; autoClose closes it after 3 seconds.
 ''' </summary>
 Public Class frmNotification
 
     Private ReadOnly intButtons As Integer
 
-    Public Sub New(ByVal intType As Integer, ByVal strText As String, Optional ByVal intButtons As Integer = NotificationDialogType.OK, Optional ByVal blnAutoClose As Boolean = False, Optional ByVal objOwner As Object = Nothing)
+    Public Sub New(ByVal intType As Integer, ByVal strText As String, Optional ByVal intButtons As Integer? = Nothing, Optional ByVal blnAutoClose As Boolean = False, Optional ByVal objOwner As Object = Nothing)
         InitializeComponent()
-        Me.intButtons = intButtons
+        Me.intButtons = If(intButtons, If(intType = NotificationType.question, NotificationDialogType.Yes_No, NotificationDialogType.OK))
         lblText.Text = strText
         Text = gstrSoftwareTitle
 
@@ -52,12 +53,12 @@ Public Class frmNotification
         btnNo.Text = My.Resources.strNo
         btnCancel.Text = My.Resources.frmLeaves_btnCancel_Text
         ' Visible reads False until the form shows, so No and the default button follow intButtons.
-        Dim blnYesNo As Boolean = (intButtons = NotificationDialogType.Yes_No OrElse intButtons = NotificationDialogType.Yes_No_Cancel)
+        Dim blnYesNo As Boolean = (Me.intButtons = NotificationDialogType.Yes_No OrElse Me.intButtons = NotificationDialogType.Yes_No_Cancel)
         btnYes.Visible = blnYesNo
         btnNo.Visible = blnYesNo
-        btnCancel.Visible = (intButtons = NotificationDialogType.Yes_No_Cancel)
-        btnOK.Visible = (intButtons = NotificationDialogType.OK)
-        If intButtons = NotificationDialogType.OK Then
+        btnCancel.Visible = (Me.intButtons = NotificationDialogType.Yes_No_Cancel)
+        btnOK.Visible = (Me.intButtons = NotificationDialogType.OK)
+        If Me.intButtons = NotificationDialogType.OK Then
             AcceptButton = btnOK
         ElseIf blnYesNo Then
             AcceptButton = btnYes

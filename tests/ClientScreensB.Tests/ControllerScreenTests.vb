@@ -115,6 +115,19 @@ Public Class ControllerScreenTests
     End Sub
 
     ''' <summary>
+    ''' Delete controller from its tree menu asks Yes or No twice (questions given no buttons offered OK alone,
+    ''' and the delete ran only on Yes): on Yes to both the server deletes it (2/3) and the client drops it.
+    ''' </summary>
+    <Fact>
+    Public Sub Controller_DeletedOnYesTwice()
+        Dim frm As frmEWS = fnAddController("Kontroler Del", "03-04-05-007")
+        Assert.True(fnPump(Function() gdtControlers.Select("Name = 'Kontroler Del'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler Del") IsNot Nothing), fnDiag())
+        If frm.Visible Then frm.Close()
+        HardwareCommandTests.subMenu("tsmiControlerDelete_Click", "tsmiControlerDelete")
+        Assert.True(fnPump(Function() Not gdtControlers.Select("Name = 'Kontroler Del'").Any AndAlso CLng(fx.fnStored("SELECT COUNT(*) FROM Controllers WHERE Name = 'Kontroler Del'")) = 0), fnDiag())
+    End Sub
+
+    ''' <summary>
     ''' Copy settings from the controller's tree menu: the time zones of one controller sent to
     ''' another ticked in the list (2/2 with only TZ filled); the server stores them there.
     ''' </summary>

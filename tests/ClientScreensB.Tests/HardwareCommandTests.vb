@@ -323,6 +323,56 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
+    ''' Reload users from the controller's tree menu asks Yes or No (a question given no buttons offered OK
+    ''' alone, and the command ran only on Yes): on Yes the server sends the controller its users again.
+    ''' </summary>
+    <Fact>
+    Public Sub ReloadUsers_OnYes_UploadsTheUsers()
+        If Not gdtUsers.Select("Name = 'Reload HW'").Any Then
+            Dim frm As New frmUsers(0, Nothing, Nothing)
+            frm.Show()
+            Try
+                subAddUser(frm, "Reload HW", "4323", 0)
+                Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 227 16 0 0", 0))
+            Finally
+                frm.Close()
+            End Try
+        End If
+        Dim intFrom As Integer = fx.fnLines()
+        HardwareFixture.fnSelectNode("Kontroler HW")
+        subMenu("tsmiReloadKeys_Click", "tsmiReloadKeys")
+        Assert.NotNull(fx.fnStandInGot("100101001 command 70 data 227 16 0 0", intFrom))
+    End Sub
+
+    ''' <summary>
+    ''' C22 hardware toolbar: door 1, reader 1 and output 1 of the controller dropped from the tree on the
+    ''' bottom strip stand there whole, a word a line under the image (under Mono the strip stayed one line
+    ''' high: each showed only its last line, "100101001").
+    ''' </summary>
+    <Fact>
+    Public Sub ToolbarButtons_ShowTheirWholeNames()
+        Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
+        Dim tnC As TreeNode = HardwareFixture.fnSelectNode("Kontroler HW")
+        Dim listB As New List(Of ToolStripButtonHardware)
+        Try
+            For Each job In {Tuple.Create(gdtDoors, "Door", TreeHardware.DoorNode), Tuple.Create(gdtReaders, "Door", TreeHardware.ReaderNode), Tuple.Create(gdtFO, "FO", TreeHardware.OutputNode)}
+                Dim strRedBr As String = job.Item1.Select("Controller = " & intController & " AND " & job.Item2 & " = 1")(0)("RedBr").ToString
+                Dim tn As TreeNodeHardware = tnC.Nodes.Find(strRedBr, True).OfType(Of TreeNodeHardware).First(Function(n) n.NodeType = job.Item3)
+                Dim item As New frmMain.ItemDraged With {.ItemType = tn.NodeType, .ItemRedBr = tn.RedBr, .ItemText = tn.Text, .ItemImageKey = tn.ImageKey}
+                GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frmM.tsBottom, {New DragEventArgs(New DataObject(item), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+                listB.Add(frmM.tsBottom.Items.OfType(Of ToolStripButtonHardware).Single(Function(b) b.RedBr = tn.RedBr AndAlso b.ButtonType = tn.NodeType))
+            Next
+            Assert.True(HardwareFixture.fnWait(Function() listB.All(Function(b) b.Placement = ToolStripItemPlacement.Main AndAlso b.Height >= b.GetPreferredSize(Size.Empty).Height), 10),
+                        String.Join(" | ", listB.Select(Function(b) b.Text.Replace(vbCrLf, " ") & " " & b.Placement.ToString & b.Bounds.ToString & " " & b.GetPreferredSize(Size.Empty).ToString)))
+        Finally
+            For Each btn In listB
+                frmM.tsBottom.Items.Remove(btn) : frmM.listToolstripButtonsHardware.Remove(btn)
+            Next
+            frmM.subSaveToolbars()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Renew access from frmUsers (115/2 with the user's RedBr and access level only): the
     ''' server uploads the user again to the controller (ID 4321 = 225 16 0 0).
     ''' </summary>
