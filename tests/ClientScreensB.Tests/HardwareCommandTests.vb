@@ -25,7 +25,7 @@ Public Class HardwareCommandTests
         fx.subStartStandIn("47201=100101001")
         ControllerScreenTests.subAddPortal("Portal HW", 47201)
         ControllerScreenTests.fnAddController("Kontroler HW", "10-01-01-001", "Portal HW")
-        Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler HW'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler HW") IsNot Nothing, 30))
+        fx.subWaitOnline("Kontroler HW")
         intController = CInt(gdtControlers.Select("Name = 'Kontroler HW'")(0)("RedBr"))
     End Sub
 

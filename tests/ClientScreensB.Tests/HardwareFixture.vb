@@ -64,17 +64,21 @@ Public Class HardwareFixture
         ' No table cache from an earlier run (its tables may carry the same dates) in the client's folder.
         Dim strCache As String = Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Servers", "ScreensB")
         If Directory.Exists(strCache) Then Directory.Delete(strCache, True)
-        ' Connect from the main window's server menu (login, tables, trees).
+        ' The main window, once shown, connects to the default server from its server menu (login, tables, trees);
+        ' a second connect beside it would take over its channel and end the session.
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         frmM.Show()
-        GetType(frmMain).GetMethod("tsmiConnectToServer_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmM, {Nothing, New ToolStripItemClickedEventArgs(New ToolStripMenuItem("ScreensB"))})
         If Not fnWait(Function() gintLogin = 1 AndAlso gdtControlers IsNot Nothing AndAlso frmM.tvSystem.Nodes.ContainsKey("Portals"), 60) Then Throw New Exception("no login: " & String.Join(" | ", listNotices) & " | " & String.Join(" | ", gdtLiveEvents.Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Take(4)))))
         ' the login ends with the trees enabled and the loading window faded out
         If Not fnWait(Function() frmM.tvSystem.Enabled AndAlso Not Application.OpenForms.OfType(Of frmLoading).Any, 60) Then Throw New Exception("the loading window stays")
     End Sub
 
-    ''' <summary>The controller stand-in for "PORT=SERIAL" (in the server's folder); the commands it got are collected.</summary>
+    ''' <summary>
+    ''' The controller stand-in for "PORT=SERIAL" (in the server's folder), listening when this returns (the server
+    ''' tries a new portal in its next poll pass, a refused one only 10 s later); the commands it got are collected.
+    ''' </summary>
     Friend Sub subStartStandIn(ByVal strPortal As String)
+        Dim intFrom As Integer = fnLines()
         Dim psi As New ProcessStartInfo("mono", "Controllers.exe " & strPortal) With {.WorkingDirectory = Server.Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
         Dim proc As Process = Process.Start(psi)
         AddHandler proc.OutputDataReceived, Sub(s, e)
@@ -84,6 +88,17 @@ Public Class HardwareFixture
                                              End Sub
         proc.BeginOutputReadLine()
         listStandIns.Add(proc)
+        fnStandInGot("portal 127.0.0.1:", intFrom)
+    End Sub
+
+    ''' <summary>
+    ''' Waits until the controller strName (just added) is in the tree and online: the server has read its clock,
+    ''' then the status it sends shows (door 1 closed). Commands sent before it is online are dropped.
+    ''' </summary>
+    Friend Sub subWaitOnline(ByVal strName As String)
+        Xunit.Assert.True(fnWait(Function() gdtControlers.Select("Name = '" & strName & "'").Any AndAlso fnSelectNode(strName) IsNot Nothing, 30))
+        Dim strDoor As String = "Controller = " & gdtControlers.Select("Name = '" & strName & "'")(0)("RedBr").ToString & " AND Door = 1 AND DoorStatus = 2"
+        Xunit.Assert.True(fnWait(Function() gdtDoors.Select(strDoor).Any, 120), String.Join(" | ", listNotices))
     End Sub
 
     ''' <summary>How many command lines the stand-in has printed so far (the intFrom of fnStandInGot).</summary>

@@ -27,11 +27,9 @@ Public Class MapLiveTests
         fx.subStartStandIn(String.Format("--events {0}Events.txt --udp {1} {2}=1001010{3:00}", strName, 8000 + intNo, 47200 + intNo, intNo))
         ControllerScreenTests.subAddPortal("Portal " & strName, 47200 + intNo)
         ControllerScreenTests.fnAddController("Kontroler " & strName, "10-01-01-0" & intNo.ToString("00"), "Portal " & strName)
-        Assert.True(HardwareFixture.fnWait(Function() gdtControlers.Select("Name = 'Kontroler " & strName & "'").Any AndAlso HardwareFixture.fnSelectNode("Kontroler " & strName) IsNot Nothing, 30))
-        ' events stamped after the server has read the new controller's clock are live ones: it reads
-        ' the clock, then the status it sends shows (door 1 closed); the clock counts whole seconds
-        Dim strDoor As String = "Controller = " & gdtControlers.Select("Name = 'Kontroler " & strName & "'")(0)("RedBr").ToString & " AND Door = 1 AND DoorStatus = 2"
-        Assert.True(HardwareFixture.fnWait(Function() gdtDoors.Select(strDoor).Any, 120), String.Join(" | ", fx.listNotices))
+        ' events stamped after the server has read the new controller's clock (online) are live ones; the
+        ' clock counts whole seconds
+        fx.subWaitOnline("Kontroler " & strName)
         Dim dateStatus As Date = Now
         HardwareFixture.fnWait(Function() Now > dateStatus.AddSeconds(1), 5)
         Return strFile

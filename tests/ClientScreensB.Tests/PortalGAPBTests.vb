@@ -31,9 +31,7 @@ Public Class PortalGAPBTests
     ''' </summary>
     <Fact>
     Public Sub PortalSetupOnline_WrittenAndReadBack()
-        Dim intFrom As Integer = fx.fnLines
         fx.subStartStandIn("47209=100101009")
-        fx.fnStandInGot("portal 127.0.0.1:47209", intFrom)
         HardwareCommandTests.subMenu("tsmiSearchPortals_Click", "tsmiSearchPortals")
         Dim frmS As frmSearchPortals = AlveZo.My.MyProject.Forms.frmSearchPortals
         Dim fnSetup = Function() As frmSetupPortalOnline
