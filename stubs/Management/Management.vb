@@ -120,13 +120,14 @@ Namespace Global.System.Management
     Public Class ManagementEventWatcher
         Public Event EventArrived As EventArrivedEventHandler
 
-        Private ReadOnly mQuery As WqlEventQuery
+        ''' <summary>The EventType the query asks for ("2" arrival, "3" removal, "" both).</summary>
+        Private ReadOnly mType As String
         Private mTimer As Threading.Timer
         Private mNodes As HashSet(Of String)
 
         Public Sub New(ByVal query As WqlEventQuery)
             If Not query.ClassName.Equals("Win32_DeviceChangeEvent", StringComparison.OrdinalIgnoreCase) Then Throw New NotSupportedException("WMI event class " & query.ClassName & " is not answered on this system.")
-            mQuery = query
+            mType = Regex.Match(query.QueryString, "EventType\s*=\s*(\d+)", RegexOptions.IgnoreCase).Groups(1).Value
         End Sub
 
         Public Sub Start()
@@ -148,8 +149,7 @@ Namespace Global.System.Management
             Dim nodes As HashSet(Of String) = fnNodes()
             Dim blnArrived As Boolean = nodes.Except(mNodes).Any, blnRemoved As Boolean = mNodes.Except(nodes).Any
             mNodes = nodes
-            Dim strType As String = Regex.Match(mQuery.QueryString, "EventType\s*=\s*(\d+)", RegexOptions.IgnoreCase).Groups(1).Value
-            If mTimer IsNot Nothing AndAlso ((blnArrived AndAlso strType <> "3") OrElse (blnRemoved AndAlso strType <> "2")) Then RaiseEvent EventArrived(Me, New EventArrivedEventArgs)
+            If mTimer IsNot Nothing AndAlso ((blnArrived AndAlso mType <> "3") OrElse (blnRemoved AndAlso mType <> "2")) Then RaiseEvent EventArrived(Me, New EventArrivedEventArgs)
         End Sub
     End Class
 
