@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
@@ -290,7 +290,8 @@ Public Class ReportJobTests
         frm.checkEnablePrint.Checked = True
         frm.btnChange.PerformClick()
         Assert.False(frm.Visible)
-        Deliver("subCheckEventsDataIncoming", Function() s.Server.Query(s.NSistem, "SELECT Fire FROM Printers WHERE Printer = 'PDF'").Count > 0)
+        ' the server stores the printers first, then ShowFireReport
+        Deliver("subCheckEventsDataIncoming", Function() s.Server.Query(s.NSistem, "SELECT Value1 FROM Sistem WHERE Parameter = 'ShowFireReport'").Contains("True"))
         Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Fire FROM Printers WHERE Printer = 'PDF'").ToArray)
         Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Value1 FROM Sistem WHERE Parameter = 'ShowFireReport'").ToArray)
     End Sub
