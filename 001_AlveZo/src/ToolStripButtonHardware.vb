@@ -29,8 +29,12 @@ Public Class ToolStripButtonHardware
 
     ''' <summary>
     ''' The name stands a word a line under the image. Mono keeps a strip laid out across at the height it
-    ''' was given, whatever its items need, so the bottom strip showed only the name's last line: on its
-    ''' strip (not in the overflow), or renamed there, the button raises a lower strip to its own height.
+    ''' was given, whatever its items need, so the bottom strip showed only the name's last line. A side strip
+    ''' (stacked) keeps its width until its panel lays it out again, and gives each button the height it
+    ''' measured before the button stood on it (without its image, which Mono counts only there; a layout asked
+    ''' for during a layout is dropped), so the button it had just taken stood cut. On its strip (not in the
+    ''' overflow), or renamed there, the button raises a lower strip to its own height, widens a narrower side
+    ''' strip to its own width and has the side strip laid out again after the layout under way.
     ''' </summary>
     Protected Overrides Sub OnParentChanged(oldParent As ToolStrip, newParent As ToolStrip)
         MyBase.OnParentChanged(oldParent, newParent)
@@ -45,7 +49,12 @@ Public Class ToolStripButtonHardware
     Private Sub subFitStrip()
         Dim ts As ToolStrip = Parent
         If ts Is Nothing OrElse ts IsNot Owner Then Exit Sub
-        Dim intHeight As Integer = GetPreferredSize(Size.Empty).Height + Margin.Vertical + ts.Padding.Vertical
-        If ts.Height < intHeight Then ts.Height = intHeight
+        Dim szNeed As Size = GetPreferredSize(Size.Empty) + Margin.Size + ts.Padding.Size
+        If ts.Orientation = Orientation.Vertical Then
+            If ts.Width < szNeed.Width Then ts.Width = szNeed.Width
+            If ts.IsHandleCreated Then ts.BeginInvoke(New MethodInvoker(AddressOf ts.PerformLayout))
+        ElseIf ts.Height < szNeed.Height Then
+            ts.Height = szNeed.Height
+        End If
     End Sub
 End Class

@@ -42,6 +42,10 @@ Partial Public Class frmMain
         tsLeft.ImageList = ilIkoni
         tsRight.ImageList = ilIkoni
         tsBottom.ImageList = ilIkoni
+        ' The side strips stack their buttons one under another, as on .NET where a strip takes its panel's
+        ' orientation: Mono lays a strip across again when the designer gives it Dock None in its side panel.
+        tsLeft.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
+        tsRight.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
     End Sub
 
 End Class

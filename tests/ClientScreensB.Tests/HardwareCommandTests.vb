@@ -183,7 +183,7 @@ Public Class HardwareCommandTests
         Dim fnButton = Function(dt As DataTable, strNumber As String, intType As Integer, blnOverflow As Boolean) As ToolStripButtonHardware
                            Dim intRedBr As Integer = CInt(dt.Select("Controller = " & intController & " AND " & strNumber)(0)("RedBr"))
                            Dim btn As New ToolStripButtonHardware("tsbh_" & intType & "_" & intRedBr, intType, intRedBr) With {.Overflow = If(blnOverflow, ToolStripItemOverflow.Always, ToolStripItemOverflow.Never)}
-                           frmM.subAddButtonInToolstrip(btn, frmM.tsLeft)
+                           frmM.subAddButtonInToolstrip(btn, frmM.tsBottom)
                            Return btn
                        End Function
         Dim jobs = {Tuple.Create(fnButton(gdtFO, "FO = 1", TreeHardware.OutputNode, False), frmM.tsmiOutputONFromToolbar, "64 data 1"),
@@ -194,16 +194,16 @@ Public Class HardwareCommandTests
                 Dim intFrom As Integer = fx.fnLines()
                 Dim blnOverflow As Boolean = job.Item1.Overflow = ToolStripItemOverflow.Always
                 ' the overflow is opened where it is not open still (Mono leaves it open after a command from it)
-                If blnOverflow AndAlso Not frmM.tsLeft.OverflowButton.DropDown.Visible Then VideoAndEventsTests.subClick(frmM.tsLeft, frmM.tsLeft.OverflowButton)
-                VideoAndEventsTests.subClick(If(blnOverflow, frmM.tsLeft.OverflowButton.DropDown, frmM.tsLeft), job.Item1)
+                If blnOverflow AndAlso Not frmM.tsBottom.OverflowButton.DropDown.Visible Then VideoAndEventsTests.subClick(frmM.tsBottom, frmM.tsBottom.OverflowButton)
+                VideoAndEventsTests.subClick(If(blnOverflow, frmM.tsBottom.OverflowButton.DropDown, frmM.tsBottom), job.Item1)
                 VideoAndEventsTests.subClick(job.Item1.DropDown, job.Item2)
                 Assert.NotNull(fx.fnStandInGot("100101001 command " & job.Item3 & " answer 255", intFrom))
             Next
         Finally
             For Each job In jobs
-                frmM.tsLeft.Items.Remove(job.Item1) : frmM.listToolstripButtonsHardware.Remove(job.Item1)
+                frmM.tsBottom.Items.Remove(job.Item1) : frmM.listToolstripButtonsHardware.Remove(job.Item1)
             Next
-            frmM.tsLeft.OverflowButton.DropDown.Close()
+            frmM.tsBottom.OverflowButton.DropDown.Close()
         End Try
     End Sub
 
@@ -409,31 +409,35 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
-    ''' C22 hardware toolbar: door 1, reader 1 and output 1 of the controller dropped from the tree on the
-    ''' bottom strip stand there whole, a word a line under the image (under Mono the strip stayed one line
-    ''' high: each showed only its last line, "100101001").
+    ''' C22 hardware toolbar: door 1, reader 1 and output 1 of the controller dropped from the tree stand whole, a word
+    ''' a line under the image, side by side on the bottom strip and one under another on the left and the right strip
+    ''' (under Mono the bottom strip stayed one line high: each showed only its last line, "100101001"; the side strips
+    ''' laid them side by side, the first filling the strip, the others in its overflow).
     ''' </summary>
     <Fact>
     Public Sub ToolbarButtons_ShowTheirWholeNames()
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
         Dim tnC As TreeNode = HardwareFixture.fnSelectNode("Kontroler HW")
-        Dim listB As New List(Of ToolStripButtonHardware)
-        Try
-            For Each job In {Tuple.Create(gdtDoors, "Door", TreeHardware.DoorNode), Tuple.Create(gdtReaders, "Door", TreeHardware.ReaderNode), Tuple.Create(gdtFO, "FO", TreeHardware.OutputNode)}
-                Dim strRedBr As String = job.Item1.Select("Controller = " & intController & " AND " & job.Item2 & " = 1")(0)("RedBr").ToString
-                Dim tn As TreeNodeHardware = tnC.Nodes.Find(strRedBr, True).OfType(Of TreeNodeHardware).First(Function(n) n.NodeType = job.Item3)
-                Dim item As New frmMain.ItemDraged With {.ItemType = tn.NodeType, .ItemRedBr = tn.RedBr, .ItemText = tn.Text, .ItemImageKey = tn.ImageKey}
-                GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frmM.tsBottom, {New DragEventArgs(New DataObject(item), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
-                listB.Add(frmM.tsBottom.Items.OfType(Of ToolStripButtonHardware).Single(Function(b) b.RedBr = tn.RedBr AndAlso b.ButtonType = tn.NodeType))
-            Next
-            Assert.True(HardwareFixture.fnWait(Function() listB.All(Function(b) b.Placement = ToolStripItemPlacement.Main AndAlso b.Height >= b.GetPreferredSize(Size.Empty).Height), 10),
-                        String.Join(" | ", listB.Select(Function(b) b.Text.Replace(vbCrLf, " ") & " " & b.Placement.ToString & b.Bounds.ToString & " " & b.GetPreferredSize(Size.Empty).ToString)))
-        Finally
-            For Each btn In listB
-                frmM.tsBottom.Items.Remove(btn) : frmM.listToolstripButtonsHardware.Remove(btn)
-            Next
-            frmM.subSaveToolbars()
-        End Try
+        Dim fnWhole = Function(b As ToolStripButtonHardware) b.Placement = ToolStripItemPlacement.Main AndAlso b.Width >= b.GetPreferredSize(Size.Empty).Width AndAlso b.Height >= b.GetPreferredSize(Size.Empty).Height
+        For Each ts As ToolStrip In {frmM.tsBottom, frmM.tsLeft, frmM.tsRight}
+            Dim listB As New List(Of ToolStripButtonHardware)
+            Try
+                For Each job In {Tuple.Create(gdtDoors, "Door", TreeHardware.DoorNode), Tuple.Create(gdtReaders, "Door", TreeHardware.ReaderNode), Tuple.Create(gdtFO, "FO", TreeHardware.OutputNode)}
+                    Dim strRedBr As String = job.Item1.Select("Controller = " & intController & " AND " & job.Item2 & " = 1")(0)("RedBr").ToString
+                    Dim tn As TreeNodeHardware = tnC.Nodes.Find(strRedBr, True).OfType(Of TreeNodeHardware).First(Function(n) n.NodeType = job.Item3)
+                    Dim item As New frmMain.ItemDraged With {.ItemType = tn.NodeType, .ItemRedBr = tn.RedBr, .ItemText = tn.Text, .ItemImageKey = tn.ImageKey}
+                    GetType(Control).GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ts, {New DragEventArgs(New DataObject(item), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+                    listB.Add(ts.Items.OfType(Of ToolStripButtonHardware).Single(Function(b) b.RedBr = tn.RedBr AndAlso b.ButtonType = tn.NodeType))
+                Next
+                Assert.True(HardwareFixture.fnWait(Function() listB.All(fnWhole) AndAlso listB.Skip(1).Zip(listB, Function(b, p) If(ts Is frmM.tsBottom, b.Bounds.Left >= p.Bounds.Right, b.Bounds.Top >= p.Bounds.Bottom)).All(Function(blnNext) blnNext), 10),
+                            ts.Name & ": " & String.Join(" | ", listB.Select(Function(b) b.Text.Replace(vbCrLf, " ") & " " & b.Placement.ToString & b.Bounds.ToString & " " & b.GetPreferredSize(Size.Empty).ToString)))
+            Finally
+                For Each btn In listB
+                    ts.Items.Remove(btn) : frmM.listToolstripButtonsHardware.Remove(btn)
+                Next
+                frmM.subSaveToolbars()
+            End Try
+        Next
     End Sub
 
     ''' <summary>

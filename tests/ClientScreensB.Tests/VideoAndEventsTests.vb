@@ -73,20 +73,20 @@ Public Class VideoAndEventsTests
             rowCam = gdtCameras.NewRow : rowCam("RedBr") = 92 : rowCam("ID") = "cam-8" : rowCam("VideoSystem") = 90 : rowCam("Name") = "Door cam"
             gdtCameras.Rows.Add(rowCam)
             Dim btn As New ToolStripButtonHardware("tsbh_25_91", TreeHardware.NetworkObjectCameraNode, 91) With {.Overflow = ToolStripItemOverflow.Always}
-            frmM.subAddButtonInToolstrip(btn, frmM.tsLeft)
+            frmM.subAddButtonInToolstrip(btn, frmM.tsBottom)
             Dim btnGone As New ToolStripButtonHardware("tsbh_25_92", TreeHardware.NetworkObjectCameraNode, 92)
-            frmM.subAddButtonInToolstrip(btnGone, frmM.tsLeft)
-            frmM.listToolstripButtonsHardware.Remove(btnGone) : frmM.tsLeft.Items.Remove(btnGone)
-            subClick(frmM.tsLeft, frmM.tsLeft.OverflowButton)
-            subClick(frmM.tsLeft.OverflowButton.DropDown, btn)
+            frmM.subAddButtonInToolstrip(btnGone, frmM.tsBottom)
+            frmM.listToolstripButtonsHardware.Remove(btnGone) : frmM.tsBottom.Items.Remove(btnGone)
+            subClick(frmM.tsBottom, frmM.tsBottom.OverflowButton)
+            subClick(frmM.tsBottom.OverflowButton.DropDown, btn)
             Dim tsmiCamera As ToolStripMenuItem = btn.DropDownItems.OfType(Of ToolStripMenuItem).Single
             subClick(btn.DropDown, tsmiCamera)
             subClick(tsmiCamera.DropDown, tsmiCamera.DropDownItems(0))
             Assert.Equal({"rtsp://op:pw@127.0.0.1:7001/cam-9"}, fnVideos().Select(Function(f) f.fnStreamAddress))
         Finally
             fnVideos().ForEach(Sub(f) f.Close())
-            For Each btn In frmM.tsLeft.Items.OfType(Of ToolStripButtonHardware).Where(Function(b) b.RedBr = 91).ToList
-                frmM.tsLeft.Items.Remove(btn)
+            For Each btn In frmM.tsBottom.Items.OfType(Of ToolStripButtonHardware).Where(Function(b) b.RedBr = 91).ToList
+                frmM.tsBottom.Items.Remove(btn)
                 frmM.listToolstripButtonsHardware.Remove(btn)
             Next
         End Try
