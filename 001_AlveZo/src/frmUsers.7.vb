@@ -468,6 +468,35 @@ Partial Public Class frmUsers
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mails the ID of the button's own row as a QR code image, QRSize pixels square, to the user's work
+    ''' e-mail with the QR settings' subject and bodies, through the SMTP server of the mail settings.
+    ''' </summary>
+    Private Sub QRMail_Click(sender As Object, e As EventArgs) Handles QRMail.Click, QRMail1.Click, QRMail2.Click, QRMail3.Click
+        Try
+            ' QRMail goes with txtID, QRMail1 with txtID1, ...; an empty ID shows as 0.
+            Dim txtRow As Control = tlpID.Controls.Find("txtID" & CType(sender, Button).Name.Substring(6), False)(0)
+            Dim strWrong As String = If(Not fnEmailAddressCheck(Detail3.Text), My.Resources.EmailDetailWrong, If(Val(txtRow.Text) = 0, My.Resources.Suprema118, ""))
+            If strWrong.Length > 0 Then
+                Dim frmNotif As New frmNotification(0, strWrong, 3, True, Nothing)
+                frmNotif.Show()
+                Return
+            End If
+            ' A 10-digit ID is a version 1 code: 21 modules and 4 of quiet zone on each side, 29 in all.
+            Dim intModule As Integer = Math.Max(1, CInt(gdtSistem.Select("Parameter = 'QRSize'").First()("Value1")) \ 29)
+            SmtpEmailSender.subSendMail(fnGetMailServerString(), Detail3.Text, gdtSistem.Select("Parameter = 'QRMailSubject'").First()("Value1").ToString,
+                                        gdtSistem.Select("Parameter = 'QRMailBody1'").First()("Value1").ToString,
+                                        QRCoder.PngByteQRCodeHelper.GetQRCode(txtRow.Text, QRCoder.QRCodeGenerator.ECCLevel.Q, intModule),
+                                        gdtSistem.Select("Parameter = 'QRMailBody2'").First()("Value1").ToString)
+            Dim frmSent As New frmNotification(3, My.Resources.QRMailSent & " " & Detail3.Text, 3, True, Nothing)
+            frmSent.Show()
+        Catch ex As Exception
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            Dim frmFailed As New frmNotification(0, My.Resources.QRMailFailed & ": " & ex.Message, 3, False, Nothing)
+            frmFailed.Show()
+        End Try
+    End Sub
+
     Private Sub btnEditDetailsDescription_Click(sender As Object, e As EventArgs) Handles btnEditDetailsDescription.Click
         Dim frmEdit As New frmUserDetaisEdit
         frmEdit.ShowDialog(Me)

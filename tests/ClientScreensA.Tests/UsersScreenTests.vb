@@ -298,4 +298,81 @@ Public Class UsersScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' QR on the row of ID1 mails, through the SMTP server of the mail settings (a loopback listener
+    ''' here), one message to the user's work e-mail with the QR subject, both bodies and ID1 as a PNG
+    ''' QR code of QRSize pixels; a user with no e-mail gets the notice and no mail is sent, and with no
+    ''' SMTP server listening the failure notice shows.
+    ''' </summary>
+    <Fact>
+    Public Sub Users_QRMailSent()
+        Dim lst As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lst.Start()
+        For Each kv In {"mail_Address|gate@test.local", "mail_SMTP_Server|127.0.0.1", "mail_SMTP_Port|" & CType(lst.LocalEndpoint, Net.IPEndPoint).Port, "QRSize|348", "QRMailSubject|Your pass", "QRMailBody1|Show this at the gate", "QRMailBody2|Reception"}
+            gdtSistem.Select("Parameter = '" & kv.Split("|"c)(0) & "'").First()("Value1") = kv.Split("|"c)(1)
+        Next
+        Dim tskMail As Task(Of String) = fnSmtpListener(lst)
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            For Each strName In {"QR Mail", "QR NoMail"}
+                frm.btnNew.PerformClick()
+                frm.txtName.Text = strName
+                frm.txtID.Text = If(strName = "QR Mail", "5001", "5003")
+                frm.txtID1.Text = If(strName = "QR Mail", "5002", "5004")
+                frm.Detail3.Text = If(strName = "QR Mail", "qr@test.local", "")
+                frm.btnNew.PerformClick()
+                Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed(strName) IsNot Nothing, 20), fx.fnDiag())
+            Next
+            ' The ID rows' buttons are enabled while the user is changed.
+            subSelect(frm, "QR Mail")
+            frm.btnChange.PerformClick()
+            frm.tabUsers.SelectedTab = frm.tabID
+            frm.QRMail1.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() tskMail.IsCompleted, 20), fx.fnDiag())
+            Dim arrLines() As String = tskMail.Result.Split({vbCrLf}, StringSplitOptions.None)
+            Assert.Contains("RCPT TO:<qr@test.local>", arrLines)
+            Assert.Contains("Subject: Your pass", arrLines)
+            Assert.True(arrLines.Contains("Show this at the gate") AndAlso arrLines.Contains("Reception"), tskMail.Result)
+            Dim intPng As Integer = Array.FindIndex(arrLines, Function(l) l.ToLower.StartsWith("content-type: image/png"))
+            Dim arrPng() As Byte = Convert.FromBase64String(String.Concat(arrLines.Skip(Array.IndexOf(arrLines, "", intPng) + 1).TakeWhile(Function(l) Not l.StartsWith("--"))))
+            Assert.Equal(New Size(348, 348), Image.FromStream(New IO.MemoryStream(arrPng)).Size)
+            Assert.Equal(QRCoder.PngByteQRCodeHelper.GetQRCode("5002", QRCoder.QRCodeGenerator.ECCLevel.Q, 12), arrPng)
+            frm.btnCancel.PerformClick()
+
+            subSelect(frm, "QR NoMail")
+            frm.btnChange.PerformClick()
+            frm.QRMail1.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fx.listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.EmailDetailWrong)), 10), fx.fnDiag())
+            Assert.False(lst.Pending())
+            lst.Stop()
+            frm.Detail3.Text = "qr@test.local"
+            frm.QRMail1.PerformClick()
+            Assert.True(ScreensAFixture.fnWait(Function() fx.listNotices.Any(Function(n) n.Contains(AlveZo.My.Resources.QRMailFailed)), 10), fx.fnDiag())
+            frm.btnCancel.PerformClick()
+        Finally
+            lst.Stop()
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>A loopback SMTP server for one mail: answers every command and gives back the lines it got.</summary>
+    Private Shared Function fnSmtpListener(ByVal lst As Net.Sockets.TcpListener) As Task(Of String)
+        Return Task.Run(Function()
+                            Using cl = lst.AcceptTcpClient(), rd As New IO.StreamReader(cl.GetStream), wr As New IO.StreamWriter(cl.GetStream) With {.AutoFlush = True}
+                                Dim sb As New Text.StringBuilder, strLine As String = "", blnData As Boolean = False
+                                wr.Write("220 test" & vbCrLf)
+                                Do Until strLine Is Nothing OrElse strLine = "QUIT"
+                                    strLine = rd.ReadLine()
+                                    sb.Append(strLine & vbCrLf)
+                                    If strLine = "DATA" Then
+                                        blnData = True : wr.Write("354 go" & vbCrLf)
+                                    ElseIf Not blnData OrElse strLine = "." Then
+                                        blnData = False : wr.Write(If(strLine = "QUIT", "221", "250") & " ok" & vbCrLf)
+                                    End If
+                                Loop
+                                Return sb.ToString
+                            End Using
+                        End Function)
+    End Function
+
 End Class

@@ -1096,6 +1096,18 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend ReadOnly Property QRMailFailed() As String
+            Get
+                Return ResourceManager.GetString("QRMailFailed", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property QRMailSent() As String
+            Get
+                Return ResourceManager.GetString("QRMailSent", resourceCulture)
+            End Get
+        End Property
+        
         Friend ReadOnly Property QRSize() As String
             Get
                 Return ResourceManager.GetString("QRSize", resourceCulture)
