@@ -206,6 +206,7 @@ Partial Public Class frmMain
         tsmiAutomaticFireReportPrinting.Visible = gblnLoginDozvoli(11)
         tsmiScheduled_Tasks.Visible = gblnLoginDozvoli(11)
         tsmiMailSettings.Visible = gblnLoginDozvoli(11)
+        TsmiQRCode.Visible = gblnLoginDozvoli(11)
         tsmiWebReport.Visible = gblnLoginDozvoli(2)
         tsmiScenarios.Visible = gblnLoginDozvoli(1)
 

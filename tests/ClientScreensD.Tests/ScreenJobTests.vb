@@ -507,11 +507,14 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D12: QR settings stored.</summary>
+    ''' <summary>D12: QR settings stored, the screen opened from the Settings menu as the settings right shows it.</summary>
     <Fact>
     Public Sub QRSettings_Saved()
-        Dim frm As New frmQRCode
-        frm.Show()
+        gblnLoginDozvoli(11) = True
+        Main.subEnableMenu()
+        Assert.True(Main.TsmiQRCode.Available)
+        Main.TsmiQRCode.PerformClick()
+        Dim frm As frmQRCode = Application.OpenForms.OfType(Of frmQRCode).Single
         frm.ComboQRSize.Text = "348"
         frm.txtQRSbject.Text = "Your pass"
         frm.btnSave.PerformClick()
