@@ -23,11 +23,17 @@ Public Class DeskReaderGen2
         Me.MyForm = _MyForm
         ' Rows.Find needs a primary key on gdtDesktopRType and a row for PROX_USB_XS.
         Me.Text = $"{gdtDesktopRType.Rows.Find(stDesktopReaderTypes.PROX_USB_XS)("Name")}"
+        Me.btnConfiguration.Text = My.Resources.DeviceConfiguration
+        Me.ButtonGeneralSettings.Text = My.Resources.frmDoor_tabBasic_Text
+        Me.btnCommands.Text = My.Resources.Commands
+        Me.btnFirmwareUpdate.Text = My.Resources.ResourceManager.GetString("DeskReaderGen2_btnFirmwareUpdate_Text")
+        Me.btnGetInfo.Text = My.Resources.ResourceManager.GetString("DeskReaderGen2_btnGetInfo_Text")
+
+        Me.lblSerialPort.Text = My.Resources.frmPortal_Label4_Text
         Me.lblComPort.Text = MyForm.PROXUSBXS_COMPORT
 
     End Sub
     Private Sub DeskReaderGen2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        subResourcesInitialization(Me, 0, Me.Name)
         Call ButtonGeneralSettings_Click(Nothing, Nothing)
     End Sub
 

@@ -29,8 +29,8 @@ Namespace Global.System.Management
     Public Class WqlEventQuery
         Inherits ObjectQuery
 
-        Public Sub New(ByVal queryOrEventClassName As String)
-            MyBase.New(If(queryOrEventClassName.Contains(" "), queryOrEventClassName, "select * from " & queryOrEventClassName))
+        Public Sub New(ByVal query As String)
+            MyBase.New(query)
         End Sub
     End Class
 
@@ -83,7 +83,6 @@ Namespace Global.System.Management
                     strUsb = Path.GetDirectoryName(strUsb)
                 End While
                 Dim obj As New ManagementObject
-                obj.Properties.subSet("DeviceID", strPort)
                 If strUsb Is Nothing Then
                     obj.Properties.subSet("Name", "Communications Port (" & strPort & ")")
                     obj.Properties.subSet("PNPDeviceID", strDevice.Replace("/sys/devices/", "").ToUpperInvariant)

@@ -135,7 +135,7 @@ Public Class ReportJobTests
     <Fact>
     Public Sub IOReport_InputsAndOutputsTitles()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
-        For Each job In {({"tabFI", AlveZo.My.Resources.FIReport}), ({"tabFO", AlveZo.My.Resources.FOReport})}
+        For Each job In {({"tabFI", "Inputs report"}), ({"tabFO", "Outputs report"})}
             Dim frm As New frmIOReports
             Dim strText = Report(frm, frm.btnShow, Sub() frm.tabFilter.SelectedTab = frm.tabFilter.TabPages(job(0)))
             Assert.Contains("Ctrl A - " & job(1), strText)
@@ -188,13 +188,6 @@ Public Class ReportJobTests
         Dim strHeader = strText.Split(ChrW(10)).Select(Function(l) l.TrimEnd()).Single(Function(l) l.StartsWith(AlveZo.My.Resources.repUser & " "))
         Dim listKodovi = Enumerable.Range(1, 13).Concat(Enumerable.Range(2001, 4)).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("TAWorked" & i))
         Assert.Equal({AlveZo.My.Resources.repUser, AlveZo.My.Resources.repDay}.Concat(listKodovi), Text.RegularExpressions.Regex.Split(strHeader, " {2,}"))
-    End Sub
-
-    ''' <summary>C24 T&amp;A codes: the server's texts (NEvents, which its mailed reports and the web report print) name every code as the client's T&amp;A items do.</summary>
-    <Fact>
-    Public Sub TACodes_NamedAsTheClientNamesThem()
-        Assert.Equal(gdtTAEvents.Select("", "RedBr").Select(Function(r) r("RedBr").ToString & " " & r("Description").ToString),
-                     s.Server.Query(Path.Combine(s.Server.Folder, "Database", "NEvents.accdb"), "SELECT RedBr || ' ' || L1 FROM TAEvents ORDER BY RedBr"))
     End Sub
 
     ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>

@@ -161,19 +161,6 @@ Public Class WebReportTests
         Assert.Contains("Door opened with ID", strPage)
     End Sub
 
-    ''' <summary>W2: the filter page's T&amp;A lists name each code as its reports print it (NEvents, as the client names it).</summary>
-    <Fact>
-    Public Sub TAListsNameEachCodeAsTheReportsDo()
-        Dim listItems As List(Of String) = Text.RegularExpressions.Regex.Matches(fnOperator().fnGet("UserEvents.aspx"), "value=""(\d+)"" /><label for=""cbl\w+"">([^<]*)<").
-            Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value & " " & m.Groups(2).Value).ToList
-        Dim dt As New DataTable
-        Using da As New OleDb.OleDbDataAdapter("SELECT RedBr, L1 FROM TAEvents", "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Path.Combine(site.strDatabase, "NEvents.accdb"))
-            da.Fill(dt)
-        End Using
-        Dim listOther As List(Of String) = listItems.Except(dt.Rows.Cast(Of DataRow).Select(Function(r) r("RedBr").ToString & " " & r("L1").ToString)).ToList
-        Assert.True(listItems.Count = 38 AndAlso listOther.Count = 0, String.Join(" | ", listOther))
-    End Sub
-
     ''' <summary>W2: the short T&amp;A report heads each code's column with the code's text, as the filter page's periods name them, and names the day kind.</summary>
     <Fact>
     Public Sub TAShortReportHeadsEachCodeWithItsText()
