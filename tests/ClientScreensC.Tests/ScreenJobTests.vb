@@ -215,4 +215,24 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
+    ''' <summary>C26 delete events: the date's year stepped by keys (posted to the picker as the keyboard does) past its limit (six months back) and past 2000 stops at each, the screen open.</summary>
+    <Fact>
+    Public Sub DeleteEvents_YearKeysStopAtTheLimits()
+        Dim frm As New frmDeleteEvents
+        frm.Show()
+        Dim dtp As DateTimePicker = CType(frm.Controls.Find("dtpDate", True).Single, DateTimePicker)
+        Dim tipMsg As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim miPost = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IntPtr), tipMsg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        For Each arrKeys In {({Keys.Right, Keys.Right, Keys.Up, Keys.Up, Keys.Up}), Enumerable.Repeat(Keys.Down, 30).ToArray}
+            For Each k In arrKeys
+                miPost.Invoke(Nothing, {dtp.Handle, [Enum].ToObject(tipMsg, &H100), New IntPtr(k), IntPtr.Zero})
+            Next
+            Application.DoEvents()
+            Assert.True(frm.Visible)
+            Assert.InRange(dtp.Value, dtp.MinDate, dtp.MaxDate)
+            Assert.True(If(arrKeys(0) = Keys.Right, dtp.Value.AddYears(1) > dtp.MaxDate, dtp.Value.AddYears(-1) < dtp.MinDate))
+        Next
+        frm.Close()
+    End Sub
+
 End Class

@@ -214,6 +214,16 @@ Namespace My
 
         End Sub
 
+        ''' <summary>
+        ''' Mono's date pickers set Value from their own key handlers, which throws when a step (Up/Down, typed digits)
+        ''' leaves MinDate..MaxDate; .NET stops at the limit. That throw leaves the date as it was and the client running;
+        ''' any other fault still ends the client, its trace written out as Mono does without this handler.
+        ''' </summary>
+        Private Sub MyApplication_UnhandledException(sender As Object, e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
+            e.ExitApplication = Not (TypeOf e.Exception Is ArgumentOutOfRangeException AndAlso e.Exception.TargetSite?.DeclaringType Is GetType(DateTimePicker))
+            If e.ExitApplication Then Console.WriteLine(e.Exception)
+        End Sub
+
         Public Sub LoadEventsFromResources()
             Try
                 'load events from resources file into dt used for filtering
