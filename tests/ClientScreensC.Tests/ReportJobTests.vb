@@ -106,13 +106,25 @@ Public Class ReportJobTests
         Assert.Contains(",Ana,Gate in,", File.ReadAllText(strCsv))
     End Sub
 
-    ''' <summary>C22 system: the system events of the last month (the server's start, this login) to the viewer.</summary>
+    ''' <summary>The heads of the report's table: the line above its dashes, parted where two or more spaces part them.</summary>
+    Private Shared Function Heads(ByVal strText As String) As String()
+        Dim listRedovi = strText.Split(ChrW(10)).Select(Function(l) l.TrimEnd()).ToList
+        Return Text.RegularExpressions.Regex.Split(listRedovi(listRedovi.FindIndex(Function(l) l.StartsWith("--")) - 1), " {2,}")
+    End Function
+
+    ''' <summary>The lines of the report's text that read the given title.</summary>
+    Private Shared Function TitleLines(ByVal strText As String, ByVal strTitle As String) As Integer
+        Return strText.Split(ChrW(10)).Count(Function(l) l.TrimEnd() = strTitle)
+    End Function
+
+    ''' <summary>C22 system: the system events of the last month (the server's start, this login) to the viewer, titled once, each column headed by the client's caption.</summary>
     <Fact>
     Public Sub SystemReport_Viewer()
         Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
         Dim strText = Report(frm, frm.btnShow)
-        Assert.Contains("System events", strText)
+        Assert.Equal(1, TitleLines(strText, AlveZo.My.Resources.SystemEvents))
         Assert.Matches("Operator logged in .* Admin", strText)
+        Assert.Equal({AlveZo.My.Resources.repTime, AlveZo.My.Resources.repEvent, AlveZo.My.Resources.repItem, AlveZo.My.Resources.repDetailOne, AlveZo.My.Resources.repOperator}, Heads(strText))
     End Sub
 
     ''' <summary>C22 IO: a door's events of one controller to the viewer, the door named.</summary>
@@ -169,6 +181,9 @@ Public Class ReportJobTests
         Assert.Matches("Ana +Office +Hall", strText)
         Assert.Matches("Bojan +Unknown", strText)
         Assert.Contains(AlveZo.My.Resources.repEvacuationAreaCount & ": 2", strText)
+        ' the user details under the users screen's captions
+        Assert.Equal({AlveZo.My.Resources.repName, AlveZo.My.Resources.repDepartment, AlveZo.My.Resources.repArea, AlveZo.My.Resources.repTime, AlveZo.My.Resources.frmUsers_lblDetail1_Text, AlveZo.My.Resources.frmUsers_lblWorkPhone_Text,
+                      AlveZo.My.Resources.frmUsers_lblWorkMobile_Text, AlveZo.My.Resources.frmUsers_lblBlood_Text, AlveZo.My.Resources.frmUsers_lblHomePhone_Text, AlveZo.My.Resources.frmUsers_lblPrivateMobile_Text}, Heads(strText))
     End Sub
 
     ''' <summary>C24 T&amp;A detailed: each item of the server's Raboteno rows named from the T&amp;A texts (worked time and leave alike).</summary>
@@ -204,13 +219,16 @@ Public Class ReportJobTests
         Assert.Contains(AlveZo.My.Resources.frmTAReport_rb2_Text & " : Total = " & Today.Day & " |", strText)
     End Sub
 
-    ''' <summary>C22 ID: the users' IDs with access level, made in the client.</summary>
+    ''' <summary>C22 ID: the users' IDs with access level, made in the client, titled once, the user's fields under the users screen's captions.</summary>
     <Fact>
     Public Sub IDReport_Viewer()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "AccessLevel", 1)
         Dim frm As New frmIDReports
         Dim strText = Report(frm, frm.btnIDList, strKanal:=Nothing)
         Assert.Matches("Ana +123456", strText)
+        Assert.Equal(1, TitleLines(strText, AlveZo.My.Resources.titleKeys))
+        Assert.Equal({AlveZo.My.Resources.repName, AlveZo.My.Resources.repID, AlveZo.My.Resources.repAccessLevel, AlveZo.My.Resources.frmUsers_lblEmployeeID_Text, AlveZo.My.Resources.repWorkgroup,
+                      AlveZo.My.Resources.frmUsers_lblID1_Text, AlveZo.My.Resources.frmUsers_lblID2_Text, AlveZo.My.Resources.frmUsers_lblID3_Text, AlveZo.My.Resources.repDepartment}, Heads(strText))
     End Sub
 
     ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; shown in the viewer and printed from it (the CUPS PDF queue writes it to ~/PDF).</summary>
@@ -228,9 +246,12 @@ Public Class ReportJobTests
         Dim strPdf As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
         Dim fnNovi = Function() If(Directory.Exists(strPdf), Directory.GetFiles(strPdf, "*.pdf"), {})
         Dim arrPrije As String() = fnNovi()
+        Dim arrGlave As String() = frm.dgvMuster.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToArray
         Dim strText = Report(frm, frm.btnPrint, strKanal:=Nothing, blnPrint:=True)
         Assert.Matches("True +Ana", strText)
         Assert.Contains("Muster report: HQ", strText)
+        ' the printout's columns headed as the screen's grid heads them
+        Assert.Equal(arrGlave, Heads(strText))
         Dim dateKraj As Date = Now.AddSeconds(20)
         While fnNovi().Except(arrPrije).Count = 0 AndAlso Now < dateKraj
             Threading.Thread.Sleep(250)

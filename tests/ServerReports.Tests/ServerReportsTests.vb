@@ -126,6 +126,10 @@ Public Class ServerReportsTests
                 Threading.Thread.Sleep(250)
             Loop
             Assert.True(File.Exists(strSaved))
+            ' titled once, the columns under the captions the client gives them
+            Dim arrRedovi = File.ReadAllLines(strSaved)
+            Assert.Single(arrRedovi, "System events")
+            Assert.Contains("Time,Event,Item,Detail,Operator", arrRedovi)
 
             cl.Send(Framed(223, 58, 1))
             Dim strMail = srv.Mail.WaitForMessage("Subject: " & strIme, 30)
@@ -199,7 +203,11 @@ Public Class ServerReportsTests
             Dim strMail = srv.Mail.WaitForMessage("evac@test.local", 30)
             Assert.NotNull(strMail)
             Assert.Contains("Subject: Evacuation report - HQ", strMail)
-            Assert.Single(Directory.GetFiles(strPapka, "Evacuation report *.csv"))
+            ' the client's wording: the disclaimer, the count and the users screen's captions of the details
+            Dim arrRedovi = File.ReadAllLines(Directory.GetFiles(strPapka, "Evacuation report *.csv").Single)
+            Assert.Contains("Each user is listed in the area of his last registration.", arrRedovi)
+            Assert.Contains("Number of users: 2", arrRedovi)
+            Assert.Contains("Name,Department,Area,Time,Detail 1,Work phone,Work mobile,Blood,Home phone,Private mobile", arrRedovi)
         End Using
     End Sub
     ''' <summary>The .rptlog of a mailed task: "send", recipients without spaces, subject, body, attachment;
