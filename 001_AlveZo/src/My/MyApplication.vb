@@ -215,8 +215,8 @@ Namespace My
         End Sub
 
         ''' <summary>
-        ''' Mono's date pickers set Value from their own key handlers, which throws when a step (Up/Down, typed digits)
-        ''' leaves MinDate..MaxDate; .NET stops at the limit. That throw leaves the date as it was and the client running;
+        ''' Mono's date pickers set Value from their own key handlers, which throws when a step (Up/Down) or a typed
+        ''' number leaves MinDate..MaxDate; .NET stops at the limit. That throw leaves the date as it was and the client running;
         ''' any other fault still ends the client, its trace written out as Mono does without this handler.
         ''' </summary>
         Private Sub MyApplication_UnhandledException(sender As Object, e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
