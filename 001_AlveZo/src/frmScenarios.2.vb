@@ -7,6 +7,7 @@ Partial Public Class frmScenarios
 
         ' This call is required by the designer.
         InitializeComponent()
+        subListBoxesWindowText(Me)
 
         Text = My.Resources.Scenarios
         lblScenarios.Text = My.Resources.Scenarios

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Helpers for controls: double buffering of a control that does not expose it, and the item
-''' (name shown, RedBr kept) of the scenario lists.
+''' Helpers for controls: double buffering of a control that does not expose it, list boxes' text
+''' colour under Mono, and the item (name shown, RedBr kept) of the scenario lists.
 ''' </summary>
 Module modControls
 
@@ -15,6 +15,18 @@ Module modControls
         Catch ex As Exception
             subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, ctrl.Name, 0, Nothing, 0)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Every list box under ctrl that sets no fore colour of its own (it has its parent's) shows window
+    ''' text, as on .NET: Mono gives it its parent's colour, so the Scenarios screen's lists under their
+    ''' panels' white headers showed white names on white.
+    ''' </summary>
+    Friend Sub subListBoxesWindowText(ByVal ctrl As Control)
+        For Each ctrX As Control In ctrl.Controls
+            If TypeOf ctrX Is ListBox AndAlso ctrX.ForeColor = ctrl.ForeColor Then ctrX.ForeColor = SystemColors.WindowText
+            subListBoxesWindowText(ctrX)
+        Next
     End Sub
 
     ''' <summary>

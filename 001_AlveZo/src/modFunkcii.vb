@@ -128,6 +128,7 @@ Module modFunkcii
         Select Case tipObj
             Case 0 'KONTROLA OD TIP FORMA
                 Dim ff As Form = obj
+                subListBoxesWindowText(ff)
                 strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_this_Text")
                 If Not IsNothing(strTemp) Then ff.Text = strTemp
                 For Each ctrX As Control In ff.Controls

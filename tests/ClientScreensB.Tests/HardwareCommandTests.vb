@@ -62,8 +62,8 @@ Public Class HardwareCommandTests
     ''' tab or item shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", "lblSerialPort", "Door
     ''' item lock", "QR help", a card's number, a Macedonian word), no grid column its name for a header, no button (on
     ''' any tab) a caption that Mono draws blank or cut at its size, no control held to a tab page's bottom or right edge
-    ''' outside its page (the Gen2 setup's Update firmware button), and the T&amp;A report's buttons in their flow panel
-    ''' show their resource texts.
+    ''' outside its page (the Gen2 setup's Update firmware button), no list its items in its background colour (the
+    ''' Scenarios screen's), and the T&amp;A report's buttons in their flow panel show their resource texts.
     ''' </summary>
     <Fact>
     Public Sub Screens_ShowNoControlNames()
@@ -103,6 +103,8 @@ Public Class HardwareCommandTests
                     ' and no control held to the page's bottom or right edge lies outside the page
                     listBare.AddRange(tp.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso (c.Anchor And (AnchorStyles.Bottom Or AnchorStyles.Right)) <> 0 AndAlso Not tp.ClientRectangle.Contains(c.Bounds)).Select(Function(c) frm.Name & "." & c.Name & " outside " & tp.Name & " " & c.Bounds.ToString))
                 Next
+                ' no list writes its items in its own background colour (under Mono the Scenarios screen's took their panels' white)
+                listBare.AddRange(fnAll(frm).OfType(Of ListBox).Where(Function(lb) lb.ForeColor.ToArgb = lb.BackColor.ToArgb).Select(Function(lb) frm.Name & "." & lb.Name & " text " & lb.ForeColor.Name))
                 listBare.AddRange(fnAll(frm).OfType(Of DataGridView).SelectMany(Function(dgv) dgv.Columns.Cast(Of DataGridViewColumn)).Where(Function(col) col.Visible AndAlso col.HeaderText = col.Name AndAlso col.Name Like "*[a-z][A-Z]*").Select(Function(col) frm.Name & "." & col.Name))
             Finally
                 frm.Close()
