@@ -30,18 +30,7 @@ Partial Public Class frmKomunikacija
                             it.btnDelete.Enabled = it.btnNew.Enabled
                         Next
 
-                        If CBool(drResult("Enabled")) = True Then
-                            ' The list is split on commas and matched element by element, so login
-                            ' 12 does not match "112". An entry with a space, such as " 12", does
-                            ' not match either.
-                            If Split(drResult("TriggerOperators").ToString, ",").Contains(gintLogin.ToString) = True Then
-                                Dim tsmiScenario As New ToolStripMenuItem With {.Name = "Scenario" + drResult("RedBr").ToString, .Image = ilIkoni.Images.Item("Scenario"), .Text = drResult("Name").ToString, .Tag = drResult("RedBr").ToString}
-                                AddHandler tsmiScenario.MouseDown, AddressOf frmMain.tsmiRunScenario_MouseDown
-                                AddHandler tsmiScenario.MouseMove, AddressOf frmMain.tsmiRunScenario_MouseMove
-                                AddHandler tsmiScenario.MouseUp, AddressOf frmMain.tsmiRunScenario_MouseUp
-                                frmMain.tsmiRunScenarios.DropDownItems.Add(tsmiScenario)
-                            End If
-                        End If
+                        subAddScenarioMenuItem(drResult)
 
                     End If
                     ' This runs even when the row could not be read.
@@ -88,10 +77,7 @@ Partial Public Class frmKomunikacija
                                     ' The Enabled check below can run in the same edit. The
                                     ' ContainsKey guards keep the menu from getting the same key
                                     ' twice.
-                                    If tsmiRunScenarios.DropDownItems.ContainsKey(strIndex) = False Then
-                                        Dim tsmi As New ToolStripMenuItem With {.Text = drSelected("Name").ToString, .Tag = drSelected("RedBr").ToString, .Name = strIndex}
-                                        tsmiRunScenarios.DropDownItems.Add(tsmi)
-                                    End If
+                                    subAddScenarioMenuItem(drSelected)
                                 Else
                                     If tsmiRunScenarios.DropDownItems.ContainsKey(strIndex) = True Then
                                         tsmiRunScenarios.DropDownItems.RemoveByKey(strIndex)
@@ -101,8 +87,7 @@ Partial Public Class frmKomunikacija
 
                             If IsDBNull(drEditedClient("Enabled")) = False Then
                                 If tsmiRunScenarios.DropDownItems.ContainsKey(strIndex) = False AndAlso CBool(drSelected("Enabled")) = True Then
-                                    Dim tsmi As New ToolStripMenuItem With {.Text = drSelected("Name").ToString, .Tag = drSelected("RedBr").ToString, .Name = strIndex}
-                                    tsmiRunScenarios.DropDownItems.Add(tsmi)
+                                    subAddScenarioMenuItem(drSelected)
                                 ElseIf tsmiRunScenarios.DropDownItems.ContainsKey(strIndex) = True AndAlso CBool(drSelected("Enabled")) = False Then
                                     tsmiRunScenarios.DropDownItems.RemoveByKey(strIndex)
                                 End If
@@ -271,6 +256,28 @@ Partial Public Class frmKomunikacija
             subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images.Item("Exception")), 0)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Puts a scenario in the main menu's "Run scenarios" when it is enabled, its TriggerOperators
+    ''' list this login and the menu does not hold it yet: for the add and edit messages and for the
+    ''' tables of the login (frmMain.subDisplayClient). A click on the item asks, then has the server
+    ''' run the scenario; a drag puts it on a toolbar.
+    ''' </summary>
+    Friend Sub subAddScenarioMenuItem(ByVal drResult As DataRow)
+        Try
+            ' The list is split on commas and matched element by element, so login
+            ' 12 does not match "112". An entry with a space, such as " 12", does
+            ' not match either.
+            If CBool(drResult("Enabled")) = False OrElse Split(drResult("TriggerOperators").ToString, ",").Contains(gintLogin.ToString) = False OrElse frmMain.tsmiRunScenarios.DropDownItems.ContainsKey("Scenario" + drResult("RedBr").ToString) Then Exit Sub
+            Dim tsmiScenario As New ToolStripMenuItem With {.Name = "Scenario" + drResult("RedBr").ToString, .Image = ilIkoni.Images.Item("Scenario"), .Text = drResult("Name").ToString, .Tag = drResult("RedBr").ToString}
+            AddHandler tsmiScenario.MouseDown, AddressOf frmMain.tsmiRunScenario_MouseDown
+            AddHandler tsmiScenario.MouseMove, AddressOf frmMain.tsmiRunScenario_MouseMove
+            AddHandler tsmiScenario.MouseUp, AddressOf frmMain.tsmiRunScenario_MouseUp
+            frmMain.tsmiRunScenarios.DropDownItems.Add(tsmiScenario)
+        Catch ex As Exception
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, Nothing, 0)
+        End Try
     End Sub
 
     ''' <summary>

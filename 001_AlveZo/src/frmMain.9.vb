@@ -100,6 +100,11 @@ Partial Public Class frmMain
             ' Nodes(0) is the AccessLevel node, since it was added first.
             tvUsers.Nodes(0).Expand()
             subReadOperators()
+            ' "Run scenarios" holds the enabled scenarios that list this login (gintLogin, set just above).
+            tsmiRunScenarios.DropDownItems.Clear()
+            For Each drScenario As DataRow In gdtScenarios.Rows
+                frmKomunikacija.subAddScenarioMenuItem(drScenario)
+            Next
             subReadPortals()
 
             subReadControllerTypes(gstrControllersName)

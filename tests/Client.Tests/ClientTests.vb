@@ -460,6 +460,62 @@ Public Class ClientTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' C18 "Run scenarios" (main menu) against the real server: a scenario another client saved while this one
+    ''' was away, enabled and listing the operator among its TriggerOperators, is in the menu at the next login,
+    ''' and a click on it (Yes) has the server run it (56004); disabled and enabled again by the other client's
+    ''' edits (which a licensed client takes: Free drops scenario messages), the item the edit puts back runs it too.
+    ''' </summary>
+    <Fact>
+    Public Sub RunScenarios_SavedScenarioInMenuAtLoginRuns()
+        subLoggedIn(Sub(frm, srv)
+                Dim strLogin As String = gintLogin.ToString
+                frm.tsmiDisconnect.PerformClick()
+                Assert.True(fnWait(Function() gdtUsers Is Nothing AndAlso frm.tsmiConnectToServer.Enabled, 20), fnDiag())
+                Using cl As New ServerClient
+                    Assert.Equal(10, cl.Login("WebServer", "webserver")(1))
+                    Dim dt As DataTable = cl.GetTable(28)
+                    ' 56/1 new and 56/2 edit: the row's length (two bytes), then the row; an edit row holds what changes
+                    Dim subSend As Action(Of Byte, DataRow) = Sub(bytAction, row)
+                                                                  Dim arrRow() As Byte = fnSerializeAndCompressDATAROW(row)
+                                                                  cl.Send(New List(Of Byte) From {56, bytAction, CByte(arrRow.Length And &HFF), CByte(arrRow.Length >> 8)}.Concat(arrRow).ToList)
+                                                              End Sub
+                    Dim rowNew As DataRow = dt.NewRow
+                    For Each kol As DataColumn In dt.Columns
+                        rowNew(kol) = If(kol.DataType Is GetType(String), CObj("0"), 0)
+                    Next
+                    rowNew("Name") = "Door alarm" : rowNew("Enabled") = True : rowNew("TriggerOperators") = "99," & strLogin
+                    subSend(1, rowNew)
+                    Assert.NotNull(cl.ReceiveEvent(56, 1))
+
+                    Assert.True(fnConnectFromMenu(frm), fnDiag())
+                    Dim fnItem As Func(Of ToolStripItem) = Function() frm.tsmiRunScenarios.DropDownItems.Cast(Of ToolStripItem).SingleOrDefault
+                    ' a left click on the item through its menu's mouse handling (the menu shown alone: the main window is not shown here)
+                    Dim subRun As Action(Of Integer) = Sub(intRuns)
+                                                           Assert.Equal("Door alarm", fnItem()?.Text)
+                                                           frm.tsmiRunScenarios.DropDown.Show(Point.Empty)
+                                                           For Each strOn In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                                                               GetType(Control).GetMethod(strOn, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.tsmiRunScenarios.DropDown, {New MouseEventArgs(If(strOn = "OnMouseMove", MouseButtons.None, MouseButtons.Left), 1, fnItem().Bounds.X + 5, fnItem().Bounds.Y + 5, 0)})
+                                                           Next
+                                                           Assert.True(fnWait(Function() srv.Query(srv.MonthFile, "SELECT COUNT(*) FROM SystemEvents WHERE Event = 56004").Single = intRuns.ToString, 20), fnDiag())
+                                                       End Sub
+                    subRun(1)
+                    MELNEZOLicense = LicenseTypes.Full
+                    Try
+                        For Each blnEnabled In {False, True}
+                            Dim rowEdit As DataRow = dt.NewRow
+                            rowEdit("RedBr") = gdtScenarios.Rows(0)("RedBr") : rowEdit("Enabled") = blnEnabled
+                            subSend(2, rowEdit)
+                            Assert.True(fnWait(Function() (fnItem() IsNot Nothing) = blnEnabled, 20), fnDiag())
+                        Next
+                    Finally
+                        MELNEZOLicense = LicenseTypes.Free
+                    End Try
+                    subRun(2)
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>The operator picks the server from Connect To (auto logon as Admin); True once the trees are built from its tables.</summary>
     Private Shared Function fnConnectFromMenu(ByVal frm As frmMain) As Boolean
         gdtServersFile.Clear()
