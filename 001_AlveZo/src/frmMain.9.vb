@@ -100,11 +100,14 @@ Partial Public Class frmMain
             ' Nodes(0) is the AccessLevel node, since it was added first.
             tvUsers.Nodes(0).Expand()
             subReadOperators()
-            ' "Run scenarios" holds the enabled scenarios that list this login (gintLogin, set just above).
+            ' "Run scenarios" holds the enabled scenarios that list this login (gintLogin, set just above),
+            ' under the licence that takes the server's scenario messages (frmKomunikacija.3, type 56).
             tsmiRunScenarios.DropDownItems.Clear()
-            For Each drScenario As DataRow In gdtScenarios.Rows
-                frmKomunikacija.subAddScenarioMenuItem(drScenario)
-            Next
+            If MELNEZOLicense <> LicenseTypes.AccessControl Then
+                For Each drScenario As DataRow In gdtScenarios.Rows
+                    frmKomunikacija.subAddScenarioMenuItem(drScenario)
+                Next
+            End If
             subReadPortals()
 
             subReadControllerTypes(gstrControllersName)

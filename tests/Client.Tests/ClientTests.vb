@@ -464,7 +464,7 @@ Public Class ClientTests
     ''' C18 "Run scenarios" (main menu) against the real server: a scenario another client saved while this one
     ''' was away, enabled and listing the operator among its TriggerOperators, is in the menu at the next login,
     ''' and a click on it (Yes) has the server run it (56004); disabled and enabled again by the other client's
-    ''' edits (which a licensed client takes: Free drops scenario messages), the item the edit puts back runs it too.
+    ''' edits, the item the edit puts back runs it too; under Free, which takes no scenario messages, the menu stays empty.
     ''' </summary>
     <Fact>
     Public Sub RunScenarios_SavedScenarioInMenuAtLoginRuns()
@@ -499,19 +499,22 @@ Public Class ClientTests
                                                            Next
                                                            Assert.True(fnWait(Function() srv.Query(srv.MonthFile, "SELECT COUNT(*) FROM SystemEvents WHERE Event = 56004").Single = intRuns.ToString, 20), fnDiag())
                                                        End Sub
-                    subRun(1)
-                    MELNEZOLicense = LicenseTypes.Full
+                    ' Free (the access control licence) takes no scenarios; a key's licence shows them at the login's display
+                    Assert.Null(fnItem())
+                    HID_Rockey = 1
                     Try
+                        frm.subDisplayClient()
+                        subRun(1)
                         For Each blnEnabled In {False, True}
                             Dim rowEdit As DataRow = dt.NewRow
                             rowEdit("RedBr") = gdtScenarios.Rows(0)("RedBr") : rowEdit("Enabled") = blnEnabled
                             subSend(2, rowEdit)
                             Assert.True(fnWait(Function() (fnItem() IsNot Nothing) = blnEnabled, 20), fnDiag())
                         Next
+                        subRun(2)
                     Finally
-                        MELNEZOLicense = LicenseTypes.Free
+                        HID_Rockey = 0 : DefineLicense()
                     End Try
-                    subRun(2)
                 End Using
             End Sub)
     End Sub

@@ -510,7 +510,8 @@ Public Class ScreenJobTests
     ''' <summary>D12: QR settings stored, the screen opened from the Settings menu as the settings right shows it.</summary>
     <Fact>
     Public Sub QRSettings_Saved()
-        gblnLoginDozvoli(11) = True
+        ' Admin's rights, every one, as the login gives them (the tree's Delete items follow them too)
+        For i = 0 To gblnLoginDozvoli.Length - 1 : gblnLoginDozvoli(i) = True : Next
         Main.subEnableMenu()
         Assert.True(Main.TsmiQRCode.Available)
         Main.TsmiQRCode.PerformClick()
