@@ -200,9 +200,8 @@ Public Class ReportJobTests
     <Fact>
     Public Sub TAShortReport_CodeCaptions()
         Dim strText = TAReport(Function(frm) frm.btnShort)
-        Dim strHeader = strText.Split(ChrW(10)).Select(Function(l) l.TrimEnd()).Single(Function(l) l.StartsWith(AlveZo.My.Resources.repUser & " "))
         Dim listKodovi = Enumerable.Range(1, 13).Concat(Enumerable.Range(2001, 4)).Select(Function(i) AlveZo.My.Resources.ResourceManager.GetString("TAWorked" & i))
-        Assert.Equal({AlveZo.My.Resources.repUser, AlveZo.My.Resources.repDay}.Concat(listKodovi), Text.RegularExpressions.Regex.Split(strHeader, " {2,}"))
+        Assert.Equal({AlveZo.My.Resources.repUser, AlveZo.My.Resources.repDay}.Concat(listKodovi), Heads(strText))
     End Sub
 
     ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>
