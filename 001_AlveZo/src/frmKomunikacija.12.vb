@@ -33,8 +33,9 @@ Partial Public Class frmKomunikacija
 
                         If Not IsNothing(drUserServer) Then
 
-                            ' The IDs are captured before the change check. The values read after
-                            ' it are compared against these to keep the ID search list current.
+                            ' The name and IDs are captured before the change check. The values read
+                            ' after it are compared against these to keep the search lists current.
+                            Dim strName As String = drUserServer("Name").ToString
                             Dim strID As String = drUserServer("ID").ToString
                             Dim strID1 As String = drUserServer("ID1").ToString
                             Dim strID2 As String = drUserServer("ID2").ToString
@@ -68,6 +69,11 @@ Partial Public Class frmKomunikacija
                                     Dim strID1_Server As String = drUserServer("ID1").ToString
                                     Dim strID2_Server As String = drUserServer("ID2").ToString
                                     Dim strID3_Server As String = drUserServer("ID3").ToString
+
+                                    If drUserServer("Name").ToString <> strName Then
+                                        frm.cboxSearch.Items.Remove(strName)
+                                        frm.cboxSearch.Items.Add(drUserServer("Name").ToString)
+                                    End If
 
                                     ' "0" means no ID, so it is never added. Removing a value that
                                     ' isn't in the list does nothing.

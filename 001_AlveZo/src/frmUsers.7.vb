@@ -463,7 +463,7 @@ Partial Public Class frmUsers
     Private Sub Detail3_Leave(sender As Object, e As EventArgs) Handles Detail3.Leave
         ' The work e-mail: an address that is not one is pointed out.
         If Detail3.TextLength > 0 AndAlso Not fnEmailAddressCheck(Detail3.Text) Then
-            Dim frmNotif As New frmNotification(0, My.Resources.frmUsers_lblWorkemail_Text, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(0, My.Resources.EmailDetailWrong, 3, True, Nothing)
             frmNotif.Show()
         End If
     End Sub

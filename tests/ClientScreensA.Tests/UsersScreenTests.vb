@@ -77,7 +77,7 @@ Public Class UsersScreenTests
 
     ''' <summary>
     ''' A user added (115/1), edited (115/2: only what changed) and deleted (115/3 after the
-    ''' question): the server stores each, and its answers update the list and gdtUsers.
+    ''' question): the server stores each, and its answers update the list, the find list and gdtUsers.
     ''' </summary>
     <Fact>
     Public Sub Users_AddEditDelete()
@@ -100,6 +100,8 @@ Public Class UsersScreenTests
             frm.btnChange.PerformClick()
             Assert.True(ScreensAFixture.fnWait(Function() fnRowNamed("Ana Changed") IsNot Nothing, 20), fx.fnDiag())
             Assert.Equal(1L, CLng(fx.fnStored("SELECT COUNT(*) FROM Users WHERE Name = 'Ana Changed' AND ID = 1234567")))
+            Assert.Contains("Ana Changed", frm.cboxSearch.Items.Cast(Of String))
+            Assert.DoesNotContain("Ana Test", frm.cboxSearch.Items.Cast(Of String))
 
             subSelect(frm, "Ana Changed")
             frm.btnDelete.PerformClick()
@@ -351,6 +353,20 @@ Public Class UsersScreenTests
             frm.btnCancel.PerformClick()
         Finally
             lst.Stop()
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Leaving a work e-mail that is no address gives the notice that says it is wrong.</summary>
+    <Fact>
+    Public Sub Users_WorkEmailWrongNoticed()
+        Dim frm As frmUsers = fnOpenUsers(0)
+        Try
+            Dim intBefore As Integer = fx.listNotices.Count
+            frm.Detail3.Text = "no address"
+            frm.GetType.GetMethod("Detail3_Leave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.Detail3, EventArgs.Empty})
+            Assert.True(ScreensAFixture.fnWait(Function() fx.listNotices.Skip(intBefore).Any(Function(n) n.Contains(AlveZo.My.Resources.EmailDetailWrong)), 10), fx.fnDiag())
+        Finally
             frm.Close()
         End Try
     End Sub
