@@ -36,6 +36,7 @@ Partial Public Class frmKomunikacija
                         Call subWriteSistemEvent(drSite("RedBr"), 50001, glistClients(intClientNowLoop).Operrator, drSite("Name").ToString, glistClients(intClientNowLoop).OperatorName)
 
                         If Not IsNothing(drSite) Then
+                            drSite("FireState") = Site_FireState.FireStateUnknown
                             With glistMessageForClient
                                 .Clear()
                                 .Add(50)

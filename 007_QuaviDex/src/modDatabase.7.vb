@@ -75,8 +75,8 @@ Partial Module modDatabase
 
             ' Duplicate RedBr values make this throw, which ends in the Catch and returns False.
             gdtSites.PrimaryKey = New DataColumn() {gdtSites.Columns("RedBr")}
-            ' FireState is not in the SELECT or any adapter command, so it is never saved. Rows
-            ' added later hold DBNull until they are set.
+            ' FireState is not in the SELECT or any adapter command, so it is never saved. A site
+            ' added later gets FireStateUnknown in fnSiteAdd.
             gdtSites.Columns.Add("FireState", Type.GetType("System.Byte"))
             With gdtSites
                 For Each row As DataRow In .Rows

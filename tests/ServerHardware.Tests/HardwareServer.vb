@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Mono.Data.Sqlite
+Imports QuaviDex
 
 ''' <summary>
 ''' The server ("MELNEZO Server.exe" from out/) in a copy of the install folder whose NSistem holds
@@ -146,6 +147,13 @@ Public Class HardwareServer
             intOdLinija = listLinii.Count
         End SyncLock
         Client.Send(lista)
+    End Sub
+
+    ''' <summary>Sends a client command that carries a row, as the client does: two length bytes, then the serialized row.</summary>
+    Public Sub SendRow(ByVal bytObject As Byte, ByVal bytKomanda As Byte, ByVal row As DataRow)
+        Dim arr = fnSerializeAndCompressDATAROW(row)
+        Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray
+        Send(bytObject, bytKomanda, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
     End Sub
 
     ''' <summary>The next event frame from the server that fits (others are skipped); Nothing after the time.</summary>
