@@ -85,6 +85,7 @@ Public Class DeskReaderGen2
         ' A Form must stop being top-level before it can be added to a panel's controls.
         childForm.TopLevel = False
         childForm.Dock = DockStyle.Fill
+        subLabelsOpaqueText(childForm)
 
         Me.PanelMain.Controls.Add(childForm)
         Me.PanelMain.Tag = childForm.Name

@@ -18,7 +18,7 @@ Public Class SmtpEmailSender
             MySMTP.Credentials = New NetworkCredential(arrSettings(0), String.Join(" ", arrSettings, 1, intLast - 3))
             MySMTP.EnableSsl = CBool(arrSettings(intLast))
             ' The plain text body goes with the HTML view (Mono's SmtpClient sends a lone view without its image).
-            Dim viewHtml As AlternateView = AlternateView.CreateAlternateViewFromString(WebUtility.HtmlEncode(strBody1).Replace(vbCrLf, "<br>") & "<br><img src=""cid:QR""><br>" & WebUtility.HtmlEncode(strBody2).Replace(vbCrLf, "<br>"), Nothing, "text/html")
+            Dim viewHtml As AlternateView = AlternateView.CreateAlternateViewFromString(WebUtility.HtmlEncode(strBody1).Replace(vbCrLf, vbLf).Replace(vbLf, "<br>") & "<br><img src=""cid:QR""><br>" & WebUtility.HtmlEncode(strBody2).Replace(vbCrLf, vbLf).Replace(vbLf, "<br>"), Nothing, "text/html")
             viewHtml.LinkedResources.Add(New LinkedResource(New IO.MemoryStream(arrPng), "image/png") With {.ContentId = "QR"})
             MyMailMessage.AlternateViews.Add(viewHtml)
             MySMTP.Send(MyMailMessage)

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Helpers for controls: double buffering of a control that does not expose it, list boxes' text
-''' colour under Mono, and the item (name shown, RedBr kept) of the scenario lists.
+''' Helpers for controls: double buffering of a control that does not expose it, list boxes' and
+''' labels' text colour under Mono, and the item (name shown, RedBr kept) of the scenario lists.
 ''' </summary>
 Module modControls
 
@@ -26,6 +26,18 @@ Module modControls
         For Each ctrX As Control In ctrl.Controls
             If TypeOf ctrX Is ListBox AndAlso ctrX.ForeColor = ctrl.ForeColor Then ctrX.ForeColor = SystemColors.WindowText
             subListBoxesWindowText(ctrX)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Every label under ctrl whose fore colour is transparent shows it opaque, as .NET paints it (white
+    ''' for Color.Transparent): Mono paints no text at all, so the PROX USB XS pages' labels on their blue
+    ''' were not to be seen.
+    ''' </summary>
+    Friend Sub subLabelsOpaqueText(ByVal ctrl As Control)
+        For Each ctrX As Control In ctrl.Controls
+            If TypeOf ctrX Is Label AndAlso ctrX.ForeColor.A = 0 Then ctrX.ForeColor = Color.FromArgb(255, ctrX.ForeColor)
+            subLabelsOpaqueText(ctrX)
         Next
     End Sub
 

@@ -308,7 +308,7 @@ Public Class UsersScreenTests
     Public Sub Users_QRMailSent()
         Dim lst As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         lst.Start()
-        For Each kv In {"mail_Address|gate@test.local", "mail_SMTP_Server|127.0.0.1", "mail_SMTP_Port|" & CType(lst.LocalEndpoint, Net.IPEndPoint).Port, "QRSize|348", "QRMailSubject|Your pass", "QRMailBody1|Show this at the gate", "QRMailBody2|Reception"}
+        For Each kv In {"mail_Address|gate@test.local", "mail_SMTP_Server|127.0.0.1", "mail_SMTP_Port|" & CType(lst.LocalEndpoint, Net.IPEndPoint).Port, "QRSize|348", "QRMailSubject|Your pass", "QRMailBody1|Show this" & vbLf & "at the gate", "QRMailBody2|Reception"}
             gdtSistem.Select("Parameter = '" & kv.Split("|"c)(0) & "'").First()("Value1") = kv.Split("|"c)(1)
         Next
         Dim tskMail As Task(Of String) = fnSmtpListener(lst)
@@ -332,7 +332,9 @@ Public Class UsersScreenTests
             Dim arrLines() As String = tskMail.Result.Split({vbCrLf}, StringSplitOptions.None)
             Assert.Contains("RCPT TO:<qr@test.local>", arrLines)
             Assert.Contains("Subject: Your pass", arrLines)
-            Assert.True(arrLines.Contains("Show this at the gate") AndAlso arrLines.Contains("Reception"), tskMail.Result)
+            Assert.True(arrLines.Contains("Show this") AndAlso arrLines.Contains("at the gate") AndAlso arrLines.Contains("Reception"), tskMail.Result)
+            ' body 1's line end (LF, as Mono's text boxes give) breaks its line in the HTML part too (quoted-printable: = is =3D)
+            Assert.Contains("Show this<br>at the gate<br><img src=3D""cid:QR""><br>Reception", arrLines)
             Dim intPng As Integer = Array.FindIndex(arrLines, Function(l) l.ToLower.StartsWith("content-type: image/png"))
             Dim arrPng() As Byte = Convert.FromBase64String(String.Concat(arrLines.Skip(Array.IndexOf(arrLines, "", intPng) + 1).TakeWhile(Function(l) Not l.StartsWith("--"))))
             Assert.Equal(New Size(348, 348), Image.FromStream(New IO.MemoryStream(arrPng)).Size)

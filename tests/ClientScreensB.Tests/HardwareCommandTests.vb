@@ -123,6 +123,22 @@ Public Class HardwareCommandTests
     End Function
 
     ''' <summary>
+    ''' C18 the PROX USB XS window opens on its Basic page (no reader answers on its port here; the message is
+    ''' closed): no label on it has a transparent fore colour, which .NET paints white and Mono not at all.
+    ''' </summary>
+    <Fact>
+    Public Sub DeskReaderGen2_BasicPageShowsItsLabels()
+        Dim frmD As New DeskReaderGen2(New frmUsers(0, Nothing, Nothing) With {.PROXUSBXS_COMPORT = "/dev/ttyNone"})
+        frmD.Show()
+        Try
+            Dim frmPage As ReaderConfiguration = frmD.PanelMain.Controls.OfType(Of ReaderConfiguration).Single
+            Assert.Empty(frmPage.Controls.OfType(Of Label).Where(Function(lbl) lbl.ForeColor.A = 0).Select(Function(lbl) lbl.Name))
+        Finally
+            frmD.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Door open/lock/unlock and output activate/enable/disable/on/off from the tree's menus
     ''' (3/12-14, 6/15-17, 6/102-103): the controller gets each command for door/output 1.
     ''' </summary>

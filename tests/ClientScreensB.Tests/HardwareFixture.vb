@@ -7,7 +7,7 @@ Imports AlveZo
 ''' The real server (ServerProcess: out/ in a temporary install copy with blank databases), and this
 ''' process's client logged in to it as Admin (server list entry with auto logon, from the main
 ''' window's server menu), and the controller stand-in (Controllers.exe) that serves the portals the
-''' tests add. Notices are answered Yes/OK by a timer and kept.
+''' tests add. Notices are answered Yes/OK by a timer and kept, message boxes closed.
 ''' </summary>
 Public Class HardwareFixture
     Implements IDisposable
@@ -57,6 +57,9 @@ Public Class HardwareFixture
                                        For Each frm In Application.OpenForms.OfType(Of frmNotification).ToList
                                            listNotices.Add(String.Join(" ", frm.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).Select(Function(c) c.Text)))
                                            If frm.btnYes.Visible Then frm.btnYes.PerformClick() Else frm.btnOK.PerformClick()
+                                       Next
+                                       For Each frm In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
+                                           frm.Close()
                                        Next
                                    End Sub
         tmrAnswer.Start()
