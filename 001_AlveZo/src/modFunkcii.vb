@@ -129,7 +129,6 @@ Module modFunkcii
             Case 0 'KONTROLA OD TIP FORMA
                 Dim ff As Form = obj
                 subListBoxesWindowText(ff)
-                subLabelsOpaqueText(ff)
                 strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_this_Text")
                 If Not IsNothing(strTemp) Then ff.Text = strTemp
                 For Each ctrX As Control In ff.Controls
