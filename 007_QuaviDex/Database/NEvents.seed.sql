@@ -262,7 +262,7 @@ INSERT INTO Events (Event, L1) VALUES (10003, 'Server computer went to sleep');
 INSERT INTO Events (Event, L1) VALUES (10102, 'Time set on all controllers');
 INSERT INTO Events (Event, L1) VALUES (10201, 'Hardware communication started');
 INSERT INTO Events (Event, L1) VALUES (10202, 'Hardware communication stopped');
-INSERT INTO Events (Event, L1) VALUES (10301, 'New monthly events file created');
+INSERT INTO Events (Event, L1) VALUES (10301, 'Events deleted before');
 INSERT INTO Events (Event, L1) VALUES (11002, 'Mail settings changed');
 INSERT INTO Events (Event, L1) VALUES (12002, 'System parameters changed');
 INSERT INTO Events (Event, L1) VALUES (13002, 'Printers changed');

@@ -43,6 +43,7 @@ Public Class ReportJobTests
         If strKanal IsNot Nothing Then Deliver(strKanal)
         Dim frmR As frmReport = Application.OpenForms.OfType(Of frmReport).Single
         Dim strText As String = frmR.crvReport.Controls(0).Text
+        Dim strNaslov As String = gstrReportTitle.Split({vbCr, vbLf}, StringSplitOptions.None)(0).TrimEnd
         If strExport IsNot Nothing Then
             Dim tmr As Timer = fnAnswerSave(strExport, 4)
             frmR.crvReport.Controls.OfType(Of ToolStrip).Single.Items(0).PerformClick()
@@ -55,6 +56,8 @@ Public Class ReportJobTests
         End If
         frmR.Close()
         frm.Close()
+        ' the report opens with the title the code gives it, no layout's own title before it
+        Assert.Equal(strNaslov, strText.Split(ChrW(10))(0).TrimEnd)
         Return strText
     End Function
 
@@ -117,11 +120,15 @@ Public Class ReportJobTests
         Return strText.Split(ChrW(10)).Count(Function(l) l.TrimEnd() = strTitle)
     End Function
 
-    ''' <summary>C22 system: the system events of the last month (the server's start, this login) to the viewer, titled once, each column headed by the client's caption.</summary>
+    ''' <summary>C22 system: the system events of the last month (the server's start, this login, a purge of old months: 10301) to the viewer, titled once, each column headed by the client's caption; the purge named in report and event filter as the deletion it is.</summary>
     <Fact>
     Public Sub SystemReport_Viewer()
+        s.Server.Query(s.Server.MonthFile, "INSERT INTO SystemEvents (Vreme, Event, Detail1, OperatorName) VALUES (?, 10301, 'February 2024', 'Admin')", {Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss")})
         Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
-        Dim strText = Report(frm, frm.btnShow)
+        Dim strFilter As String = Nothing
+        Dim strText = Report(frm, frm.btnShow, Sub() strFilter = frm.dgvEvents.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = "10301").Cells(0).Value.ToString)
+        Assert.Equal(AlveZo.My.Resources.EventsDeleted, strFilter)
+        Assert.Matches(AlveZo.My.Resources.EventsDeleted & " +0 +February 2024", strText)
         Assert.Equal(1, TitleLines(strText, AlveZo.My.Resources.SystemEvents))
         Assert.Matches("Operator logged in .* Admin", strText)
         Assert.Equal({AlveZo.My.Resources.repTime, AlveZo.My.Resources.repEvent, AlveZo.My.Resources.repItem, AlveZo.My.Resources.repDetailOne, AlveZo.My.Resources.repOperator}, Heads(strText))
@@ -211,7 +218,7 @@ Public Class ReportJobTests
         Assert.Contains(AlveZo.My.Resources.frmTAReport_rb2_Text & " : Total = " & Today.Day & " |", strText)
     End Sub
 
-    ''' <summary>C22 ID: the users' IDs with access level, made in the client, titled once, the user's fields under the users screen's captions.</summary>
+    ''' <summary>C22 ID: the users' IDs with access level, made in the client, titled once, the user's fields under the users screen's captions; the authorisations report of the same screen titled once.</summary>
     <Fact>
     Public Sub IDReport_Viewer()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "AccessLevel", 1)
@@ -221,6 +228,8 @@ Public Class ReportJobTests
         Assert.Equal(1, TitleLines(strText, AlveZo.My.Resources.titleKeys))
         Assert.Equal({AlveZo.My.Resources.repName, AlveZo.My.Resources.repID, AlveZo.My.Resources.repAccessLevel, AlveZo.My.Resources.frmUsers_lblEmployeeID_Text, AlveZo.My.Resources.repWorkgroup,
                       AlveZo.My.Resources.frmUsers_lblID1_Text, AlveZo.My.Resources.frmUsers_lblID2_Text, AlveZo.My.Resources.frmUsers_lblID3_Text, AlveZo.My.Resources.repDepartment}, Heads(strText))
+        frm = New frmIDReports
+        Assert.Equal(1, TitleLines(Report(frm, frm.btnAuthorisations, strKanal:=Nothing), AlveZo.My.Resources.frmIDReports_btnAuthorisations_Text))
     End Sub
 
     ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; shown in the viewer and printed from it (the CUPS PDF queue writes it to ~/PDF).</summary>

@@ -25,6 +25,8 @@ Public Class ScreenJobTests
     Public Sub Scenario_SavedThenDeleted()
         Dim frm As New frmScenarios
         frm.Show()
+        ' the box that enables the scenario, not a GAPB group
+        Assert.Equal("Enable", frm.checkEnable.Text)
         frm.btnNew.PerformClick()
         frm.txtName.Text = "Fire exit"
         frm.comboEvent.SelectedItem = frm.comboEvent.Items.Cast(Of modControls.CheckListItem).First(Function(i) i.RedBr = 52)

@@ -119,6 +119,10 @@ Public Class ServerReportsTests
         Using cl As New ServerClient
             Assert.Equal(10, cl.Login("Admin", "admin")(1))
             Dim strIme = "SystemLog_" & Now.AddDays(-1).ToString("dd.MM.yyyy") & "_" & Now.AddDays(-1).ToString("dd.MM.yyyy")
+            ' yesterday's purge of the months before February 2024 (10301) in the log
+            Dim strMesec = Now.AddDays(-1).ToString("yyyy MM")
+            If Not File.Exists(srv.Db(strMesec)) Then File.Copy(srv.Db("Nastani"), srv.Db(strMesec))
+            srv.ExecWith(strMesec, "INSERT INTO SystemEvents (Vreme, Event, Detail1, OperatorName) VALUES (?, 10301, 'February 2024', 'Admin')", Now.AddDays(-1).ToString("yyyy-MM-dd 12:00:00"))
             cl.Send(Framed(223, 58, 2))
             Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", strIme & ".csv")
             Dim dateKraj = Now.AddSeconds(20)
@@ -130,6 +134,7 @@ Public Class ServerReportsTests
             Dim arrRedovi = File.ReadAllLines(strSaved)
             Assert.Single(arrRedovi, "System events")
             Assert.Contains("Time,Event,Item,Detail,Operator", arrRedovi)
+            Assert.Contains(arrRedovi, Function(l) l.Contains(",Events deleted before,0,February 2024,"))
 
             cl.Send(Framed(223, 58, 1))
             Dim strMail = srv.Mail.WaitForMessage("Subject: " & strIme, 30)
