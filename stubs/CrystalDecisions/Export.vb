@@ -85,7 +85,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Friend Function fnHtml(ByVal rep As RenderedReport) As String
             Dim sb As New StringBuilder
             For i As Integer = 0 To rep.Header.Count - 1
-                If i = 0 AndAlso rep.Title <> "" Then
+                If i = 0 AndAlso rep.Header(i) = rep.Title Then
                     sb.Append("<h2>").Append(WebUtility.HtmlEncode(rep.Header(i))).Append("</h2>")
                 Else
                     sb.Append("<p>").Append(WebUtility.HtmlEncode(rep.Header(i))).Append("</p>")

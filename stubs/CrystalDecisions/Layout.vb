@@ -117,7 +117,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 Next
                 If tbl.Count <> "" Then setCaptions.Add(tbl.Count)
             Next
-            Title = lay.Title
+            ' A layout with no title of its own is titled by what the code gives txtReportTitle.
+            Title = If(lay.Title <> "" OrElse Not dicText.ContainsKey("txtReportTitle"), lay.Title, dicText("txtReportTitle"))
             If lay.Title <> "" Then Header.Add(lay.Title)
             For Each txt As TextObject In lay.TextObjects
                 If setCaptions.Contains(txt.Name) OrElse String.IsNullOrEmpty(txt.Text) Then Continue For
