@@ -20,9 +20,7 @@ Public Class BiometricReaderTests
     Public Sub Job_BiometricReaderUpdate_FailsAndWaitsForItsRetry()
         Dim row As DataRow = srv.Client.GetTable(enumTableNames.Readers).NewRow
         row("RedBr") = 1 : row("Type") = 3 : row("Serial") = "000000000"
-        Dim arr = fnSerializeAndCompressDATAROW(row)
-        Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray   ' length, then the row
-        srv.Send(4, 2, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
+        srv.SendRow(4, 2, row)
         Dim strLog As String = Path.Combine(srv.Folder, "MELNEZO Server.log")
         Dim fnFailures = Function() If(File.Exists(strLog), File.ReadAllLines(strLog), {}).Where(Function(l) l.Contains("subExecutePendingUpdate")).ToList
         Dim dateKraj = Now.AddSeconds(90)

@@ -95,9 +95,7 @@ Public Class HardwareJobTests
         row("Name") = "Button released" : row("Enabled") = True : row("Event") = 135 : row("TriggerDevices") = "1"
         row("OutputsAction") = 15 : row("Outputs") = "1" : row("DoorsAction") = 12 : row("Doors") = "1"
         row("SendMessage") = True : row("MessageToAllOperators") = True : row("MessageText") = "Button released"
-        Dim arr = fnSerializeAndCompressDATAROW(row)
-        Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray   ' length, then the row
-        srv.Send(56, 1, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
+        srv.SendRow(56, 1, row)
         Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 56 AndAlso a(1) = 1))
         WaitForLiveEvents()
         srv.AddEvents("100101001, 0, 135, 1, 0")

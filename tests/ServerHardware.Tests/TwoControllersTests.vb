@@ -20,9 +20,7 @@ Public Class TwoControllersTests
         row.ItemArray = dt.Rows.Find(2).ItemArray
         row("RedBr") = intRedBr : row("Serial") = strSerial : row("Name") = "Controller " & strSerial : row("GlobalFire") = True
         row("TZ") = String.Join(",", Enumerable.Range(1, 24).Select(Function(i) "TZ " & i.ToString & ",00:00,23:59,255"))
-        Dim arr = fnSerializeAndCompressDATAROW(row)
-        Dim arrP = BitConverter.GetBytes(CUShort(arr.Length)).Concat(arr).ToArray   ' length, then the row
-        srv.Send(2, 1, BitConverter.ToInt32(arrP, 0), arrP.Skip(4).ToArray)
+        srv.SendRow(2, 1, row)
     End Sub
 
     <Fact>
