@@ -33,16 +33,14 @@ Public Class WebReportSqlTests
             Next
             File.WriteAllText(Path.Combine(strBin, "dbpath.txt"), strDb & vbCrLf)
 
+            ' The domain stays loaded until the run ends: Mono can abort the whole process when a domain is unloaded
+            ' while a thread-pool thread of it is still winding down.
             Dim domWeb As AppDomain = AppDomain.CreateDomain("Web report", Nothing, New AppDomainSetup With {.ApplicationBase = strBin & Path.DirectorySeparatorChar})
-            Try
-                Dim probe = CType(domWeb.CreateInstanceFromAndUnwrap(Path.Combine(strBin, "SqlServer.Tests.dll"), GetType(WebTablesProbe).FullName), WebTablesProbe)
-                Dim ds As DataSet = probe.GetDataSet()
-                Assert.True(ds.Tables.Contains("Department"), "no Department table")
-                Assert.Equal({"Office"}, ds.Tables("Department").Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
-                Assert.Contains("Admin", ds.Tables("Operators").Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
-            Finally
-                AppDomain.Unload(domWeb)
-            End Try
+            Dim probe = CType(domWeb.CreateInstanceFromAndUnwrap(Path.Combine(strBin, "SqlServer.Tests.dll"), GetType(WebTablesProbe).FullName), WebTablesProbe)
+            Dim ds As DataSet = probe.GetDataSet()
+            Assert.True(ds.Tables.Contains("Department"), "no Department table")
+            Assert.Equal({"Office"}, ds.Tables("Department").Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
+            Assert.Contains("Admin", ds.Tables("Operators").Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
         End Using
     End Sub
 

@@ -21,15 +21,13 @@ Public Class WebServerManagerTests
         File.Copy(Path.Combine(strOut, "Database", "NSistem.accdb"), Path.Combine(strBin, "Database", "NSistem.accdb"), True)
         ' Nothing left registered by an earlier run: the program starts unregistered.
         UWS.Configuration.Metabase.UnregisterApplication(New Guid("FFDD5D00-02C5-43CB-9B56-AA1B65976F88"))
+        ' The domain stays loaded until the run ends: Mono can abort the whole process when a domain is unloaded
+        ' while a thread-pool thread of it is still winding down.
         Dim domain As AppDomain = AppDomain.CreateDomain("WebServerManager", Nothing, New AppDomainSetup With {.ApplicationBase = strBin})
-        Try
-            domain.SetData("scenario", strScenario)
-            domain.DoCallBack(AddressOf Driver.subStart)
-            domain.ExecuteAssembly(Path.Combine(strBin, "WebServerManager.exe"))
-            Return CType(domain.GetData("results"), Dictionary(Of String, String))
-        Finally
-            AppDomain.Unload(domain)
-        End Try
+        domain.SetData("scenario", strScenario)
+        domain.DoCallBack(AddressOf Driver.subStart)
+        domain.ExecuteAssembly(Path.Combine(strBin, "WebServerManager.exe"))
+        Return CType(domain.GetData("results"), Dictionary(Of String, String))
     End Function
 
     Friend Shared Function fnFreePort() As Integer
