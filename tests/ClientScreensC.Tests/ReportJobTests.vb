@@ -120,10 +120,11 @@ Public Class ReportJobTests
         Return strText.Split(ChrW(10)).Count(Function(l) l.TrimEnd() = strTitle)
     End Function
 
-    ''' <summary>C22 system: the system events of the last month (the server's start, this login, a purge of old months: 10301) to the viewer, titled once, each column headed by the client's caption; the purge named in report and event filter as the deletion it is.</summary>
+    ''' <summary>C22 system: the system events of the last month (the server's start, this login, a portal connected, a purge of old months: 10301) to the viewer, titled once, each column headed by the client's caption; the purge named in report and event filter as the deletion it is.</summary>
     <Fact>
     Public Sub SystemReport_Viewer()
         s.Server.Query(s.Server.MonthFile, "INSERT INTO SystemEvents (Vreme, Event, Detail1, OperatorName) VALUES (?, 10301, 'February 2024', 'Admin')", {Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss")})
+        s.Server.Query(s.Server.MonthFile, "INSERT INTO SystemEvents (Vreme, Event, ItemRedBr, Detail1) VALUES (?, 31002, 1, 'Portal 1')", {Now.AddMinutes(-4).ToString("yyyy-MM-dd HH:mm:ss")})
         Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
         Dim strFilter As String = Nothing
         Dim strText = Report(frm, frm.btnShow, Sub() strFilter = frm.dgvEvents.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(2).Value) = "10301").Cells(0).Value.ToString)
@@ -131,6 +132,7 @@ Public Class ReportJobTests
         Assert.Matches(AlveZo.My.Resources.EventsDeleted & " +0 +February 2024", strText)
         Assert.Equal(1, TitleLines(strText, AlveZo.My.Resources.SystemEvents))
         Assert.Matches("Operator logged in .* Admin", strText)
+        Assert.Matches("Portal connected .* Portal 1", strText)
         Assert.Equal({AlveZo.My.Resources.repTime, AlveZo.My.Resources.repEvent, AlveZo.My.Resources.repItem, AlveZo.My.Resources.repDetailOne, AlveZo.My.Resources.repOperator}, Heads(strText))
     End Sub
 

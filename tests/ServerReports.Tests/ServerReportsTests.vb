@@ -123,6 +123,8 @@ Public Class ServerReportsTests
             Dim strMesec = Now.AddDays(-1).ToString("yyyy MM")
             If Not File.Exists(srv.Db(strMesec)) Then File.Copy(srv.Db("Nastani"), srv.Db(strMesec))
             srv.ExecWith(strMesec, "INSERT INTO SystemEvents (Vreme, Event, Detail1, OperatorName) VALUES (?, 10301, 'February 2024', 'Admin')", Now.AddDays(-1).ToString("yyyy-MM-dd 12:00:00"))
+            ' portal 1 connected (31002), then its polling turned on by a client (32015)
+            srv.ExecWith(strMesec, "INSERT INTO SystemEvents (Vreme, Event, ItemRedBr, Detail1) VALUES (?, 31002, 1, 'Portal 1'), (?, 32015, 1, 'Portal 1')", Now.AddDays(-1).ToString("yyyy-MM-dd 12:01:00"), Now.AddDays(-1).ToString("yyyy-MM-dd 12:02:00"))
             cl.Send(Framed(223, 58, 2))
             Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", strIme & ".csv")
             Dim dateKraj = Now.AddSeconds(20)
@@ -135,6 +137,8 @@ Public Class ServerReportsTests
             Assert.Single(arrRedovi, "System events")
             Assert.Contains("Time,Event,Item,Detail,Operator", arrRedovi)
             Assert.Contains(arrRedovi, Function(l) l.Contains(",Events deleted before,0,February 2024,"))
+            Assert.Contains(arrRedovi, Function(l) l.Contains(",Portal connected,1,Portal 1,"))
+            Assert.Contains(arrRedovi, Function(l) l.Contains(",Portal polling on,1,Portal 1,"))
 
             cl.Send(Framed(223, 58, 1))
             Dim strMail = srv.Mail.WaitForMessage("Subject: " & strIme, 30)
