@@ -209,7 +209,7 @@ Public Class AddCameraNXWitness
     Private Sub dgvCameras_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCameras.CellClick
         Try
             If e.ColumnIndex = colAddCamera.Index AndAlso e.RowIndex >= 0 Then
-                Dim strValue As String = dgvCameras.CurrentCell.Value.ToString()
+                Dim strValue As String = Convert.ToString(dgvCameras.CurrentCell.Value)
                 If strValue = My.Resources.AddCamera Then
                     dgvCameras.CurrentCell.Value = ""
                     Dim rowCamera As DataRow = gdtCameras.NewRow
