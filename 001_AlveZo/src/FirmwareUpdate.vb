@@ -75,7 +75,11 @@ Public Class FirmwareUpdate
                 Else
                     Buffer.BlockCopy(BitConverter.GetBytes(Address), 0, fwPart, 0, 4)
                 End If
-                Buffer.BlockCopy(FileContent, i, fwPart, 4, 32)
+                Dim count As Integer = Math.Min(32, FileContent.Length - i)
+                Buffer.BlockCopy(FileContent, i, fwPart, 4, count)
+                For j As Integer = 4 + count To 35
+                    fwPart(j) = &HFF
+                Next
                 lblCounter.Text = pbFirmware.Value.ToString
                 lblCounter.Refresh()
                 If ExchangeMessage(&HF1, fwPart, ComPort) Is Nothing Then
