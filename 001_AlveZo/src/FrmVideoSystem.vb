@@ -85,6 +85,7 @@ Public Class frmVideoSystem
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addingavms.html")
         Catch ex As Exception
             Dim frmNot As New frmNotification(2, ex.Message, 3, True, Nothing)
+            frmNot.Show()
         End Try
     End Sub
 
