@@ -142,6 +142,7 @@ Namespace My
                     ' The file is rewritten with the current global values.
                     Dim frmNotification As New frmNotification(0, My.Resources.IniFile_Bad, 3, False, Nothing)
                     frmNotification.Show()
+                    gdtIniFile.Rows.Clear()
                     gdtIniFile.Rows.Add({"Language", gstrLanguageNumber})
                     gdtIniFile.Rows.Add({"MaxEvents", gintDgvEventsMax.ToString})
                     gdtIniFile.Rows.Add({"MinEvents", gintDgvEventsMin.ToString})
