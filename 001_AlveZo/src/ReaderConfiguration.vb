@@ -72,6 +72,7 @@ Public Class ReaderConfiguration
         Dim SplitString2(31) As Byte
 
         System.Buffer.BlockCopy(WorkingConfiguration, 0, SplitString1, 0, 32)
+        System.Buffer.BlockCopy(WorkingConfiguration, 32, SplitString2, 0, 32)
 
         If modPROX_USB_XS.ConfigureReaderBlock(0, SplitString1, ComPort) Then
             ' Command 4 is sent only after both blocks are accepted. If either block fails, the
@@ -105,9 +106,11 @@ Public Class ReaderConfiguration
             Exit Sub
         End If
 
-        ' The reply starts with a status byte, and the configuration begins at offset 3. Only its
-        ' first 32 bytes are copied; the rest keep the defaults set on Load.
+        ' The reply starts with a status byte, and the configuration block begins at offset 3.
+        ' Blocks 0 and 1 are read, as both are written back; the rest keep the defaults set on Load.
         System.Buffer.BlockCopy(response, 3, WorkingConfiguration, 0, 32)
+        response = modPROX_USB_XS.ExchangeMessage(3, New Byte() {1}, ComPort)
+        If response IsNot Nothing AndAlso response(0) = 0 Then System.Buffer.BlockCopy(response, 3, WorkingConfiguration, 32, 32)
         LoadValues()
     End Sub
 
