@@ -5,7 +5,9 @@ Public NotInheritable Class frmAbout
         ' still filled.
         On Error Resume Next
 
-        BackgroundImage = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Intro.png")
+        Dim imgIntro As System.Drawing.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Intro.png")
+        BackgroundImage = New System.Drawing.Bitmap(imgIntro)
+        imgIntro.Dispose()
 
         MELNEZO.ForeColor = gcolorTitle
         MELNEZO.Text = gstrSoftwareTitle
@@ -21,6 +23,10 @@ Public NotInheritable Class frmAbout
     ''' </summary>
     Private Sub frmAbout_MouseClick(sender As Object, e As MouseEventArgs) Handles MELNEZO.MouseClick, lblDesc.MouseClick, MyBase.MouseClick
         Me.Close()
+    End Sub
+
+    Private Sub frmAbout_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If BackgroundImage IsNot Nothing Then BackgroundImage.Dispose()
     End Sub
 
     Private Sub LabelProductName_Click(sender As Object, e As EventArgs) Handles LabelProductName.Click
