@@ -103,7 +103,7 @@ Public Class frmAccessLevel
                                     ' Double.
                                     If (CInt(rowControler("TZWD" & X.ToString)) And CInt(2 ^ Y)) > 0 Then
                                         Q &= ", " & My.Resources.ResourceManager.GetString("WD" & Y.ToString)
-                                    Else
+                                    ElseIf Y = 0 AndAlso CInt(rowControler("TZWD" & X.ToString)) = 0 Then
                                         Q &= vbNewLine & "------"
                                     End If
                                 Next
@@ -343,6 +343,7 @@ Public Class frmAccessLevel
                     If Not frmKomunikacija.fnSendCommandToServer Then
                         Dim frm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
                         frm.Show()
+                        btnChange.Enabled = True
                         Exit Sub
                     End If
                 End If
@@ -361,6 +362,7 @@ Public Class frmAccessLevel
                         If Not frmKomunikacija.fnSendCommandToServer Then
                             Dim frm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
                             frm.Show()
+                            btnChange.Enabled = True
                             Exit Sub
                         End If
                     End If
