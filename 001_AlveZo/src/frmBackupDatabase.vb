@@ -112,9 +112,14 @@ Public Class frmBackupDatabase
                     sqlCommand.Parameters.AddWithValue("@BackupFile", sDatoteka)
 
                     ' Open Sql Connextion and execute the comman.
-                    dbConn.Open()
-                    sqlCommand.ExecuteNonQuery()
-                    dbConn.Close()
+                    Try
+                        dbConn.Open()
+                        sqlCommand.ExecuteNonQuery()
+                    Finally
+                        dbConn.Close()
+                        sqlCommand.Dispose()
+                        dbConn.Dispose()
+                    End Try
 
             End Select
             If Directory.Exists(txtFolder.Text & "\MELNEZO Access Backup " & sNow) Then
