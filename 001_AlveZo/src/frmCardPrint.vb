@@ -205,7 +205,9 @@ Public Class frmCardPrint
                             End If
 
                             If Not (row("BackgroundImage") Is Nothing OrElse IsDBNull(row("BackgroundImage"))) Then
-                                e.Graphics.DrawImage(fnImageFromBytes(row("BackgroundImage")), rectCurrentCard)
+                                Using bgImg = fnImageFromBytes(row("BackgroundImage"))
+                                    e.Graphics.DrawImage(bgImg, rectCurrentCard)
+                                End Using
                             End If
                         Case ControlTypes.DataLabel
                             strTxt = ""
@@ -275,7 +277,9 @@ Public Class frmCardPrint
                                     sDateFormat = "HH:mm " & sDateFormat
                             End Select
 
-                            strTxt = Format(CDate(rowUserForPrint(row("DataItem").ToString)), sDateFormat)
+                            Dim oDate As Object = rowUserForPrint(row("DataItem").ToString)
+                            If IsDBNull(oDate) OrElse oDate.ToString = "" Then Continue For
+                            strTxt = Format(CDate(oDate), sDateFormat)
 
                             If strTxt = "" Then Continue For
 
@@ -344,7 +348,7 @@ Public Class frmCardPrint
                                     dHeight = img.Height / rect.Height
                                     dWidth = img.Width / dHeight
                                     dHeight = rect.Height
-                                    If img.Width > rect.Width Then
+                                    If dWidth > rect.Width Then
                                         dWidth = img.Width / rect.Width
                                         dHeight = img.Height / dWidth
                                         dWidth = rect.Width
@@ -363,7 +367,7 @@ Public Class frmCardPrint
                                     dHeight = img.Height
                                 End If
                                 Dim imgRect As New Rectangle(rect.Left + (rect.Width - dWidth) / 2, rect.Top + (rect.Height - dHeight) / 2, dWidth, dHeight)
-                                e.Graphics.DrawImage(fnImageFromBytes(rowUserForPrint("Foto")), imgRect)
+                                e.Graphics.DrawImage(img, imgRect)
                             End Using
                         End If
 
@@ -379,7 +383,9 @@ Public Class frmCardPrint
                         End If
 
                         If Not (row("BackgroundImage") Is Nothing OrElse IsDBNull(row("BackgroundImage"))) Then
-                            e.Graphics.DrawImage(fnImageFromBytes(row("BackgroundImage")), rect)
+                            Using bgImg = fnImageFromBytes(row("BackgroundImage"))
+                                e.Graphics.DrawImage(bgImg, rect)
+                            End Using
                         End If
                     End Select
 
