@@ -45,14 +45,18 @@ Public Class frmClientParameters
     End Sub
 
     Private Sub btnChange_Click(sender As Object, e As EventArgs) Handles btnChange.Click
-        ' Any failing step is skipped and the next one still runs, so the form still closes when a
-        ' conversion fails.
+        ' Any failing step after the conversions is skipped and the next one still runs. A failed
+        ' conversion gives the focus back to its box and nothing is saved.
         On Error Resume Next
         ' An empty box gets the focus back and nothing is saved.
         If txtMaxEvents.TextLength = 0 Then Me.ActiveControl = txtMaxEvents : Exit Sub
         If txtMinEvents.TextLength = 0 Then Me.ActiveControl = txtMinEvents : Exit Sub
-        gintDgvEventsMax = CInt(txtMaxEvents.Text)
-        gintDgvEventsMin = CInt(txtMinEvents.Text)
+        Dim intMax As Integer = CInt(txtMaxEvents.Text)
+        If Err.Number <> 0 Then Me.ActiveControl = txtMaxEvents : Exit Sub
+        Dim intMin As Integer = CInt(txtMinEvents.Text)
+        If Err.Number <> 0 Then Me.ActiveControl = txtMinEvents : Exit Sub
+        gintDgvEventsMax = intMax
+        gintDgvEventsMin = intMin
         Select Case chkCardFormat.Checked
             ' A checked box always saves 2, so any stored value other than 1 or 2 becomes 2.
             Case True : gintCardDisplayFormat = 2
@@ -92,6 +96,7 @@ Public Class frmClientParameters
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "clientparameters.html")
         Catch ex As Exception
             Dim notification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            notification.Show()
         End Try
     End Sub
 
