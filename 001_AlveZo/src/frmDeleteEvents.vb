@@ -38,10 +38,12 @@ Public Class frmDeleteEvents
     Private Sub btnDeleteEvents_Click(sender As Object, e As EventArgs) Handles btnDeleteEvents.Click
         Dim frm As New frmNotification(0, My.Resources.DeleteEventsWarning, 2, False, Nothing)
         Dim res As DialogResult = frm.ShowDialog(Me)
+        frm.Dispose()
 
         If res = DialogResult.Yes Then
             frm = New frmNotification(0, My.Resources.q101, 1, False, Nothing)
             res = frm.ShowDialog(Me)
+            frm.Dispose()
 
             If res = DialogResult.Yes Then
 
