@@ -20,6 +20,7 @@ Public Class frmDepartment
             rowDepartment = (From row As DataRow In gdtDepartments.Select("Name = '" & frmMain.tvUsers.SelectedNode.Text.Replace("'", "''") & "'")).FirstOrDefault
             If IsNothing(rowDepartment) Then
                 subCloseForm()
+                Exit Sub
             End If
             txtName.Text = rowDepartment("Name").ToString
             Text = frmMain.tvUsers.SelectedNode.FullPath
@@ -29,7 +30,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        On Error Resume Next
+        On Error GoTo SaveError
 
         ' An empty name is refused without a message; focus just returns to the box.
         If txtName.Text.Length = 0 Then
@@ -72,6 +73,8 @@ Public Class frmDepartment
                     frmNotif.Show()
                     Exit Sub
                 End If
+            Else
+                Throw New InvalidOperationException()
             End If
 
         Else
@@ -107,6 +110,8 @@ Public Class frmDepartment
                         frmNotif.Show()
                         Exit Sub
                     End If
+                Else
+                    Throw New InvalidOperationException()
                 End If
 
             Else
@@ -117,6 +122,11 @@ Public Class frmDepartment
 
         ' Rejected names and failed sends exit above, which keeps the dialog open for another try.
         Close()
+        Exit Sub
+
+SaveError:
+        Dim frmError As New frmNotification(0, Err.Description, NotificationDialogType.OK)
+        frmError.Show()
 
     End Sub
 
@@ -143,6 +153,7 @@ Public Class frmDepartment
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "departments.html")
         Catch ex As Exception
             Dim frmNotif As New frmNotification(2, ex.Message, NotificationDialogType.OK, True)
+            frmNotif.Show()
         End Try
     End Sub
 End Class
