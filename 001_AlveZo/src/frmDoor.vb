@@ -19,7 +19,7 @@ Public Class frmDoor
         Try
             ' The tree node's Name holds the door's key as an integer.
             rowDoor = gdtDoors.Rows.Find(CInt(frmMain.tvSystem.SelectedNode.Name))
-            If rowDoor Is Nothing Then Me.Close()
+            If rowDoor Is Nothing Then Exit Sub
 
             tabDoor.ImageList = ilIkoni
 
@@ -101,6 +101,11 @@ Public Class frmDoor
         ' A field that fails to load is skipped, and loading goes on with the next one.
         On Error Resume Next
         Dim rowController As DataRow, T As String()
+
+        If rowDoor Is Nothing Then
+            Me.Close()
+            Exit Sub
+        End If
 
         ' The tree stays disabled while this form is open so its selected node, which identified
         ' rowDoor, cannot change; FormClosing re-enables it.
@@ -259,8 +264,8 @@ Public Class frmDoor
             Exit Sub
         End If
 
-        ' The button is disabled so a second click cannot send the row twice; Load enables it
-        ' again.
+        ' The button is disabled so a second click cannot send the row twice; it is enabled
+        ' again if the send fails.
         btnChange.Enabled = False
 
         Dim rowDoorNew As DataRow = gdtDoors.NewRow
@@ -396,6 +401,7 @@ Public Class frmDoor
                 If frmKomunikacija.fnSendCommandToServer() = False Then
                     Dim frmNotify As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
                     frmNotify.Show()
+                    btnChange.Enabled = True
                     Exit Sub
                 End If
             End If
