@@ -276,8 +276,8 @@ Partial Public Class frmEWS
                     Next
                     dtpResetTme1.Value = CDate(rowShadow.Item("APB1ResetTime"))
                     dtpResetTme1.Checked = CBool(rowShadow.Item("APB1EnableReset"))
-                    dtpResetTme2.Checked = CBool(rowShadow.Item("APB2EnableReset"))
                     dtpResetTme2.Value = CDate(rowShadow.Item("APB2ResetTime"))
+                    dtpResetTme2.Checked = CBool(rowShadow.Item("APB2EnableReset"))
                     txtTimeout1.Text = rowShadow.Item("APB1Timeout").ToString
                     txtTimeout2.Text = rowShadow.Item("APB2Timeout").ToString
 
