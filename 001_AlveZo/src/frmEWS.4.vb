@@ -19,7 +19,7 @@ Partial Public Class frmEWS
             ActiveControl = txtName
             Return
         End If
-        If gdtControlers.Select("Name = '" & txtName.Text & "'").Count > 0 Then
+        If gdtControlers.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").Count > 0 Then
             If blnNewController = True Then
                 Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerName, 3, False, Nothing)
                 frmTmp.Show()
@@ -28,7 +28,7 @@ Partial Public Class frmEWS
             Else
                 ' When editing, the controller's own row matches its own name, so only rows with
                 ' another RedBr count as duplicates.
-                If gdtControlers.Select("Name = '" & txtName.Text & "' AND RedBr <> " & rowShadow("RedBr").ToString).Count > 0 Then
+                If gdtControlers.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & rowShadow("RedBr").ToString).Count > 0 Then
                     Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerName, 3, False, Nothing)
                     frmTmp.Show()
                     txtName.Focus()
@@ -69,6 +69,11 @@ Partial Public Class frmEWS
         End If
         If CInt(txtTimeout2.Text) > UShort.MaxValue Then
             ActiveControl = txtTimeout2
+            Return
+        End If
+        Dim iThreshold As Integer
+        If Not Integer.TryParse(txtCounterTreshold.Text, iThreshold) Then
+            ActiveControl = txtCounterTreshold
             Return
         End If
 
@@ -420,6 +425,7 @@ Partial Public Class frmEWS
     End Sub
 
     Private Sub dgvTZ_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvTZ.EditingControlShowing
+        If TypeOf e.Control Is TextBox Then RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_KeyPress
         If dgvTZ.CurrentCell.ColumnIndex = 1 Then
             If Not e.Control Is Nothing Then
                 With CType(e.Control, TextBox)
@@ -434,6 +440,7 @@ Partial Public Class frmEWS
     End Sub
 
     Private Sub dgvHolidays_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvHolidays.EditingControlShowing
+        If TypeOf e.Control Is TextBox Then RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_KeyPress
         If dgvHolidays.CurrentCell.ColumnIndex = 1 Then
             If Not e.Control Is Nothing Then
                 With CType(e.Control, TextBox)
@@ -444,6 +451,7 @@ Partial Public Class frmEWS
     End Sub
 
     Private Sub dgvHR_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvHR.EditingControlShowing
+        If TypeOf e.Control Is TextBox Then RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf TextBox_KeyPress
         If dgvHR.CurrentCell.ColumnIndex = 2 Then
             If Not e.Control Is Nothing Then
                 With CType(e.Control, TextBox)
