@@ -89,7 +89,7 @@ Public Class frmEncryption
             MessageBox.Show(My.Resources.CustomKeyWrong, My.Resources.ChangeEncryption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         ElseIf txtApplicationID.TextLength = 0 Then
             MessageBox.Show(My.Resources.ApplicationIDEmpty, My.Resources.ChangeEncryption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf Convert.ToInt32(txtApplicationID.Text, 16) = 0 Then
+        ElseIf IsZeroOrNotHex(txtApplicationID.Text) Then
             MessageBox.Show(My.Resources.ApplicationID0, My.Resources.ChangeEncryption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         ElseIf txtApplicationKey.TextLength <> 32 Then
             MessageBox.Show(My.Resources.ApplicationKeyShort, My.Resources.ChangeEncryption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -101,4 +101,12 @@ Public Class frmEncryption
 
 
     End Sub
+
+    Private Function IsZeroOrNotHex(text As String) As Boolean
+        Try
+            Return Convert.ToInt32(text, 16) = 0
+        Catch ex As FormatException
+            Return True
+        End Try
+    End Function
 End Class
