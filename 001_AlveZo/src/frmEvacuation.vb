@@ -65,6 +65,7 @@ Public Class frmEvacuation
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "evacuationreport.html")
         Catch ex As Exception
             Dim mymessage = New frmNotification(2, ex.Message, 3, True, Nothing)
+            mymessage.Show()
         End Try
     End Sub
 
