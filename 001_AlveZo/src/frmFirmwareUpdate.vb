@@ -17,6 +17,7 @@ Public Class frmFirmwareUpdate
         Me.lblFile.Text = ""
         Me.lblVersion.Text = ""
         Me.lblProduct.Text = ""
+        byteQ = Nothing
         Me.ofFirmware.InitialDirectory = My.Application.Info.DirectoryPath & "\Firmwares"
         If Me.ofFirmware.ShowDialog(Me) = DialogResult.OK Then
             Me.lblFile.Text = Me.ofFirmware.FileName
