@@ -9,9 +9,10 @@ Public Class frmFirmwaresList
             Me.Text = My.Resources.UpdateFirmware
             ' Only files named p{pcode}_v*.{extension} directly in the product folder are listed.
             ' "p263_v1.4.xha" shows as "1.4".
-            Dim firmwares = Directory.GetFiles(My.Application.Info.DirectoryPath & "\" & "Products" & "\" & pcode & "\", "p" & pcode & "_" & "v" & "*" & "." & extension, SearchOption.TopDirectoryOnly)
+            Dim productFolder = My.Application.Info.DirectoryPath & "\" & "Products" & "\" & pcode & "\"
+            Dim firmwares As String() = If(Directory.Exists(productFolder), Directory.GetFiles(productFolder, "p" & pcode & "_" & "v" & "*" & "." & extension, SearchOption.TopDirectoryOnly), New String() {})
             For Each item In firmwares
-                listFirmwares.Items.Add(Replace(Split(item, "v").Last(), "." & extension, ""))
+                listFirmwares.Items.Add(Replace(Path.GetFileName(item).Substring(("p" & pcode & "_" & "v").Length), "." & extension, "", Compare:=CompareMethod.Text))
             Next
             btnSave.Text = My.Resources.Open
             btnSave.Enabled = listFirmwares.Items.Count > 0
