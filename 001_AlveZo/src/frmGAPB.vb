@@ -65,6 +65,7 @@ Public Class frmGAPB
             rowGAPB = gdtGAPB.Rows.Find(intRedBr)
             If rowGAPB Is Nothing Then
                 Me.Close()
+                Exit Sub
             End If
 
             txtName.Text = rowGAPB.Item("Name").ToString
@@ -72,7 +73,7 @@ Public Class frmGAPB
             'naponi lista
             Dim arrControlers = Split(rowGAPB.Item("Controlers").ToString, ",")
             Dim arrInReaders = Split(rowGAPB.Item("INReaders").ToString, ",")
-            For Each rowControler As DataRow In gdtControlers.Rows
+            For Each rowControler As DataRow In gdtControlers.Select("Lift = FALSE")
                 Dim strControler As String = CInt(rowControler.Item("RedBr")).ToString
                 Dim blnExists As Boolean = False
                 For Each r As DataRow In gdtGAPB.Rows
