@@ -118,7 +118,7 @@ Partial Public Class frmGen2_Setup
 
                     Else
                         MsgBox($"{My.Resources.FirmwareFail}{vbNewLine}{My.Resources.IncompatibleFirmware} - {rdata(1)}.{rdata(2)}")
-                        Exit Sub
+                        Exit Try
                     End If
                     'open firmware file
                     Dim fwbin2() As Byte = IO.File.ReadAllBytes($"{My.Application.Info.DirectoryPath}\Products\{ProductCode}\p{ProductCode}_v{comboFirmware.Text}.xhc")
@@ -207,7 +207,7 @@ Partial Public Class frmGen2_Setup
                             ' j is the byte offset of the failed block, e.g. 64 for the third
                             ' block, and the reply is listed in hex.
                             MsgBox($"{My.Resources.FirmwareFail}{vbNewLine}{My.Resources.IncorrectResponseDataBlock} {j}.{vbNewLine}{Join(Array.ConvertAll(rdataBlock, Function(x) Hex(x).ToString), ", ")}")
-                            Exit Sub
+                            Exit Try
                         End If
                         segPage += 16
                     Next
@@ -238,7 +238,7 @@ Partial Public Class frmGen2_Setup
             MsgBox(Now.TimeOfDay.ToString & " " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", Exception: ," & ex.Message)
 
         End Try
-        ' This is reached after an exception or when all 201 polls went unanswered.
+        ' This is reached after an exception, a rejected reply, or when all 201 polls went unanswered.
         DisplayConnectionState(False)
         If comPort.IsOpen Then comPort.Close()
     End Sub
