@@ -111,7 +111,9 @@ Partial Public Class frmGen2_Setup
                 Exit Sub
             End If
         End If
-        If lastConnectionError = 0 Then
+        If btnConnectToDevice.Text = connectToDeviceText Then
+            MsgBox($"{My.Resources.NoResponseDevice}")
+        ElseIf lastConnectionError = 0 Then
             MsgBox(My.Resources.PasswordValid)
         Else
             MsgBox(My.Resources.IncorrectPassword)
@@ -164,7 +166,7 @@ Partial Public Class frmGen2_Setup
 
                     tmrFirmwareUpdate.Enabled = False
 
-                    If comPort.BytesToRead >= 10 Then
+                    If comPort.BytesToRead > 10 Then
                         Dim RxBuf(10) As Byte
                         comPort.Read(RxBuf, 0, 11)
                         Dim CrcRxDevice As UInt16 = BitConverter.ToUInt16(RxBuf, 9)
@@ -196,6 +198,8 @@ Partial Public Class frmGen2_Setup
                     MsgBox(My.Resources.PasswordIsReseted)
                     ClosePortDependFromConnectButton()
                 Catch ex As Exception
+                    MsgBox(DateAndTime.Now.TimeOfDay.ToString + " " + System.Reflection.MethodBase.GetCurrentMethod.Name + ", Exception: ," + ex.Message)
+                    ClosePortDependFromConnectButton()
                 End Try
             End If
         End If
@@ -318,7 +322,7 @@ Partial Public Class frmGen2_Setup
                             lastConnectionError = lastError
                         End If
                     End If
-                Loop While tmrFirmwareUpdate.Enabled = True AndAlso comPort.BytesToRead <= 14
+                Loop While (tmrFirmwareUpdate.Enabled = True OrElse OtkaziUpdate = True) AndAlso comPort.BytesToRead <= 14
 
                 tmrFirmwareUpdate.Enabled = False
                 ' A 15-byte reply is the login answer. It holds the serial at 1..4, firmware
@@ -330,7 +334,12 @@ Partial Public Class frmGen2_Setup
                     Dim CrcRxDevice As UInt16 = BitConverter.ToUInt16(RxBuf, 13)
                     Dim CrcRxDevice1 As UInt16 = BitConverter.ToUInt16(CRC.fnCRC(RxBuf.ToList, 1, 12), 0)
                     If CrcRxDevice <> CrcRxDevice1 Then
+                        If Not disableUsbNotification Then
+                            MsgBox($"{My.Resources.ErrorInResponse} - CRC.")
+                        End If
+                        DisplayConnectionState(False)
                         btnConnectToDevice.Text = connectToDeviceText
+                        Return True
                     End If
                     ' Product code is low byte first, e.g. RxBuf(11)=&H34 and RxBuf(12)=&H12 give
                     ' &H1234.
@@ -349,11 +358,9 @@ Partial Public Class frmGen2_Setup
                         ' command frame uses these bytes as the target address.
                         Buffer.BlockCopy(RxBuf, 1, DeviceAddress, 0, 4)
                         btnConnectToDevice.Text = "Disconnect device"
-                        If Not disableUsbNotification Then
-                            DisplayConnectionState(True)
+                        DisplayConnectionState(True)
 
-                            lastConnectionError = 0
-                        End If
+                        lastConnectionError = 0
                         Return True
                     End If
                 End If
