@@ -43,8 +43,10 @@ Partial Public Class frmGen2_Setup
                     End If
                 ElseIf comPort.BytesToRead > 0 Then
                     MsgBox($"{My.Resources.IncompleteResponse} {comPort.BytesToRead} {My.Resources.bytes}, block {j}.")
+                    Return
                 Else
                     MsgBox($"{My.Resources.NoResponseDevice} block {j}")
+                    Return
                 End If
 
                 tmrFirmwareUpdate.Enabled = True
@@ -59,11 +61,13 @@ Partial Public Class frmGen2_Setup
                     Dim crcCalculated = BitConverter.ToUInt16(fnCRC(response.ToList, 1, 39), 0)
                     If crcReaded <> crcCalculated Then
                         MsgBox($"{My.Resources.ErrorInResponse} - CRC block {j}.")
+                        Return
                     End If
 
                     Buffer.BlockCopy(response, 8, data, j * 32, 32)
                 Else
                     MsgBox($"{My.Resources.IncompleteResponse} {comPort.BytesToRead + 11} {My.Resources.bytes}, block {j}.")
+                    Return
                 End If
 
             Next
@@ -475,7 +479,7 @@ Partial Public Class frmGen2_Setup
             Loop While tmrFirmwareUpdate.Enabled AndAlso comPort.BytesToRead <= 10
             tmrFirmwareUpdate.Enabled = False
 
-            If comPort.BytesToRead >= 10 Then
+            If comPort.BytesToRead > 10 Then
                 Dim response As Byte() = New Byte(10) {}
                 comPort.Read(response, 0, 11)
                 Dim crcReaded = BitConverter.ToUInt16(response, 9)
