@@ -94,7 +94,7 @@ Partial Public Class frmGen2_Setup
             Loop While tmrFirmwareUpdate.Enabled AndAlso (comPort.BytesToRead <= 10)
 
             tmrFirmwareUpdate.Enabled = False
-            If (comPort.BytesToRead >= 10) Then
+            If (comPort.BytesToRead >= 11) Then
                 ' The reply is 11 bytes. Byte 7 is the status, byte 8 a detail code, and bytes
                 ' 9-10 a little-endian CRC over the earlier bytes.
                 Dim arrResponse(10) As Byte
