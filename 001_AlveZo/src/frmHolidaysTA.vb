@@ -33,9 +33,15 @@ Public Class frmHolidaysTA
             rowShadow.ItemArray = rowTAHoliday.ItemArray
 
             txtName.Text = rowShadow.Item("Name").ToString
-            ' Only the day and month are stored, so the current year is used. DateSerial rolls 29
-            ' Feb over to 1 Mar in a non-leap year.
-            dtpDate.Value = DateSerial(Now.Year, CType(rowShadow("Mesec"), Integer), CType(rowShadow("Den"), Integer))
+            ' Only the day and month are stored, so the current year is used, or the next leap
+            ' year for 29 Feb, which DateSerial would otherwise roll over to 1 Mar.
+            Dim intYear As Integer = Now.Year
+            If CType(rowShadow("Mesec"), Integer) = 2 AndAlso CType(rowShadow("Den"), Integer) = 29 Then
+                While Not Date.IsLeapYear(intYear)
+                    intYear += 1
+                End While
+            End If
+            dtpDate.Value = DateSerial(intYear, CType(rowShadow("Mesec"), Integer), CType(rowShadow("Den"), Integer))
 
             For Each objrowWorkgroups In gdtWorkgroups.Rows
                 Found = False
