@@ -166,6 +166,7 @@ Public Class frmIOReports
                 End If
 
         End Select
+        If IsNothing(dgvControllers.CurrentRow) Then Exit Sub
         Dim strFullText As String = dgvControllers(0, dgvControllers.CurrentRow.Index).Value.ToString & _
             "|" & dtpFromDate.Value.ToString("M/d/yyyy", CultureInfo.InvariantCulture) & "|" & _
             dtpToDate.Value.ToString("M/d/yyyy", CultureInfo.InvariantCulture) & "|" & _
@@ -212,6 +213,7 @@ Public Class frmIOReports
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "loadreportwindow0.html")
         Catch ex As Exception
             Dim frmNotif As New frmNotification(2, ex.Message, 3, True, Nothing)
+            frmNotif.Show()
         End Try
     End Sub
 
