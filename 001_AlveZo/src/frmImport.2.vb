@@ -198,7 +198,7 @@ Partial Public Class frmImport
 
         ' Fill accepts the loaded rows, so this restores the values read from the file. Added
         ' columns stay.
-        dtExcel.RejectChanges()
+        If dtExcel IsNot Nothing Then dtExcel.RejectChanges()
     End Sub
 
     Private Sub subFillDefaults()
