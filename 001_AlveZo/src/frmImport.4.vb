@@ -285,7 +285,7 @@ EndOfFunction:
                     If IsNothing(rowUserTMP) Then
                         listIDs.Add(intTMP)
                         rowArrTMP = dtExcel.Select("ID = '" & intTMP & "'")
-                        If Not IsNothing(rowArrTMP) AndAlso rowArrTMP.Length > 1 Then ' Probaj da najdes duplikat vo Excel
+                        If Not IsNothing(rowArrTMP) AndAlso rowArrTMP.Length > 0 Then ' Probaj da najdes duplikat vo Excel
                             Dim strDuplicate = ""
                             Dim intDuplicateCount = 0
                             For Each rowTMP In rowArrTMP
