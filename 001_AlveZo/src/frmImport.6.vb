@@ -538,7 +538,7 @@ Partial Public Class frmImport
                                             End If
 
                                     End Select
-                                    If IsDBNull(rowExcel(col)) = False OrElse rowExcel(col).ToString.TrimEnd(Chr(32)) <> "" Then
+                                    If IsDBNull(rowExcel(col)) = False AndAlso rowExcel(col).ToString.TrimEnd(Chr(32)) <> "" Then
 
                                         'find index in array
 
