@@ -67,9 +67,10 @@ Partial Public Class frmImport
         Else
             listIDs.Add(freeID)
             Dim intTmp As UInt32 = freeID
-            freeID += 1
-            If freeID > UInt32.MaxValue Then
+            If freeID = UInt32.MaxValue Then
                 freeID = 1
+            Else
+                freeID += 1
             End If
             Return intTmp
         End If
@@ -86,15 +87,17 @@ Partial Public Class frmImport
             If listIDs(i) > freeID Then
                 listIDs.Insert(i, freeID)
                 intTmp = freeID
-                freeID += 1
-                If freeID > UInt32.MaxValue Then
+                If freeID = UInt32.MaxValue Then
                     freeID = 1
+                Else
+                    freeID += 1
                 End If
                 Exit For
             ElseIf listIDs(i) >= freeID AndAlso listIDs(i) = freeID Then
-                freeID += 1
-                If freeID > UInt32.MaxValue Then
+                If freeID = UInt32.MaxValue Then
                     freeID = 1
+                Else
+                    freeID += 1
                 End If
                 If i + 1 < listIDs.Count Then
                     intTmp = fnGetID(freeID, i + 1)
@@ -110,9 +113,10 @@ Partial Public Class frmImport
         If intTmp = 0 Then
             intTmp = freeID
             listIDs.Add(freeID)
-            freeID += 1
-            If freeID > UInt32.MaxValue Then
+            If freeID = UInt32.MaxValue Then
                 freeID = 1
+            Else
+                freeID += 1
             End If
         End If
         Return intTmp
@@ -125,6 +129,7 @@ Partial Public Class frmImport
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "export.html")
         Catch ex As Exception
             Dim notification As frmNotification = New frmNotification(2, ex.Message, 3, True, Nothing)
+            notification.Show()
         End Try
     End Sub
 
