@@ -283,7 +283,7 @@ Partial Public Class frmKomunikacija
                 Dim intFileLength As Integer = CInt(fs.Length) - 1
                 Dim arrTableData(intFileLength) As Byte
 
-                fs.Read(arrTableData, 0, intFileLength)
+                fs.Read(arrTableData, 0, intFileLength + 1)
 
                 Dim oTable As New DataTable
 
