@@ -201,9 +201,10 @@ Partial Public Class frmKomunikacija
                             strPortal = drRed.Item("PortalName").ToString
                             strController = drRed.Item("Name").ToString
 
-                            subDeleteEWS(drRed.Item("RedBr"))
+                            Dim intControllerRedBr As Integer = CInt(drRed.Item("RedBr"))
+                            subDeleteEWS(intControllerRedBr)
 
-                            If Not glistHideControllers.Contains(drRed.Item("RedBr")) Then
+                            If Not glistHideControllers.Contains(intControllerRedBr) Then
                                 subAddEventToTable(Now, My.Resources.Controller & ": " & strController, My.Resources.Controller_Deleted, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, My.Resources.Portal & ": " & strPortal, 0, Nothing, 0)
                             End If
                         Next
@@ -251,11 +252,13 @@ Partial Public Class frmKomunikacija
                         ' the "X" image suffix, in both the tree and the toolbar. Their children
                         ' are set offline through subSetControllerChildsOffline.
                         For Each drKontroler In gdtControlers.Select("Portal = " & glistPortals(intIndex).RedBr.ToString)
-                            frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).ImageKey = drKontroler.Item("Image").ToString & "X"
-                            frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).SelectedImageKey = drKontroler.Item("Image").ToString & "X"
-                            subSetToolstripButtonImage(2, drKontroler.Item("RedBr"), drKontroler.Item("Image").ToString & "X")
+                            If Not glistHideControllers.Contains(CInt(drKontroler.Item("RedBr"))) Then
+                                frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).ImageKey = drKontroler.Item("Image").ToString & "X"
+                                frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).SelectedImageKey = drKontroler.Item("Image").ToString & "X"
+                                subSetToolstripButtonImage(2, drKontroler.Item("RedBr"), drKontroler.Item("Image").ToString & "X")
 
-                            subSetControllerChildsOffline(gintPortal, drKontroler.Item("RedBr"))
+                                subSetControllerChildsOffline(gintPortal, drKontroler.Item("RedBr"))
+                            End If
 
                         Next
                     End If
