@@ -260,6 +260,7 @@ Partial Public Class frmKomunikacija
             Loop While lngLocalCurrentEventTick <= lngEndTimer
 
             If tcpclientEvents.Connected = False Then
+                tcpclientEvents.Close()
                 tcpclientEvents = Nothing
                 Return False
             End If
@@ -270,6 +271,7 @@ Partial Public Class frmKomunikacija
 
             Return True
         Catch
+            If Not IsNothing(tcpclientEvents) Then tcpclientEvents.Close()
             tcpclientEvents = Nothing
             streamEvents = Nothing
             Return False
@@ -333,7 +335,11 @@ Partial Public Class frmKomunikacija
                 Return False
             End If
             If tcpclientEvents.Available < intMessageLength + 1 Then
-                Thread.Sleep(100)
+                lngEndTimer = (Now.Ticks) + (10 * glngSekundaTick)
+                Do
+                    Application.DoEvents()
+                    Thread.Sleep(1)
+                Loop While tcpclientEvents.Available < intMessageLength + 1 AndAlso Now.Ticks <= lngEndTimer
             End If
 
             If tcpclientEvents.Available > intMessageLength Then
@@ -469,6 +475,7 @@ Partial Public Class frmKomunikacija
             Loop While lngLocalCurrentEventTick <= lngEndTimer
 
             If tcpClientLargeData.Connected = False Then
+                tcpClientLargeData.Close()
                 tcpClientLargeData = Nothing
                 Return False
             End If
@@ -479,6 +486,7 @@ Partial Public Class frmKomunikacija
 
             Return True
         Catch
+            If Not IsNothing(tcpClientLargeData) Then tcpClientLargeData.Close()
             tcpClientLargeData = Nothing
             streamLargeData = Nothing
             Return False
