@@ -33,6 +33,9 @@ Public Class frmLoadEventFilter
                 IO.File.Delete(String.Format("{0}\EventsFilters\{1}.xml", My.Application.Info.DirectoryPath, ListFilters.Text))
                 ListFilters.Items.RemoveAt(ListFilters.SelectedIndex)
                 btnDelete.Enabled = ListFilters.Items.Count > 0
+                If ListFilters.Items.Count > 0 Then
+                    ListFilters.SelectedIndex = 0
+                End If
             End If
         Catch ex As Exception
             MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message)
