@@ -34,7 +34,11 @@ Public Class frmMailSettings
             blnValidationPassed = False
         End If
 
+        Dim intPort As Integer
         If txtSMTPPort.Text = "" Then
+            lblV_SMTPPort.Text = "*"
+            blnValidationPassed = False
+        ElseIf Not Integer.TryParse(txtSMTPPort.Text, intPort) Then
             lblV_SMTPPort.Text = "*"
             blnValidationPassed = False
         End If
@@ -78,9 +82,9 @@ Public Class frmMailSettings
             glistMessageForServer.AddRange(btArray)
 
 
-            ' The port is a plain 4-byte Integer with no length prefix. The empty check above
-            ' keeps CInt from receiving "".
-            glistMessageForServer.AddRange(System.BitConverter.GetBytes(CInt(txtSMTPPort.Text)))
+            ' The port is a plain 4-byte Integer with no length prefix. The port check above
+            ' has already parsed it into intPort.
+            glistMessageForServer.AddRange(System.BitConverter.GetBytes(intPort))
 
             ' The field order here (address, password, server, port, SSL, recipient) is the order
             ' the receiving side must read.
@@ -247,6 +251,12 @@ Public Class frmMailSettings
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
+        Dim intPort As Integer
+        If Not Integer.TryParse(txtSMTPPort.Text, intPort) Then
+            lblV_SMTPPort.Text = "*"
+            Exit Sub
+        End If
+
         glistMessageForServer.Clear()
 
         glistMessageForServer.Add(221) 'class
@@ -271,8 +281,8 @@ Public Class frmMailSettings
         glistMessageForServer.AddRange(System.BitConverter.GetBytes(intLength))
         glistMessageForServer.AddRange(btArray)
 
-        ' Unlike the test send, this path does no validation before converting the port.
-        glistMessageForServer.AddRange(System.BitConverter.GetBytes(CInt(txtSMTPPort.Text)))
+        ' Unlike the test send, this path validates only the port, parsed above.
+        glistMessageForServer.AddRange(System.BitConverter.GetBytes(intPort))
 
         glistMessageForServer.Add(chbSSL.Checked)
 
