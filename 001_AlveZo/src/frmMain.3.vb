@@ -214,6 +214,21 @@ Partial Public Class frmMain
                                 Detail6.Text = rowUser("Detail6").ToString
                                 Detail11.Text = rowUser("Detail11").ToString
                                 cboxSingleEntry.Checked = CByte(rowUser("FCard")) = 86
+                            Else
+                                lblEDepartment.ResetText()
+                                lblEAL.ResetText()
+                                lblEValFrom.ResetText()
+                                lblEValTo.ResetText()
+                                picFoto.Image = Nothing
+                                cbAPB.Checked = False
+                                Detail1.ResetText()
+                                Detail2.ResetText()
+                                Detail3.ResetText()
+                                Detail4.ResetText()
+                                Detail5.ResetText()
+                                Detail6.ResetText()
+                                Detail11.ResetText()
+                                cboxSingleEntry.Checked = False
                             End If
                         End If
                         ' This must stay after the labels are filled, because the snapshot is read
