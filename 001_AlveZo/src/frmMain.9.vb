@@ -424,10 +424,10 @@ Partial Public Class frmMain
         tsmiCardDesign.Enabled = blnEnabaleDemo
         ' These Demo-license assignments come after the rights-based ones, so a Demo license
         ' disables fire and card items even for operators who hold the right.
-        tsmiRiseSiteFire.Enabled = blnEnabaleDemo
-        tsmiResetSiteFire.Enabled = blnEnabaleDemo
-        tsmiSiteRiseFireFromToolbar.Enabled = blnEnabaleDemo
-        tsmiSiteResetFireFromToolbar.Enabled = blnEnabaleDemo
+        tsmiRiseSiteFire.Enabled = blnEnabaleDemo And gblnLoginDozvoli(9)
+        tsmiResetSiteFire.Enabled = blnEnabaleDemo And gblnLoginDozvoli(1)
+        tsmiSiteRiseFireFromToolbar.Enabled = blnEnabaleDemo And gblnLoginDozvoli(1)
+        tsmiSiteResetFireFromToolbar.Enabled = blnEnabaleDemo And gblnLoginDozvoli(1)
 
         ' Enabled depends on the license and Visible on right 5. This overrides the value set from
         ' right 4 earlier.
