@@ -61,6 +61,8 @@ Public Class frmMap
             Dim intItemSize As Integer = 24
             For Each rowMD In rowsArrMapDetails
                 blnButtonFind = False
+                rowTmp = Nothing
+                imgIcon = Nothing
                 intTmpRedBr = rowMD.Item("ItemRedBr")
                 Select Case CByte(rowMD.Item("Item"))
                     Case TCPTreeViewImageType.Door
@@ -302,6 +304,14 @@ Public Class frmMap
         For Each tmpPictureBox In pbSlika.Controls.OfType(Of PictureBox)()
             tmpPictureBox.Left = tmpPictureBox.Left * dividerX
             tmpPictureBox.Top = tmpPictureBox.Top * dividerY
+            strItemParameters = Split(tmpPictureBox.Name, "|")
+            For Each r In rowsArrMapDetails
+                If r("RedBr").ToString = strItemParameters(0) Then
+                    tmpPictureBox.Left = pbSlika.Width * CDbl(r("PosX"))
+                    tmpPictureBox.Top = pbSlika.Height * CDbl(r("PosY"))
+                    Exit For
+                End If
+            Next
 
             Dim blnLblForName As Boolean = False
             For Each lbl In pbSlika.Controls.OfType(Of Label)()
@@ -328,8 +338,8 @@ Public Class frmMap
                 End If
             Next
         Next
-        ' The current size becomes the base for the next ratio, so scaling accumulates from one
-        ' resize to the next.
+        ' The current size becomes the base for the next ratio; map icons are placed from their
+        ' PosX and PosY fractions instead.
         intOldWidth = pbSlika.Width
         intOldHeight = pbSlika.Height
     End Sub
