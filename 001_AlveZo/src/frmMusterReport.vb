@@ -193,7 +193,7 @@ Public Class frmMusterReport
                 Next col
             Next
         Catch ex As Exception
-            MessageBox.Show("Error Converting from DataGridView" & ex.InnerException.ToString(), "Error Converting from DataGridView", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error Converting from DataGridView" & If(ex.InnerException, ex).ToString(), "Error Converting from DataGridView", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         gstrReport = "crMuster.rpt"
         gstrReportTitle = My.Resources.frmMusterReport_this_Text & strSiteName & vbNewLine & lblTime.Text
