@@ -717,6 +717,7 @@ Public Class frmOperator
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addanoperator.html")
         Catch ex As Exception
             Dim note As New frmNotification(2, ex.Message, 3, True, Nothing)
+            note.Show()
         End Try
     End Sub
 
