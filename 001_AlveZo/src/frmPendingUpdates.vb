@@ -118,6 +118,7 @@ Public Class frmPendingUpdates
 
                     If frmKomunikacija.fnSendCommandToServer Then
 
+                        dgvPendingUpdates.Rows.Clear()
 
                         Dim objMessage As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
                         objMessage.Show()
