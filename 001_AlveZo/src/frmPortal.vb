@@ -155,7 +155,8 @@ Public Class frmPortal
                 Me.ActiveControl = txtIP
                 Return False
             End If
-            If txtIPPort.TextLength = 0 Then
+            Dim intPort As Integer
+            If Not Integer.TryParse(txtIPPort.Text, intPort) Then
                 Me.ActiveControl = txtIPPort
                 Return False
             End If
@@ -229,6 +230,7 @@ Public Class frmPortal
         If Not frmKomunikacija.fnSendCommandToServer() Then
             Dim frmClientStatus As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
             frmClientStatus.Show()
+            btnChange.Enabled = True
         Else
             Me.Close()
         End If
