@@ -34,13 +34,19 @@ Public Class frmQRCode
             Dim frm As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
             frm.Show()
         Else
+            ' The combo also accepts free text, so a size that is not a whole number keeps the form open.
+            Dim qrSize As Integer
+            If Not Integer.TryParse(Me.ComboQRSize.Text, qrSize) Then
+                Me.ComboQRSize.Focus()
+                Exit Sub
+            End If
+
             glistMessageForServer.Clear()
             glistMessageForServer.Add(221)
             glistMessageForServer.Add(146)
 
-            ' CInt throws if the typed size is not numeric, because the combo also accepts free
-            ' text. The size is sent as a 4-byte integer in machine byte order.
-            glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(Me.ComboQRSize.Text)))
+            ' The size is sent as a 4-byte integer in machine byte order.
+            glistMessageForServer.AddRange(BitConverter.GetBytes(qrSize))
 
             Dim readybyte() As Byte = System.Text.Encoding.UTF8.GetBytes(Me.txtQRSbject.Text)
             ' Each text is prefixed by its UTF-8 byte count, not its character count: "Köd" gives
