@@ -29,7 +29,7 @@ Partial Public Class frmReader
             ' The reader row is found by its RedBr key, taken from the hardware node selected in
             ' the main tree.
             rowR = gdtReaders.Rows.Find(CType(frmMain.tvSystem.SelectedNode, TreeNodeHardware).RedBr)
-            If rowR Is Nothing Then Close()
+            If rowR Is Nothing Then Return
             Me.Text = frmMain.tvSystem.SelectedNode.FullPath
 
             tabBasic.Text = My.Resources.frmReader_tabBasic_Text
@@ -184,6 +184,10 @@ Partial Public Class frmReader
         ' Every failing assignment below is skipped silently. A missing or unconvertible field
         ' leaves its control at its previous or default state instead of stopping the load.
         On Error Resume Next
+        If rowR Is Nothing Then
+            Close()
+            Return
+        End If
         ' The selected node is what rowR was resolved from, so the tree is disabled to keep it
         ' from changing while this form is open.
         frmMain.tvSystem.Enabled = False
