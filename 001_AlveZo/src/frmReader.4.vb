@@ -589,7 +589,9 @@ Partial Public Class frmReader
             End If
 
         Catch ex As Exception
-
+            subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images.Item("Exception")), 0)
+            Dim frmErr As New frmNotification(0, ex.Message, 3, False, Nothing)
+            frmErr.Show()
         End Try
     End Sub
     Function GetFixedTextBytes(txtX As String) As Byte()
