@@ -16,8 +16,9 @@ Partial Public Class frmReader
             Dim intPcode As Integer = CInt(drReader.Item("PCode"))
 
             ' CInt turns an empty SelectedValue into 0.
-            Dim frm As New frmGen2_Setup(cbType.Text, CInt(cbType.SelectedValue), CInt(cboxEntryModeBasic.SelectedValue), CInt(cbWiegand.SelectedValue), intPcode)
-            frm.ShowDialog(Me)
+            Using frm As New frmGen2_Setup(cbType.Text, CInt(cbType.SelectedValue), CInt(cboxEntryModeBasic.SelectedValue), CInt(cbWiegand.SelectedValue), intPcode)
+                frm.ShowDialog(Me)
+            End Using
         End If
 
     End Sub
