@@ -43,7 +43,7 @@ Public Class frmReport
 
     Private Sub frmReport_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' Failures are ignored, and the form then shows an empty viewer.
+        ' Failures are shown to the user, and the form then shows an empty viewer.
         Try
             Me.Owner = frmMain
             Me.rdReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -52,8 +52,8 @@ Public Class frmReport
             Call modReportsClient.subMakeReport(rdReport)
             Me.crvReport.ReportSource = Me.rdReport
             Me.crvReport.Zoom(1)
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
