@@ -284,7 +284,7 @@ Public Class frmReportAccess
         ' With unknown IDs chosen, the all-users box and the combo are locked. The user grid stays
         ' enabled.
         checkAllUsers.Enabled = Not CheckUnknown.Checked
-        cboxUser.Enabled = Not CheckUnknown.Checked
+        cboxUser.Enabled = Not CheckUnknown.Checked AndAlso Not checkAllUsers.Checked
     End Sub
 
     Private Sub rb0_CheckedChanged(sender As Object, e As EventArgs) Handles rb0.CheckedChanged
@@ -595,6 +595,7 @@ Public Class frmReportAccess
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "loadreportwindow.html")
         Catch ex As Exception
             Dim Notification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Notification.Show()
         End Try
     End Sub
 End Class
