@@ -542,7 +542,7 @@ Partial Public Class frmScenarios
 
     Private Sub btnTestExe_Click(sender As System.Object, e As System.EventArgs) Handles btnTestExe.Click
 
-        ' Start errors, such as a missing file, are swallowed with no message to the user.
+        ' Start errors, such as a missing file, are shown to the user in a message box.
         Try
 
             If txtExeArguments.TextLength > 0 Then
@@ -552,8 +552,8 @@ Partial Public Class frmScenarios
             End If
 
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
