@@ -233,6 +233,7 @@ Public Class frmServers
                 btnDelete.Visible = False
                 btnNew.Visible = False
                 btnSave.Visible = False
+                btnClearCache.Enabled = False
                 dgvServers.Enabled = False
                 cbDefaultServer.Enabled = False
             End If
@@ -245,15 +246,14 @@ Public Class frmServers
                 If txtPassword.TextLength = 0 Then Me.ActiveControl = txtPassword : Exit Sub
             End If
             ' The old name is needed to find the grid cell and the combo item to rename, since the
-            ' row's Name is overwritten next.
+            ' row's Name is overwritten below.
             Dim strServerOriginalName As String = rowServer("Name").ToString
-            rowServer("Name") = txtName.Text
             ' The duplicate search runs only on a real rename, otherwise the row would match its
             ' own name.
-            If strServerOriginalName <> rowServer("Name").ToString Then
+            If strServerOriginalName <> txtName.Text Then
                 Dim blnDuplicateServer As Boolean = False
                 For Each row As DataGridViewRow In dgvServers.Rows
-                    If row.Cells("colName").Value.ToString = rowServer("Name").ToString Then
+                    If row.Cells("colName").Value.ToString = txtName.Text Then
                         blnDuplicateServer = True
                         Exit For
                     End If
@@ -262,6 +262,7 @@ Public Class frmServers
                     Dim v As New frmNotification(0, My.Resources.DuplicateServerName, 3, False, Nothing)
                     v.Show() : Exit Sub
                 End If
+                rowServer("Name") = txtName.Text
                 For Each row As DataGridViewRow In dgvServers.Rows
                     If row.Cells("colName").Value.ToString = strServerOriginalName Then row.Cells("colName").Value = rowServer("Name").ToString
                 Next row
@@ -289,6 +290,7 @@ Public Class frmServers
             btnEdit.Visible = True
             btnSave.Visible = True
             btnNew.Visible = True
+            btnClearCache.Enabled = True
             dgvServers.Enabled = True
             cbDefaultServer.Enabled = True
         End If
@@ -351,6 +353,7 @@ Public Class frmServers
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "servers.html")
         Catch ex As Exception
             Dim v As New frmNotification(2, ex.Message, 3, True, Nothing)
+            v.Show()
         End Try
     End Sub
 End Class
