@@ -58,14 +58,16 @@ Public Class frmSetCounter
                 ' bytes, all in BitConverter's machine byte order.
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CType(comboController.SelectedValue, Integer)))
                 ' Empty text or values above 65535 (five digits allow 99999) throw here, and the
-                ' empty Catch then ends the click with nothing sent.
+                ' Catch then shows the error with nothing sent.
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CType(txtCounter.Text, UInt16)))
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
                     Dim frmM As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
                     frmM.Show()
                 End If
-            Catch
+            Catch ex As Exception
+                Dim frmErr As New frmNotification(0, ex.Message, 3, False, Nothing)
+                frmErr.Show()
             End Try
         End If
     End Sub
