@@ -147,9 +147,10 @@ Public Class frmSetupPortalOnline
                 End Select
             End If
         Next
-        ' Disabled before sending, and it stays disabled if sending fails.
+        ' Disabled before sending, and enabled again if the values or the sending fail.
         btnSetup.Enabled = False 'vo toj slucaj go onevozmozuvam kopceto
         txtPassword.Text = String.Format(txtPassword.Text, "00000000")
+        On Error GoTo BadPacket
         Dim arrReciveData As New List(Of Byte) 'ja napolnuvam nizata koja ke ja pratam nataka
         arrReciveData.AddRange(arrSendCommand) 'ja stavam komandata
         For X = 1 To 8
@@ -236,6 +237,7 @@ Public Class frmSetupPortalOnline
         ' bytes in all. The version bytes are not sent.
         dtPortalSettings.Rows(0).Item("Data") = arrReciveData.ToArray 'go smestiv vo transfenrot rekord
 
+        On Error Resume Next
         glistMessageForServer.Clear() 'ja smestuvam vo listata za prakjane o serverot
         ' The message is the count 1, the request code, the 4-byte data length in the machine's
         ' byte order, then the data. If serialization returns Nothing, only the first two items
@@ -250,11 +252,17 @@ Public Class frmSetupPortalOnline
         If Not frmKomunikacija.fnSendCommandToServer() Then
             Dim f As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             f.Show()
+            btnSetup.Enabled = True
         Else
             ' The form closes only after a successful send. On failure it stays open with the
             ' notification.
             Me.Close()
         End If
+        Exit Sub
+BadPacket:
+        Dim fGreska As New frmNotification(NotificationType.error, My.Resources.BadValue, NotificationDialogType.OK, False, Nothing)
+        fGreska.Show()
+        btnSetup.Enabled = True
     End Sub
     Private Sub txtPassword_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPassword.LostFocus
         ' Left-pads with zeros to 8 characters, e.g. "123" becomes "00000123", and an empty box
