@@ -171,6 +171,8 @@ Public Class frmShift
                     f1.Show()
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
         Else
             ' Nothing is sent unless a field differs from the stored row. Otherwise a notice is
@@ -190,6 +192,8 @@ Public Class frmShift
                         f1.Show()
                         Exit Sub
                     End If
+                Else
+                    Exit Sub
                 End If
             Else
                 Dim f1 As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
