@@ -471,9 +471,14 @@ Public Class frmSistemParameters
         Dim PROXUSBXSPort As String
 
         ' Also left-pads the application ID to 6 hex digits, which the 3-byte copy below requires.
-        If Not CheckEncryptionEntries() Then
+        Try
+            If Not CheckEncryptionEntries() Then
+                Exit Sub
+            End If
+        Catch ex As Exception
+            MsgBox($"{ex.Message}")
             Exit Sub
-        End If
+        End Try
 
         btnUpdatePROXUSBXS.Enabled = False
 
@@ -526,6 +531,7 @@ Public Class frmSistemParameters
             System.Windows.Forms.Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "systemparameters.html")
         Catch ex As Exception
             Dim msg As New frmNotification(2, ex.Message, 3, True, Nothing)
+            msg.Show(Me)
         End Try
 
     End Sub
