@@ -118,8 +118,8 @@ Public Class frmSystemReports
         ' skips the failing assignments.
         Dim arrList As String() = Split(strPodatoci, "|")
 
-        dtpStart.Text = CStr(arrList(3))
-        dtpEnd.Text = CStr(arrList(4))
+        dtpStart.Value = DateTime.Parse(CStr(arrList(3)), System.Globalization.CultureInfo.InvariantCulture)
+        dtpEnd.Value = DateTime.Parse(CStr(arrList(4)), System.Globalization.CultureInfo.InvariantCulture)
         checkRepeatDaily.Checked = CBool(arrList(2))
 
         Dim strevent As String
@@ -235,6 +235,7 @@ Public Class frmSystemReports
 
         Catch ex As Exception
             Dim frm As frmNotification = New frmNotification(2, ex.Message, 3, True, Nothing)
+            frm.Show()
         End Try
     End Sub
 
