@@ -441,6 +441,7 @@ Public Class frmTasks
         On Error Resume Next
 
         ' The fields are reloaded from the selected task before editing is switched off.
+        blnNew = False
         subFillParameters()
 
         btnAdd.Enabled = True
@@ -795,6 +796,7 @@ Public Class frmTasks
 
         Catch ex As Exception
             Dim objNotification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            objNotification.Show()
 
         End Try
 
