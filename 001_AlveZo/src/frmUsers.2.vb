@@ -119,8 +119,10 @@ Partial Public Class frmUsers
         ' without extension, so "idtype3.png" becomes "idtype3".
         afiles = My.Computer.FileSystem.GetFiles(strFilesDirectory, FileIO.SearchOption.SearchTopLevelOnly, "idtype*.png")
         For Each file As String In afiles
-            ' Bitmap.FromFile keeps each file open for as long as the image lives.
-            ilIDTypes.Images.Add(System.IO.Path.GetFileNameWithoutExtension(file), Bitmap.FromFile(file))
+            ' Bitmap.FromFile keeps each file open for as long as the image lives, so a copy is added.
+            Using imgLoaded As Image = Bitmap.FromFile(file)
+                ilIDTypes.Images.Add(System.IO.Path.GetFileNameWithoutExtension(file), New Bitmap(imgLoaded))
+            End Using
         Next
 
         Select Case UserGroupType
