@@ -348,8 +348,9 @@ Partial Public Class frmUsers
 
     Private Sub btnWebcam_Click(sender As Object, e As EventArgs) Handles btnWebcam.Click
         Dim objPatreduClick As frmUsers = Me
-        Dim x As New frmCamera(objPatreduClick)
-        x.ShowDialog()
+        Using x As New frmCamera(objPatreduClick)
+            x.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnRenewAccess_Click(sender As Object, e As EventArgs) Handles btnRenewAccess.Click
@@ -416,8 +417,8 @@ Partial Public Class frmUsers
         txtTMP = CType(sender, TextBox)
         ' Empty text or values above the 32-bit range are skipped so CUInt is not reached with
         ' them.
-        If txtTMP.TextLength = 0 OrElse CLng(txtTMP.Text) > 4294967295 Then Exit Sub
         Try
+            If txtTMP.TextLength = 0 OrElse CLng(txtTMP.Text) > 4294967295 Then Exit Sub
             Select Case txtTMP.Name
                 Case "txtID"
                     txtSiteCode.Text = (CUInt(txtTMP.Text) >> 16).ToString
