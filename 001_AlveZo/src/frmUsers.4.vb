@@ -88,7 +88,7 @@ Partial Public Class frmUsers
         txtTMP.SelectionLength = 0
         ' On leaving the box, anything invalid becomes "0", so the CUInt calls below always get a
         ' number in range.
-        If txtTMP.TextLength = 0 OrElse IsNumeric(txtTMP.Text) = False OrElse CLng(txtTMP.Text) > UInteger.MaxValue Then
+        If txtTMP.TextLength = 0 OrElse IsNumeric(txtTMP.Text) = False OrElse CLng(txtTMP.Text) > UInteger.MaxValue OrElse CLng(txtTMP.Text) < 0 Then
             txtTMP.Text = "0"
         End If
         Select Case txtTMP.Name
@@ -225,7 +225,7 @@ Partial Public Class frmUsers
     Private Sub txtSiteCode_KeyUp(sender As Object, e As KeyEventArgs) Handles txtSiteCode.KeyUp, txtSiteCode3.KeyUp, txtSiteCode2.KeyUp, txtSiteCode1.KeyUp
         txtTMP = sender
         ' An empty box is left alone while typing, so the user can clear it and retype.
-        If txtTMP.TextLength = 0 Then Return
+        If txtTMP.TextLength = 0 OrElse IsNumeric(txtTMP.Text) = False Then Return
         Select Case txtTMP.Name
             Case "txtSiteCode"
                 ' A site code above 65535 is reset to 0. A blank user code is filled with "0", so
@@ -279,7 +279,7 @@ Partial Public Class frmUsers
     Private Sub txtUserCode_KeyUp(sender As Object, e As KeyEventArgs) Handles txtUserCode.KeyUp, txtUserCode3.KeyUp, txtUserCode2.KeyUp, txtUserCode1.KeyUp
         txtTMP = sender
         ' As with the site code, an empty box is left alone while typing.
-        If txtTMP.TextLength = 0 Then Return
+        If txtTMP.TextLength = 0 OrElse IsNumeric(txtTMP.Text) = False Then Return
         Select Case txtTMP.Name
             Case "txtUserCode"
                 ' A user code above 65535 is reset to 0. A blank site code is filled with "0"
