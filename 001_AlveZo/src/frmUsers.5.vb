@@ -139,7 +139,7 @@ Partial Public Class frmUsers
                     End If
                 Else
                     'If keycode exists in table and not belong to current user allow cancel or change it
-                    If IsNothing(gdtUsers.Select("RedBr <> " & rowUserSelected("RedBr").ToString & " AND Key_Code = " & txtKeycode.Text).FirstOrDefault) = False Then
+                    If IsNothing(gdtUsers.Select("RedBr <> " & rowUserSelected("RedBr").ToString & " AND Key_Code = " & CInt(txtKeycode.Text)).FirstOrDefault) = False Then
 
                         Dim frmNotif As New frmNotification(1, My.Resources.KeycodeExistsWarning, 1, False, Nothing)
 
