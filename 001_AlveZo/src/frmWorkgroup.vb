@@ -163,6 +163,7 @@ Public Class frmWorkGroup
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "workgroups.html")
         Catch ex As Exception
             Dim notf As New frmNotification(2, ex.Message, 3, True, Nothing)
+            notf.Show()
         End Try
     End Sub
 End Class
