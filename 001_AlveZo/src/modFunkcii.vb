@@ -150,7 +150,8 @@ Module modFunkcii
             Case 1 'TABCONTROL
                 Dim cb As TabControl = obj
                 For Each tbPage As TabPage In cb.TabPages
-                    tbPage.Text = My.Resources.ResourceManager.GetString(strImeForma & "_" & tbPage.Name & "_Text")
+                    strTemp = My.Resources.ResourceManager.GetString(strImeForma & "_" & tbPage.Name & "_Text")
+                    If Not IsNothing(strTemp) Then tbPage.Text = strTemp
                     For Each ctrX As Control In tbPage.Controls
                         Select Case ctrX.GetType.Name
                             Case "CheckBox", "Button", "Label", "RadioButton", "LinkLabel", "MaterialCheckbox", "MaterialButton", "MaterialLabel"
