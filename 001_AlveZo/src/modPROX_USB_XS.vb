@@ -190,7 +190,10 @@ Module modPROX_USB_XS
             ' command, status and data.
             Dim response(lengthByte) As Byte
             response(0) = lengthByte
-            comPort.Read(response, 1, lengthByte)
+            Dim readCount As Integer = 1
+            While readCount <= lengthByte
+                readCount += comPort.Read(response, readCount, lengthByte - readCount + 1)
+            End While
             Dim msgResponse As Byte = response(1)
             If (command <> msgResponse) Then
                 MsgBox(String.Format("{0}: {1}", My.Resources.WrongCommand, msgResponse))
@@ -204,7 +207,10 @@ Module modPROX_USB_XS
                 Return Nothing
             End If
             Dim crcResponse(1) As Byte
-            comPort.Read(crcResponse, 0, 2)
+            readCount = 0
+            While readCount < 2
+                readCount += comPort.Read(crcResponse, readCount, 2 - readCount)
+            End While
             If (BitConverter.ToUInt16(crcResponse, 0) <> BitConverter.ToUInt16(CRC.fnCRC(response, 0, 0), 0)) Then
                 MsgBox(String.Format("{0} - CRC", My.Resources.ErrorInResponse))
                 If (comPort.IsOpen) Then comPort.Close()
