@@ -10,12 +10,6 @@ Module modReportsClient
     Friend Function fnAddTimeTitle(ByVal dateStart As Date, ByVal dateEnd As Date, ByVal timeStart As Date, ByVal timeEnd As Date, ByVal blnRepeat As Boolean) As String
         On Error Resume Next
         If blnRepeat Then
-            'Te shetame ako e se zadadeno i pomesano
-            If timeStart > timeEnd Then
-                Dim tmpTime = timeStart
-                timeStart = timeEnd
-                timeEnd = tmpTime
-            End If
             ' The two spaces before the EachDay text are part of the title.
             Return Format(dateStart, "dd MMMM yyyy") & " - " & Format(dateEnd, "dd MMMM yyyy") & "  " &
                              My.Resources.EachDay & " " & Format(timeStart, "HH:mm") & " - " & Format(timeEnd, "HH:mm")
@@ -1361,7 +1355,7 @@ Module modReportsClient
         Else 'Filtriraj po oddeli
             Select Case strDeparts(0).ToString
                 Case "0"
-                    gstrReportTitle = My.Resources.TAMasterDepartmentReport & ": " & My.Resources.AllDepartments
+                    gstrReportTitle = My.Resources.TAInOutDepartmentReport & ": " & My.Resources.AllDepartments
                 Case Else
                     strUsersDVfilter &= " AND (Department IN (" & strDeparts & "))"
                     strDepartmentsDVFilter = "RedBr IN (" & strDeparts & ")"
@@ -1653,10 +1647,10 @@ Module modReportsClient
         ' range spanning months counts the start month from the start day to its end, then calls
         ' itself from the 1st of the next month. For 28 January to 3 March: January Den >= 28,
         ' then February Den >= 1, then March Den 1 to 3.
-        Select Case dateToH.Month
+        Select Case dateToH.Year * 12 + dateToH.Month
             ' The function name holds the running total. Each recursive call starts from 0, and
             ' its result is added here.
-            Case Is > dateFromH.Month
+            Case Is > dateFromH.Year * 12 + dateFromH.Month
                 fnGetHolidaysCount += gdtHolidaysTA.Select("Mesec = " & dateFromH.Month.ToString & " AND Den >= " & dateFromH.Day.ToString).Count
                 ' AddMonths keeps the day where it can and clamps to the month end, so 31 January
                 ' becomes 28 or 29 February. The next line sets the day back to 1 before
@@ -1665,7 +1659,7 @@ Module modReportsClient
                 dateFromH = dateFromH.AddDays(-(dateFromH.Day - 1))
                 fnGetHolidaysCount += fnGetHolidaysCount(dateFromH, dateToH)
 
-            Case dateFromH.Month
+            Case dateFromH.Year * 12 + dateFromH.Month
                 ' Same month: both bounds apply, inclusive.
                 fnGetHolidaysCount += gdtHolidaysTA.Select("Mesec = " & dateFromH.Month.ToString & " AND Den >= " & dateFromH.Day.ToString & " AND Den <= " & dateToH.Day.ToString).Count
         End Select
