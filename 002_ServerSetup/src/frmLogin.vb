@@ -30,7 +30,7 @@ Public Class frmLogin
                     Catch ex As Exception
                         MsgBox("SQL Connection Failed! Login with Operator from Access Database!")
                         Dim accadapter As OleDbDataAdapter
-                        accadapter = New OleDbDataAdapter("SELECT * FROM Operators", gaccConnection)
+                        accadapter = New OleDbDataAdapter("SELECT * FROM Operators WHERE Name <> 'WebServer'", gaccConnection)
                         accadapter.Fill(dtOperators)
                     End Try
                 End Using
