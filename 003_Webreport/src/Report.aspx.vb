@@ -13,7 +13,7 @@ Public Class Report
         If IsPostBack = False Then
             ' An empty "NoData" means there is data to show. Anything else is displayed as the
             ' message instead of the report.
-            If Session("NoData").ToString = "" Then
+            If CStr(Session("NoData")) = "" Then
                 ' From here on, any error skips to the next statement, so a missing session value
                 ' leaves its field at the default.
                 On Error Resume Next
@@ -125,7 +125,7 @@ Public Class Report
                 crViewer.DataBind()
                 crViewer.RefreshReport()
             Else
-                lblNoData.Text = Session("NoData").ToString
+                lblNoData.Text = CStr(Session("NoData"))
             End If
         Else
             ' A postback only restores the culture. The report is not reloaded.
