@@ -81,7 +81,7 @@ Partial Public Class frmUserEvents
                     strReportTitle = Resources.Resource.TADepartmentReport & ": " & listDepartment.SelectedItem.Text & vbCrLf & _
                              Format(txtCalendarFrom_CalendarExtender.SelectedDate.Value, "d/M/yyyy") & " - " & Format(txtCalendarTo_CalendarExtender.SelectedDate.Value, "d/M/yyyy")
                 Else
-                    strReportTitle = Resources.Resource.TADepartmentReport & ": " & listDepartment.SelectedItem.Text & vbCrLf & _
+                    strReportTitle = Resources.Resource.TAAllUsersReport & vbCrLf & _
                               Format(txtCalendarFrom_CalendarExtender.SelectedDate.Value, "d/M/yyyy") & " - " & Format(txtCalendarTo_CalendarExtender.SelectedDate.Value, "d/M/yyyy")
                 End If
 
@@ -209,7 +209,7 @@ Partial Public Class frmUserEvents
 
                 Do
 
-                    Q &= ", Raboteno.D" & tempFromDate.Day.ToString & " AS Raboteno_D" & intCounterSelectDays.ToString
+                    Q &= ", Raboteno.D" & tempFromDate.Day.ToString & " AS D" & intCounterSelectDays.ToString
 
                     tempFromDate = tempFromDate.AddDays(1)
                     intCounterSelectDays += 1
