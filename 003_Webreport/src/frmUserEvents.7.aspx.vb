@@ -311,6 +311,7 @@ Partial Public Class frmUserEvents
             drSmeni = dtNaStantuSmeni.Rows.Find(CInt(r.Item("Korisnik")))
             If drSmeni Is Nothing Then
                 drSmeni = dtNaStantuSmeni.NewRow
+                drSmeni.Item("Korisnik") = r.Item("Korisnik")
                 For intCounter As Integer = 1 To txtCalendarTo_CalendarExtender.SelectedDate.Value.Day
                     drSmeni.Item("D" & (intCounter + intDenVoReport - 1).ToString) = r.Item("D" & intCounter.ToString)
                 Next
