@@ -197,7 +197,8 @@ Partial Public Class Reader
     End Sub
 
     ''' <summary>
-    ''' Closes whichever handles are open and stops device notifications when the form closes.
+    ''' Closes whichever handles are open and stops device notifications, when the form closes and
+    ''' before each device search.
     ''' </summary>
     Private Sub Shutdown()
 
@@ -939,6 +940,7 @@ Partial Public Class Reader
             '//compare templates from parameter
             Dim result As Boolean
 
+            Matcher.SecurityLevel = SecurityLevel
             ' Both templates are read as MAX_TEMPLATE_SIZE (384) bytes. ErrorCode is the
             ' UFM_STATUS, and an exception gives 1.
             Dim status As UFM_STATUS = Matcher.Verify(Template1, MAX_TEMPLATE_SIZE, Template2, MAX_TEMPLATE_SIZE, result)
@@ -947,6 +949,8 @@ Partial Public Class Reader
             rez.Match = result
         Catch ex As Exception
             rez.ErrorCode = 1 '//return any error
+        Finally
+            Matcher.SecurityLevel = _SecurityLevel
         End Try
 
         Return rez
@@ -1953,6 +1957,7 @@ CommandExit3:
                     Array.ConstrainedCopy(inputReportBuffer, 3, FIFObytes, 0, NrOfBytesToRead)
                     Return inputReportBuffer(2)
                 End If
+                Return inputReportBuffer(2)
             Else
                 Return 0 '//no Reply
             End If
@@ -2533,7 +2538,7 @@ CommandExit3:
 
         Try
             Dim rez As Integer
-            Dim initBlocks As Byte
+            Dim initBlocks As Integer
             Dim DataLenn As Integer
             Dim CpyOffset As Integer
 
@@ -2675,6 +2680,7 @@ MoreData:
                 rez = Transcieve_complete(&HFA, ERROR_REG, FIFO_LENGTH)
                 If rez <> 255 Then Return rez
                 rez = Read_FIFO(FIFO_LENGTH, CardBytes)
+                If rez <> 255 Then Return rez
 
                 If CardBytes(1) <> &HAF Then
                     Return CardBytes(1) + &HFF
@@ -2962,6 +2968,7 @@ ImportantMessage:
             outputReportBuffer(3) = 7
             outputReportBuffer(4) = 2
             outputReportBuffer(5) = (0)
+            outputReportBuffer(6) = CalcChecksum(outputReportBuffer(2) - 1, outputReportBuffer)
             ReadAndWriteToDevice(True)
 
             CommunicationSuccess = False
@@ -3075,6 +3082,7 @@ ImportantMessage:
         Dim productID As Int32 = &HF9B7
         Dim vendorID As Int32 = &H4D8
         Try
+            Shutdown()
             _AttachedDevice = &HFF
             myDeviceDetected = False
 
