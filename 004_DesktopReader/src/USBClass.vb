@@ -46,6 +46,8 @@ Public Class USBReader
 
         AddHandler tmrFindHid.Elapsed, AddressOf tmrFindHid_Tick
         AddHandler Application.ApplicationExit, AddressOf OnApplicationExit
+        ' Create the form's window handle on the constructing thread, which runs the message loop.
+        Dim formHandle As IntPtr = frmUSBX.Handle
         ' The timer starts disabled, so this direct call runs the first search at once. Polling
         ' every 1000 units starts only if that search fails.
         tmrFindHid_Tick(Nothing, Nothing)
@@ -208,10 +210,12 @@ Public Class USBReader
 
     ' IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
-        ' Handles are not closed here; Shutdown closes them on ApplicationExit. disposedValue is
+        ' Handles are closed here through Shutdown, as they are on ApplicationExit. disposedValue is
         ' set even when disposing is False.
         If Not Me.disposedValue Then
             If disposing Then
+                RemoveHandler Application.ApplicationExit, AddressOf OnApplicationExit
+                Shutdown()
                 frmUSBX.Dispose()
                 tmrFindHid.Dispose()
                 tmrUSB.Dispose()
