@@ -554,6 +554,7 @@ Partial Public Class frmKomunikacija
             End Select
 
         Catch ex As Exception
+            subWriteLog(MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message)
         End Try
 
     End Sub
