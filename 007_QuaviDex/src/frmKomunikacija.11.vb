@@ -62,12 +62,13 @@ Partial Public Class frmKomunikacija
 
                 gstrPortalIP = stPortalTMP.IP
                 intIndex = glistPortals.FindIndex(AddressOf FindPortalByIP)
-                If intIndex > -1 Then
+                While intIndex > -1
                     ' The same IP on a different port is accepted.
                     If glistPortals(intIndex).Port = stPortalTMP.Port Then
                         Return 246
                     End If
-                End If
+                    intIndex = glistPortals.FindIndex(intIndex + 1, AddressOf FindPortalByIP)
+                End While
             Else
                 stPortalTMP.IP = ""
                 If glistPortals.Count > 0 Then
@@ -226,12 +227,13 @@ Partial Public Class frmKomunikacija
 
                 gstrPortalIP = stPortalTMP.IP
                 intIndexCheck = glistPortals.FindIndex(AddressOf FindPortalByIP)
-                If intIndexCheck > -1 Then
+                While intIndexCheck > -1
                     ' A conflict is only another gateway with the same IP and port.
                     If glistPortals(intIndexCheck).Port = stPortalTMP.Port AndAlso Not glistPortals(intIndexCheck).RedBr = stPortalTMP.RedBr Then
                         Return 246
                     End If
-                End If
+                    intIndexCheck = glistPortals.FindIndex(intIndexCheck + 1, AddressOf FindPortalByIP)
+                End While
 
                 ' When the IP or port changed, the open connection is closed. Close errors are
                 ' ignored, and both fields are cleared either way.
@@ -398,10 +400,11 @@ Partial Public Class frmKomunikacija
                 glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
                 glistMessageForClient.AddRange(BitConverter.GetBytes(intPortalX))
                 Call subSendEventToClient(intClient)
+                Exit Sub
             End If
 
-            ' This runs after both branches, so all clients get event 3 for this RedBr even when
-            ' the delete was refused above.
+            ' This runs only when the delete went ahead, since a refused delete leaves the sub
+            ' above.
             glistMessageForClient.Clear()
             glistMessageForClient.Add(1)
             glistMessageForClient.Add(3)
@@ -437,39 +440,39 @@ Partial Public Class frmKomunikacija
                 Dim requestData As Byte() = {65, 89, 84, 63, 63}
                 Dim ServerEp As New IPEndPoint(IPAddress.Parse(fnPortalDiscoveryAddress()), 8000)
 
-                Dim Client As New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
-                Client.Send(requestData, 5, ServerEp)
+                Using Client As New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
+                    Client.Send(requestData, 5, ServerEp)
 
-                Dim clientEp As New IPEndPoint(IPAddress.Any, 8000)
+                    Dim clientEp As New IPEndPoint(IPAddress.Any, 8000)
 
-                Dim intStartTime As Integer = My.Computer.Clock.TickCount
-                While ((My.Computer.Clock.TickCount - intStartTime) <= 3000)
-                    Thread.Sleep(1)
-                    ' More than 3 bytes queued means a datagram is waiting, so Receive returns
-                    ' without blocking.
-                    While Client.Available > 3
-                        Dim serverResponseData As Byte() = Client.Receive(clientEp)
-                        If serverResponseData.Length > 3 Then
-                            ' Each reply is read as consecutive 4-byte IPv4 addresses. An 8-byte
-                            ' reply yields two rows, and bytes past a multiple of four are
-                            ' ignored.
-                            For i As Integer = 0 To (serverResponseData.Length \ 4) - 1
-                                gstrPortalIP = serverResponseData(4 * i).ToString & "." & serverResponseData(4 * i + 1).ToString & "." & serverResponseData(4 * i + 2).ToString & "." & serverResponseData(4 * i + 3).ToString
-                                Dim intIndex As Integer = glistPortals.FindIndex(AddressOf FindPortalByIP)
-                                If intIndex > -1 Then
-                                    Q = (glistPortals(intIndex).Name)
-                                Else
-                                    Q = ""
-                                End If
-                                ' On this branch duplicates are not filtered and LocalIP stays
-                                ' empty.
-                                dtaSearchPortals.Rows.Add(gstrPortalIP, Q, (My.Computer.Clock.TickCount - intStartTime).ToString, "")
-                            Next
-                        End If
+                    Dim intStartTime As Integer = My.Computer.Clock.TickCount
+                    While ((My.Computer.Clock.TickCount - intStartTime) <= 3000)
+                        Thread.Sleep(1)
+                        ' More than 3 bytes queued means a datagram is waiting, so Receive returns
+                        ' without blocking.
+                        While Client.Available > 3
+                            Dim serverResponseData As Byte() = Client.Receive(clientEp)
+                            If serverResponseData.Length > 3 Then
+                                ' Each reply is read as consecutive 4-byte IPv4 addresses. An 8-byte
+                                ' reply yields two rows, and bytes past a multiple of four are
+                                ' ignored.
+                                For i As Integer = 0 To (serverResponseData.Length \ 4) - 1
+                                    gstrPortalIP = serverResponseData(4 * i).ToString & "." & serverResponseData(4 * i + 1).ToString & "." & serverResponseData(4 * i + 2).ToString & "." & serverResponseData(4 * i + 3).ToString
+                                    Dim intIndex As Integer = glistPortals.FindIndex(AddressOf FindPortalByIP)
+                                    If intIndex > -1 Then
+                                        Q = (glistPortals(intIndex).Name)
+                                    Else
+                                        Q = ""
+                                    End If
+                                    ' On this branch duplicates are not filtered and LocalIP stays
+                                    ' empty.
+                                    dtaSearchPortals.Rows.Add(gstrPortalIP, Q, (My.Computer.Clock.TickCount - intStartTime).ToString, "")
+                                Next
+                            End If
+                        End While
                     End While
-                End While
 
-                Client.Close()
+                End Using
 
                 glistMessageForClient.Clear()
                 glistMessageForClient.Add(1)
@@ -508,13 +511,14 @@ Partial Public Class frmKomunikacija
                     For i As Integer = 0 To alistLocalIPInt.Count - 1
                         ' Each address has its own Try, so a failing bind or send skips that
                         ' address and the search goes on.
+                        Dim ClientClient As UdpClient = Nothing
                         Try
                             Dim localEp As New IPEndPoint(alistLocalIPInt(i) And &HFFFFFFFFL, 0)
 
                             Dim requestData As Byte() = {65, 89, 84, 63, 63}
                             Dim ClientServerEp As New IPEndPoint(IPAddress.Parse(fnPortalDiscoveryAddress()), 8000)
 
-                            Dim ClientClient As New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
+                            ClientClient = New UdpClient With {.EnableBroadcast = True, .DontFragment = True, .MulticastLoopback = True}
                             ' Binding to the local address makes the broadcast leave from that
                             ' address. Port 0 lets the system pick a free port.
                             ClientClient.Client.Bind(localEp)
@@ -556,6 +560,7 @@ Partial Public Class frmKomunikacija
                             ClientClient.Close()
                             ClientClient = Nothing
                         Catch
+                            If Not IsNothing(ClientClient) Then ClientClient.Close()
                         End Try
                     Next
                 End If
