@@ -21,43 +21,44 @@ Partial Public Class frmKomunikacija
                 Try
                     Dim ipPortal As IPAddress = IPAddress.Parse(tblReadPortal.Rows(0)("IP").ToString)
                     Dim remotPortal As New IPEndPoint(ipPortal, CInt(tblReadPortal.Rows(0)("SetupPort")))
-                    Dim udpClientX As New UdpClient With {.MulticastLoopback = True}
-                    Dim listMsgToSend As New List(Of Byte)
-                    Dim arrCommandToSend() As Byte = {&H52, &H45, &H41, &H44, &H3F}
-                    Dim arrReadPortallpassword() As Byte
-                    listMsgToSend.AddRange(arrCommandToSend)
-                    For intCounter As Integer = 1 To 8
-                        listMsgToSend.Add(CByte(Mid(tblReadPortal.Rows(0)("Password").ToString, intCounter, 1)) + &H30) ' Za da gi napravam vo scii vrednost
-                    Next
-                    udpClientX.Send(listMsgToSend.ToArray, listMsgToSend.Count, remotPortal)
-                    Dim intReceiverBufferAvailable As Integer
-                    For intCounter As Integer = 1 To 1000
-                        Thread.Sleep(1)
-                        intReceiverBufferAvailable = udpClientX.Available
+                    Using udpClientX As New UdpClient With {.MulticastLoopback = True}
+                        Dim listMsgToSend As New List(Of Byte)
+                        Dim arrCommandToSend() As Byte = {&H52, &H45, &H41, &H44, &H3F}
+                        Dim arrReadPortallpassword() As Byte
+                        listMsgToSend.AddRange(arrCommandToSend)
+                        For intCounter As Integer = 1 To 8
+                            listMsgToSend.Add(CByte(Mid(tblReadPortal.Rows(0)("Password").ToString, intCounter, 1)) + &H30) ' Za da gi napravam vo scii vrednost
+                        Next
+                        udpClientX.Send(listMsgToSend.ToArray, listMsgToSend.Count, remotPortal)
+                        Dim intReceiverBufferAvailable As Integer
+                        For intCounter As Integer = 1 To 1000
+                            Thread.Sleep(1)
+                            intReceiverBufferAvailable = udpClientX.Available
+                            If intReceiverBufferAvailable > 42 Then
+                                Exit For
+                            End If
+                        Next
                         If intReceiverBufferAvailable > 42 Then
-                            Exit For
+                            tblReadPortal.Rows(0)("Data") = udpClientX.Receive(remotPortal)
+                            glistMessageForClient.Clear()
+                            glistMessageForClient.Add(1)
+                            glistMessageForClient.Add(&H2E)
+                            glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
+                            glistMessageForClient.Add(&HFF)
+                            arrReadPortallpassword = fnSerializeAndCompressDATATABLE(tblReadPortal)
+                            glistMessageForClient.AddRange(BitConverter.GetBytes(arrReadPortallpassword.Length))
+                            glistMessageForClient.AddRange(arrReadPortallpassword)
+                            subSendEventToClient(intClient)
+                        Else
+                            glistMessageForClient.Clear()
+                            glistMessageForClient.Add(1)
+                            glistMessageForClient.Add(&H2E)
+                            glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
+                            glistMessageForClient.Add(0)
+                            subSendEventToClient(intClient)
                         End If
-                    Next
-                    If intReceiverBufferAvailable > 42 Then
-                        tblReadPortal.Rows(0)("Data") = udpClientX.Receive(remotPortal)
-                        glistMessageForClient.Clear()
-                        glistMessageForClient.Add(1)
-                        glistMessageForClient.Add(&H2E)
-                        glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
-                        glistMessageForClient.Add(&HFF)
-                        arrReadPortallpassword = fnSerializeAndCompressDATATABLE(tblReadPortal)
-                        glistMessageForClient.AddRange(BitConverter.GetBytes(arrReadPortallpassword.Length))
-                        glistMessageForClient.AddRange(arrReadPortallpassword)
-                        subSendEventToClient(intClient)
-                    Else
-                        glistMessageForClient.Clear()
-                        glistMessageForClient.Add(1)
-                        glistMessageForClient.Add(&H2E)
-                        glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
-                        glistMessageForClient.Add(0)
-                        subSendEventToClient(intClient)
-                    End If
-                    udpClientX.Close()
+                        udpClientX.Close()
+                    End Using
                 Catch ex As Exception
                     glistMessageForClient.Clear()
                     glistMessageForClient.Add(1)
@@ -81,36 +82,43 @@ Partial Public Class frmKomunikacija
             If IsNothing(tblSendPortal) = False Then
                 Dim ipPortal As IPAddress = IPAddress.Parse(tblSendPortal.Rows(0)("IP").ToString)
                 Dim remotPortal As New IPEndPoint(ipPortal, CInt(tblSendPortal.Rows(0)("SetupPort")))
-                Dim udpClientX As New UdpClient With {.DontFragment = True}
-                Dim arrCommandToSend() As Byte = tblSendPortal.Rows(0)("Data")
-                udpClientX.Send(arrCommandToSend, arrCommandToSend.Length, remotPortal)
-                Dim intReceiverBufferAvailable As Integer
-                For intCounter As Integer = 1 To 2000
-                    Thread.Sleep(1)
-                    intReceiverBufferAvailable = udpClientX.Available
+                Using udpClientX As New UdpClient With {.DontFragment = True}
+                    Dim arrCommandToSend() As Byte = tblSendPortal.Rows(0)("Data")
+                    udpClientX.Send(arrCommandToSend, arrCommandToSend.Length, remotPortal)
+                    Dim intReceiverBufferAvailable As Integer
+                    For intCounter As Integer = 1 To 2000
+                        Thread.Sleep(1)
+                        intReceiverBufferAvailable = udpClientX.Available
+                        If intReceiverBufferAvailable > 5 Then
+                            Exit For
+                        End If
+                    Next
+                    glistMessageForClient.Clear()
+                    glistMessageForClient.Add(1)
+                    glistMessageForClient.Add(&H2F)
+                    glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
                     If intReceiverBufferAvailable > 5 Then
-                        Exit For
-                    End If
-                Next
-                glistMessageForClient.Clear()
-                glistMessageForClient.Add(1)
-                glistMessageForClient.Add(&H2F)
-                glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
-                If intReceiverBufferAvailable > 5 Then
-                    arrCommandToSend = udpClientX.Receive(remotPortal)
-                    If arrCommandToSend(5) = &H24 Then
-                        glistMessageForClient.Add(0)
+                        arrCommandToSend = udpClientX.Receive(remotPortal)
+                        If arrCommandToSend(5) = &H24 Then
+                            glistMessageForClient.Add(0)
+                        Else
+                            glistMessageForClient.Add(1)
+                        End If
                     Else
-                        glistMessageForClient.Add(1)
+                        glistMessageForClient.Add(2)
                     End If
-                Else
-                    glistMessageForClient.Add(2)
-                End If
-                subSendEventToClient(intClient)
-                udpClientX.Close()
+                    subSendEventToClient(intClient)
+                    udpClientX.Close()
+                End Using
             End If
         Catch ex As Exception
             subWriteLog(System.Reflection.MethodInfo.GetCurrentMethod.Name & ", Exception: ," & ex.Message)
+            glistMessageForClient.Clear()
+            glistMessageForClient.Add(1)
+            glistMessageForClient.Add(&H2F)
+            glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
+            glistMessageForClient.Add(1)
+            subSendEventToClient(intClient)
         End Try
     End Sub
 
