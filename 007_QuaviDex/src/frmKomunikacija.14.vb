@@ -177,7 +177,7 @@ Partial Public Class frmKomunikacija
                 ' The reply is parsed as 13-byte records: bytes 1 to 3 give the serial, byte 7 the
                 ' type code, bytes 8 and 9 are shown as "x.y". Fewer than 13 bytes means nothing
                 ' is reported.
-                For i = 0 To intBytesCount - 1 Step +13
+                For i = 0 To intBytesCount - 13 Step +13
                     Dim strTYPE As String = ""
                     gintCT = buffer(i + 7)
                     ' gintCT first holds the type byte; FindIndex then overwrites it with an index
