@@ -114,6 +114,9 @@ Partial Public Class frmKomunikacija
                         glistMessageForClient.Add(255)
                     Catch ex As Exception
                         glistMessageForClient.Add(0)
+                    Finally
+                        msg.Dispose()
+                        smtp.Dispose()
                     End Try
 
                     subSendEventToClient(intClient)
@@ -301,7 +304,7 @@ Partial Public Class frmKomunikacija
                     glistMessageForClient.Add(221)
                     glistMessageForClient.Add(146)
                     glistMessageForClient.AddRange(BitConverter.GetBytes(gintClientWhoSentCommand_Operator))
-                    Dim arrTemp(16 + intDataLength + intDataLength2 + intDataLength3) As Byte
+                    Dim arrTemp(15 + intDataLength + intDataLength2 + intDataLength3) As Byte
                     Array.ConstrainedCopy(garrCommandFromClient, 2, arrTemp, 0, arrTemp.Length)
                     glistMessageForClient.AddRange(arrTemp)
                     subSendEventToAllClients()
@@ -321,7 +324,8 @@ Partial Public Class frmKomunikacija
                 Case 31 ' Users(not in area)
                     Dim dvUsers As DataView
 
-                    If CBool(gdtSistem.Select("Parameter = 'FireRepExpUsers'").FirstOrDefault()("Value1")) = True Then
+                    Dim drFireRepExpUsers As DataRow = gdtSistem.Select("Parameter = 'FireRepExpUsers'").FirstOrDefault
+                    If Not IsNothing(drFireRepExpUsers) AndAlso CBool(drFireRepExpUsers("Value1")) = True Then
                         dvUsers = New DataView(gdtUsers, String.Format("Stop > #{0}#", Now.AddDays(-1).ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture)), "", DataViewRowState.CurrentRows)
                     Else
                         dvUsers = New DataView(gdtUsers, "", "", DataViewRowState.CurrentRows)
