@@ -404,7 +404,7 @@ Partial Public Class frmKomunikacija
                         subWriteSistemEvent(CInt(foundA("RedBr")), 55001, glistClients(intClientNowLoop).Operrator _
                             , foundA("Name").ToString, glistClients(intClientNowLoop).OperatorName)
 
-                        Dim arrContrRedBrs() As String = Split(foundA("Controlers").ToString, ",")
+                        Dim arrContrRedBrs() As String = foundA("Controlers").ToString.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
 
                         For Each strRedBr In arrContrRedBrs
                             Dim foundControler As DataRow = gdtControlers.Rows.Find(CInt(strRedBr))
