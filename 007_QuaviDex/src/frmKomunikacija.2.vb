@@ -488,7 +488,6 @@ isklucenKlient:
         Catch ex As Exception
             subWriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & ", Exception: ," & ex.Message)
             subSendErrorMessageToClient(intClient, 20, 0)
-            End
         End Try
     End Sub
 #End Region
