@@ -208,9 +208,9 @@ Partial Public Class frmKomunikacija
                         gdtScenarios.Rows.Add(rowScenario)
                         Dim strName As String = rowScenario("Name").ToString()
                         subDatabaseUpdate(gdtScenarios, gaccdaScenarios, gsqldaScenarios)
-                        ' The row is looked up again by name after saving, and the first match is
-                        ' the one logged and broadcast.
-                        rowScenario = gdtScenarios.Select("Name = '" & strName.Replace("'", "''") & "'").FirstOrDefault()
+                        ' The row is looked up again by name after saving, and the match with the
+                        ' highest RedBr is the one logged and broadcast.
+                        rowScenario = gdtScenarios.Select("Name = '" & strName.Replace("'", "''") & "'", "RedBr DESC").FirstOrDefault()
                         If Not IsNothing(rowScenario) Then
                             subWriteSistemEvent(rowScenario("RedBr"), 56001, glistClients(intClientNowLoop).Operrator, rowScenario("Name").ToString(), glistClients(intClientNowLoop).OperatorName)
                             With glistMessageForClient
@@ -469,18 +469,19 @@ Partial Public Class frmKomunikacija
                     Dim intMailSMTPPort As Integer = gdtSistem.Select("Parameter = 'mail_SMTP_Port'").First()("Value1")
                     Dim bMailSSL As Boolean = gdtSistem.Select("Parameter = 'mail_SSL'").First()("Value1")
 
-                    Dim MySMTP As New SmtpClient(strMailSMTPServer, intMailSMTPPort)
-                    MySMTP.Credentials = New System.Net.NetworkCredential(strMailAddress, strMailPassword)
-                    MySMTP.EnableSsl = bMailSSL
+                    Using MySMTP As New SmtpClient(strMailSMTPServer, intMailSMTPPort)
+                        MySMTP.Credentials = New System.Net.NetworkCredential(strMailAddress, strMailPassword)
+                        MySMTP.EnableSsl = bMailSSL
 
-                    MyMailMessage.From = New MailAddress(strMailAddress)
-                    MyMailMessage.To.Clear()
-                    ' MailAddressCollection.Add accepts several addresses separated by commas, so
-                    ' MailAddress may list more than one recipient.
-                    MyMailMessage.To.Add(rowScenario("MailAddress").ToString())
-                    MyMailMessage.Subject = rowScenario("Name").ToString()
-                    MyMailMessage.Body = StrTekst
-                    MySMTP.Send(MyMailMessage)
+                        MyMailMessage.From = New MailAddress(strMailAddress)
+                        MyMailMessage.To.Clear()
+                        ' MailAddressCollection.Add accepts several addresses separated by commas, so
+                        ' MailAddress may list more than one recipient.
+                        MyMailMessage.To.Add(rowScenario("MailAddress").ToString())
+                        MyMailMessage.Subject = rowScenario("Name").ToString()
+                        MyMailMessage.Body = StrTekst
+                        MySMTP.Send(MyMailMessage)
+                    End Using
                 End Using
 
             End If
@@ -510,25 +511,26 @@ Partial Public Class frmKomunikacija
                         Dim intMailSMTPPort As Integer = gdtSistem.Select("Parameter = 'mail_SMTP_Port'").First()("Value1")
                         Dim bMailSSL As Boolean = gdtSistem.Select("Parameter = 'mail_SSL'").First()("Value1")
 
-                        Dim MySMTP As New SmtpClient(strMailSMTPServer, intMailSMTPPort)
-                        MySMTP.Credentials = New System.Net.NetworkCredential(strMailAddress, strMailPassword)
-                        MySMTP.EnableSsl = bMailSSL
+                        Using MySMTP As New SmtpClient(strMailSMTPServer, intMailSMTPPort)
+                            MySMTP.Credentials = New System.Net.NetworkCredential(strMailAddress, strMailPassword)
+                            MySMTP.EnableSsl = bMailSSL
 
-                        MyMailMessage.From = New MailAddress(strMailAddress)
-                        MyMailMessage.To.Clear()
-                        MyMailMessage.To.Add(strEmailAddress)
-                        MyMailMessage.Subject = rowScenario("Name").ToString()
+                            MyMailMessage.From = New MailAddress(strMailAddress)
+                            MyMailMessage.To.Clear()
+                            MyMailMessage.To.Add(strEmailAddress)
+                            MyMailMessage.Subject = rowScenario("Name").ToString()
 
-                        Dim StrTekst As String = My.Resources.ActivatedScenario & " " & rowScenario("Name").ToString() & vbCrLf & "Time: " & CDate(Now).ToString() & vbCrLf & rowScenario("MessageText").ToString()
-                        StrTekst = StrTekst & vbCrLf & My.Resources.Trigger & " "
-                        StrTekst = StrTekst & My.Resources.Automatic
+                            Dim StrTekst As String = My.Resources.ActivatedScenario & " " & rowScenario("Name").ToString() & vbCrLf & "Time: " & CDate(Now).ToString() & vbCrLf & rowScenario("MessageText").ToString()
+                            StrTekst = StrTekst & vbCrLf & My.Resources.Trigger & " "
+                            StrTekst = StrTekst & My.Resources.Automatic
 
-                        StrTekst = StrTekst & vbCrLf & "Reader: " & strReaderO & vbCrLf & "User: " & strUserO
+                            StrTekst = StrTekst & vbCrLf & "Reader: " & strReaderO & vbCrLf & "User: " & strUserO
 
-                        StrTekst = StrTekst & vbCrLf & My.Resources.SentFromPC & " " & My.Computer.Name
+                            StrTekst = StrTekst & vbCrLf & My.Resources.SentFromPC & " " & My.Computer.Name
 
-                        MyMailMessage.Body = StrTekst
-                        MySMTP.Send(MyMailMessage)
+                            MyMailMessage.Body = StrTekst
+                            MySMTP.Send(MyMailMessage)
+                        End Using
                     End Using
             End Select
 
