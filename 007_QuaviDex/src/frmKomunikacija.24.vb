@@ -165,11 +165,12 @@ Partial Public Class frmKomunikacija
     '/* added multiple field when configuring readers */
     Friend Sub subConfigure_Readers(ByVal intClient As Integer, ByRef rowR As DataRow)
 
-        ' Every failing statement is skipped and the next one runs, with nothing logged. Each
-        ' later step still checks glistInData to decide what to report.
+        ' Every failing statement is skipped and the next one runs, with nothing logged, except
+        ' the Wiegand data step, which logs and sends no frame. Each later step still checks
+        ' glistInData to decide what to report.
         On Error Resume Next
 
-        Dim j As Integer, intReaderType As Integer
+        Dim j As Integer, intReaderType As Integer, blnWiegandData As Boolean
         Dim dataRow As DataRow = gdtControlers.Rows.Find(CInt(rowR("Controller")))
 
         If dataRow IsNot Nothing Then
@@ -552,7 +553,10 @@ Partial Public Class frmKomunikacija
 
                         ' A Wiegand row matching WType must exist, and each comma-separated item
                         ' goes through ConvertStringToByte.
+                        Err.Clear()
                         glistMessage.AddRange(Array.ConvertAll(Split(gdtWiegand.Rows.Find(CInt(rowR("WType"))).Item("Data").ToString, ","), AddressOf ConvertStringToByte))
+                        blnWiegandData = (Err.Number = 0)
+                        If Not blnWiegandData Then subWriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name + ", Exception: ," + Err.Description)
 
                         .AddRange(fnCRC_EWS(glistMessage))
                         .Insert(0, 33) 'sent start byte (!)
@@ -561,7 +565,7 @@ Partial Public Class frmKomunikacija
 
                     glistInData.Clear()
 
-                    subSendCommand(5, False, glistPortals(gintPortalConfig), glistPortals(gintPortalConfig).ResponseTime + 1000)
+                    If blnWiegandData Then subSendCommand(5, False, glistPortals(gintPortalConfig), glistPortals(gintPortalConfig).ResponseTime + 1000)
 
                     If glistClients.Count > 0 Then
 
