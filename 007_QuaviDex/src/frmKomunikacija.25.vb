@@ -333,7 +333,7 @@ Partial Public Class frmKomunikacija
                             ' a bad reply the function returns False and nothing further is sent
                             ' for this user.
                             subSendCommand(5, False, glistPortals(gintPortalConfig), glistPortals(gintPortalConfig).ResponseTime + 2000)
-                            If glistInData.Count <> 1 Then
+                            If Not (glistInData.Count = 1 AndAlso glistInData(0) = 255) Then
                                 fnAddUserToReader = False
                                 Exit Function
                             End If
