@@ -98,7 +98,7 @@ Partial Public Class frmKomunikacija
             ' Types 2 and 3 need a second removal command, and True is returned for them only
             ' after its ACK.
             If Not (intReaderType = 2 OrElse intReaderType = 3) Then 'ako nije FT500 ili IN51
-                Exit Function
+                Return True
             End If
 
 
@@ -165,7 +165,10 @@ Partial Public Class frmKomunikacija
                         'nadji index u konfiguracji portala
                         gintPortal = CInt(rowController("Portal"))
                         gintPortalConfig = glistPortals.FindIndex(AddressOf FindPortalBy_RedBr)
-                        If fnIsBiometryDigitalPersona(intReaderType) Then
+                        If gintPortalConfig < 0 Then
+                            'ono sto ne nadje na portu  vrati kao int max
+                            intUsersInMemory = intIntMax
+                        ElseIf fnIsBiometryDigitalPersona(intReaderType) Then
                             'biometry
                             With glistMessage
                                 .Clear()
