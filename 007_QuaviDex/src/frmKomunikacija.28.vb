@@ -168,21 +168,21 @@ Partial Public Class frmKomunikacija
                                         stPending.User_or_ID = uintID
                                         listPendingUpdates.Add(stPending)
                                     End If
-                                    If blnID1 Then
+                                    If blnID1 AndAlso uintID1 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
                                         stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID1
                                         listPendingUpdates.Add(stPending)
                                     End If
-                                    If blnID2 Then
+                                    If blnID2 AndAlso uintID2 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
                                         stPending.Task = Tasks.DeleteIDFromController
                                         stPending.User_or_ID = uintID2
                                         listPendingUpdates.Add(stPending)
                                     End If
-                                    If blnID3 Then
+                                    If blnID3 AndAlso uintID3 Then
                                         Dim stPending As New stPendingUpdate
                                         stPending.Controller_or_Reader = CInt(rowDoorController.Item("RedBr"))
                                         stPending.Task = Tasks.DeleteIDFromController
@@ -281,9 +281,13 @@ Partial Public Class frmKomunikacija
 
 
                         If IsNothing(gdtUsers.Select("Name = '" & strName.Replace("'", "''") & "'").FirstOrDefault) Then
-                            ' On insert the new ID is compared only with the ID column of existing
-                            ' users.
-                            If IsNothing(gdtUsers.Select("ID = " & CUInt(rowUser.Item("ID")).ToString).FirstOrDefault) Then
+                            ' On insert the new card IDs are compared with all card ID columns of
+                            ' existing users. ID1 to ID3 of 0 are not checked.
+                            Dim strIDs As String = CUInt(rowUser.Item("ID")).ToString
+                            For Each strCol As String In New String() {"ID1", "ID2", "ID3"}
+                                If Not IsDBNull(rowUser.Item(strCol)) AndAlso CUInt(rowUser.Item(strCol)) <> 0 Then strIDs &= ", " & CUInt(rowUser.Item(strCol)).ToString
+                            Next
+                            If IsNothing(gdtUsers.Select("ID IN (" & strIDs & ") OR (ID1 IN (" & strIDs & ") AND ID1 <> 0) OR (ID2 IN (" & strIDs & ") AND ID2 <> 0) OR (ID3 IN (" & strIDs & ") AND ID3 <> 0)").FirstOrDefault) Then
 
                                 rowUser.Item("RedBr") = 0
                                 rowUser.Item("LastChange") = dblLastChange
