@@ -106,7 +106,7 @@ Partial Public Class frmKomunikacija
 
                             CVC = Sisteli.Find(Function(x) x.RedBr = CInt(Sistem("RedBr")))
 
-                            If Not IsNothing(CVC) Then
+                            If Not CVC.VideoWebClient Is Nothing Then
 
                                 Dim adr As String = CVC.Baza & Format(CurrentVEvent.vreme, "yyyy-MM-ddTHH:mm:ssZ")
 
@@ -115,17 +115,17 @@ Partial Public Class frmKomunikacija
                                 ' timestamp.
                                 Select Case listVideoEvents(0).EventX
                                     Case 40 To 65
-                                        adr = adr & "&source=" & CurrentVEvent.Reader
+                                        adr = adr & "&source=" & Uri.EscapeDataString(CurrentVEvent.Reader)
                                         ' The caption comes from the event table column named by
                                         ' the system's language, so LanguageX 2 reads column "L2".
-                                        adr = adr & "&caption=" & CurrentVEvent.Reader & ": " & CurrentVEvent.User & ": " & gdtEvents.Rows.Find(CurrentVEvent.EventX)(CVC.Language).ToString
+                                        adr = adr & "&caption=" & Uri.EscapeDataString(CurrentVEvent.Reader & ": " & CurrentVEvent.User & ": " & gdtEvents.Rows.Find(CurrentVEvent.EventX)(CVC.Language).ToString)
                                         adr = adr & "&metadata={""cameraRefs"":[""" & Camera("ID").ToString & """]}" 'PRO12696 Dodao kameru preko koje je izasao snapshot sa istim ID-jem, kao i na dogadjaj. Da ih asocira
                                         adr = adr & "&state=Inactive" ' &, PRO12696 Dodao je state = Inactive jer se vise ovakvi dogadjaji ne prikazuju kao lampici
 
                                     Case 128 To 131, 133, 136 To 138, 150 To 154, 132
 
-                                        adr = adr & "&source=" & CurrentVEvent.Door
-                                        adr = adr & "&caption=" & CurrentVEvent.Door & ": " & gdtEvents.Rows.Find(CurrentVEvent.EventX)(CVC.Language).ToString
+                                        adr = adr & "&source=" & Uri.EscapeDataString(CurrentVEvent.Door)
+                                        adr = adr & "&caption=" & Uri.EscapeDataString(CurrentVEvent.Door & ": " & gdtEvents.Rows.Find(CurrentVEvent.EventX)(CVC.Language).ToString)
                                         adr = adr & "&metadata={""cameraRefs"":[""" & Camera("ID").ToString & """]}" 'PRO12696 Dodao kameru preko koje je izasao snapshot sa istim ID-jem, kao i na dogadjaj. Da ih asocira
                                         adr = adr & "&state=Inactive" ' &, PRO12696 Dodao je state = Inactive jer se vise ovakvi dogadjaji ne prikazuju kao lampici
 
@@ -163,6 +163,9 @@ Partial Public Class frmKomunikacija
             e.Cancel = True
 
         Catch
+            ' The event that failed is dropped so the restarted worker does not meet it again.
+            If listVideoEvents.Count > 0 Then listVideoEvents.RemoveAt(0)
+            Throw
         End Try
     End Sub
 
