@@ -30,16 +30,15 @@ Partial Public Class frmKomunikacija
                 ElseIf glistInData.Item(8) > 12 Or glistInData.Item(8) < 1 Then
                     dateVremeO = Now()
                     glistInData.Item(6) = 244
-                ElseIf glistInData.Item(7) > 31 Or glistInData.Item(7) < 1 Then
+                ElseIf glistInData.Item(7) > DateTime.DaysInMonth(glistInData.Item(9) + 2000, glistInData.Item(8)) Or glistInData.Item(7) < 1 Then
                     dateVremeO = Now()
                     glistInData.Item(6) = 244
                 ElseIf glistInData.Item(10) > 23 Or glistInData.Item(11) > 59 Or glistInData.Item(12) > 59 Then
                     dateVremeO = Now()
                     glistInData.Item(6) = 244
                 Else
-                    ' Only the limits that hold for every month are checked above, so a day such
-                    ' as 31 in a 30-day month reaches this constructor, which throws. The outer
-                    ' Catch then logs, returns 0, and the event is neither saved nor acknowledged.
+                    ' The day is checked above against the length of its month, so the values
+                    ' that reach this constructor form a valid date.
                     dateVremeO = New DateTime(glistInData.Item(9) + 2000, glistInData.Item(8), glistInData.Item(7), glistInData.Item(10), glistInData.Item(11), glistInData.Item(12), 0)
                 End If
 
