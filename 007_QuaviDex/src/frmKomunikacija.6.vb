@@ -320,7 +320,9 @@ Partial Public Class frmKomunikacija
                     If Not IsDBNull(rowClientTAHoliday.Item("Name")) Then
                         If Not IsNothing(gdtHolidaysTA.Select("Name = '" & rowClientTAHoliday.Item("Name").ToString.Replace("'", "''") & "' AND RedBr <> " & intRedBr.ToString).FirstOrDefault) Then Return 252
 
-                    ElseIf Not IsDBNull(rowClientTAHoliday.Item("Den")) AndAlso IsDBNull(rowClientTAHoliday.Item("Mesec")) Then
+                    End If
+
+                    If Not IsDBNull(rowClientTAHoliday.Item("Den")) AndAlso IsDBNull(rowClientTAHoliday.Item("Mesec")) Then
                         '*******DD.MM********
                         If Not IsNothing(gdtHolidaysTA.Select("Den = '" & rowClientTAHoliday.Item("Den").ToString & "' AND Mesec = " & rowServerTAHoliday.Item("Mesec").ToString & " AND RedBr <> " & intRedBr.ToString).FirstOrDefault) Then Return 248
 
