@@ -494,6 +494,7 @@ Partial Public Class frmKomunikacija
 
         Catch ex As Exception
             Call subWriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & ", Exception: ," & ex.Message)
+            Call subSendErrorMessageToClient(intClientNowLoop, 5, 253)
         End Try
     End Sub
     ''' <summary>
