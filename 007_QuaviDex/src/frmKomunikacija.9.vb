@@ -382,6 +382,12 @@ Partial Public Class frmKomunikacija
         Try
             Dim byteCommand As Byte = garrCommandFromClient(1)
             Dim intRedBr As Integer = BitConverter.ToInt32(garrCommandFromClient, 2)
+            Dim intDataLength As Integer = BitConverter.ToInt32(garrCommandFromClient, 6)
+            ' The length must fit in what follows offset 10, so a length of 0 gives an empty
+            ' firmware block and a too-large one is logged, not copied.
+            If intDataLength < 0 OrElse intDataLength > garrCommandFromClient.Length - 10 Then
+                Throw New ArgumentOutOfRangeException("intDataLength")
+            End If
             'send to all clients
             glistMessageForClient.Clear()
             glistMessageForClient.Add(10) 'CMD
@@ -395,12 +401,6 @@ Partial Public Class frmKomunikacija
             subSendEventToAllClients()
 
             Dim bytedataToSend() As Byte
-            Dim intDataLength As Integer = BitConverter.ToInt32(garrCommandFromClient, 6)
-            ' The length must fit in what follows offset 10, so a length of 0 gives an empty
-            ' firmware block and a too-large one is logged, not copied.
-            If intDataLength < 0 OrElse intDataLength > garrCommandFromClient.Length - 10 Then
-                Throw New ArgumentOutOfRangeException("intDataLength")
-            End If
             ReDim bytedataToSend(0 To intDataLength - 1)
             Array.ConstrainedCopy(garrCommandFromClient, 10, bytedataToSend, 0, bytedataToSend.Length)
             Dim byteResult As Byte = fnFirmwareUpdate(garrCommandFromClient(1), intRedBr, bytedataToSend)
