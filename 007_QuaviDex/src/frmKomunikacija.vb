@@ -80,6 +80,9 @@ Partial Public Class frmKomunikacija
 
                                     'Try connect from every Local IP address
                                     For j As Integer = 0 To listLocalIPAddresses.Count - 1
+                                        If Not IsNothing(objPortal.TCP_Client) Then
+                                            objPortal.TCP_Client.Close()
+                                        End If
                                         objPortal.TCP_Client = New TcpClient With {.ExclusiveAddressUse = False}
 
                                         Dim objLocalEndPoint As New IPEndPoint(listLocalIPAddresses(j), 0)
