@@ -292,7 +292,7 @@ Partial Public Class frmMain
                         ' then high byte, then the payload. The length field holds at most 65535.
                         Dim rowAutomaticTACalc() As Byte = fnSerializeAndCompressDATAROW(drAutomaticTACalc)
                         If Not IsNothing(rowAutomaticTACalc) Then
-                            dataGavaAutomaticTACalc.Clear()
+                            dataGavaAutomaticTACalc = New List(Of Byte)
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
@@ -311,12 +311,13 @@ Partial Public Class frmMain
                     Select Case CInt(mrow("Repeat"))
                         Case 1
                             ' A daily task is due in the hour equal to Saat once its period day is
-                            ' in the past. The 25-hour check catches up when that hour was missed.
+                            ' in the past. The check one hour after Saat on the next day catches up
+                            ' when that hour was missed.
                             If Hour(Now) = CInt(mrow("Saat")) Then
                                 If dtCurrent.Date < Now.Date Then blnPerformAutoTask = True
                             End If
 
-                            If dtCurrent.AddHours(25) < Now Then
+                            If dtCurrent.AddHours(25 + CInt(mrow("Saat"))) < Now Then
                                 blnPerformAutoTask = True
                             End If
 
@@ -336,7 +337,7 @@ Partial Public Class frmMain
                                 End If
                             End If
 
-                            If dtCurrent.AddDays(7).AddHours(1) < Now Then
+                            If dtCurrent.AddDays(7).AddHours(1 + CInt(mrow("Saat"))) < Now Then
                                 blnPerformAutoTask = True
                             End If
 
@@ -354,9 +355,9 @@ Partial Public Class frmMain
                                 End If
                             End If
 
-                            ' A monthly task catches up once more than a month and an hour have
-                            ' passed.
-                            If dtCurrent.AddMonths(1).AddHours(1) < Now Then
+                            ' A monthly task catches up once more than a month, Saat hours and one
+                            ' more hour have passed.
+                            If dtCurrent.AddMonths(1).AddHours(1 + CInt(mrow("Saat"))) < Now Then
                                 blnPerformAutoTask = True
                             End If
 
@@ -387,7 +388,7 @@ Partial Public Class frmMain
                         drAutomaticTACalc("LastPerformed") = mrow("LastPerformed")
                         Dim rowAutomaticTACalc() As Byte = fnSerializeAndCompressDATAROW(drAutomaticTACalc)
                         If Not IsNothing(rowAutomaticTACalc) Then
-                            dataGavaAutomaticTACalc.Clear()
+                            dataGavaAutomaticTACalc = New List(Of Byte)
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
@@ -436,7 +437,7 @@ Partial Public Class frmMain
                             drAutomaticTACalc("LastPerformed") = mrow("LastPerformed")
                             Dim rowAutomaticTACalc() As Byte = fnSerializeAndCompressDATAROW(drAutomaticTACalc)
                             If Not IsNothing(rowAutomaticTACalc) Then
-                                dataGavaAutomaticTACalc.Clear()
+                                dataGavaAutomaticTACalc = New List(Of Byte)
                                 dataGavaAutomaticTACalc.Add(&HDF)
                                 dataGavaAutomaticTACalc.Add(2)
                                 dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
@@ -456,7 +457,7 @@ Partial Public Class frmMain
                                     If dtCurrent.Date < Now.Date Then blnGenerateReport = True
                                 End If
 
-                                If dtCurrent.AddHours(25) < Now Then
+                                If dtCurrent.AddHours(25 + CInt(mrow("Saat"))) < Now Then
                                     blnGenerateReport = True
                                 End If
 
@@ -472,7 +473,7 @@ Partial Public Class frmMain
                                     End If
                                 End If
 
-                                If dtCurrent.AddDays(7).AddHours(1) < Now Then
+                                If dtCurrent.AddDays(7).AddHours(1 + CInt(mrow("Saat"))) < Now Then
                                     blnGenerateReport = True
                                 End If
 
@@ -488,7 +489,7 @@ Partial Public Class frmMain
                                     End If
                                 End If
 
-                                If dtCurrent.AddMonths(1).AddHours(1) < Now Then
+                                If dtCurrent.AddMonths(1).AddHours(1 + CInt(mrow("Saat"))) < Now Then
                                     blnGenerateReport = True
                                 End If
 
@@ -505,7 +506,7 @@ Partial Public Class frmMain
                             Case 2
                                 dtCurrent = dtCurrentLast.Date.AddDays(-6).AddSeconds(1)
                             Case 3
-                                dtCurrent = dtCurrentLast.Date.AddMonths(-1).AddSeconds(1)
+                                dtCurrent = dtCurrentLast.Date.AddDays(1).AddMonths(-1).AddSeconds(1)
                         End Select
                         blnGenerateReport = True
                 End Select
@@ -590,7 +591,7 @@ Partial Public Class frmMain
                         drAutomaticTACalc("LastPerformed") = mrow("LastPerformed")
                         Dim rowAutomaticTACalc() As Byte = fnSerializeAndCompressDATAROW(drAutomaticTACalc)
                         If Not IsNothing(rowAutomaticTACalc) Then
-                            dataGavaAutomaticTACalc.Clear()
+                            dataGavaAutomaticTACalc = New List(Of Byte)
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
@@ -626,7 +627,7 @@ Partial Public Class frmMain
             Dim files() As String = IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\MailReports\", "*.rptlog", IO.SearchOption.TopDirectoryOnly)
             For Each strMailReport As String In files
                 Try
-                    Dim sr As New IO.StreamReader(strMailReport)
+                    Using sr As New IO.StreamReader(strMailReport)
                     Select Case sr.ReadLine
                         Case "send"
                             emailMessage = New MailMessage()
@@ -676,7 +677,7 @@ Partial Public Class frmMain
                                 fnDeleteFile(strMailReport)
                             End If
                     End Select
-                    sr = Nothing
+                    End Using
 
                 Catch exSendMail As Exception
                     subWriteLog(System.Reflection.MethodBase.GetCurrentMethod.Name & "/Send mail, Exception: ," & exSendMail.Message)
@@ -690,7 +691,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Returns False on a failed send without disposing the attachment. On success the attachment
+    ''' Returns False on a failed send after disposing the message and its attachment. On success the attachment
     ''' is disposed so its file can be deleted. The empty catch covers a message that has no
     ''' attachment.
     ''' </summary>
@@ -698,6 +699,7 @@ Partial Public Class frmMain
         Try
             scSmtpClient.Send(emailMessage)
         Catch
+            emailMessage.Dispose()
             Return False
         End Try
 
@@ -821,6 +823,7 @@ Partial Public Class frmMain
             Return False
 
         Finally
+            If srInfoFile IsNot Nothing Then srInfoFile.Close()
             srInfoFile = Nothing
             listReaderList = Nothing
         End Try
@@ -829,17 +832,18 @@ Partial Public Class frmMain
     'Power state change from Windows
     Private Const WM_POWERBROADCAST As Integer = &H218
     Private Const PBT_APMSUSPEND As Integer = 4
+    Private Const PBT_APMRESUMEAUTOMATIC As Integer = &H12
     Protected Overrides Sub WndProc(ByRef m As Message)
         Select Case m.Msg
             Case WM_POWERBROADCAST
-                ' Every power event other than suspend takes this branch and records a resume. The
+                ' Only the automatic resume event takes the resume branch and records a resume. The
                 ' 5 s sleep blocks the UI thread.
                 Select Case m.WParam.ToInt32()
                     Case PBT_APMSUSPEND
                         gPCgoingToSleep_Time = Now
                         gblnPCgoingToSleep = True
                         subWriteLog("Going to Sleep")
-                    Case Else
+                    Case PBT_APMRESUMEAUTOMATIC
                         Threading.Thread.Sleep(5000)
                         gblnPCgoingToSleep = False
                         ' The event records the time the sleep started.
