@@ -92,8 +92,10 @@ Module modArray
 
                 gintPortal = dr("Portal")
                 Dim i As Integer = glistPortals.FindIndex(AddressOf FindPortalBy_RedBr)
-                dr("PortalName") = glistPortals(i).Name
-                dr("Network") = (glistPortals(i)).Network
+                If i >= 0 Then
+                    dr("PortalName") = glistPortals(i).Name
+                    dr("Network") = (glistPortals(i)).Network
+                End If
                 dr("PoolNow") = CBool(dr("Pool"))
 
                 Dim strTokens() As String = dr("TZ").ToString.Split(",")
