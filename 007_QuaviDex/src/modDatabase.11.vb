@@ -192,7 +192,7 @@ Partial Module modDatabase
                 ' time.
                 dr.Item("LastOnlineTime") = Now
                 'update Controlers with ID of their GAPBs
-                Dim strSplit() As String = Split(dr.Item("Controlers").ToString, ",")
+                Dim strSplit() As String = dr.Item("Controlers").ToString.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim str As String
                 For Each str In strSplit
                     ' gdtControlers must already be loaded and keyed on RedBr for Find to work.
