@@ -209,7 +209,7 @@ Partial Module modReports
                             ' The shared connection is repointed at each monthly file before the
                             ' adapter is prepared for it.
                             gaccConnectionNastani.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strDB & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
-                            subSetdaNastani("SELECT Nastani.Vreme, Nastani.Citac, Nastani.ID, Nastani.Nastan FROM Nastani WHERE (Nastani.Korisnik = 0) AND (Nastani.Nastan BETWEEN 45 AND 71)" & fnAddTimeFilter(dateFrom, dateTo, dateUserEventsFrom, dateUserEventsTo, blShowClosedAlarms) & strTemp & " ORDER BY Nastani.Vreme")
+                            subSetdaNastani("SELECT Nastani.Vreme, Nastani.Citac, Nastani.ID, Nastani.Nastan FROM Nastani WHERE (Nastani.Korisnik = 0) AND (Nastani.Nastan BETWEEN 30 AND 71)" & fnAddTimeFilter(dateFrom, dateTo, dateUserEventsFrom, dateUserEventsTo, blShowClosedAlarms) & strTemp & " ORDER BY Nastani.Vreme")
                             ' Each monthly file's rows are appended to the same "Nastani" table.
                             ' ORDER BY sorts within one file's query only.
                             subReportDatabaseFill_With_UTC_DateTime(gdsReport.Tables("Nastani"), "Nastani.Vreme", gaccdaNastani, Nothing)
