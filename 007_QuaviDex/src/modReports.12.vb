@@ -64,6 +64,7 @@ Partial Module modReports
             End Select
             Return tabela
         Catch ex As Exception
+            subWriteLog(MethodBase.GetCurrentMethod().Name + ", Exception: ," + ex.Message)
             Return Nothing
         End Try
 
@@ -106,7 +107,8 @@ Partial Module modReports
             End Select
             Return strCompleteFilePath
         Catch ex As Exception
-            Return strCompleteFilePath
+            subWriteLog(MethodBase.GetCurrentMethod().Name + ", Exception: ," + ex.Message)
+            Return ""
         End Try
     End Function
 
@@ -124,7 +126,8 @@ Partial Module modReports
 
             Try
                 rdReport.Load(strReportFilePath)
-            Catch
+            Catch ex As Exception
+                subWriteLog(MethodBase.GetCurrentMethod().Name + ", Exception: ," + ex.Message)
             End Try
 
             Dim arrDays(31) As String
@@ -255,13 +258,13 @@ Partial Module modReports
     End Sub
     Private Function fnGetHolidaysCount(ByVal dateFromH As Date, ByVal dateToH As Date) As Integer
         Dim intCount As Integer
-        Select Case dateToH.Month
-            Case Is > dateFromH.Month
+        Select Case dateToH.Year * 12 + dateToH.Month
+            Case Is > dateFromH.Year * 12 + dateFromH.Month
                 intCount += gdtHolidaysTA.Select("Mesec = " + dateFromH.Month.ToString + " AND Den >= " + dateFromH.Day.ToString).Count()
                 dateFromH = dateFromH.AddMonths(1)
                 dateFromH = dateFromH.AddDays(-(dateFromH.Day - 1))
                 intCount += fnGetHolidaysCount(dateFromH, dateToH)
-            Case dateFromH.Month
+            Case dateFromH.Year * 12 + dateFromH.Month
                 intCount += gdtHolidaysTA.Select("Mesec = " + dateFromH.Month.ToString + " AND Den >= " + dateFromH.Day.ToString + " AND Den <= " + dateToH.Day.ToString).Count()
         End Select
         Return intCount
