@@ -5,11 +5,11 @@ Partial Module modReports
     ''' <summary>
     ''' Builds the detailed per-day report. strReport is split on "|": [0] is "User" or any other
     ''' value for departments, [1] is the include flag, [3] holds user ids, [4] department ids and
-    ''' [5] exception codes, all comma separated. With On Error Resume Next, a failing statement is
-    ''' skipped and the next one still runs.
+    ''' [5] exception codes, all comma separated. A failing statement stops the report and the error
+    ''' is logged.
     ''' </summary>
     Friend Sub subTAReport(ByVal intDestination As Integer, ByVal strReport As String, ByVal dateFrom As Date, ByVal dateTo As Date, ByVal strFolder As String, ByVal intFileType As Integer, ByVal Jazik As String)
-        On Error Resume Next
+        On Error GoTo ErrTAReport
 
         Dim strFilter As String
         Dim strRaboteno As String
@@ -213,6 +213,9 @@ Partial Module modReports
         subPresmetajRabotenoTotal(dateFrom, dateTo)
 
         subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
+        Exit Sub
+ErrTAReport:
+        subWriteLog(System.Reflection.MethodInfo.GetCurrentMethod.Name & ", Exception: ," & Err.Description)
     End Sub
 
     Private Function fnFilterDenoviVtorMesec(ByVal dateTo As Date) As String
