@@ -15,6 +15,7 @@ Partial Module modReports
         Dim dRow As DataRow
         Dim intSaveAs As Integer = 5
         Dim strFullFilePath As String = ""
+        Dim cryRpt As ReportDocument = Nothing
 
         Try
 
@@ -113,7 +114,7 @@ Partial Module modReports
 
             gstrReport = "crEvacuation.rpt"
             gstrReportTitle = My.Resources.ResourceManager.GetString("EvacuationAutoPrint" & Jazik) & " - " & rowSite("Name").ToString
-            Dim cryRpt As New ReportDocument
+            cryRpt = New ReportDocument
 
             subMakeReport(cryRpt, Jazik, Now, Now)
 
@@ -208,11 +209,11 @@ Partial Module modReports
                         intSMTP_Port = CInt(gdtSistem.Select("Parameter = 'mail_SMTP_Port'").First.Item("Value1"))
                         blnSSL = CBool(gdtSistem.Select("Parameter = 'mail_SSL'").First.Item("Value1"))
 
-                        Dim smtpClient As SmtpClient = New SmtpClient(strSMTP_Server, intSMTP_Port)
+                        Using smtpClient As SmtpClient = New SmtpClient(strSMTP_Server, intSMTP_Port)
                         smtpClient.Credentials = New Net.NetworkCredential(strMailAddress, strMailPass)
                         smtpClient.EnableSsl = blnSSL
 
-                        Dim mailMessage As New MailMessage()
+                        Using mailMessage As New MailMessage()
                         With mailMessage
                             .From = New MailAddress(strMailAddress)
                             .Subject = gstrReportTitle
@@ -228,6 +229,8 @@ Partial Module modReports
                             ' Releases the attachment's handle on the saved file.
                             att.Dispose()
                         End With
+                        End Using
+                        End Using
                     Else
                         subWriteLog(System.Reflection.MethodBase.GetCurrentMethod.Name & ", File for mail not created.")
                     End If
@@ -239,6 +242,7 @@ Partial Module modReports
             cryRpt.Close()
             gdsReport = Nothing
         Catch ex As Exception
+            If cryRpt IsNot Nothing Then cryRpt.Close()
             subWriteLog(System.Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message)
         End Try
     End Sub
@@ -330,12 +334,8 @@ Partial Module modReports
 
         'Default
         If blnRepeat Then 'Employees Report
-            ' The title always names the earlier clock time first.
-            If timeStart > timeEnd Then
-                Dim dateTemp As Date = timeStart
-                timeStart = timeEnd
-                timeEnd = dateTemp
-            End If
+            ' The title names the window start first, so a window that wraps midnight reads as
+            ' it is filtered.
 
             strTempTime = Format(dateStart, "dd MMMM yyyy") & " - " & Format(dateEnd, "dd MMMM yyyy") &
                     "  " & My.Resources.ResourceManager.GetString("EachDay" & Jazik) & " " & Format(timeStart, "HH:mm") & " - " & Format(timeEnd, "HH:mm")
