@@ -789,7 +789,7 @@ Module modUsersShadow
 
         Catch
 
-            fnCHECK_EventTime = modUsersShadow.stUserShadowResult.Invalid_LastArea
+            fnCHECK_EventTime = modUsersShadow.stUserShadowResult.Invalid_EventTime
 
         End Try
 
@@ -811,7 +811,7 @@ Module modUsersShadow
 
         Catch
 
-            fnCHECK_LastArea = modUsersShadow.stUserShadowResult.Invalid_EventTime
+            fnCHECK_LastArea = modUsersShadow.stUserShadowResult.Invalid_LastArea
 
         End Try
 
