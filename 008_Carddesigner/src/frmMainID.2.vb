@@ -585,15 +585,29 @@ Partial Public Class frmMainID
                 Select Case SelectedControlType
                     Case 1
                         ' Only the card panel and free images accept a loaded picture.
-                        SelectedsPanel.BackgroundImage = Image.FromFile(dialogOpenPicture.FileName)
+                        Dim oldPanelImage As Image = SelectedsPanel.BackgroundImage
+                        SelectedsPanel.BackgroundImage = fnLoadImageCopy(dialogOpenPicture.FileName)
+                        If oldPanelImage IsNot Nothing Then oldPanelImage.Dispose()
                     Case 6
-                        SelectedFreePictureBox.BackgroundImage = Image.FromFile(dialogOpenPicture.FileName)
+                        Dim oldFreeImage As Image = SelectedFreePictureBox.BackgroundImage
+                        SelectedFreePictureBox.BackgroundImage = fnLoadImageCopy(dialogOpenPicture.FileName)
+                        If oldFreeImage IsNot Nothing Then oldFreeImage.Dispose()
                 End Select
             End If
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading picture " + vbNewLine + ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Loads a picture into memory so the file is not kept open.
+    ''' </summary>
+    Private Function fnLoadImageCopy(ByVal fileName As String) As Image
+        Using loaded As Image = Image.FromFile(fileName)
+            Return New Bitmap(loaded)
+        End Using
+    End Function
     Private Sub tsbuttonRemoveImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbuttonRemoveImage.Click
         Try
             If (MsgBox("Remove image from " + tsLabelControlName.Text + "?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes) Then
