@@ -167,6 +167,13 @@ Partial Public Class frmMainID
                         dt.Rows.Add(dr)
                     End If
 
+                    If InitProject IsNot Nothing Then
+                        Dim drProject As DataRow = dt.NewRow()
+                        drProject("Parameter") = "Project"
+                        drProject("Value") = InitProject
+                        dt.Rows.Add(drProject)
+                    End If
+
                     Dim bt() As Byte = fnSerializeDatatable(dt)
 
                     If Not bt Is Nothing Then
