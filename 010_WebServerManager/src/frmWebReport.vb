@@ -118,7 +118,14 @@ Public Class frmWebReport
 			webApp.AppType = ApplicationType.STATIC_PAGES_ONLY
 			webApp.ListenAddresses.Add("http://*:" & txtPort.Text & "/")
 
+			Err.Clear()
 			Metabase.RegisterApplication(RuntimeVersion.Version4, True, webApp)
+			If Err.Number <> 0 Then
+				MsgBox(Err.Description)
+				Err.Clear()
+				subFindWeb()
+				Exit Sub
+			End If
 
 			btnRegister.Enabled = False
 			Me.Cursor = Cursors.WaitCursor
