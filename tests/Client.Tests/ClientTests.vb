@@ -30,6 +30,46 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
+    ''' C1: an inifile.xml whose MaxEvents is no number is written again with the defaults at the
+    ''' start (after its notice), and the start goes on.
+    ''' </summary>
+    <Fact>
+    Public Sub Start_BadIniFileWrittenAgain()
+        subAsClientProgram()
+        Dim listMade As New List(Of String)
+        For Each strName In {"Info.txt", "srv.txt", "VideoImages"}
+            If Not File.Exists(Path.Combine(strProgramFolder, strName)) AndAlso Not Directory.Exists(Path.Combine(strProgramFolder, strName)) Then listMade.Add(Path.Combine(strProgramFolder, strName))
+        Next
+        Dim strOut As String = strProgramFolder
+        Do Until File.Exists(Path.Combine(strOut, "out", "Info.txt"))
+            strOut = Path.GetDirectoryName(strOut)
+        Loop
+        If listMade.Contains(Path.Combine(strProgramFolder, "Info.txt")) Then File.Copy(Path.Combine(strOut, "out", "Info.txt"), Path.Combine(strProgramFolder, "Info.txt"))
+        Dim strIni As String = Path.Combine(strProgramFolder, "inifile.xml")
+        Dim dtIni As New DataTable("Parameter")
+        dtIni.Columns.Add("Name") : dtIni.Columns.Add("Value")
+        dtIni.Rows.Add("Language", "1") : dtIni.Rows.Add("MaxEvents", "many")
+        dtIni.WriteXml(strIni)
+        Dim intTables As Integer = glistDataTablesFromServer.Count
+        Try
+            Dim app As New AlveZo.My.MyApplication
+            GetType(AlveZo.My.MyApplication).GetMethod("MyApplication_Startup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(app, {app, Nothing})
+            Dim dtRead As New DataTable("Parameter")
+            dtRead.Columns.Add("Name") : dtRead.Columns.Add("Value")
+            dtRead.ReadXml(strIni)
+            Assert.Equal("500", dtRead.Select("Name = 'MaxEvents'").Single()("Value"))
+            Assert.Equal(8, dtRead.Rows.Count)
+        Finally
+            For Each f In Application.OpenForms.OfType(Of frmNotification).ToList
+                f.Close()
+            Next
+            glistDataTablesFromServer.RemoveRange(intTables, glistDataTablesFromServer.Count - intTables)
+            subDelete(strIni)
+            listMade.ForEach(AddressOf subDelete)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' C2: a server added, shown with its fields when the list opens again, edited, made default
     ''' and saved to srv.txt (compressed table), its cache folder cleared after the question, then
     ''' deleted.
