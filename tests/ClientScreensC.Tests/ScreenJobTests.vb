@@ -145,6 +145,36 @@ Public Class ScreenJobTests
         Assert.Contains("Night shift", Stored("SELECT Name FROM AccessLevels"))
     End Sub
 
+    ''' <summary>C5: a reader with time zones shows each zone as its name, hours and days; dashes only for a zone without days.</summary>
+    <Fact>
+    Public Sub AccessLevel_TimeZoneHeaders()
+        Dim rowC As DataRow = gdtControlers.NewRow
+        For Each dc As DataColumn In gdtControlers.Columns
+            If dc.DataType Is GetType(String) Then
+                rowC(dc) = ""
+            ElseIf dc.DataType Is GetType(Date) Then
+                rowC(dc) = New Date(2026, 1, 1, 8, 0, 0)
+            ElseIf dc.DataType Is GetType(Boolean) Then
+                rowC(dc) = False
+            ElseIf dc.DataType IsNot GetType(Byte()) Then
+                rowC(dc) = 0
+            End If
+        Next
+        rowC("RedBr") = 3 : rowC("Name") = "Ctrl A" : rowC("TZName1") = "Office" : rowC("TZKraj1") = New Date(2026, 1, 1, 17, 0, 0) : rowC("TZWD1") = 2 + 4 + 8 + 16 + 32
+        gdtControlers.Rows.Add(rowC)
+        Dim rowD As DataRow = gdtDoors.NewRow
+        rowD("RedBr") = 4 : rowD("Name") = "Front door" : rowD("Controller") = 3 : rowD("Door") = 1
+        gdtDoors.Rows.Add(rowD)
+        Dim rowR As DataRow = gdtReaders.NewRow
+        rowR("RedBr") = 5 : rowR("Name") = "Gate in" : rowR("Controller") = 3 : rowR("Door") = 1 : rowR("AccessByTZ") = True
+        gdtReaders.Rows.Add(rowR)
+        Dim frm As New frmAccessLevel(True)
+        frm.Show()
+        Assert.Equal("Office" & vbNewLine & "08:00-17:00, " & String.Join(", ", {1, 2, 3, 4, 5}.Select(Function(d) AlveZo.My.Resources.ResourceManager.GetString("WD" & d))), frm.dgvYesTZ(4, 0).Value)
+        Assert.Equal(vbNewLine & "08:00-08:00" & vbNewLine & "------", frm.dgvYesTZ(6, 0).Value)
+        frm.Close()
+    End Sub
+
     ''' <summary>C21: system parameters saved: the company details are stored.</summary>
     <Fact>
     Public Sub SystemParameters_Saved()
