@@ -67,6 +67,7 @@ Public Class frmHardwareReport
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "hardwarereport.html")
         Catch ex As Exception
             Dim frm = New frmNotification(2, ex.Message, NotificationDialogType.OK, True, Nothing)
+            frm.Show()
         End Try
     End Sub
 End Class
