@@ -186,6 +186,7 @@ Public Class frmIDReports
             System.Windows.Forms.Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "userlistreport.html")
         Catch ex As Exception
             Dim f As New frmNotification(2, ex.Message, 3, True, Nothing)
+            f.Show()
         End Try
     End Sub
 
