@@ -179,6 +179,7 @@ Public Class frmLeaves
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "alldayabsences.html")
         Catch exh As Exception
             Dim frmNotificationMsgHelp As New frmNotification(2, exh.Message, 3, True, Nothing)
+            frmNotificationMsgHelp.Show()
         End Try
     End Sub
 
