@@ -71,6 +71,32 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
+    ''' Two new users with the same site and user code: the second is refused as the first's
+    ''' duplicate in the workbook.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_SameSiteAndUserCodeRefused()
+        Dim frm As frmImport = fnCheckedImport("importsc.xls", Function(intRow, strColumn)
+                                                                   Select Case strColumn
+                                                                       Case "User" : Return "Coded " & intRow
+                                                                       Case "Site Code" : Return "12"
+                                                                       Case "User Code" : Return "345"
+                                                                   End Select
+                                                                   Return Nothing
+                                                               End Function, 2, Function(f)
+                                                                                    f.chbID.Checked = False
+                                                                                    Return f.chbSiteUserCode
+                                                                                End Function)
+        Try
+            Dim arrActions = frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(AlveZo.My.Resources.Action).Value?.ToString).ToArray
+            Assert.Equal(AlveZo.My.Resources.importAction_ADD, arrActions(0))
+            Assert.StartsWith(AlveZo.My.Resources.importAction_REJECTED, arrActions(1))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' frmImport shown for strName beside the server, made from the install's template.xls (rows 1 to
     ''' intRows, each cell the value fnCell gives for its row and column header, Nothing leaves it
     ''' empty), with User, ID and the fnDetail box ticked and the data checked.
