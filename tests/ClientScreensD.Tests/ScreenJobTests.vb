@@ -343,6 +343,21 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
+    ''' <summary>A T&amp;A holiday stored on 29 February opens on that day, also in a year without it.</summary>
+    <Fact>
+    Public Sub HolidayTA_LeapDayOpened()
+        Dim row As DataRow = gdtHolidaysTA.NewRow
+        row("RedBr") = 89 : row("Name") = "Leap Day" : row("Den") = 29 : row("Mesec") = 2 : row("Workgroups") = ""
+        gdtHolidaysTA.Rows.Add(row)
+        Main.tvUsers.Nodes("T_A").Nodes("HolidaysTA").Nodes.Add("89", "Leap Day")
+        Selected(Main.tvUsers.Nodes("T_A").Nodes("HolidaysTA").Nodes("89"))
+        gblnNew = False
+        Dim frm As New frmHolidaysTA
+        frm.Show()
+        Assert.Equal("29.2", frm.dtpDate.Value.Day & "." & frm.dtpDate.Value.Month)
+        frm.Close()
+    End Sub
+
     ''' <summary>A user of the T&amp;A screens, added through the users screen once.</summary>
     Private Function fnUser() As Integer
         Dim row As DataRow = gdtUsers.Select("Name = 'Ana'").FirstOrDefault
@@ -504,6 +519,16 @@ Public Class ScreenJobTests
         frm.txtMailTo.Text = "boss@example.org"
         frm.txtSMTPServer.Text = ""
         NothingSent(Sub() frm.btnSendTestMessage.PerformClick())
+        frm.Close()
+    End Sub
+
+    ''' <summary>Saving with the port left empty marks the port; nothing is sent.</summary>
+    <Fact>
+    Public Sub MailSettings_SaveNeedsPort()
+        Dim frm As frmMailSettings = fnMailSettings()
+        frm.txtSMTPPort.Text = ""
+        NothingSent(Sub() frm.btnSave.PerformClick())
+        Assert.Equal("*", frm.lblV_SMTPPort.Text)
         frm.Close()
     End Sub
 
