@@ -119,6 +119,32 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
+    ''' C2: a server renamed in the list to the name of another is refused with a notice, and both
+    ''' servers keep their names.
+    ''' </summary>
+    <Fact>
+    Public Sub Servers_RenameToTakenNameRefused()
+        subStartClient()
+        gdtServersFile.Rows.Add("TestSrvA", "127.0.0.1", "54321", "False", "", "", "False")
+        gdtServersFile.Rows.Add("TestSrvB", "127.0.0.1", "54322", "False", "", "", "False")
+        gdtServersFile.AcceptChanges()
+        Dim tmr As Timer = fnAnswerNotices()
+        Try
+            Dim frm As New frmServers
+            frm.Show()
+            frm.dgvServers.CurrentCell = frm.dgvServers.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colName").Value) = "TestSrvA").Cells("colName")
+            frm.btnEdit.PerformClick()
+            frm.txtName.Text = "TestSrvB"
+            frm.btnEdit.PerformClick()
+            Assert.Equal({1, 1}, {gdtServersFile.Select("Name = 'TestSrvA'").Length, gdtServersFile.Select("Name = 'TestSrvB'").Length})
+            Assert.Contains("TestSrvA", frm.dgvServers.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colName").Value)))
+            frm.Close()
+        Finally
+            tmr.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Frames to the server: 0x21, the Int32 length, the AES block (the message, the second as a
     ''' check byte, zero padding to 16) and 10; the payload reads back with the same key.
     ''' </summary>
