@@ -44,6 +44,13 @@ Public Class PortalGAPBTests
                       End Function
         Dim frmP As frmSetupPortalOnline = fnSetup()
         Assert.Equal("127.0.0.1 8000", String.Join(".", frmP.txtIP1.Text, frmP.txtIP2.Text, frmP.txtIP3.Text, frmP.txtIP4.Text) & " " & frmP.txtSetupPort.Text)
+        ' a setting that is no number (an IP part typed with a dot) is refused with a notice before
+        ' anything is sent, and the window stays open to correct it
+        Dim strIP4 As String = frmP.txtIP4.Text
+        frmP.txtIP4.Text = "1.5"
+        frmP.btnSetup.PerformClick()
+        Assert.True(frmP.Visible AndAlso frmP.btnSetup.Enabled)
+        frmP.txtIP4.Text = strIP4
         frmP.txtWebPort.Text = "8081"
         frmP.btnSetup.PerformClick()
         Assert.True(HardwareFixture.fnWait(Function() gdtLiveEvents.Select("colEvent LIKE '%" & AlveZo.My.Resources.SetupOK & "'").Any, 20))
