@@ -201,14 +201,14 @@ Partial Public Class frmUserEvents
 
         End If
 
-        Select Case dateToH.Month
-            Case Is > dateFromH.Month
+        Select Case dateToH.Year * 12 + dateToH.Month
+            Case Is > dateFromH.Year * 12 + dateFromH.Month
                 Dim intSum As Integer
                 intSum = dtHolidaysTA.Select("Mesec = " & dateFromH.Month.ToString & " AND Den >= " & dateFromH.Day.ToString).Count
                 dateFromH = dateFromH.AddMonths(1)
                 dateFromH = dateFromH.AddDays(-(dateFromH.Day - 1))
                 Return intSum + fnGetHolidaysCount(dateFromH, dateToH, dtHolidaysTA)
-            Case dateFromH.Month
+            Case dateFromH.Year * 12 + dateFromH.Month
                 Return dtHolidaysTA.Select("Mesec = " & dateFromH.Month.ToString & " AND Den >= " & dateFromH.Day.ToString & " AND Den <= " & dateToH.Day.ToString).Count
         End Select
 
