@@ -51,6 +51,7 @@ Public Class frmCardDetailsUSB
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "usingdesktopusbreader.html")
         Catch ex As Exception
             Dim frmNotify As New frmNotification(2, ex.Message, 3, True, Nothing)
+            frmNotify.Show()
         End Try
     End Sub
 
