@@ -161,6 +161,7 @@ Public Class frmManualPunch
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "manualpunch.html")
         Catch ex As Exception
             Dim newNotification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            newNotification.Show()
         End Try
     End Sub
 End Class
