@@ -440,6 +440,7 @@ Public Class frmWiegand
 
         Catch ex As Exception
             Dim frmNot As New frmNotification(2, ex.Message, 3, True, Nothing)
+            frmNot.Show()
         End Try
     End Sub
 
