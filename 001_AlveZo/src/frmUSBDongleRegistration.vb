@@ -221,6 +221,7 @@ Public Class frmUSBDongleRegistration
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "usbdongleregistration.html")
         Catch ex As Exception
             Dim helpNotification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True)
+            helpNotification.Show()
         End Try
     End Sub
 End Class
