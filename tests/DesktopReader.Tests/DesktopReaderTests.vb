@@ -178,4 +178,19 @@ Public Class DesktopReaderTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FifoErrorStatus_IsAnswered_AndCardDetectFrameCarriesItsChecksum()
+        Using rdr As New Reader
+            ' a FIFO read answered with an error status gives that status, not success (&HFF)
+            Dim thr As Thread = fnAnswer(rdr, New List(Of Byte()) From {fnReport(&H10, 1, 2)}, New List(Of Byte()))
+            Assert.Equal(&H10, CInt(fnCall(rdr, "Read_FIFO", {CByte(2), New Byte(1) {}})))
+            thr.Join()
+            Dim frames As New List(Of Byte())
+            thr = fnAnswer(rdr, New List(Of Byte()) From {fnReport(0)}, frames)
+            Assert.Equal(&HFF, CInt(fnCall(rdr, "GetMifareCard", Nothing)))
+            thr.Join()
+            Assert.Equal(New Byte() {1, 6, 7, 2, 0, &H10}, frames(0).Skip(1).Take(6).ToArray)
+        End Using
+    End Sub
+
 End Class
