@@ -562,4 +562,14 @@ Public Class ScreenJobTests
         Assert.StartsWith("00112233445566778899AABBCCDDEEFF|A1B2C3|", gdtSistem.Select("Parameter = 'DesfireEncryption'").First()("Value1").ToString)
     End Sub
 
+    ''' <summary>The T&amp;A summary's holiday count over a period that crosses a year end.</summary>
+    <Fact>
+    Public Sub HolidaysCounted_OverAYearEnd()
+        gdtHolidaysTA = New DataTable
+        gdtHolidaysTA.Columns.Add("Mesec", GetType(Integer)) : gdtHolidaysTA.Columns.Add("Den", GetType(Integer))
+        gdtHolidaysTA.Rows.Add(12, 31) : gdtHolidaysTA.Rows.Add(1, 1)
+        Dim fn As MethodInfo = GetType(modReportsClient).GetMethod("fnGetHolidaysCount", BindingFlags.Static Or BindingFlags.NonPublic)
+        Assert.Equal(2, CInt(fn.Invoke(Nothing, {#12/30/2025#, #1/2/2026#})))
+    End Sub
+
 End Class
