@@ -240,6 +240,20 @@ Public Class HardwareJobTests
         Assert.Contains(dt.Rows.Cast(Of DataRow), Function(r) r("IP").ToString = "127.0.0.1" AndAlso r("Name").ToString = "Portal 1")
     End Sub
 
+    ''' <summary>Deleting portal 1, which still has controller 1, is refused to the requester (1/253); no client is told it is gone (1/3).</summary>
+    <Fact>
+    Public Sub Job_DeletePortalWithController_Refused_NotBroadcast()
+        srv.Send(1, 3, 1)
+        Assert.NotNull(srv.WaitForMessage(Function(a) a(0) = 1 AndAlso a(1) = 253))
+        Dim blnDeleted As Boolean
+        srv.Send(1, 59, 0)
+        Assert.NotNull(srv.WaitForMessage(Function(a)
+                                              blnDeleted = blnDeleted OrElse (a(0) = 1 AndAlso a(1) = 3)
+                                              Return a(0) = 1 AndAlso a(1) = &H22
+                                          End Function))
+        Assert.False(blnDeleted)
+    End Sub
+
     <Fact>
     Public Sub Job_SearchDevicesOnPortalBus()
         srv.Send(2, &H30, 1)
