@@ -270,4 +270,39 @@ Public Class ServerReportsTests
             Assert.Matches("10:00.*,Ana,", File.ReadAllText(strSaved))
         End Using
     End Sub
+
+    ''' <summary>A monthly task run now covers the month that ends yesterday, as the hourly run's monthly period does (no extra day).</summary>
+    <Fact>
+    Public Sub TaskRunNow_Monthly_CoversTheMonthEndingYesterday()
+        Dim datJuce As Date = Now.AddDays(-1)
+        If Not File.Exists(srv.Db(datJuce.ToString("yyyy MM"))) Then File.Copy(srv.Db("Nastani"), srv.Db(datJuce.ToString("yyyy MM")))
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(223, 58, 5))
+            Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", "SystemLog_" & Now.Date.AddMonths(-1).ToString("dd.MM.yyyy") & "_" & datJuce.ToString("dd.MM.yyyy") & ".csv")
+            Dim dateKraj = Now.AddSeconds(20)
+            Do Until File.Exists(strSaved) OrElse Now > dateKraj
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.True(File.Exists(strSaved))
+        End Using
+    End Sub
+
+    ''' <summary>The unknown-ID access report run by its task lists a door opened by an unknown ID (event 30, no user).</summary>
+    <Fact>
+    Public Sub TaskRunNow_UnknownIDReport_ListsEvent30()
+        Dim datJuce As Date = Now.AddDays(-1)
+        If Not File.Exists(srv.Db(datJuce.ToString("yyyy MM"))) Then File.Copy(srv.Db("Nastani"), srv.Db(datJuce.ToString("yyyy MM")))
+        srv.ExecWith(datJuce.ToString("yyyy MM"), "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, Vrata, ID) VALUES (?, 30, 0, 5, 1, '98765')", datJuce.ToString("yyyy-MM-dd") & " 11:00:00")
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(223, 58, 6))
+            Dim strSaved = Path.Combine(srv.Folder, "Saved Reports", "UnknownIDs_" & datJuce.ToString("dd.MM.yyyy") & "_" & datJuce.ToString("dd.MM.yyyy") & ".csv")
+            Dim dateKraj = Now.AddSeconds(20)
+            Do Until File.Exists(strSaved) OrElse Now > dateKraj
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.Contains("98765", File.ReadAllText(strSaved))
+        End Using
+    End Sub
 End Class
