@@ -206,13 +206,6 @@ Partial Public Class frmUserEvents
     ''' </summary>
     Protected Function fnAddTimeTitle() As String
         If checkRepeatDaily.Checked = True Then
-            ' The swap writes back into the text boxes, so the swapped hours stay in the controls
-            ' for the rest of the request.
-            If CDate(txtFromHour.Text) > CDate(txtToHour.Text) Then
-                Dim strTmp As String = txtFromHour.Text
-                txtFromHour.Text = txtToHour.Text
-                txtToHour.Text = strTmp
-            End If
             ' "dd MMMM yyyy" uses month names from the current culture.
             Return Format(txtCalendarFrom_CalendarExtender.SelectedDate.Value, "dd MMMM yyyy") + " - " + Format(txtCalendarTo_CalendarExtender.SelectedDate.Value, "dd MMMM yyyy") + "  " + Resource.EachDay + " " + txtFromHour.Text + " - " + txtToHour.Text
         Else
