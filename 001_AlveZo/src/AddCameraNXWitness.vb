@@ -194,7 +194,7 @@ Public Class AddCameraNXWitness
 
 
         Catch ex As Exception
-            Dim frmNotF As New frmNotification(0, ex.Message, 3, False, Nothing)
+            Dim frmNotF As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
             frmNotF.Show()
         End Try
         ServicePointManager.ServerCertificateValidationCallback = Nothing
@@ -228,7 +228,7 @@ Public Class AddCameraNXWitness
                         glistMessageForServer.Add(ByteArray.Count >> 8 And &HFF)
                         glistMessageForServer.AddRange(ByteArray)
                         If Not frmKomunikacija.fnSendCommandToServer() Then
-                            Dim frmNotF As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim frmNotF As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             frmNotF.Show()
                             Exit Sub
                         End If
@@ -253,7 +253,7 @@ Public Class AddCameraNXWitness
                             glistMessageForServer.Add(ByteArray.Count >> 8 And &HFF)
                             glistMessageForServer.AddRange(ByteArray)
                             If Not frmKomunikacija.fnSendCommandToServer() Then
-                                Dim frmNotF As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim frmNotF As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 frmNotF.Show()
                                 Exit Sub
                             End If
@@ -264,7 +264,7 @@ Public Class AddCameraNXWitness
                 End If
             End If
         Catch ex As Exception
-            Dim frmNotF As New frmNotification(0, ex.Message, 3, False, Nothing)
+            Dim frmNotF As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
             frmNotF.Show()
         End Try
     End Sub

@@ -56,7 +56,7 @@ Public Class frmVideoSystem
                     comboTZ.Text = TimeZoneInfo.FindSystemTimeZoneById(rowVS("TimeZone").ToString).DisplayName()
                     ComboLanguage.SelectedValue = CByte(rowVS("LanguageX"))
                 Else
-                    Dim frmNot = New frmNotification(0, My.Resources.ServerRecordNotFound, 3, False, Nothing)
+                    Dim frmNot = New frmNotification(NotificationType.error, My.Resources.ServerRecordNotFound, NotificationDialogType.OK, False, Nothing)
                     frmNot.Show()
                     Me.Close()
                 End If
@@ -84,7 +84,7 @@ Public Class frmVideoSystem
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addingavms.html")
         Catch ex As Exception
-            Dim frmNot As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frmNot.Show()
         End Try
     End Sub
@@ -92,21 +92,21 @@ Public Class frmVideoSystem
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Try
             If txtName.TextLength = 0 Then
-                Dim frmNot = New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+                Dim frmNot = New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
                 Me.ActiveControl = txtName
                 Exit Sub
             End If
             If RedBr = 0 Then
                 If gdtVideoSystems.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").Count > 0 Then
-                    Dim frmNot = New frmNotification(0, My.Resources.DuplicateName, 3, False, Nothing)
+                    Dim frmNot = New frmNotification(NotificationType.error, My.Resources.DuplicateName, NotificationDialogType.OK, False, Nothing)
                     frmNot.Show()
                     Me.ActiveControl = txtName
                     Exit Sub
                 End If
             Else
                 If gdtVideoSystems.Select("(Name = '" & txtName.Text.Replace("'", "''") & "') AND (RedBr <> " & RedBr.ToString & ")").Count > 0 Then
-                    Dim frmNot = New frmNotification(0, My.Resources.DuplicateName, 3, False, Nothing)
+                    Dim frmNot = New frmNotification(NotificationType.error, My.Resources.DuplicateName, NotificationDialogType.OK, False, Nothing)
                     frmNot.Show()
                     Me.ActiveControl = txtName
                     Exit Sub
@@ -138,7 +138,7 @@ Public Class frmVideoSystem
                     glistMessageForServer.Add((btRowBytes.Count >> 8) And 255)
                     glistMessageForServer.AddRange(btRowBytes)
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim frmNot = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frmNot = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmNot.Show()
                     End If
                 End If
@@ -153,18 +153,18 @@ Public Class frmVideoSystem
                         glistMessageForServer.Add((btRowBytes.Count >> 8) And 255)
                         glistMessageForServer.AddRange(btRowBytes)
                         If Not frmKomunikacija.fnSendCommandToServer() Then
-                            Dim frmNot = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim frmNot = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             frmNot.Show()
                         End If
                     End If
                 Else
-                    Dim frmNot = New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim frmNot = New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     frmNot.Show()
                 End If
             End If
             Me.Close()
         Catch ex As Exception
-            Dim frmNot As New frmNotification(0, ex.Message, 0, False, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.None, False, Nothing)
             frmNot.Show()
         End Try
     End Sub
@@ -172,19 +172,19 @@ Public Class frmVideoSystem
     Public Function CheckVSData() As Boolean
         Try
             If txtIP.TextLength = 0 Then
-                Dim frmNot = New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+                Dim frmNot = New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
                 Me.ActiveControl = txtIP
                 Return False
             End If
             If txtPort.TextLength = 0 OrElse CInt(txtPort.Text) > 65535 OrElse CInt(txtPort.Text) = 0 Then
-                Dim frmNot = New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+                Dim frmNot = New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
                 Me.ActiveControl = txtPort
                 Return False
             End If
             If CheckBoxEnableHTTPS.Checked AndAlso (txtHTTPSPort.TextLength = 0 OrElse CInt(txtHTTPSPort.Text) > 65535 OrElse CInt(txtHTTPSPort.Text) = 0) Then
-                Dim frmNot = New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+                Dim frmNot = New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
                 Me.ActiveControl = txtHTTPSPort
                 Return False
@@ -243,7 +243,7 @@ Public Class frmVideoSystem
                         Else
                             sResponseFromServer = My.Resources.PingNOK & " (" & pingAns.error1.ToString() & ") " & pingAns.errorString
                         End If
-                        Dim frmNot = New frmNotification(2, sResponseFromServer, 3, False, Nothing)
+                        Dim frmNot = New frmNotification(NotificationType.information, sResponseFromServer, NotificationDialogType.OK, False, Nothing)
                         frmNot.Show()
                     Case VideoSystemTypes.Dahua
                         Dim request As WebRequest
@@ -261,7 +261,7 @@ Public Class frmVideoSystem
                         Dim sResponseFromServer As String = reader.ReadToEnd()
                         dataStream.Close()
                         response.Close()
-                        Dim frmNot = New frmNotification(2, My.Resources.PingOK & vbCrLf & sResponseFromServer, 3, False, Nothing)
+                        Dim frmNot = New frmNotification(NotificationType.information, My.Resources.PingOK & vbCrLf & sResponseFromServer, NotificationDialogType.OK, False, Nothing)
                         frmNot.Show()
                     Case VideoSystemTypes.Uniview
                         Dim uriUniviewVideoSystem As Uri
@@ -287,11 +287,11 @@ Public Class frmVideoSystem
                         sResponseFromServer = String.Format("{0}{1}Device Name {2}
                                             {3}Device Model {4}
                                             {5}Serial Number {6}", My.Resources.PingOK, vbCrLf, uvRSP.Response.Data.DeviceName, vbCrLf, uvRSP.Response.Data.DeviceModel, vbCrLf, uvRSP.Response.Data.SerialNumber)
-                        Dim frmNot = New frmNotification(2, sResponseFromServer, 3, False, Nothing)
+                        Dim frmNot = New frmNotification(NotificationType.information, sResponseFromServer, NotificationDialogType.OK, False, Nothing)
                         frmNot.Show()
                 End Select
             Catch ex As Exception
-                Dim frmNot = New frmNotification(0, ex.Message, 3, False, Nothing)
+                Dim frmNot = New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
             End Try
             Net.ServicePointManager.ServerCertificateValidationCallback = Nothing

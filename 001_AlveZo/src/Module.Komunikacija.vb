@@ -91,7 +91,7 @@ Partial Public Class frmKomunikacija
                         ' equals gintLogin. Its resource key is "ServerMessage_150" followed by
                         ' the command byte in decimal, so 99 gives "ServerMessage_15099".
                         If gintClientWhoSentCommandToServer = gintLogin Then
-                            Dim frmNoty As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_150" & arrEventFromServerLargeData(1).ToString), 3, False, Nothing)
+                            Dim frmNoty As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_150" & arrEventFromServerLargeData(1).ToString), NotificationDialogType.OK, False, Nothing)
                             frmNoty.Show()
                         End If
                 End Select

@@ -260,7 +260,7 @@ Public Class frmAccessLevel
                 ' one match is enough to refuse the save.
                 For Each rowFound As DataRow In gdtAL.Select("Name = '" & txtName.Text.Replace("'", "''") & "'")
                     btnChange.Enabled = True
-                    Dim frm As New frmNotification(0, My.Resources.Poraka113, 3, False, Nothing)
+                    Dim frm As New frmNotification(NotificationType.error, My.Resources.Poraka113, NotificationDialogType.OK, False, Nothing)
                     frm.Show()
                     ActiveControl = txtName
                     Exit Sub
@@ -269,7 +269,7 @@ Public Class frmAccessLevel
                 ' When editing, a match on this same row's RedBr does not count as a duplicate.
                 For Each rowFound As DataRow In gdtAL.Select("Name = '" & txtName.Text.Replace("'", "''") & "' and RedBr <> " & rowAL("RedBr").ToString)
                     btnChange.Enabled = True
-                    Dim frm As New frmNotification(0, My.Resources.Poraka113, 3, False, Nothing)
+                    Dim frm As New frmNotification(NotificationType.error, My.Resources.Poraka113, NotificationDialogType.OK, False, Nothing)
                     frm.Show()
                     ActiveControl = txtName
                     Exit Sub
@@ -341,7 +341,7 @@ Public Class frmAccessLevel
                     glistMessageForServer.AddRange(bytDATAROW)
                     ' Exit Sub leaves the form open because it skips Me.Close.
                     If Not frmKomunikacija.fnSendCommandToServer Then
-                        Dim frm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frm.Show()
                         btnChange.Enabled = True
                         Exit Sub
@@ -360,14 +360,14 @@ Public Class frmAccessLevel
                         glistMessageForServer.Add((bytDATAROW.Count >> 8) And 255)
                         glistMessageForServer.AddRange(bytDATAROW)
                         If Not frmKomunikacija.fnSendCommandToServer Then
-                            Dim frm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim frm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             frm.Show()
                             btnChange.Enabled = True
                             Exit Sub
                         End If
                     End If
                 Else
-                    Dim frm As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim frm As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     frm.Show()
                 End If
             End If
@@ -389,7 +389,7 @@ Public Class frmAccessLevel
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addingaccesslevel.html")
         Catch ex As Exception
-            Dim frm As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frm As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frm.Show()
         End Try
     End Sub

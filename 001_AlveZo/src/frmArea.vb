@@ -39,7 +39,7 @@ Public Class frmArea
             ' expression.
             rowArea = gdtAreas.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").FirstOrDefault
             If Not (IsNothing(rowArea)) Then
-                Dim ff As New frmNotification(0, My.Resources.Poraka111, 3, False, Nothing)
+                Dim ff As New frmNotification(NotificationType.error, My.Resources.Poraka111, NotificationDialogType.OK, False, Nothing)
                 ff.Show()
                 Me.ActiveControl = txtName
                 Exit Sub
@@ -63,7 +63,7 @@ Public Class frmArea
                     glistMessageForServer.AddRange(outbyte)
                     ' On a failed send the dialog stays open and keeps the entered name.
                     If Not (frmKomunikacija.fnSendCommandToServer) Then
-                        Dim ff As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim ff As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         ff.Show()
                         Exit Sub
                     End If
@@ -81,7 +81,7 @@ Public Class frmArea
             ' duplicate.
             Dim rowTemp As DataRow = gdtAreas.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & rowArea("RedBr").ToString).FirstOrDefault
             If Not (IsNothing(rowTemp)) Then
-                Dim ff As New frmNotification(0, My.Resources.Poraka111, 3, False, Nothing)
+                Dim ff As New frmNotification(NotificationType.error, My.Resources.Poraka111, NotificationDialogType.OK, False, Nothing)
                 ff.Show()
                 Me.ActiveControl = txtName
                 Exit Sub
@@ -101,13 +101,13 @@ Public Class frmArea
                         glistMessageForServer.Add((outbyte.Count >> 8) And 255)
                         glistMessageForServer.AddRange(outbyte)
                         If Not (frmKomunikacija.fnSendCommandToServer) Then
-                            Dim ff As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim ff As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             ff.Show()
                             Exit Sub
                         End If
                     End If
                 Else
-                    Dim ff As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim ff As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     ff.Show()
                 End If
                 Me.Close()

@@ -50,7 +50,7 @@ Public Class frmCardDetailsUSB
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "usingdesktopusbreader.html")
         Catch ex As Exception
-            Dim frmNotify As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frmNotify As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frmNotify.Show()
         End Try
     End Sub

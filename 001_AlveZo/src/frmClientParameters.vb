@@ -95,7 +95,7 @@ Public Class frmClientParameters
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "clientparameters.html")
         Catch ex As Exception
-            Dim notification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim notification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             notification.Show()
         End Try
     End Sub

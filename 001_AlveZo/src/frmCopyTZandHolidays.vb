@@ -129,7 +129,7 @@ Public Class frmCopyTZandHolidays
 
                         'Испрати ја пораката на серверот
                         If Not frmKomunikacija.fnSendCommandToServer() Then
-                            Dim ncr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim ncr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             ncr.Show()
                             Exit Sub
                         End If

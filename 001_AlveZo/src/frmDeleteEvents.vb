@@ -36,12 +36,12 @@ Public Class frmDeleteEvents
     End Sub
 
     Private Sub btnDeleteEvents_Click(sender As Object, e As EventArgs) Handles btnDeleteEvents.Click
-        Dim frm As New frmNotification(0, My.Resources.DeleteEventsWarning, 2, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.error, My.Resources.DeleteEventsWarning, NotificationDialogType.Yes_No_Cancel, False, Nothing)
         Dim res As DialogResult = frm.ShowDialog(Me)
         frm.Dispose()
 
         If res = DialogResult.Yes Then
-            frm = New frmNotification(0, My.Resources.q101, 1, False, Nothing)
+            frm = New frmNotification(NotificationType.error, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
             res = frm.ShowDialog(Me)
             frm.Dispose()
 
@@ -65,7 +65,7 @@ Public Class frmDeleteEvents
 
                 If frmKomunikacija.fnSendCommandToServer() = False Then
                     'server momentalno ne raspolozliv
-                    Dim dlg As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim dlg As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     dlg.Show()
                 Else
                     ' The form closes only after a successful send, so the user can retry.

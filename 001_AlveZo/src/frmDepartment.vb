@@ -44,7 +44,7 @@ Public Class frmDepartment
         If gblnNew Then
 
             If Not IsNothing((From row As DataRow In gdtDepartments.Select("Name = '" & txtName.Text.Replace("'", "''") & "'")).FirstOrDefault) Then
-                Dim frmNotif As New frmNotification(0, My.Resources.poraka124, NotificationDialogType.OK)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.poraka124, NotificationDialogType.OK)
                 frmNotif.Show()
                 ActiveControl = txtName
                 Exit Sub
@@ -69,7 +69,7 @@ Public Class frmDepartment
 
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
+                    Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                     frmNotif.Show()
                     Exit Sub
                 End If
@@ -81,7 +81,7 @@ Public Class frmDepartment
 
             ' The edited row is excluded by its RedBr, so keeping its own name is not a duplicate.
             If Not IsNothing((From row As DataRow In gdtDepartments.Select("Name = '" & txtName.Text.Replace("'", "''") & "' and RedBr <> " & rowDepartment("RedBr").ToString)).FirstOrDefault) Then
-                Dim frmNotif As New frmNotification(0, My.Resources.DuplicateName, NotificationDialogType.OK)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.DuplicateName, NotificationDialogType.OK)
                 frmNotif.Show()
                 ActiveControl = txtName
                 Exit Sub
@@ -106,7 +106,7 @@ Public Class frmDepartment
                     glistMessageForServer.AddRange(bytes)
 
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
+                        Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                         frmNotif.Show()
                         Exit Sub
                     End If
@@ -115,7 +115,7 @@ Public Class frmDepartment
                 End If
 
             Else
-                Dim frmNotif As New frmNotification(0, My.Resources.NoChangesDone, NotificationDialogType.OK)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.NoChangesDone, NotificationDialogType.OK)
                 frmNotif.Show()
             End If
         End If
@@ -125,7 +125,7 @@ Public Class frmDepartment
         Exit Sub
 
 SaveError:
-        Dim frmError As New frmNotification(0, Err.Description, NotificationDialogType.OK)
+        Dim frmError As New frmNotification(NotificationType.error, Err.Description, NotificationDialogType.OK)
         frmError.Show()
 
     End Sub
@@ -152,7 +152,7 @@ SaveError:
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "departments.html")
         Catch ex As Exception
-            Dim frmNotif As New frmNotification(2, ex.Message, NotificationDialogType.OK, True)
+            Dim frmNotif As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True)
             frmNotif.Show()
         End Try
     End Sub

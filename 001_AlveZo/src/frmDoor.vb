@@ -399,14 +399,14 @@ Public Class frmDoor
                 glistMessageForServer.AddRange(bytes)
                 ' If the send fails, the form stays open with the edits in place.
                 If frmKomunikacija.fnSendCommandToServer() = False Then
-                    Dim frmNotify As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmNotify As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmNotify.Show()
                     btnChange.Enabled = True
                     Exit Sub
                 End If
             End If
         Else
-            Dim frmNotify As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frmNotify As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frmNotify.Show()
         End If
 

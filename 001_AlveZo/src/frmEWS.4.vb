@@ -10,7 +10,7 @@ Partial Public Class frmEWS
 
         'proveruva integritet na kontrolerot
         If fnCheckSerial(txtSerial.Text) = False Then
-            Dim frmTmp As New frmNotification(0, My.Resources.BadSerial, 3, False, Nothing)
+            Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.BadSerial, NotificationDialogType.OK, False, Nothing)
             frmTmp.Show()
             txtSerial.Focus()
             Return
@@ -21,7 +21,7 @@ Partial Public Class frmEWS
         End If
         If gdtControlers.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").Count > 0 Then
             If blnNewController = True Then
-                Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerName, 3, False, Nothing)
+                Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerName, NotificationDialogType.OK, False, Nothing)
                 frmTmp.Show()
                 txtName.Focus()
                 Return
@@ -29,7 +29,7 @@ Partial Public Class frmEWS
                 ' When editing, the controller's own row matches its own name, so only rows with
                 ' another RedBr count as duplicates.
                 If gdtControlers.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & rowShadow("RedBr").ToString).Count > 0 Then
-                    Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerName, 3, False, Nothing)
+                    Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerName, NotificationDialogType.OK, False, Nothing)
                     frmTmp.Show()
                     txtName.Focus()
                     Return
@@ -40,20 +40,20 @@ Partial Public Class frmEWS
         Dim strTmp As String = Replace(txtSerial.Text, "-", "")
         If gdtControlers.Select("Serial = " & strTmp).Count > 0 Then
             If blnNewController = True Then
-                Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerSN, 3, False, Nothing)
+                Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerSN, NotificationDialogType.OK, False, Nothing)
                 frmTmp.Show()
                 txtSerial.Focus()
                 Return
             Else
                 If gdtControlers.Select("Serial = " & strTmp & " AND RedBr <> " & rowShadow("RedBr").ToString).Count > 0 Then
-                    Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerSN, 3, False, Nothing)
+                    Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerSN, NotificationDialogType.OK, False, Nothing)
                     frmTmp.Show()
                     txtSerial.Focus()
                     Return
                 End If
             End If
         ElseIf gdtReaders.Select("Serial = " & strTmp).Count > 0 Then
-            Dim frmTmp As New frmNotification(0, My.Resources.DuplicateControllerSN, 3, False, Nothing)
+            Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerSN, NotificationDialogType.OK, False, Nothing)
             frmTmp.Show()
             txtSerial.Focus()
             Return
@@ -85,7 +85,7 @@ Partial Public Class frmEWS
             If dStart.Year <> dEnd.Year OrElse dStart > dEnd Then
                 tabEWS.SelectedTab = tabHolidays
                 dr.Cells("colHREnd").Selected = True
-                Dim frmTmp As New frmNotification(0, My.Resources.RangeHolidayError, 3, False, Nothing)
+                Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.RangeHolidayError, NotificationDialogType.OK, False, Nothing)
                 frmTmp.Show()
                 Return
             End If
@@ -298,7 +298,7 @@ Partial Public Class frmEWS
                 glistMessageForServer.Add((iLen >> 8) And &HFF)
                 glistMessageForServer.AddRange(byteSend)
                 If frmKomunikacija.fnSendCommandToServer() = False Then
-                    Dim frmTmp As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmTmp.Show()
                     Return
                 End If
@@ -329,13 +329,13 @@ Partial Public Class frmEWS
                     glistMessageForServer.Add((iLen >> 8) And &HFF)
                     glistMessageForServer.AddRange(byteSend)
                     If frmKomunikacija.fnSendCommandToServer() = False Then
-                        Dim frmTmp As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frmTmp As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmTmp.Show()
                         Return
                     End If
                 End If
             Else
-                Dim frmTmp As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                Dim frmTmp As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                 frmTmp.Show()
             End If
         End If
@@ -397,7 +397,7 @@ Partial Public Class frmEWS
     ''' After confirmation, asks the server to change this controller's ratio.
     ''' </summary>
     Private Sub btnChangeRatio_Click(sender As Object, e As EventArgs) Handles btnChangeRatio.Click
-        Dim frmTmp As New frmNotification(1, My.Resources.ChangeRatioQuestion & vbNewLine & My.Resources.ReloadUsersWarning, 1, False, Nothing)
+        Dim frmTmp As New frmNotification(NotificationType.question, My.Resources.ChangeRatioQuestion & vbNewLine & My.Resources.ReloadUsersWarning, NotificationDialogType.Yes_No, False, Nothing)
         If frmTmp.ShowDialog = DialogResult.Yes Then
             For X = 0 To stCTX.Ratio.Count - 1
                 ' The chosen ratio text is matched against stCTX.Ratio, and its value is taken
@@ -412,7 +412,7 @@ Partial Public Class frmEWS
                     glistMessageForServer.AddRange(BitConverter.GetBytes(stCTX.RatioVal(X)))
 
                     If frmKomunikacija.fnSendCommandToServer() = False Then
-                        Dim frmTmp1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frmTmp1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmTmp1.Show()
                     End If
                 End If

@@ -37,10 +37,10 @@ Public Class frmEvacuation
                     glistMessageForServer.AddRange(sAsciiNameSite)
 
                     If frmKomunikacija.fnSendCommandToServer = False Then
-                        Dim myMessage = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim myMessage = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         myMessage.Show()
                     Else
-                        Dim Mymessage = New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+                        Dim Mymessage = New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
                         Mymessage.Show()
                     End If
 
@@ -64,7 +64,7 @@ Public Class frmEvacuation
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "evacuationreport.html")
         Catch ex As Exception
-            Dim mymessage = New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim mymessage = New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             mymessage.Show()
         End Try
     End Sub

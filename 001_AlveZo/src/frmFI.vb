@@ -179,13 +179,13 @@ Public Class frmFI
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
 
-                    Dim frmNot = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmNot = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmNot.Show()
                 End If
             End If
         Else
 
-            Dim frmNot = New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frmNot = New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frmNot.Show()
         End If
 

@@ -128,7 +128,7 @@ Public Class frmFO
                 glistMessageForServer.Add(DATA.Count >> 8 And 255) 'high value
                 glistMessageForServer.AddRange(DATA)
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim frmN As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmN As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmN.Show()
                     ' Exiting here skips Close, so the dialog stays open with its edits.
                     Exit Sub
@@ -137,7 +137,7 @@ Public Class frmFO
                 'DO NOTHING
             End If
         Else
-            Dim frmN As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frmN As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frmN.Show()
         End If
         Me.Close()

@@ -222,7 +222,7 @@ Public Class frmFirePrint
             ' On failure the dialog stays open so the user can retry. It closes only after a
             ' successful send.
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim frmPoruka As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmPoruka As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmPoruka.Show()
             Else
                 Me.Close()

@@ -56,13 +56,13 @@ Public Class frmFirmwareUpdate
                 Else
                     ' Clearing byteQ makes Upload do nothing for a rejected file.
                     byteQ = Nothing
-                    Dim nQ As New frmNotification(0, My.Resources.IncompatibleFirmware, 3, False, Nothing)
+                    Dim nQ As New frmNotification(NotificationType.error, My.Resources.IncompatibleFirmware, NotificationDialogType.OK, False, Nothing)
                     nQ.Show()
                 End If
             Catch eX As Exception
                 ' A file too short to reach the product code or version bytes also ends here.
                 byteQ = Nothing
-                Dim nQ As New frmNotification(0, My.Resources.IncompatibleFirmware, 3, False, Nothing)
+                Dim nQ As New frmNotification(NotificationType.error, My.Resources.IncompatibleFirmware, NotificationDialogType.OK, False, Nothing)
                 nQ.Show()
             End Try
 
@@ -102,10 +102,10 @@ Public Class frmFirmwareUpdate
             glistMessageForServer.AddRange(BitConverter.GetBytes(byteQ.Length))
             glistMessageForServer.AddRange(byteQ)
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim subFMS As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim subFMS As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 subFMS.Show()
             Else
-                Dim sssU1 As New frmNotification(3, My.Resources.FirmwareSentToServer, 0, True, Nothing)
+                Dim sssU1 As New frmNotification(NotificationType.success, My.Resources.FirmwareSentToServer, NotificationDialogType.None, True, Nothing)
                 sssU1.Show()
                 ' The form closes only after a successful send, so a failed send can be tried
                 ' again.

@@ -229,7 +229,7 @@ Public Class frmGAPB
                     glistMessageForServer.Add(CByte(barr.Count >> 8 And 255))
                     glistMessageForServer.AddRange(barr)
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim frmNtf As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frmNtf As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmNtf.Show()
                     End If
                 End If
@@ -259,7 +259,7 @@ Public Class frmGAPB
                         glistMessageForServer.Add(CByte(barr.Count >> 8 And 255))
                         glistMessageForServer.AddRange(barr)
                         If Not frmKomunikacija.fnSendCommandToServer() Then
-                            Dim frmNtf As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim frmNtf As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             frmNtf.Show()
                             ' Unlike the create path, a failed send here leaves the form open.
                             Exit Sub
@@ -267,7 +267,7 @@ Public Class frmGAPB
                     End If
                 Else
                     ' Nothing differs from the stored row, so no message goes to the server.
-                    Dim frmNtf As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim frmNtf As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     frmNtf.Show()
                 End If
             End If

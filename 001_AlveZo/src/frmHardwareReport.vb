@@ -44,10 +44,10 @@ Public Class frmHardwareReport
         glistMessageForServer.AddRange(byteArray)
 
         If frmKomunikacija.fnSendCommandToServer() = False Then
-            Dim frmNotif = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
+            Dim frmNotif = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show()
         Else
-            Dim frmNotif = New frmNotification(3, My.Resources.ReportRequestSent, NotificationDialogType.OK, True, Nothing)
+            Dim frmNotif = New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -66,7 +66,7 @@ Public Class frmHardwareReport
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "hardwarereport.html")
         Catch ex As Exception
-            Dim frm = New frmNotification(2, ex.Message, NotificationDialogType.OK, True, Nothing)
+            Dim frm = New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frm.Show()
         End Try
     End Sub

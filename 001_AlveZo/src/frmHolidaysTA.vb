@@ -74,7 +74,7 @@ Public Class frmHolidaysTA
             ' Single quotes are doubled for the Select filter, so St. Mary's becomes 'St.
             ' Mary''s'.
             If Not IsNothing(gdtHolidaysTA.Select("Name ='" & txtName.Text.Replace("'", "''") & "'").FirstOrDefault) Then
-                Dim frmN = New frmNotification(0, My.Resources.DuplicateHolidayName, 3, False, Nothing)
+                Dim frmN = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayName, NotificationDialogType.OK, False, Nothing)
                 frmN.Show()
                 Me.ActiveControl = txtName
                 Exit Sub
@@ -82,7 +82,7 @@ Public Class frmHolidaysTA
 
             ' Two holidays clash on day and month alone, since the year is not stored.
             If Not IsNothing(gdtHolidaysTA.Select("Den = " & dtpDate.Value.Day & " AND Mesec = " & dtpDate.Value.Month).FirstOrDefault) Then
-                Dim frmN = New frmNotification(0, My.Resources.DuplicateHolidayDate, 3, False, Nothing)
+                Dim frmN = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayDate, NotificationDialogType.OK, False, Nothing)
                 frmN.Show()
                 Me.ActiveControl = dtpDate
                 Exit Sub
@@ -91,14 +91,14 @@ Public Class frmHolidaysTA
             ' The row being edited is excluded by its RedBr, so keeping its own name or date is
             ' not a clash.
             If Not IsNothing(gdtHolidaysTA.Select("Name ='" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & frmMain.tvUsers.SelectedNode.Name).FirstOrDefault) Then
-                Dim frmN = New frmNotification(0, My.Resources.DuplicateHolidayName, 3, False, Nothing)
+                Dim frmN = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayName, NotificationDialogType.OK, False, Nothing)
                 frmN.Show()
                 Me.ActiveControl = txtName
                 Exit Sub
             End If
 
             If Not IsNothing(gdtHolidaysTA.Select("Den = " & dtpDate.Value.Day & " AND Mesec = " & dtpDate.Value.Month & " AND RedBr <> " & frmMain.tvUsers.SelectedNode.Name).FirstOrDefault) Then
-                Dim frmN = New frmNotification(0, My.Resources.DuplicateHolidayDate, 3, False, Nothing)
+                Dim frmN = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayDate, NotificationDialogType.OK, False, Nothing)
                 frmN.Show()
                 Me.ActiveControl = dtpDate
                 Exit Sub
@@ -152,12 +152,12 @@ Public Class frmHolidaysTA
                 glistMessageForServer.AddRange(Data)
 
                 If frmKomunikacija.fnSendCommandToServer = False Then
-                    Dim frmN = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmN = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmN.Show()
                 End If
             End If
         Else
-            Dim frmN = New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frmN = New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frmN.Show()
         End If
 
@@ -182,7 +182,7 @@ Public Class frmHolidaysTA
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "publicholidays.html")
         Catch ex As Exception
-            Dim frmN = New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frmN = New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frmN.Show()
         End Try
     End Sub

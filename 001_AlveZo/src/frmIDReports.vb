@@ -185,7 +185,7 @@ Public Class frmIDReports
         Try
             System.Windows.Forms.Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "userlistreport.html")
         Catch ex As Exception
-            Dim f As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim f As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             f.Show()
         End Try
     End Sub

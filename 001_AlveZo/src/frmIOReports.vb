@@ -188,10 +188,10 @@ Public Class frmIOReports
         glistMessageForServer.AddRange(bytes)
 
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show()
         Else
-            Dim frmNotif As New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -212,7 +212,7 @@ Public Class frmIOReports
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "loadreportwindow0.html")
         Catch ex As Exception
-            Dim frmNotif As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
         End Try
     End Sub

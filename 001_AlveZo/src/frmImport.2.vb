@@ -48,7 +48,7 @@ Partial Public Class frmImport
             xlsdaExcel.Fill(dtExcel)
             Me.Text = strFilePath
         Catch ex As Exception
-            Dim frm As New frmNotification(0, My.Resources.import_poraka1 & vbNewLine & ex.Message, 3, False, Nothing)
+            Dim frm As New frmNotification(NotificationType.error, My.Resources.import_poraka1 & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
             frm.Show()
             dtExcel = Nothing
             Exit Sub
@@ -330,7 +330,7 @@ Partial Public Class frmImport
     ''' </summary>
     Private Function fnCancelOrClose(ByRef WhatIsCanceled As Byte) As Boolean
         If blnCloseForm Then
-            Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+            Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
             If frm.ShowDialog() = DialogResult.Yes Then
                 ' This second close passes FormClosing because blnCloseForm is now True.
                 Me.Close()
@@ -346,7 +346,7 @@ Partial Public Class frmImport
         Application.DoEvents()
 
         If blnCancel Then
-            Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+            Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
             If frm.ShowDialog() = DialogResult.Yes Then
                 ' Reverts dtExcel to its loaded values. blnCancel stays True until
                 ' subResetEverything clears it in state 1 or 7.
@@ -516,7 +516,7 @@ Partial Public Class frmImport
             If fnCancelOrClose(2) Then
                 Return 2
             Else
-                Dim frm As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnDepartments_CHECK" & vbNewLine & ex.Message, 3, False, Nothing)
+                Dim frm As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnDepartments_CHECK" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
                 frm.Show(Me)
                 Return 8
             End If
@@ -571,7 +571,7 @@ Partial Public Class frmImport
             If fnCancelOrClose(2) Then
                 Return 2
             Else
-                Dim frm As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnWorkgroups_CHECK" & vbNewLine & ex.Message, 3, False, Nothing)
+                Dim frm As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnWorkgroups_CHECK" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
                 frm.Show(Me)
                 Return 8
             End If
@@ -627,7 +627,7 @@ Partial Public Class frmImport
             If fnCancelOrClose(2) Then
                 Return 2
             Else
-                Dim frm As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnAccessLevels_CHECK" & vbNewLine & ex.Message, 3, False, Nothing)
+                Dim frm As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnAccessLevels_CHECK" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
                 frm.Show(Me)
                 Return 8
             End If

@@ -305,7 +305,7 @@ Partial Public Class frmImport
             If fnCancelOrClose(2) Then
                 Return 2
             Else
-                Dim frmPoraka As New frmNotification(NotificationType.information, My.Resources.Resources.import_poraka3 & vbNewLine & "fnUsers_CHECK" & vbNewLine & ex.Message, 3, False, Nothing)
+                Dim frmPoraka As New frmNotification(NotificationType.information, My.Resources.Resources.import_poraka3 & vbNewLine & "fnUsers_CHECK" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
                 frmPoraka.Show(Me)
                 Return 8
             End If

@@ -300,13 +300,13 @@ Partial Public Class frmImport
                                 ' cancel falls through, and the cancel check after the row returns
                                 ' 5.
                                 If Not (blnReceivedConfirmationFromServer = True OrElse blnCancel) Then
-                                    Dim F As New frmNotification(0, My.Resources.import_poraka3, 3, False, Nothing)
+                                    Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3, NotificationDialogType.OK, False, Nothing)
                                     F.Show(Me)
 
                                     Return 8
                                 End If
                             Else
-                                Dim F As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim F As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 F.Show(Me)
                                 Return 8
                             End If
@@ -330,7 +330,7 @@ Partial Public Class frmImport
             Return 9
         Catch ex As Exception
             If fnCancelOrClose(5) Then Return 5
-            Dim F As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnDepartments_IMPORT" & vbNewLine & ex.Message, 3, False, Nothing)
+            Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnDepartments_IMPORT" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
             F.Show(Me)
             Return 8
         End Try
@@ -375,13 +375,13 @@ Partial Public Class frmImport
                                     End If
                                 Loop While Now.Ticks <= timeX AndAlso Not blnCancel
                                 If Not (blnReceivedConfirmationFromServer = True OrElse blnCancel) Then
-                                    Dim F As New frmNotification(0, My.Resources.import_poraka3, 3, False, Nothing)
+                                    Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3, NotificationDialogType.OK, False, Nothing)
                                     F.Show(Me)
 
                                     Return 8
                                 End If
                             Else
-                                Dim F As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim F As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 F.Show(Me)
                                 Return 8
                             End If
@@ -400,7 +400,7 @@ Partial Public Class frmImport
             Return 9
         Catch ex As Exception
             If fnCancelOrClose(5) Then Return 5
-            Dim F As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnWorkgroups_IMPORT" & vbNewLine & ex.Message, 3, False, Nothing)
+            Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnWorkgroups_IMPORT" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
             F.Show(Me)
             Return 8
         End Try
@@ -442,13 +442,13 @@ Partial Public Class frmImport
                                     End If
                                 Loop While Now.Ticks <= timeX AndAlso Not blnCancel
                                 If Not (blnReceivedConfirmationFromServer = True OrElse blnCancel) Then
-                                    Dim F As New frmNotification(0, My.Resources.import_poraka3, 3, False, Nothing)
+                                    Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3, NotificationDialogType.OK, False, Nothing)
                                     F.Show(Me)
 
                                     Return 8
                                 End If
                             Else
-                                Dim F As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim F As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 F.Show()
                                 Return 8
                             End If
@@ -467,7 +467,7 @@ Partial Public Class frmImport
             Return 9
         Catch ex As Exception
             If fnCancelOrClose(5) Then Return 5
-            Dim F As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnAccessLevels_IMPORT" & vbNewLine & ex.Message, 3, False, Nothing)
+            Dim F As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnAccessLevels_IMPORT" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
             F.Show(Me)
             Return 8
         End Try

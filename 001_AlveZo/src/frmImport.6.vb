@@ -623,7 +623,7 @@ Partial Public Class frmImport
                                     ' a cancel, the check further down ends the loop instead.
                                     If Not blnReceivedConfirmationFromServer AndAlso Not blnCancel Then
                                         'dodavanjeto e neuspeshno zatoa sto ne dobilo rPLY OD SERVERAT '
-                                        Dim frmNotif As New frmNotification(0, My.Resources.import_poraka3, 3, False, Nothing)
+                                        Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.import_poraka3, NotificationDialogType.OK, False, Nothing)
                                         frmNotif.Show(Me)
                                         Return 8
 
@@ -632,7 +632,7 @@ Partial Public Class frmImport
                                 Else
                                     ' A failed send stops the import; later rows are not
                                     ' attempted.
-                                    Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                    Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                     frmNotif.Show(Me)
                                     Return 8
                                 End If
@@ -668,7 +668,7 @@ Partial Public Class frmImport
             ' RowIndex while marking a row red.
             If fnCancelOrClose(5) Then Return 5
 
-            Dim frmNotif As New frmNotification(0, My.Resources.import_poraka3 & vbNewLine & "fnUsers_IMPORT" & vbNewLine & ex.Message, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.import_poraka3 & vbNewLine & "fnUsers_IMPORT" & vbNewLine & ex.Message, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show(Me)
             Return 8
         End Try

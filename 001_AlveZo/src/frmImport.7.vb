@@ -128,7 +128,7 @@ Partial Public Class frmImport
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "export.html")
         Catch ex As Exception
-            Dim notification As frmNotification = New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim notification As frmNotification = New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             notification.Show()
         End Try
     End Sub

@@ -73,7 +73,7 @@ Partial Public Class frmKomunikacija
                     ' the command. The resource key is the prefix plus the command byte, e.g.
                     ' command 5 gives "ServerMessage_515".
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_51" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_51" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select
@@ -153,7 +153,7 @@ Partial Public Class frmKomunikacija
                     Exit Select
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_110" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_110" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select
@@ -192,7 +192,7 @@ Partial Public Class frmKomunikacija
                     Exit Select
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_100" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_100" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select
@@ -227,7 +227,7 @@ Partial Public Class frmKomunikacija
                     Exit Select
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_101" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_101" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select
@@ -300,7 +300,7 @@ Partial Public Class frmKomunikacija
                     Exit Select
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_120" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_120" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select
@@ -361,7 +361,7 @@ Partial Public Class frmKomunikacija
                     Exit Select
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_130" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim newMessage As frmNotification = New frmNotification(NotificationType.success, My.Resources.ResourceManager.GetString("ServerMessage_130" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         newMessage.Show()
                     End If
             End Select

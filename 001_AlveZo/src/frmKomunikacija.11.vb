@@ -102,8 +102,8 @@ Partial Public Class frmKomunikacija
                     ' Only the client whose login sent the command sees the notification. The key
                     ' joins the prefix and the code, e.g. code 250 gives ServerMessage_200250.
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotificationNew As frmNotification = New frmNotification(0,
-                                              My.Resources.ResourceManager.GetString("ServerMessage_200" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotificationNew As frmNotification = New frmNotification(NotificationType.error,
+                                              My.Resources.ResourceManager.GetString("ServerMessage_200" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotificationNew.Show()
                     End If
 
@@ -193,8 +193,8 @@ Partial Public Class frmKomunikacija
                 Case Else   '---- Greska pri izvrsavanju komande na serveru
                     ' Only the sending client is notified.
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotificationNew As frmNotification = New frmNotification(0,
-                                              My.Resources.ResourceManager.GetString("ServerMessage_201" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotificationNew As frmNotification = New frmNotification(NotificationType.error,
+                                              My.Resources.ResourceManager.GetString("ServerMessage_201" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotificationNew.Show()
                     End If
 
@@ -343,17 +343,17 @@ Partial Public Class frmKomunikacija
 
                 ' Duplicate notifications are shown on every client, unlike Case Else.
                 Case 248    'Duplicate Holidays Date
-                    Dim frmNotificationNew As frmNotification = New frmNotification(0, My.Resources.DuplicateHolidayDate, 3, False, Nothing)
+                    Dim frmNotificationNew As frmNotification = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayDate, NotificationDialogType.OK, False, Nothing)
                     frmNotificationNew.Show()
                 Case 252    'Duplicate Holidays Name
-                    Dim frmNotificationNew As frmNotification = New frmNotification(0, My.Resources.DuplicateHolidayName, 3, False, Nothing)
+                    Dim frmNotificationNew As frmNotification = New frmNotification(NotificationType.error, My.Resources.DuplicateHolidayName, NotificationDialogType.OK, False, Nothing)
                     frmNotificationNew.Show()
 
                 Case Else   '---- Greska pri izvrsavanju komande na serveru
                     ' Only the sending client is notified.
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotificationNew As frmNotification = New frmNotification(0,
-                                              My.Resources.ResourceManager.GetString("ServerMessage_202" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotificationNew As frmNotification = New frmNotification(NotificationType.error,
+                                              My.Resources.ResourceManager.GetString("ServerMessage_202" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotificationNew.Show()
                     End If
 

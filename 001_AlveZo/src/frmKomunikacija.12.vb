@@ -320,12 +320,12 @@ Partial Public Class frmKomunikacija
                                     ' database. Any other value shows the generic failure message.
                                     Case Is = Integer.MaxValue
 
-                                        Dim frmWarning As New frmNotification(0, My.Resources.EnrollFailedTryAgain & vbCrLf & My.Resources.ReaderNotFoundInDatabase, 3, False, Nothing)
+                                        Dim frmWarning As New frmNotification(NotificationType.error, My.Resources.EnrollFailedTryAgain & vbCrLf & My.Resources.ReaderNotFoundInDatabase, NotificationDialogType.OK, False, Nothing)
                                         frmWarning.Show()
 
                                     Case Else
 
-                                        Dim frmWarning As New frmNotification(0, My.Resources.EnrollFailedTryAgain, 3, False, Nothing)
+                                        Dim frmWarning As New frmNotification(NotificationType.error, My.Resources.EnrollFailedTryAgain, NotificationDialogType.OK, False, Nothing)
                                         frmWarning.Show()
 
                                 End Select
@@ -385,7 +385,7 @@ Partial Public Class frmKomunikacija
                     If Not IsNothing(drUser) Then
 
                         'notification for successfuly updating log
-                        Dim frmWarning As New frmNotification(2, My.Resources.UserLogUpdated & " " & drUser("Name").ToString, 3, False, Nothing)
+                        Dim frmWarning As New frmNotification(NotificationType.information, My.Resources.UserLogUpdated & " " & drUser("Name").ToString, NotificationDialogType.OK, False, Nothing)
                         frmWarning.Show()
 
                     End If

@@ -76,7 +76,7 @@ Partial Public Class frmKomunikacija
                     ' command. The resource key is the prefix plus the subcommand, so subcommand 7
                     ' gives "ServerMessage_2207".
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim msg As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_220" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim msg As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_220" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         msg.Show()
                     End If
             End Select
@@ -178,7 +178,7 @@ Partial Public Class frmKomunikacija
 
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim msg As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_223" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim msg As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_223" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         msg.Show()
                     End If
             End Select
@@ -266,10 +266,10 @@ Partial Public Class frmKomunikacija
 
                     ' A nonzero byte 6 means the test mail was sent.
                     If arrEventFromServer(6) <> 0 Then
-                        Dim newMsgTest As New frmNotification(2, My.Resources.TestMailSentSuccesfully, 3, False, Nothing)
+                        Dim newMsgTest As New frmNotification(NotificationType.information, My.Resources.TestMailSentSuccesfully, NotificationDialogType.OK, False, Nothing)
                         newMsgTest.Show()
                     Else
-                        Dim newMsgTest As New frmNotification(2, My.Resources.TestMailSentFailed, 3, False, Nothing)
+                        Dim newMsgTest As New frmNotification(NotificationType.information, My.Resources.TestMailSentFailed, NotificationDialogType.OK, False, Nothing)
                         newMsgTest.Show()
 
                     End If
@@ -494,7 +494,7 @@ Partial Public Class frmKomunikacija
 
                     gdtSistem.Select("Parameter = 'DesfireEncryption'").First().Item("Value1") = Encoding.UTF8.GetString(arrBytesCustomKey)
 
-                    Dim newMsg As New frmNotification(0, My.Resources.EncryptionChanged, 3, True, Nothing)
+                    Dim newMsg As New frmNotification(NotificationType.error, My.Resources.EncryptionChanged, NotificationDialogType.OK, True, Nothing)
                     ' The notification is shown with frmMain as its owner.
                     newMsg.Show(frmMain)
 
@@ -562,7 +562,7 @@ Partial Public Class frmKomunikacija
                     subObrabotiEvacuationReport(arrEventFromServer)
 
                 Case 142 'Od server javuvaat deka momentalno se pravat izvestai
-                    Dim newmsg As New frmNotification(0, My.Resources.ReportBusy, 3, True, Nothing)
+                    Dim newmsg As New frmNotification(NotificationType.error, My.Resources.ReportBusy, NotificationDialogType.OK, True, Nothing)
                     newmsg.Show()
 
             End Select

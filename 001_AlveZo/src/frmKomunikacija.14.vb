@@ -219,7 +219,7 @@ Partial Public Class frmKomunikacija
                     Dim strMapName As String = System.Text.Encoding.UTF8.GetString(arrDataRow)
 
                     'REPORT ERROR
-                    Dim msg As New frmNotification(0, My.Resources.DuplicateMapName & " - " & strMapName, 3, False, Nothing)
+                    Dim msg As New frmNotification(NotificationType.error, My.Resources.DuplicateMapName & " - " & strMapName, NotificationDialogType.OK, False, Nothing)
                     msg.Show()
 
             End Select
@@ -386,7 +386,7 @@ Partial Public Class frmKomunikacija
                     ' name is "ServerMessage_50" plus the code in byte 1, so code 7 reads
                     ' "ServerMessage_507". Exit Sub skips the AcceptChanges below.
                     If gintClientWhoSentCommandToServer = gintLogin Then 'ako operatorot sto go napravil loginot prozoreckata za login da izleze error
-                        Dim msg As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_50" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim msg As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_50" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         msg.Show()
                         Exit Sub
                     End If

@@ -229,7 +229,7 @@ Partial Public Class frmKomunikacija
                             With frmMain.dgvScenariosEvents
                                 ' The notification closes by itself only when AutoCloseMessagebox
                                 ' equals 3.
-                                Dim frm As New frmNotification(0, strMessageText, 3, CByte(drScenario("AutoCloseMessagebox")) = 3, imFoto)
+                                Dim frm As New frmNotification(NotificationType.error, strMessageText, NotificationDialogType.OK, CByte(drScenario("AutoCloseMessagebox")) = 3, imFoto)
                                 frm.Show()
                                 ' The newest event goes on top. Once the count passes
                                 ' gintDgvEventsMax, setting RowCount cuts rows from the bottom, so
@@ -248,7 +248,7 @@ Partial Public Class frmKomunikacija
                     ' key is the prefix plus the sub-code, so sub-code 5 reads
                     ' "ServerMessage_2235". GetString returns Nothing when no such key exists.
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_223" + arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_223" + arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotification.Show()
                     End If
             End Select
@@ -348,7 +348,7 @@ Partial Public Class frmKomunikacija
 
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_57" + arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_57" + arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotification.Show()
                     End If
             End Select
@@ -408,7 +408,7 @@ Partial Public Class frmKomunikacija
                     End If
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_58" + arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_58" + arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNotification.Show()
                     End If
             End Select

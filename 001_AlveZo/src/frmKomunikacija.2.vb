@@ -587,7 +587,7 @@ L0:
 
         If Now.Ticks > lngBeaconTimer Then
             gblnDisconnect = True
-            Dim frmNotification As New frmNotification(0, My.Resources.DisconnectByBeacon, NotificationDialogType.OK, False, Nothing)
+            Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.DisconnectByBeacon, NotificationDialogType.OK, False, Nothing)
         End If
 
         ' No DoEvents in this tick, nor while it reads a frame: a click run from inside the tick would

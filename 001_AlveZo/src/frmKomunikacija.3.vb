@@ -408,12 +408,12 @@ Partial Public Class frmKomunikacija
                     ' notification text.
                     gblnDisconnect = True
                     'Server is Restarting!
-                    Dim Notifikacija As New frmNotification(2, My.Resources.ServerIsRestarting, 3)
+                    Dim Notifikacija As New frmNotification(NotificationType.information, My.Resources.ServerIsRestarting, NotificationDialogType.OK)
                     Notifikacija.Show()
                 Case 144
                     gblnDisconnect = True
                     'You are being disconnected by new Login!
-                    Dim Notifikacija As New frmNotification(2, My.Resources.DisconnectByLogin, 3)
+                    Dim Notifikacija As New frmNotification(NotificationType.information, My.Resources.DisconnectByLogin, NotificationDialogType.OK)
                     Notifikacija.Show()
             End Select
         Catch ex As Exception

@@ -122,7 +122,7 @@ Partial Public Class frmKomunikacija
 
                     Dim frmNotification As frmNotification
 
-                    frmNotification = New frmNotification(NotificationType.error, My.Resources.DatatableFailure, 3, False, Nothing)
+                    frmNotification = New frmNotification(NotificationType.error, My.Resources.DatatableFailure, NotificationDialogType.OK, False, Nothing)
 
                     frmNotification.Show()
 

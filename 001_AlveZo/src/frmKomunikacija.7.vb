@@ -304,7 +304,7 @@ Partial Public Class frmKomunikacija
                             frmSetup.Show()
                         End If
                     Else
-                        Dim x As New frmNotification(0, My.Resources.NoResponse_Password, 2, False, Nothing)
+                        Dim x As New frmNotification(NotificationType.error, My.Resources.NoResponse_Password, NotificationDialogType.Yes_No_Cancel, False, Nothing)
                         x.Show()
                     End If
                 Case 47
@@ -324,7 +324,7 @@ Partial Public Class frmKomunikacija
                     ' The resource key is "ServerMessage_1" followed by the sub-code, so sub-code
                     ' 17 gives "ServerMessage_117". ResourceManager.GetString returns Nothing for
                     ' an unknown key.
-                    Dim x As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_1" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                    Dim x As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_1" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                     x.Show()
             End Select
         Catch ex As Exception
@@ -455,7 +455,7 @@ Partial Public Class frmKomunikacija
                 Case Else
                     ' Unknown codes are shown only on the client whose login sent the command.
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim x As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_2" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim x As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_2" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         x.Show()
                     End If
             End Select

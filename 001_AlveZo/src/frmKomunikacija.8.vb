@@ -339,7 +339,7 @@ Partial Public Class frmKomunikacija
                     End If
                 Case Else
                     If (gintClientWhoSentCommandToServer = gintLogin) Then
-                        Dim frmNot As frmNotification = New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_3" & arrEventFromServer(1).ToString), 3, False, Nothing)
+                        Dim frmNot As frmNotification = New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_3" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False, Nothing)
                         frmNot.Show()
                     End If
             End Select

@@ -222,7 +222,7 @@ Partial Public Class frmKomunikacija
                     If gintClientWhoSentCommandToServer = gintLogin Then
                         ' The resource key is the prefix plus the code byte, for example code 7
                         ' gives "ServerMessage_47".
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_4" & arrEventFromServer(1).ToString), 3, False)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_4" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False)
                         frmNotification.Show()
                     End If
             End Select
@@ -267,7 +267,7 @@ Partial Public Class frmKomunikacija
                     End If
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_5" & arrEventFromServer(1).ToString), 3, False)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_5" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False)
                         frmNotification.Show()
                     End If
             End Select
@@ -311,7 +311,7 @@ Partial Public Class frmKomunikacija
                     End If
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_6" & arrEventFromServer(1).ToString), 3, False)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_6" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False)
                         frmNotification.Show()
                     End If
 
@@ -406,7 +406,7 @@ Partial Public Class frmKomunikacija
                 Case Else
                     If gintClientWhoSentCommandToServer = gintLogin Then
                         ' With the "ServerMessage_50" prefix, code 7 looks up "ServerMessage_507".
-                        Dim frmNotification As New frmNotification(0, My.Resources.ResourceManager.GetString("ServerMessage_50" & arrEventFromServer(1).ToString), 3, False)
+                        Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ResourceManager.GetString("ServerMessage_50" & arrEventFromServer(1).ToString), NotificationDialogType.OK, False)
                         frmNotification.Show()
                     End If
             End Select

@@ -172,7 +172,7 @@ Partial Public Class frmKomunikacija
             frmMain.tssEventsConnected.Text = My.Resources.ServerConnection_TCP_Connected
 
             If Not fnAuthorizationEventChannel() Then
-                Dim frmNotificationObr As New frmNotification(0, My.Resources.ServerRefusedConnection, 3, False, Nothing)   ' Notification : frmKomunikacija 446
+                Dim frmNotificationObr As New frmNotification(NotificationType.error, My.Resources.ServerRefusedConnection, NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 446
                 frmNotificationObr.ShowDialog()
 
                 Return False
@@ -225,7 +225,7 @@ Partial Public Class frmKomunikacija
             Else
                 If gblnDisconnect Then
                 Else
-                    Dim frmNotificationObr As New frmNotification(0, My.Resources.DatatablesNotRecieved, 3, False, Nothing)   ' Notification : frmKomunikacija 512
+                    Dim frmNotificationObr As New frmNotification(NotificationType.error, My.Resources.DatatablesNotRecieved, NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 512
                     frmNotificationObr.ShowDialog()
                 End If
 
@@ -355,11 +355,11 @@ Partial Public Class frmKomunikacija
                         Case 0
                             Select Case arrEventFromServer(1)
                                 Case 12   '*****Operator name password  do not match
-                                    Dim frmNotificationObr As New frmNotification(0, My.Resources.ServerConnection_InvalidOperatorNamePassword, 3, False, Nothing)   ' Notification : frmKomunikacija 629
+                                    Dim frmNotificationObr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_InvalidOperatorNamePassword, NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 629
                                     frmNotificationObr.ShowDialog()
                                     Return False
                                 Case 11   '*****Operator is already logged in
-                                    Dim frmNotificationObr As New frmNotification(0, My.Resources.ServerConnection_OperatorAlreadyLoggedIn, 3, False, Nothing)   ' Notification : frmKomunikacija 634
+                                    Dim frmNotificationObr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_OperatorAlreadyLoggedIn, NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 634
                                     frmNotificationObr.ShowDialog()
                                     Return False
                                 Case 10      'Operator authorized
@@ -373,11 +373,11 @@ Partial Public Class frmKomunikacija
 
 
                                     If My.Application.Info.Version.Minor < ServerVersion.Minor Then
-                                        Dim frmNotificationObr As New frmNotification(2, My.Resources.VersionMismatch_MinorVer_UpdateClient + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", 3, False, Nothing)   ' Notification : frmKomunikacija 663
+                                        Dim frmNotificationObr As New frmNotification(NotificationType.information, My.Resources.VersionMismatch_MinorVer_UpdateClient + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 663
                                         frmNotificationObr.Show()
                                         Return False
                                     ElseIf My.Application.Info.Version.Minor > ServerVersion.Minor Then
-                                        Dim frmNotificationObr As New frmNotification(2, My.Resources.VersionMismatch_MinorVer_UpdateServer + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", 3, False, Nothing)   ' Notification : frmKomunikacija 669
+                                        Dim frmNotificationObr As New frmNotification(NotificationType.information, My.Resources.VersionMismatch_MinorVer_UpdateServer + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 669
                                         frmNotificationObr.Show()
                                         Return False
                                     End If
@@ -414,10 +414,10 @@ Partial Public Class frmKomunikacija
                                 Case 13
                                     ServerVersion = New Version(arrEventFromServer(2), arrEventFromServer(3), arrEventFromServer(4), arrEventFromServer(5))
                                     If My.Application.Info.Version.Major < ServerVersion.Major Then
-                                        Dim frmNotificationObr As New frmNotification(2, My.Resources.VersionMismatch_MajorVer_UpdateClient + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", 3, False, Nothing)   ' Notification : frmKomunikacija 705
+                                        Dim frmNotificationObr As New frmNotification(NotificationType.information, My.Resources.VersionMismatch_MajorVer_UpdateClient + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 705
                                         frmNotificationObr.Show()
                                     Else
-                                        Dim frmNotificationObr As New frmNotification(0, My.Resources.VersionMismatch_MajorVer_UpdateServer + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", 3, False, Nothing)   ' Notification : frmKomunikacija 708
+                                        Dim frmNotificationObr As New frmNotification(NotificationType.error, My.Resources.VersionMismatch_MajorVer_UpdateServer + vbNewLine + vbNewLine + My.Resources.VersionMismatch_ClientVersion + " " + My.Application.Info.Version.ToString() + vbNewLine + "***************************" + vbNewLine + My.Resources.VersionMismatch_ServerVersion + " " + ServerVersion.ToString() + vbNewLine + "***************************", NotificationDialogType.OK, False, Nothing)   ' Notification : frmKomunikacija 708
                                         frmNotificationObr.Show()
                                     End If
                                     Return False

@@ -75,7 +75,7 @@ Public Class frmLeaves
             glistMessageForServer.Add(CType(cboxMonth.Text, Integer))
 
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fff As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim fff As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 fff.Show()
             End If
 
@@ -178,7 +178,7 @@ Public Class frmLeaves
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "alldayabsences.html")
         Catch exh As Exception
-            Dim frmNotificationMsgHelp As New frmNotification(2, exh.Message, 3, True, Nothing)
+            Dim frmNotificationMsgHelp As New frmNotification(NotificationType.information, exh.Message, NotificationDialogType.OK, True, Nothing)
             frmNotificationMsgHelp.Show()
         End Try
     End Sub
@@ -291,7 +291,7 @@ Public Class frmLeaves
                 glistMessageForServer.Add(buffer.Count >> 8 And 255)  'length2
                 glistMessageForServer.AddRange(buffer)
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim fff As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim fff As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     fff.Show()
                 End If
             End If

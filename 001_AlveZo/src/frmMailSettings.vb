@@ -107,7 +107,7 @@ Public Class frmMailSettings
                 Exit Sub
             Else
                 Dim frmNotificationAbs As New frmNotification(NotificationType.information,
-                My.Resources.TestMailRequestSent, 0, True, Nothing)
+                My.Resources.TestMailRequestSent, NotificationDialogType.None, True, Nothing)
                 frmNotificationAbs.Show()
             End If
 

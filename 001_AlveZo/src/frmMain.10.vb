@@ -97,7 +97,7 @@ Partial Public Class frmMain
                 strQuestion = tsmiDeleteExpiredUsersFromReader.Text + vbNewLine + My.Resources.Q101
         End Select
 
-        Dim frmNew As New frmNotification(1, strQuestion, 1, False, Nothing)
+        Dim frmNew As New frmNotification(NotificationType.question, strQuestion, NotificationDialogType.Yes_No, False, Nothing)
         If frmNew.ShowDialog = Windows.Forms.DialogResult.Yes Then
 
             ' Server message layout: byte 4, byte 56, a 4-byte reader count, then one 4-byte RedBr
@@ -132,10 +132,10 @@ Partial Public Class frmMain
             End Select
 
             If frmKomunikacija.fnSendCommandToServer() = True Then
-                Dim frmNew1 As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                Dim frmNew1 As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                 frmNew1.Show()
             Else
-                Dim frmNew1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmNew1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmNew1.Show()
             End If
         End If
@@ -214,7 +214,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(CByte(blnPool))
 
             If frmKomunikacija.fnSendCommandToServer() = False Then
-                Dim frmNew As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmNew As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmNew.Show()
             End If
         End If
@@ -235,7 +235,7 @@ Partial Public Class frmMain
             Dim frmN As New frmUsers(frmUsers.subUserMode.Normal, Nothing, Nothing)
             frmN.Show(Me)
         Else
-            Dim frmNew As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
+            Dim frmNew As New frmNotification(NotificationType.information, My.Resources.NoOperatorLogged, NotificationDialogType.OK, False, Nothing)
             frmNew.Show()
         End If
     End Sub

@@ -433,7 +433,7 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub lblClearEventsDetails_Click(sender As Object, e As EventArgs) Handles lblClearEventsDetails.Click
-        Dim frmDeleteConfirm As New frmNotification(1, My.Resources.ClearEventsDetails, 1, False, Nothing)
+        Dim frmDeleteConfirm As New frmNotification(NotificationType.question, My.Resources.ClearEventsDetails, NotificationDialogType.Yes_No, False, Nothing)
         If frmDeleteConfirm.ShowDialog = DialogResult.Yes Then
             subClearEventDetailsTable()
         End If

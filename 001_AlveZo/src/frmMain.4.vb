@@ -115,7 +115,7 @@ Partial Public Class frmMain
 			glistMessageForServer.Add(101)
 
 			If Not frmKomunikacija.fnSendCommandToServer() Then
-				Dim frmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+				Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
 				frmNotification.Show()
 			Else
 				frmFirePrint.Show(Me)
@@ -157,7 +157,7 @@ Partial Public Class frmMain
 			Try
 				System.IO.File.Copy(PathSource, PathDestination)
 			Catch ex As Exception
-				Dim frmNotification As New frmNotification(0, My.Resources.export_poraka2 & vbCrLf & My.Resources.export_poraka3, 3, False, Nothing)
+				Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.export_poraka2 & vbCrLf & My.Resources.export_poraka3, NotificationDialogType.OK, False, Nothing)
 				frmNotification.Show()
 				Return
 			End Try
@@ -254,7 +254,7 @@ Partial Public Class frmMain
 			Next 'users
 			oDataAdapter.Update(dtSheet)
 			dtSheet = Nothing
-			Dim frmNotification1 As New frmNotification(2, My.Resources.export_poraka4, 3, False, Nothing)
+			Dim frmNotification1 As New frmNotification(NotificationType.information, My.Resources.export_poraka4, NotificationDialogType.OK, False, Nothing)
 			frmNotification1.Show()
 		End If
 
@@ -266,7 +266,7 @@ Partial Public Class frmMain
 			fbDialog.Description = My.Resources.frmMain_tsmiExcelTemplate_Text & ":" & vbCrLf & My.Resources.export_poraka1
 			If fbDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
 				If File.Exists(fbDialog.SelectedPath & "\template.xls") Then
-					Dim frmNotification As New frmNotification(2, My.Resources.OverwriteFile, 1, False, Nothing)
+					Dim frmNotification As New frmNotification(NotificationType.information, My.Resources.OverwriteFile, NotificationDialogType.Yes_No, False, Nothing)
 					If frmNotification.ShowDialog = Windows.Forms.DialogResult.Yes Then
 						System.IO.File.Copy(My.Application.Info.DirectoryPath & "\template.xls", fbDialog.SelectedPath & "\template.xls", True)
 					Else
@@ -277,7 +277,7 @@ Partial Public Class frmMain
 				End If
 			End If
 		Catch ex As Exception
-			Dim frmNotification As New frmNotification(0, ex.Message, 3, False, Nothing)
+			Dim frmNotification As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
 			frmNotification.Show(Me)
 			Return
 
@@ -296,7 +296,7 @@ Partial Public Class frmMain
 		If frmKomunikacija.fnSendCommandToServer() Then
 			frmPendingUpdates.Show(Me)
 		Else
-			Dim frmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+			Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
 			frmNotification.Show()
 		End If
 
@@ -308,17 +308,17 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub tsmiRestartServer_Click(sender As Object, e As EventArgs) Handles tsmiRestartServer.Click
-		Dim frmNotification As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+		Dim frmNotification As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
 		If frmNotification.ShowDialog() = DialogResult.Yes Then
 			glistMessageForServer.Clear()
 			glistMessageForServer.Add(0)
 			glistMessageForServer.Add(57)
 
 			If frmKomunikacija.fnSendCommandToServer() Then
-				Dim frmNotification2 As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+				Dim frmNotification2 As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
 				frmNotification2.Show()
 			Else
-				Dim frmNotification3 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+				Dim frmNotification3 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
 				frmNotification3.Show()
 			End If
 		End If

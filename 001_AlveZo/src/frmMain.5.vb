@@ -17,7 +17,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
         Dim tsmiSender As ToolStripMenuItem = sender
 
-        Dim msgNotification As New frmNotification(1, My.Resources.RunScenarioQuestion & " " & tsmiSender.Text, 1, False, Nothing)
+        Dim msgNotification As New frmNotification(NotificationType.question, My.Resources.RunScenarioQuestion & " " & tsmiSender.Text, NotificationDialogType.Yes_No, False, Nothing)
 
             If msgNotification.ShowDialog = Windows.Forms.DialogResult.Yes Then
 
@@ -33,7 +33,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim msgFrmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim msgFrmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     msgFrmNotification.Show()
                 End If
 
@@ -55,10 +55,10 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             glistMessageForServer.Add(86)
         End If
         If frmKomunikacija.fnSendCommandToServer() Then
-            Dim msgFrmNotification As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+            Dim msgFrmNotification As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
             msgFrmNotification.Show()
         Else
-            Dim msgFrmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim msgFrmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             msgFrmNotification.Show()
         End If
         End Sub
@@ -118,7 +118,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
         End If
 
 
-        Dim msgNotification As New frmNotification(2, My.Resources.PlsRestartApplication, 3, False, Nothing)
+        Dim msgNotification As New frmNotification(NotificationType.information, My.Resources.PlsRestartApplication, NotificationDialogType.OK, False, Nothing)
         msgNotification.Show()
         End Sub
 
@@ -147,7 +147,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
     End Sub
 
     Friend Sub tsmiDisconnect_Click(sender As Object, e As EventArgs) Handles tsmiDisconnect.Click
-        Dim msgNotification As New frmNotification(1, My.Resources.DisconectFromServer, 1, False, Nothing)
+        Dim msgNotification As New frmNotification(NotificationType.question, My.Resources.DisconectFromServer, NotificationDialogType.Yes_No, False, Nothing)
         If msgNotification.ShowDialog = Windows.Forms.DialogResult.Yes Then
             My.Computer.Audio.Stop()
             ' This only sets the flag and swaps the menu states. The connection itself is not
@@ -209,7 +209,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             ' server name.
             Dim Row As DataRow = gdtServersFile.Rows.Find(tsmiServerName.Text)
             If Not IsNothing(Row) Then
-                Dim msgNotification As New frmNotification(2, tsmiServerName.Text & vbNewLine & Row("IP").ToString & ":" & Row("Port").ToString, 3, False, Nothing)
+                Dim msgNotification As New frmNotification(NotificationType.information, tsmiServerName.Text & vbNewLine & Row("IP").ToString & ":" & Row("Port").ToString, NotificationDialogType.OK, False, Nothing)
                 msgNotification.Show()
             End If
         End If
@@ -408,7 +408,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
         Try
             Dim tsmiSender As ToolStripButtonHardware = sender
 
-            Dim msgNotification As New frmNotification(1, My.Resources.RunScenarioQuestion & " " & tsmiSender.Text, 1, False, Nothing)
+            Dim msgNotification As New frmNotification(NotificationType.question, My.Resources.RunScenarioQuestion & " " & tsmiSender.Text, NotificationDialogType.Yes_No, False, Nothing)
 
             If msgNotification.ShowDialog = Windows.Forms.DialogResult.Yes Then
 
@@ -421,7 +421,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
 
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim msgFrmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim msgFrmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     msgFrmNotification.Show()
                 End If
 
@@ -439,7 +439,7 @@ Public Sub tsmiRunScenario_MouseUp(sender As Object, e As MouseEventArgs)
             If e.Button = Windows.Forms.MouseButtons.Right Then
 
                 Dim tsmiSender As ToolStripButtonHardware = sender
-                Dim msgNotification As New frmNotification(1, My.Resources.DeleteToolstripButtonQuestion & " " & tsmiSender.Text & "?", 1, False, Nothing)
+                Dim msgNotification As New frmNotification(NotificationType.question, My.Resources.DeleteToolstripButtonQuestion & " " & tsmiSender.Text & "?", NotificationDialogType.Yes_No, False, Nothing)
                 If msgNotification.ShowDialog = DialogResult.Yes Then
                     ' The button is removed from both the tracking list and its strip before
                     ' saving, so the saved toolbars match the screen.
@@ -572,10 +572,10 @@ End Sub
         Call glistMessageForServer.Add(1)
         Call glistMessageForServer.Add(59)
         If frmKomunikacija.fnSendCommandToServer Then
-            Dim msgFrmNotification As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+            Dim msgFrmNotification As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
             msgFrmNotification.Show()
         Else
-            Dim msgFrmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim msgFrmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             msgFrmNotification.Show()
         End If
     End Sub
@@ -595,14 +595,14 @@ End Sub
         On Error Resume Next
         ' A node with children cannot be deleted. The operator is told instead.
         If tvSystem.SelectedNode.GetNodeCount(False) > 0 Then
-            Dim msgNotification As New frmNotification(0, My.Resources.poraka102 & vbNewLine & My.Resources.poraka103, 3, False, Nothing)
+            Dim msgNotification As New frmNotification(NotificationType.error, My.Resources.poraka102 & vbNewLine & My.Resources.poraka103, NotificationDialogType.OK, False, Nothing)
             msgNotification.Show()
         Else
-            Dim frmNotification1 As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+            Dim frmNotification1 As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
 
             ' Deletion needs two confirmations before the command is sent.
             If frmNotification1.ShowDialog = Windows.Forms.DialogResult.Yes Then
-                Dim frmNotification2 As New frmNotification(1, My.Resources.DeletePortalWarning & vbNewLine & My.Resources.DoYouWantToContinue, 1, False, Nothing)
+                Dim frmNotification2 As New frmNotification(NotificationType.question, My.Resources.DeletePortalWarning & vbNewLine & My.Resources.DoYouWantToContinue, NotificationDialogType.Yes_No, False, Nothing)
                 If frmNotification2.ShowDialog = Windows.Forms.DialogResult.Yes Then
                     Dim intRedBr As Integer
                     ' Node.Name holds the item's number and is converted to Integer for the 4-byte
@@ -613,7 +613,7 @@ End Sub
                     Call glistMessageForServer.Add(3)
                     glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
                     If Not frmKomunikacija.fnSendCommandToServer Then
-                        Dim msgFrmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim msgFrmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         msgFrmNotification.Show()
                     End If
                 End If

@@ -54,7 +54,7 @@ Partial Public Class frmMain
         ' glistMessageForServer is one shared buffer, so each handler clears it and builds the
         ' whole message before this call.
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -70,7 +70,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add((CInt(dr("RedBr")) >> 24))
         glistMessageForServer.Add(0)
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -85,7 +85,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add((controlerID >> 16) And &HFF)
         glistMessageForServer.Add((controlerID >> 24))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -100,7 +100,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add((controlerID >> 16) And &HFF)
         glistMessageForServer.Add((controlerID >> 24))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -119,7 +119,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add((controlerID >> 16) And &HFF)
             glistMessageForServer.Add((controlerID >> 24))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             End If
         End If
@@ -152,7 +152,7 @@ Partial Public Class frmMain
                 ' Command 3 is followed by the controller ID as four bytes, low byte first.
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(controlerID)))
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                    Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                     fnError.Show()
                 End If
             End If
@@ -176,7 +176,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add((controlerID >> 16) And &HFF)
         glistMessageForServer.Add((controlerID >> 24))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -191,7 +191,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add((controlerID >> 16) And &HFF)
         glistMessageForServer.Add((controlerID >> 24))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -211,7 +211,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(5) 'RestartAPB
             glistMessageForServer.AddRange(BitConverter.GetBytes(controlerID))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             End If
         Catch
@@ -232,12 +232,12 @@ Partial Public Class frmMain
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(0))) 'Not used for this command reader doorID=0
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             Else
                 ' Destructive requests confirm that the request went out. This only means the send
                 ' succeeded, not that the controller has acted on it.
-                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, 0, True)
+                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True)
                 fnInfo.Show()
             End If
         End If
@@ -284,7 +284,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(134) 'GetCounter
             glistMessageForServer.AddRange(BitConverter.GetBytes(controlerID))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             End If
 
@@ -340,7 +340,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add(7) 'READER STATUS 	FW & HW version, free memory,..
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -353,7 +353,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add(8) ' Read Configuration for reader in tree
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -366,7 +366,7 @@ Partial Public Class frmMain
         glistMessageForServer.AddRange(BitConverter.GetBytes(rd_ID))
 
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -376,7 +376,7 @@ Partial Public Class frmMain
         glistMessageForServer.Add(18)   '--g Calibration
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -390,7 +390,7 @@ Partial Public Class frmMain
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
 
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub
@@ -407,10 +407,10 @@ Partial Public Class frmMain
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
             ' DeleteAllOnReader
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             Else
-                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, 0, True)
+                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True)
                 fnInfo.Show()
             End If
         End If
@@ -426,10 +426,10 @@ Partial Public Class frmMain
             glistMessageForServer.Add(52) '--t Users
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             Else
-                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, 0, True)
+                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True)
                 fnInfo.Show()
             End If
         End If
@@ -446,10 +446,10 @@ Partial Public Class frmMain
             glistMessageForServer.AddRange(BitConverter.GetBytes(1)) 'Delete Pending Updates for Parent Reader 
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(tvSystem.SelectedNode.Name)))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
             Else
-                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, 0, True)
+                Dim fnInfo As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True)
                 fnInfo.Show()
             End If
         End If
@@ -503,7 +503,7 @@ Partial Public Class frmMain
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, 3)
+            Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
             fnError.Show()
         End If
     End Sub

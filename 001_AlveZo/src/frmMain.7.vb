@@ -36,7 +36,7 @@ Partial Public Class frmMain
         ' When sending fails, the operator gets a non-modal notice. The command is not retried
         ' here.
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm.Show()
         End If
     End Sub
@@ -56,7 +56,7 @@ Partial Public Class frmMain
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm.Show()
         End If
     End Sub
@@ -103,7 +103,7 @@ Partial Public Class frmMain
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm.Show()
         End If
     End Sub
@@ -119,7 +119,7 @@ Partial Public Class frmMain
             glistMessageForServer.AddRange(BitConverter.GetBytes(ItemClickedRedBr))
         End If
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm.Show()
         End If
     End Sub
@@ -136,7 +136,7 @@ Partial Public Class frmMain
             End If
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 tfrm.Show()
             End If
         Catch ex As Exception
@@ -158,7 +158,7 @@ Partial Public Class frmMain
             End If
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 tfrm.Show()
             End If
         Catch ex As Exception
@@ -179,7 +179,7 @@ Partial Public Class frmMain
             End If
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 tfrm.Show()
             End If
         Catch ex As Exception
@@ -222,10 +222,10 @@ Partial Public Class frmMain
             ' The filter text is built from the node Name, which must be a plain number for the
             ' Select expression to parse.
             If gdtControlers.Select("Site = " & tvSystem.SelectedNode.Name).Count > 0 Then
-                Dim tfrm1 As New frmNotification(0, My.Resources.CanNotDeleteSite, 3, False, Nothing)
+                Dim tfrm1 As New frmNotification(NotificationType.error, My.Resources.CanNotDeleteSite, NotificationDialogType.OK, False, Nothing)
                 tfrm1.Show()
             Else
-                Dim tfrm As New frmNotification(1, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
 
                 ' Modal dialog; nothing is sent unless the operator answers Yes.
                 If tfrm.ShowDialog() = DialogResult.Yes Then
@@ -245,7 +245,7 @@ Partial Public Class frmMain
                     glistMessageForServer.Add(CByte(tint >> 24))
 
                     If Not frmKomunikacija.fnSendCommandToServer Then
-                        Dim tfrm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim tfrm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         tfrm2.Show()
                     End If
                 End If
@@ -266,7 +266,7 @@ Partial Public Class frmMain
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm2.Show()
         End If
     End Sub
@@ -282,7 +282,7 @@ Partial Public Class frmMain
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer Then
-            Dim tfrm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim tfrm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             tfrm2.Show()
         End If
     End Sub
@@ -325,12 +325,12 @@ Partial Public Class frmMain
         ' An area used as the enter or exit area of any reader is refused with a notice. Only an
         ' unused area reaches the confirmation.
         If gdtReaders.Select("AreaEnter = " & tint.ToString & " Or AreaExit = " & tint.ToString).Count > 0 Then
-            Dim tfrm As New frmNotification(0, My.Resources.CanNotDeleteArea, 3, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.error, My.Resources.CanNotDeleteArea, NotificationDialogType.OK, False, Nothing)
             tfrm.Show()
         Else
 
 
-            Dim tfrm As New frmNotification(1, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
 
             If tfrm.ShowDialog() = DialogResult.Yes Then
 
@@ -345,7 +345,7 @@ Partial Public Class frmMain
 
 
                 If Not frmKomunikacija.fnSendCommandToServer Then
-                    Dim tfrm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim tfrm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     tfrm2.Show()
                 End If
             End If
@@ -406,7 +406,7 @@ Partial Public Class frmMain
     Private Sub tsmiDeleteMap_Click(sender As Object, e As EventArgs) Handles tsmiDeleteMap.Click
         Dim tint = CInt(tvSystem.SelectedNode.Name)
 
-        Dim tfrm As New frmNotification(1, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
+        Dim tfrm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
         If tfrm.ShowDialog() = DialogResult.Yes Then
             ' This check runs after the confirmation. A map missing from gdtMaps gives no message;
             ' the command is simply not sent.
@@ -417,7 +417,7 @@ Partial Public Class frmMain
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
                 If Not frmKomunikacija.fnSendCommandToServer Then
-                    Dim tfrm1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim tfrm1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     tfrm1.Show()
                 End If
             End If
@@ -440,7 +440,7 @@ Partial Public Class frmMain
 
     Private Sub tsmiGAPBDelete_Click(sender As Object, e As EventArgs) Handles tsmiGAPBDelete.Click
         Try
-            Dim tfrm As New frmNotification(1, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
 
             If tfrm.ShowDialog = DialogResult.Yes Then
                 ' The id is read only after Yes, so it comes from the node selected at that
@@ -453,7 +453,7 @@ Partial Public Class frmMain
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
                 If Not frmKomunikacija.fnSendCommandToServer Then
-                    Dim tfrm1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim tfrm1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     tfrm1.Show()
                 End If
             End If
@@ -475,7 +475,7 @@ Partial Public Class frmMain
             End If
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 tfrm.Show()
             End If
         Catch ex As Exception
@@ -495,7 +495,7 @@ Partial Public Class frmMain
             End If
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim tfrm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim tfrm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 tfrm.Show()
             End If
         Catch ex As Exception
@@ -509,7 +509,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tsmiResetGAPB_Click(sender As Object, e As EventArgs) Handles tsmiResetGAPB.Click, tsmiGAPBResetFromToolstrip.Click
         Try
-            Dim tfrm As New frmNotification(1, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
+            Dim tfrm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
             If tfrm.ShowDialog = DialogResult.Yes Then
                 Dim tint As Integer
                 If CType(sender, ToolStripMenuItem).Name = "tsmiResetGAPB" Then
@@ -523,7 +523,7 @@ Partial Public Class frmMain
                 glistMessageForServer.AddRange(BitConverter.GetBytes(tint))
 
                 If Not frmKomunikacija.fnSendCommandToServer Then
-                    Dim tfrm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim tfrm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     tfrm2.Show()
                 End If
             End If

@@ -23,7 +23,7 @@ Partial Public Class frmMain
             ' Only direct children are counted, so a video system can be deleted only once it has
             ' no camera nodes left under it.
             If tvSystem.SelectedNode.GetNodeCount(False) = 0 Then
-                Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+                Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
                 If frm.ShowDialog() = System.Windows.Forms.DialogResult.Yes Then
                     ' Node names hold numeric IDs and are converted implicitly; a non-numeric name
                     ' or no selected node throws, and the Catch below logs it.
@@ -41,13 +41,13 @@ Partial Public Class frmMain
                     ' A False return means the command was not sent; the user is told the server
                     ' connection is lost.
                     If frmKomunikacija.fnSendCommandToServer = False Then
-                        Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         frmErr.Show()
                     End If
                 End If
             Else
                 ' Non-modal notice; nothing is sent while cameras remain under the node.
-                Dim frmErr As New frmNotification(2, My.Resources.DeleteCamerasFromVS, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.information, My.Resources.DeleteCamerasFromVS, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
         Catch ex As Exception
@@ -72,7 +72,7 @@ Partial Public Class frmMain
 
             Else
                 ' The ID came from the tree but has no row in the cached video system table.
-                Dim frmErr As New frmNotification(0, My.Resources.VideoSystemNotFoundByIndex & " " & tvSystem.SelectedNode.Name, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.VideoSystemNotFoundByIndex & " " & tvSystem.SelectedNode.Name, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
         Catch ex As Exception
@@ -83,7 +83,7 @@ Partial Public Class frmMain
     Private Sub tsmiCameraRemoveCamera_Click(sender As Object, e As EventArgs) Handles tsmiCameraRemoveCamera.Click
         Try
             Dim iCamID As Integer = tvSystem.SelectedNode.Name
-            Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+            Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
             ' Any answer other than Yes aborts before the buffer is touched.
             If frm.ShowDialog() <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
 
@@ -93,7 +93,7 @@ Partial Public Class frmMain
             glistMessageForServer.AddRange(BitConverter.GetBytes(iCamID)) 'ID
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
 
@@ -146,7 +146,7 @@ Partial Public Class frmMain
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
         If iIndex < 3 Then Exit Sub
 
-        Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog() = DialogResult.Yes Then
             ' The check uses only the locally cached user table; the filter needs no quotes
             ' because the ID is an integer.
@@ -154,7 +154,7 @@ Partial Public Class frmMain
             Dim dr As DataRow = drFind.FirstOrDefault
             If dr IsNot Nothing Then
                 ' Deletion is refused while any user is still assigned to this access level.
-                Dim frmErr As New frmNotification(0, My.Resources.UsersInAL, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.UsersInAL, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
                 Exit Sub
             End If
@@ -169,7 +169,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
 
@@ -198,7 +198,7 @@ Partial Public Class frmMain
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
         ' Department 1 is protected and never sent for deletion.
         If iIndex < 2 Then Exit Sub
-        Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog() = DialogResult.Yes Then
             ' A department missing from the cache is ignored without a message.
             Dim drFind As DataRow = gdtDepartments.Rows.Find(iIndex)
@@ -209,7 +209,7 @@ Partial Public Class frmMain
             ' Deletion is refused while any cached user still belongs to this department.
             drFind = (From dr As DataRow In gdtUsers.Select("Department = " & iIndex.ToString)).FirstOrDefault
             If IsNothing(drFind) = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.UsersInDepartment, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.UsersInDepartment, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
                 Exit Sub
             End If
@@ -223,7 +223,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
         End If
@@ -263,7 +263,7 @@ Partial Public Class frmMain
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
         ' Operator 1 is protected, matching the menu visibility rule above.
         If iIndex = 1 Then Exit Sub
-        Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog <> DialogResult.Yes Then Exit Sub
 
         ' The command is sent only for an operator present in the cached table.
@@ -278,7 +278,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
 
@@ -309,13 +309,13 @@ Partial Public Class frmMain
     Private Sub tsmiWorkgroup_Delete_Click(sender As Object, e As EventArgs) Handles tsmiWorkgroup_Delete.Click
         On Error Resume Next
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
-        Dim frm As New frmNotification(1, My.Resources.DeleteWorkgroup & " " & tvUsers.SelectedNode.Text, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.DeleteWorkgroup & " " & tvUsers.SelectedNode.Text, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog = DialogResult.Yes Then
             ' Deletion is refused while any cached user is still in this workgroup.
             Dim drFind = gdtUsers.Select("Workgroup = " & iIndex.ToString)
             Dim dr As DataRow = drFind.FirstOrDefault
             If IsNothing(dr) = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.UsersInWorkgroup, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.UsersInWorkgroup, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
                 Exit Sub
             End If
@@ -330,7 +330,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
 
@@ -348,7 +348,7 @@ Partial Public Class frmMain
         On Error Resume Next
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
         ' Unlike the other deletes, shifts are sent after confirmation with no cached-user check.
-        Dim frm As New frmNotification(1, My.Resources.DeleteShift & " " & tvUsers.SelectedNode.Text, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.DeleteShift & " " & tvUsers.SelectedNode.Text, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog = DialogResult.Yes Then
             glistMessageForServer.Clear()
             glistMessageForServer.Add(201) 'Byte 0
@@ -359,7 +359,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
         End If
@@ -383,7 +383,7 @@ Partial Public Class frmMain
     Private Sub tsmiTAHolidaysItemDelete_Click(sender As Object, e As EventArgs) Handles tsmiTAHolidaysItemDelete.Click
         On Error Resume Next
         Dim iIndex As Integer = tvUsers.SelectedNode.Name
-        Dim frm As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
         If frm.ShowDialog() = System.Windows.Forms.DialogResult.Yes Then
             ' Only holidays found in the cached table are sent for deletion.
             Dim drFind As DataRow = gdtHolidaysTA.Rows.Find(iIndex)
@@ -400,7 +400,7 @@ Partial Public Class frmMain
             glistMessageForServer.Add(iIndex >> 24)
 
             If frmKomunikacija.fnSendCommandToServer = False Then
-                Dim frmErr As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End If
 
@@ -425,7 +425,7 @@ Partial Public Class frmMain
                             Dim frmUsers As New frmUsers(2, Nothing, Nothing)
                             frmUsers.Show(Me)
                         Else
-                            Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
+                            Dim frmInfo As New frmNotification(NotificationType.information, My.Resources.NoOperatorLogged, NotificationDialogType.OK, False, Nothing)
                             frmInfo.Show()
                             Return
                         End If
@@ -498,7 +498,7 @@ Partial Public Class frmMain
                                     Dim frmUsers As New frmUsers(1, Nothing, Nothing)
                                     frmUsers.Show(Me)
                                 Else
-                                    Dim frmInfo As New frmNotification(2, My.Resources.NoOperatorLogged, 3, False, Nothing)
+                                    Dim frmInfo As New frmNotification(NotificationType.information, My.Resources.NoOperatorLogged, NotificationDialogType.OK, False, Nothing)
                                     frmInfo.Show()
                                     Return
                                 End If

@@ -67,7 +67,7 @@ Public Class frmManualPunch
                 End Select
 
                 If frmKomunikacija.fnSendCommandToServer = False Then
-                    Dim newNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim newNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     newNotification.Show()
                 End If
             End If
@@ -83,7 +83,7 @@ Public Class frmManualPunch
                 ' Only rows with a yellow background get the delete prompt; clicks on other rows
                 ' do nothing.
                 If dgvEvents.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Yellow Then
-                    Dim tmpNotification As New frmNotification(1, My.Resources.q101, 1, False, Nothing)
+                    Dim tmpNotification As New frmNotification(NotificationType.question, My.Resources.q101, NotificationDialogType.Yes_No, False, Nothing)
                     If tmpNotification.ShowDialog = DialogResult.Yes Then
                         If intUserNow > 0 Then
                             glistMessageForServer.Clear()
@@ -98,7 +98,7 @@ Public Class frmManualPunch
                             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(dgvEvents(0, e.RowIndex).Value)))
                             'send command to server
                             If frmKomunikacija.fnSendCommandToServer = False Then
-                                Dim newNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim newNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 newNotification.Show()
                             End If
                         End If
@@ -124,7 +124,7 @@ Public Class frmManualPunch
                 glistMessageForServer.Add(dtpDen.Value.Day)
                 'send command to server
                 If frmKomunikacija.fnSendCommandToServer = False Then
-                    Dim newNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim newNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     newNotification.Show()
                 End If
             End If
@@ -160,7 +160,7 @@ Public Class frmManualPunch
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "manualpunch.html")
         Catch ex As Exception
-            Dim newNotification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim newNotification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             newNotification.Show()
         End Try
     End Sub

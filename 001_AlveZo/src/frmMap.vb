@@ -395,7 +395,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub
@@ -408,7 +408,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub
@@ -421,7 +421,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub
@@ -452,7 +452,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub
@@ -465,7 +465,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub
@@ -478,7 +478,7 @@ Public Class frmMap
         glistMessageForServer.AddRange(BitConverter.GetBytes(intRedBr))
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim frmX = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmX = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmX.Show()
         End If
     End Sub

@@ -200,7 +200,7 @@ Public Class frmMapSetup
                     pbSlika.Image = New Bitmap(Image.FromStream(fs))
                 End Using
             Catch ex As Exception
-                Dim frmNot As New frmNotification(0, ex.Message, 3, False, Nothing)
+                Dim frmNot As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
                 frmNot.Show()
             End Try
         End If
@@ -223,13 +223,13 @@ Public Class frmMapSetup
     ''' </summary>
     Friend Function fnSaveMap() As Boolean
         If txtName.TextLength = 0 Then
-            Dim frmNot As New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
             frmNot.Show()
             Me.ActiveControl = txtName
             Return False
         End If
         If gdtMaps.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & intMap.ToString).Length > 0 Then
-            Dim frmNot As New frmNotification(0, My.Resources.DuplicateMapName & " - " & txtName.Text, 3, False, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.error, My.Resources.DuplicateMapName & " - " & txtName.Text, NotificationDialogType.OK, False, Nothing)
             frmNot.Show()
             Me.ActiveControl = txtName
             Return False
@@ -253,7 +253,7 @@ Public Class frmMapSetup
         glistMessageForServer.AddRange(BitConverter.GetBytes(bytDetails.Length))
         glistMessageForServer.AddRange(bytDetails)
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim frmNot As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNot.Show()
             Return False
         End If

@@ -331,11 +331,11 @@ Public Class frmOperator
             Me.ActiveControl = txtPassword
         ElseIf txtPassword.Text <> txtPasswordConfirm.Text Then
             ' A confirmation mismatch and a failed ValidatePassword show the same message.
-            Dim note As New frmNotification(0, My.Resources.poraka107, 3, False, Nothing)
+            Dim note As New frmNotification(NotificationType.error, My.Resources.poraka107, NotificationDialogType.OK, False, Nothing)
             note.Show()
             Me.ActiveControl = txtPassword
         ElseIf Not ValidatePassword(txtPassword.Text, txtName.Text, 8, 1, 1, 1, 1) Then
-            Dim note As New frmNotification(0, My.Resources.poraka107, 3, False, Nothing)
+            Dim note As New frmNotification(NotificationType.error, My.Resources.poraka107, NotificationDialogType.OK, False, Nothing)
             note.Show()
             Me.ActiveControl = txtPassword
         Else
@@ -437,12 +437,12 @@ Public Class frmOperator
                     glistMessageForServer.Add((bytePodatoci.Count >> 8) And &HFF)
                     glistMessageForServer.AddRange(bytePodatoci)
                     If Not frmKomunikacija.fnSendCommandToServer Then
-                        Dim note As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim note As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         note.Show()
                     End If
                 End If
             Else
-                Dim note As New frmNotification(0, My.Resources.Poraka106, 3, False, Nothing)
+                Dim note As New frmNotification(NotificationType.error, My.Resources.Poraka106, NotificationDialogType.OK, False, Nothing)
                 note.Show()
             End If
             ' The form closes in every branch past validation, including a duplicate name or a
@@ -557,12 +557,12 @@ Public Class frmOperator
                         glistMessageForServer.Add((bytePodatoci.Count >> 8) And &HFF)
                         glistMessageForServer.AddRange(bytePodatoci)
                         If Not frmKomunikacija.fnSendCommandToServer Then
-                            Dim note As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim note As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             note.Show()
                         End If
                     End If
                 Else
-                    Dim note As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim note As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     note.Show()
                 End If
             End If
@@ -716,7 +716,7 @@ Public Class frmOperator
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "addanoperator.html")
         Catch ex As Exception
-            Dim note As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim note As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             note.Show()
         End Try
     End Sub

@@ -31,7 +31,7 @@ Public Class frmPendingUpdates
 
     Private Sub btnDeleteAll_Click(sender As Object, e As EventArgs) Handles btnDeleteAll.Click
 
-        Dim objDeleteAllPendingUpdates As New frmNotification(1, My.Resources.Resources.DeleteAllPendingUpdates & "?", 1, False, Nothing)
+        Dim objDeleteAllPendingUpdates As New frmNotification(NotificationType.question, My.Resources.Resources.DeleteAllPendingUpdates & "?", NotificationDialogType.Yes_No, False, Nothing)
 
         ' When the grid is empty, no confirmation is shown and nothing is sent.
         If dgvPendingUpdates.RowCount > 0 Then
@@ -120,19 +120,19 @@ Public Class frmPendingUpdates
 
                         dgvPendingUpdates.Rows.Clear()
 
-                        Dim objMessage As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                        Dim objMessage As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                         objMessage.Show()
 
                     Else
 
-                        Dim objMessage As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim objMessage As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         objMessage.Show()
 
                     End If
 
                 Else
 
-                    Dim objMessage As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim objMessage As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     objMessage.Show()
 
                 End If
@@ -158,7 +158,7 @@ Public Class frmPendingUpdates
 
         Else
 
-            Dim objMessage As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim objMessage As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             objMessage.Show()
 
         End If

@@ -126,7 +126,7 @@ Public Class frmPortal
 
         'posalji komandu serveru
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim frmClientStatus As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmClientStatus As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmClientStatus.Show()
         End If
         
@@ -228,7 +228,7 @@ Public Class frmPortal
         End If
 
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim frmClientStatus As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmClientStatus As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmClientStatus.Show()
             btnChange.Enabled = True
         Else

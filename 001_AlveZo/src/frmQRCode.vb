@@ -31,7 +31,7 @@ Public Class frmQRCode
             Me.txtQRBody1.Text = gdtSistem.Select("Parameter = 'QRMailBody1'").First().Item("Value1").ToString AndAlso
             Me.txtQRBody2.Text = gdtSistem.Select("Parameter = 'QRMailBody2'").First().Item("Value1").ToString Then
 
-            Dim frm As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frm As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frm.Show()
         Else
             ' The combo also accepts free text, so a size that is not a whole number keeps the form open.
@@ -63,7 +63,7 @@ Public Class frmQRCode
             glistMessageForServer.AddRange(readybyte)
 
             If frmKomunikacija.fnSendCommandToServer() = False Then
-                Dim frm As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frm As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frm.Show()
             End If
         End If

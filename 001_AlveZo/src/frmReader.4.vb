@@ -30,7 +30,7 @@ Partial Public Class frmReader
                 gdtControlers.Select("Serial = " & Replace(cboxSerial.Text, "-", "")).Count > 0 Then
 
                 'Potrebno je da ima samo jedan unos za 11111111
-                Dim ffrm As New frmNotification(0, My.Resources.DuplicateControllerSN, 3, False, Nothing)
+                Dim ffrm As New frmNotification(NotificationType.error, My.Resources.DuplicateControllerSN, NotificationDialogType.OK, False, Nothing)
                 ffrm.Show()
                 cboxSerial.Focus()
                 Exit Sub
@@ -44,7 +44,7 @@ Partial Public Class frmReader
             ' even if it is biometric and not FOC.
             If newType <> currentType Then
                 If fnIsBiometryNOT_FOC(newType) Then
-                    Dim frmN As New frmNotification(0, My.Resources.FOC_MODE_message2, 3, False, Nothing)
+                    Dim frmN As New frmNotification(NotificationType.error, My.Resources.FOC_MODE_message2, NotificationDialogType.OK, False, Nothing)
                     frmN.Show(Me)
                     Exit Sub
                 End If
@@ -243,13 +243,13 @@ Partial Public Class frmReader
                 glistMessageForServer.AddRange(retVal)
 
                 If Not frmKomunikacija.fnSendCommandToServer Then
-                    Dim frmN As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmN As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmN.Show()
                 End If
 
             End If
         Else
-            Dim frmNottif As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+            Dim frmNottif As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
             frmNottif.Show()
         End If
     End Sub
@@ -451,14 +451,14 @@ Partial Public Class frmReader
     Private Sub txtBadIDNumber_LostFocus1(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBadIDNumber.LostFocus
         On Error Resume Next
         If Not IsNumeric(txtBadIDNumber.Text) Then
-            Dim myfrm As New frmNotification(2, My.Resources.EnterAccessDeniedAllowed, 3, False, Nothing)
+            Dim myfrm As New frmNotification(NotificationType.information, My.Resources.EnterAccessDeniedAllowed, NotificationDialogType.OK, False, Nothing)
             myfrm.Show()
             ActiveControl = txtBadIDNumber
         Else
             ' The accepted range is 0 to 255, and focus goes back to the box while the value is
             ' outside it.
             If CInt(txtBadIDNumber.Text) > 255 Then
-                Dim myfrm As New frmNotification(2, My.Resources.EnterAccessDeniedAllowed, 3, False, Nothing)
+                Dim myfrm As New frmNotification(NotificationType.information, My.Resources.EnterAccessDeniedAllowed, NotificationDialogType.OK, False, Nothing)
                 myfrm.Show()
                 ActiveControl = txtBadIDNumber
             End If
@@ -467,12 +467,12 @@ Partial Public Class frmReader
     Private Sub txtDeniedBlockTime_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDeniedBlockTime.LostFocus
         On Error Resume Next
         If Not IsNumeric(txtDeniedBlockTime.Text) Then
-            Dim myfrm As New frmNotification(2, My.Resources.EnterAccessDeniedAllowed, 3, False, Nothing)
+            Dim myfrm As New frmNotification(NotificationType.information, My.Resources.EnterAccessDeniedAllowed, NotificationDialogType.OK, False, Nothing)
             myfrm.Show()
             ActiveControl = txtDeniedBlockTime
         Else
             If CInt(txtDeniedBlockTime.Text) > 255 Then
-                Dim myfrm As New frmNotification(2, My.Resources.EnterAccessDeniedAllowed, 3, False, Nothing)
+                Dim myfrm As New frmNotification(NotificationType.information, My.Resources.EnterAccessDeniedAllowed, NotificationDialogType.OK, False, Nothing)
                 myfrm.Show()
                 ActiveControl = txtDeniedBlockTime
             End If
@@ -584,13 +584,13 @@ Partial Public Class frmReader
             glistMessageForServer.AddRange(glistPayload)
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim frmN As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmN As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmN.Show()
             End If
 
         Catch ex As Exception
             subAddEventToTable(Now(), System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images.Item("Exception")), 0)
-            Dim frmErr As New frmNotification(0, ex.Message, 3, False, Nothing)
+            Dim frmErr As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
             frmErr.Show()
         End Try
     End Sub

@@ -26,7 +26,7 @@ Public Class frmReadersMemory
             glistMessageForServer.Add(49)
             glistMessageForServer.AddRange(BitConverter.GetBytes(0))
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim fnError As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3)
+                Dim fnError As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK)
                 fnError.Show()
                 Return
             End If

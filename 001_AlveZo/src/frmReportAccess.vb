@@ -201,12 +201,12 @@ Public Class frmReportAccess
                 glistMessageForServer.AddRange(bytResponseUser)
 
                 If frmKomunikacija.fnSendCommandToServer() = False Then
-                    Dim f As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim f As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     f.Show()
                     Exit Sub
                 End If
 
-                Dim f2 As New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+                Dim f2 As New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
                 f2.Show()
 
                 Exit Sub
@@ -468,7 +468,7 @@ Public Class frmReportAccess
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        Dim f As New frmNotification(1, My.Resources.DeleteReport & " " & cboxReports.Text, 1, False, Nothing)
+        Dim f As New frmNotification(NotificationType.question, My.Resources.DeleteReport & " " & cboxReports.Text, NotificationDialogType.Yes_No, False, Nothing)
 
         If f.ShowDialog = DialogResult.Yes Then
             ' If no template has this name, nothing is sent and no message is shown.
@@ -486,7 +486,7 @@ Public Class frmReportAccess
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rrReport("RedBr"))))
 
                 If frmKomunikacija.fnSendCommandToServer() = False Then
-                    Dim frmDisConnect As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmDisConnect As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmDisConnect.Show()
 
 
@@ -594,7 +594,7 @@ Public Class frmReportAccess
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "loadreportwindow.html")
         Catch ex As Exception
-            Dim Notification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim Notification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             Notification.Show()
         End Try
     End Sub

@@ -28,7 +28,7 @@ Public Class frmSaveSystemReport
         ' Single quotes are doubled so the name stays one filter literal, e.g. O'Brien becomes
         ' 'O''Brien'. A duplicate name clears the box and keeps the dialog open.
         If gdtReports.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").Count > 0 Then
-            Dim Notifikacija As frmNotification = New frmNotification(0, My.Resources.ReportExist, 3, False, Nothing)
+            Dim Notifikacija As frmNotification = New frmNotification(NotificationType.error, My.Resources.ReportExist, NotificationDialogType.OK, False, Nothing)
             Notifikacija.Show()
             txtName.Clear()
             Me.ActiveControl = txtName
@@ -69,7 +69,7 @@ Public Class frmSaveSystemReport
                     glistMessageForServer.AddRange(bytCompressedBuffer)
 
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim Notifikacija As frmNotification = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim Notifikacija As frmNotification = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         Notifikacija.Show()
                     End If
                 End If

@@ -32,7 +32,7 @@ Public Class frmSaveTAReport
         ' Quotes are doubled for the DataTable filter, so O'Neil is matched as 'O''Neil'. A name
         ' already in use clears the box and keeps the dialog open.
         If gdtReports.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").Count > 0 Then
-            Dim frmObv As New frmNotification(0, My.Resources.Resources.ReportExist, 3, False, Nothing)
+            Dim frmObv As New frmNotification(NotificationType.error, My.Resources.Resources.ReportExist, NotificationDialogType.OK, False, Nothing)
             frmObv.Show()
             txtName.Clear()
             Me.ActiveControl = txtName
@@ -161,7 +161,7 @@ Public Class frmSaveTAReport
             glistMessageForServer.Add((compressed.Count >> 8) And &HFF)
             glistMessageForServer.AddRange(compressed)
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim frmOBV As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmOBV As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmOBV.Show()
             End If
         End If

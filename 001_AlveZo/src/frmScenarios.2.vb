@@ -292,7 +292,7 @@ Partial Public Class frmScenarios
             If Not AddNew Then
                 'edit
                 If IsNothing(listScenarios.SelectedItem) Then
-                    Dim frm As New frmNotification(0, My.Resources.frmScenarios_SelectScenario, 3, False, Nothing)
+                    Dim frm As New frmNotification(NotificationType.error, My.Resources.frmScenarios_SelectScenario, NotificationDialogType.OK, False, Nothing)
                     frm.Show()
                     Exit Sub
                 End If
@@ -318,7 +318,7 @@ Partial Public Class frmScenarios
                         listScenarios.Enabled = True
                         btnCancel.Enabled = False
                     Else
-                        Dim frm As New frmNotification(0, My.Resources.frmScenarios_TriggerEvent, 3, False, Nothing)
+                        Dim frm As New frmNotification(NotificationType.error, My.Resources.frmScenarios_TriggerEvent, NotificationDialogType.OK, False, Nothing)
                         frm.Show()
                     End If
                 End If
@@ -352,7 +352,7 @@ Partial Public Class frmScenarios
         rowScenario = gdtScenarios.Rows.Find(CType(listScenarios.SelectedItem, modControls.CheckListItem).RedBr)
         If rowScenario Is Nothing Then Exit Sub
 
-        Dim frm As New frmNotification(1, My.Resources.strDelete & " " & rowScenario("Name").ToString & "?", 1, False)
+        Dim frm As New frmNotification(NotificationType.question, My.Resources.strDelete & " " & rowScenario("Name").ToString & "?", NotificationDialogType.Yes_No, False)
         If frm.ShowDialog = DialogResult.Yes Then
 
             ' The list is global, so it is locked while being rebuilt. It is cleared first so it
@@ -368,7 +368,7 @@ Partial Public Class frmScenarios
             ' Sending happens after the lock is released. On failure only a notification is shown;
             ' gdtScenarios and listScenarios are not changed here.
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim frm2 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False)
+                Dim frm2 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False)
                 frm2.Show()
             End If
 

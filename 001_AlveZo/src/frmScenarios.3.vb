@@ -144,7 +144,7 @@ Partial Public Class frmScenarios
 
         Catch ex As Exception
             ' The method name is included so that the notice shows which handler failed.
-            Dim fr1 As New frmNotification(2, Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message, 3, False, Nothing)
+            Dim fr1 As New frmNotification(NotificationType.information, Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message, NotificationDialogType.OK, False, Nothing)
             fr1.Show()
         End Try
     End Sub
@@ -298,7 +298,7 @@ Partial Public Class frmScenarios
                     glistMessageForServer.AddRange(cbData)
 
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim fr1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim fr1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         fr1.Show()
                     End If
                 End If
@@ -323,18 +323,18 @@ Partial Public Class frmScenarios
                             glistMessageForServer.AddRange(cbData)
 
                             If Not frmKomunikacija.fnSendCommandToServer() Then
-                                Dim fr1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                Dim fr1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                 fr1.Show()
                             End If
                         End If
                     Else
-                        Dim fr1 As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                        Dim fr1 As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                         fr1.Show()
                     End If
                 End If
             End If
         Catch ex As Exception
-            Dim fr1 As New frmNotification(2, Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message, 3, False, Nothing)
+            Dim fr1 As New frmNotification(NotificationType.information, Reflection.MethodBase.GetCurrentMethod.Name & ", Exception: ," & ex.Message, NotificationDialogType.OK, False, Nothing)
             fr1.Show()
         End Try
 
@@ -416,7 +416,7 @@ Partial Public Class frmScenarios
     Function fnCheckRunExe() As Boolean
         Dim blnRunExe As Boolean
         If checkRunExeFile.Checked AndAlso txtExeFile.TextLength = 0 Then
-            Dim fr1 As New frmNotification(0, My.Resources.NoExeFile, 3, False, Nothing)
+            Dim fr1 As New frmNotification(NotificationType.error, My.Resources.NoExeFile, NotificationDialogType.OK, False, Nothing)
             fr1.Show()
             tabActions.SelectedTab = tabRunExe
             Me.ActiveControl = txtExeFile
@@ -436,14 +436,14 @@ Partial Public Class frmScenarios
         Try
 
             If txtName.TextLength = 0 Then
-                Dim fr1 As New frmNotification(0, My.Resources.EnterScenarioName, 3, False, Nothing)
+                Dim fr1 As New frmNotification(NotificationType.error, My.Resources.EnterScenarioName, NotificationDialogType.OK, False, Nothing)
                 fr1.Show()
                 Me.ActiveControl = txtName
                 Return False
 
             ElseIf gdtScenarios.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & RedBr.ToString).Count > 0 Then
 
-                Dim fr1 As New frmNotification(0, My.Resources.DuplicateName, 3, False, Nothing)
+                Dim fr1 As New frmNotification(NotificationType.error, My.Resources.DuplicateName, NotificationDialogType.OK, False, Nothing)
                 fr1.Show()
                 Me.ActiveControl = txtName
                 Return False
@@ -460,7 +460,7 @@ Partial Public Class frmScenarios
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "scenarios.html")
         Catch ex As Exception
-            Dim fr1 As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim fr1 As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             fr1.Show()
         End Try
     End Sub

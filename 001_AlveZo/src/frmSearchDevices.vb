@@ -35,7 +35,7 @@ Public Class frmSearchDevices
         ' four bytes of the selected node's name read as an integer.
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(frmMain.tvSystem.SelectedNode.Name)))
         If frmKomunikacija.fnSendCommandToServer() = False Then
-            Dim frmNew As frmNotification = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNew As frmNotification = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNew.Show()
         Else
 

@@ -20,7 +20,7 @@ Public Class frmSearchPortals
         glistMessageForServer.Add(45)
 
         If frmKomunikacija.fnSendCommandToServer = False Then
-            Dim _frmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim _frmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             _frmNotification.Show()
         Else
             ' The button is disabled only after a successful send, and the countdown started here
@@ -68,10 +68,10 @@ Public Class frmSearchPortals
                         glistMessageForServer.Add(b)
                     Next
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim _frmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim _frmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         _frmNotification.Show()
                     Else
-                        Dim _frmNotification As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                        Dim _frmNotification As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                         _frmNotification.Show()
                         dgvIP.Rows(e.RowIndex).Tag = False
                     End If
@@ -100,10 +100,10 @@ Public Class frmSearchPortals
                     glistMessageForServer.AddRange(BitConverter.GetBytes(Settings.Length))
                     glistMessageForServer.AddRange(Settings)
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim _frmNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim _frmNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         _frmNotification.Show()
                     Else
-                        Dim _frmNotification As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                        Dim _frmNotification As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                         _frmNotification.Show()
                     End If
                 End If

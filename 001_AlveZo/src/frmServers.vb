@@ -137,7 +137,7 @@ Public Class frmServers
                     End If
                 Next
                 If blnDuplicateServer Then
-                    Dim v As New frmNotification(0, My.Resources.DuplicateServerName, 3, False, Nothing)
+                    Dim v As New frmNotification(NotificationType.error, My.Resources.DuplicateServerName, NotificationDialogType.OK, False, Nothing)
                     v.Show() : Exit Sub
                 End If
                 rowServer = gdtServersFile.NewRow
@@ -215,7 +215,7 @@ Public Class frmServers
             Dim myArray As Byte() = fnSerializeAndCompressDATATABLE(gdtServersFile)
             System.IO.File.WriteAllBytes(Q, myArray)
         Catch ex As Exception
-            Dim v As New frmNotification(0, My.Resources.ErrorSavingServers & vbNewLine & ex.ToString, 3, False, Nothing)
+            Dim v As New frmNotification(NotificationType.error, My.Resources.ErrorSavingServers & vbNewLine & ex.ToString, NotificationDialogType.OK, False, Nothing)
             v.Show()
         End Try
         ' Runs even when writing failed. FormClosing then finds nothing pending, so the in-memory
@@ -259,7 +259,7 @@ Public Class frmServers
                     End If
                 Next
                 If blnDuplicateServer Then
-                    Dim v As New frmNotification(0, My.Resources.DuplicateServerName, 3, False, Nothing)
+                    Dim v As New frmNotification(NotificationType.error, My.Resources.DuplicateServerName, NotificationDialogType.OK, False, Nothing)
                     v.Show() : Exit Sub
                 End If
                 rowServer("Name") = txtName.Text
@@ -329,7 +329,7 @@ Public Class frmServers
 
     Private Sub btnClearCache_Click(sender As Object, e As EventArgs) Handles btnClearCache.Click
         Try
-            Dim v As New frmNotification(1, My.Resources.DeleteCacheFiles & ": " & txtName.Text, 1, False, Nothing)
+            Dim v As New frmNotification(NotificationType.question, My.Resources.DeleteCacheFiles & ": " & txtName.Text, NotificationDialogType.Yes_No, False, Nothing)
             If v.ShowDialog <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
             ' The cache folder is Servers\<name> under the application directory, keyed by the
             ' name shown.
@@ -352,7 +352,7 @@ Public Class frmServers
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "servers.html")
         Catch ex As Exception
-            Dim v As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim v As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             v.Show()
         End Try
     End Sub

@@ -45,7 +45,7 @@ Public Class frmSetCounter
     End Sub
 
     Private Sub btnSetCounter_Click(sender As Object, e As EventArgs) Handles btnSetCounter.Click
-        Dim frmMsg As New frmNotification(0, My.Resources.SetCounterQuestion & txtCounter.Text & "?", 1, False, Nothing)
+        Dim frmMsg As New frmNotification(NotificationType.error, My.Resources.SetCounterQuestion & txtCounter.Text & "?", NotificationDialogType.Yes_No, False, Nothing)
         If frmMsg.ShowDialog() = Windows.Forms.DialogResult.Yes Then
             Try
                 ' The shared message list is cleared first so no earlier command's bytes go out
@@ -62,11 +62,11 @@ Public Class frmSetCounter
                 glistMessageForServer.AddRange(BitConverter.GetBytes(CType(txtCounter.Text, UInt16)))
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim frmM As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmM As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmM.Show()
                 End If
             Catch ex As Exception
-                Dim frmErr As New frmNotification(0, ex.Message, 3, False, Nothing)
+                Dim frmErr As New frmNotification(NotificationType.error, ex.Message, NotificationDialogType.OK, False, Nothing)
                 frmErr.Show()
             End Try
         End If

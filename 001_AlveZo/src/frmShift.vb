@@ -88,7 +88,7 @@ Public Class frmShift
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         On Error Resume Next
         If txtName.TextLength = 0 Then
-            Dim f1 As New frmNotification(0, My.Resources.Poraka118, 3, False, Nothing)
+            Dim f1 As New frmNotification(NotificationType.error, My.Resources.Poraka118, NotificationDialogType.OK, False, Nothing)
             f1.Show()
             Return
         End If
@@ -99,7 +99,7 @@ Public Class frmShift
             ' Single quotes are doubled so a name containing an apostrophe does not break the
             ' Select filter string.
             If Not IsNothing(gdtShifts.Select("Name = '" & txtName.Text.Replace("'", "''") & "'").FirstOrDefault) Then
-                Dim f1 As New frmNotification(0, My.Resources.DuplicateShiftName, 3, False, Nothing)
+                Dim f1 As New frmNotification(NotificationType.error, My.Resources.DuplicateShiftName, NotificationDialogType.OK, False, Nothing)
                 f1.Show()
                 txtName.Focus()
                 Exit Sub
@@ -110,7 +110,7 @@ Public Class frmShift
             ' Excluding this row's own RedBr lets a shift keep its current name without counting
             ' as a duplicate.
             If Not IsNothing(gdtShifts.Select("Name = '" & txtName.Text.Replace("'", "''") & "' AND RedBr <> " & rowShift.Item("RedBr").ToString).FirstOrDefault) Then
-                Dim f1 As New frmNotification(0, My.Resources.DuplicateShiftName, 3, False, Nothing)
+                Dim f1 As New frmNotification(NotificationType.error, My.Resources.DuplicateShiftName, NotificationDialogType.OK, False, Nothing)
                 f1.Show()
                 txtName.Focus()
                 Exit Sub
@@ -167,7 +167,7 @@ Public Class frmShift
 
                 ' If the send fails, the form stays open and the entries are kept.
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim f1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim f1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     f1.Show()
                     Exit Sub
                 End If
@@ -188,7 +188,7 @@ Public Class frmShift
                     glistMessageForServer.AddRange(tempByte)
 
                     If Not frmKomunikacija.fnSendCommandToServer() Then
-                        Dim f1 As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim f1 As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         f1.Show()
                         Exit Sub
                     End If
@@ -196,7 +196,7 @@ Public Class frmShift
                     Exit Sub
                 End If
             Else
-                Dim f1 As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                Dim f1 As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                 f1.Show()
             End If
         End If
@@ -219,7 +219,7 @@ Public Class frmShift
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "shifts.html")
         Catch ex As Exception
-            Dim f1 As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim f1 As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             f1.Show()
         End Try
     End Sub

@@ -274,7 +274,7 @@ Public Class frmSistemParameters
                     End If
                 Next
                 If FOC_deactive_Readers <> "" Then
-                    Dim msg = New frmNotification(1, FOC_MODE_message1 & vbNewLine & FOC_deactive_Readers, 3, False, Nothing)
+                    Dim msg = New frmNotification(NotificationType.question, FOC_MODE_message1 & vbNewLine & FOC_deactive_Readers, NotificationDialogType.OK, False, Nothing)
                     msg.Show(Me)
 
                     Exit Sub
@@ -314,7 +314,7 @@ Public Class frmSistemParameters
 
             ' If this send fails, the encryption settings are not sent and the form stays open.
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim msg = New frmNotification(0, ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim msg = New frmNotification(NotificationType.error, ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 msg.Show()
                 Exit Sub
             End If
@@ -357,9 +357,9 @@ Public Class frmSistemParameters
         ' Disabled because DoEvents in the wait loop below would otherwise allow a second click.
         btnDeleteAllFingers.Enabled = False
 
-        Dim msg = New frmNotification(0, DeleteAllFingers, 2, False, Nothing)
+        Dim msg = New frmNotification(NotificationType.error, DeleteAllFingers, NotificationDialogType.Yes_No_Cancel, False, Nothing)
         If msg.ShowDialog() = DialogResult.Yes Then
-            Dim msg2 = New frmNotification(1, q101, 1, False, Nothing)
+            Dim msg2 = New frmNotification(NotificationType.question, q101, NotificationDialogType.Yes_No, False, Nothing)
             If msg2.ShowDialog() = DialogResult.Yes Then
                 glistMessageForServer.Clear()
                 glistMessageForServer.Add(&H73)
@@ -438,7 +438,7 @@ Public Class frmSistemParameters
 
                                         End If
                                     Else
-                                        Dim msgDisconnected = New frmNotification(0, ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                                        Dim msgDisconnected = New frmNotification(NotificationType.error, ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                                         msgDisconnected.Show(Me)
 
                                         Exit For
@@ -450,7 +450,7 @@ Public Class frmSistemParameters
                         lblPercent.Text = pbDeleteAllFingers.Value & "/" & pbDeleteAllFingers.Maximum
                     Next
                 Else
-                    Dim msgDisconnected = New frmNotification(0, ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim msgDisconnected = New frmNotification(NotificationType.error, ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     msgDisconnected.Show(Me)
 
                 End If
@@ -530,7 +530,7 @@ Public Class frmSistemParameters
         Try
             System.Windows.Forms.Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "systemparameters.html")
         Catch ex As Exception
-            Dim msg As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim msg As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             msg.Show(Me)
         End Try
 
@@ -553,7 +553,7 @@ Public Class frmSistemParameters
             glistMessageForServer.AddRange(data)
 
             If Not frmKomunikacija.fnSendCommandToServer Then
-                Dim msg = New frmNotification(0, ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim msg = New frmNotification(NotificationType.error, ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 msg.Show()
                 Exit Sub
             End If

@@ -90,7 +90,7 @@ Public Class frmSite
                 glistMessageForServer.AddRange(arrSiteData)
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim objNotif = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim objNotif = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     objNotif.Show()
                 End If
             End If
@@ -138,7 +138,7 @@ Public Class frmSite
                 glistMessageForServer.AddRange(arrSiteData)
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim objNotif = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim objNotif = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     objNotif.Show()
                     ' If sending a change fails, the dialog stays open so the edits are kept. The
                     ' add path closes anyway.
@@ -146,7 +146,7 @@ Public Class frmSite
                 End If
             End If
         Else
-            Dim objNotif = New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing) ' And the user sees a notification.
+            Dim objNotif = New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing) ' And the user sees a notification.
             objNotif.Show()
         End If
 

@@ -76,7 +76,7 @@ Public Class frmSystemReports
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
-        Dim frmNotification As New frmNotification(1, My.Resources.DeleteReport & " " & cboxReports.Text, 1, False, Nothing)
+        Dim frmNotification As New frmNotification(NotificationType.question, My.Resources.DeleteReport & " " & cboxReports.Text, NotificationDialogType.Yes_No, False, Nothing)
         If frmNotification.ShowDialog = Windows.Forms.DialogResult.Yes Then
 
             ' Single quotes are doubled for the Select expression, so "it's" becomes 'it''s'.
@@ -94,7 +94,7 @@ Public Class frmSystemReports
 
                 ' Праќање на пораката на серверот
                 If frmKomunikacija.fnSendCommandToServer() = False Then
-                    Dim frmNotify As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmNotify As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmNotify.Show()
                 End If
 
@@ -195,12 +195,12 @@ Public Class frmSystemReports
 
         ' Праќање на пораката на серверот
         If frmKomunikacija.fnSendCommandToServer() = False Then
-            Dim frmNotify As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNotify As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotify.Show()
             Exit Sub
         End If
 
-        Dim frm As New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+        Dim frm As New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
         frm.Show()
 
     End Sub
@@ -234,7 +234,7 @@ Public Class frmSystemReports
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "systemreports.html")
 
         Catch ex As Exception
-            Dim frm As frmNotification = New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frm As frmNotification = New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frm.Show()
         End Try
     End Sub

@@ -34,12 +34,12 @@ Public Class frmTACalculate
 
         ' On failure the form stays open so the range can be sent again.
         If Not frmKomunikacija.fnSendCommandToServer() Then
-            Dim newNotification As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim newNotification As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             newNotification.Show()
             Exit Sub
         End If
 
-        Dim newNotificationSuccess As New frmNotification(2, My.Resources.TACalculationRequestSent, 0, True, Nothing)
+        Dim newNotificationSuccess As New frmNotification(NotificationType.information, My.Resources.TACalculationRequestSent, NotificationDialogType.None, True, Nothing)
         newNotificationSuccess.Show()
 
         Me.Close()
@@ -64,7 +64,7 @@ Public Class frmTACalculate
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "calculation.html")
 
         Catch ex As Exception
-            Dim newNotification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim newNotification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             newNotification.Show()
         End Try
     End Sub

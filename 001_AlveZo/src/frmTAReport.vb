@@ -88,7 +88,7 @@ Public Class frmTAReport
     ''' <summary>Sends 150/bytReport with the settings as UTF-8 text after its 4-byte length.</summary>
     Private Sub subRequestReport(ByVal bytReport As Byte, ByVal blnViewFlag As Boolean)
         If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
-            Dim fDates As New frmNotification(0, My.Resources.InvalidOrMissingEntry, 3, False, Nothing)
+            Dim fDates As New frmNotification(NotificationType.error, My.Resources.InvalidOrMissingEntry, NotificationDialogType.OK, False, Nothing)
             fDates.Show()
             Me.ActiveControl = dtpFromDate
             Exit Sub
@@ -100,11 +100,11 @@ Public Class frmTAReport
         glistMessageForServer.AddRange(BitConverter.GetBytes(bytSettings.Length))
         glistMessageForServer.AddRange(bytSettings)
         If frmKomunikacija.fnSendCommandToServer() = False Then
-            Dim f As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim f As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             f.Show()
             Exit Sub
         End If
-        Dim f2 As New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+        Dim f2 As New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
         f2.Show()
     End Sub
 
@@ -212,7 +212,7 @@ Public Class frmTAReport
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Dim rrReport As DataRow = gdtReports.Select("Name = '" & cboxReports.Text.Replace("'", "''") & "'").FirstOrDefault
         If rrReport Is Nothing Then Exit Sub
-        Dim f As New frmNotification(1, My.Resources.DeleteReport & " " & cboxReports.Text, 1, False, Nothing)
+        Dim f As New frmNotification(NotificationType.question, My.Resources.DeleteReport & " " & cboxReports.Text, NotificationDialogType.Yes_No, False, Nothing)
         If f.ShowDialog = DialogResult.Yes Then
             ' Delete frame: 160, 3, then the saved report's RedBr as 4 bytes.
             glistMessageForServer.Clear()
@@ -220,7 +220,7 @@ Public Class frmTAReport
             glistMessageForServer.Add(3)
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rrReport("RedBr"))))
             If frmKomunikacija.fnSendCommandToServer() = False Then
-                Dim frmDisConnect As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmDisConnect As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmDisConnect.Show()
             End If
         End If

@@ -495,7 +495,7 @@ Public Class frmTasks
 
                         Dim NotificationForm As frmNotification
 
-                        NotificationForm = New frmNotification(0, My.Resources.DuplicateTaskName, 3, False, Nothing)
+                        NotificationForm = New frmNotification(NotificationType.error, My.Resources.DuplicateTaskName, NotificationDialogType.OK, False, Nothing)
                         NotificationForm.Show()
 
                         Me.ActiveControl = txtName
@@ -514,7 +514,7 @@ Public Class frmTasks
 
                         Dim NotificationForm As frmNotification
 
-                        NotificationForm = New frmNotification(0, My.Resources.DuplicateTaskName, 3, False, Nothing)
+                        NotificationForm = New frmNotification(NotificationType.error, My.Resources.DuplicateTaskName, NotificationDialogType.OK, False, Nothing)
                         NotificationForm.Show()
 
                         Me.ActiveControl = txtName
@@ -658,7 +658,7 @@ Public Class frmTasks
                     ' buttons are reset, so the form stays in Save mode.
                     If Not fnHasChangesInDATAROW_PutNULLs(rowTaskSelected, rowShadow) Then
                         Dim NotificationForm As frmNotification
-                        NotificationForm = New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                        NotificationForm = New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                         NotificationForm.Show()
                         Exit Sub
                     End If
@@ -680,7 +680,7 @@ Public Class frmTasks
                     If Not frmKomunikacija.fnSendCommandToServer() Then
 
                         Dim NotificationForm As frmNotification
-                        NotificationForm = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        NotificationForm = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         NotificationForm.Show()
 
                     End If
@@ -716,7 +716,7 @@ Public Class frmTasks
 
         ' The task name in the prompt is taken from the grid row, and the key sent is taken from
         ' its Tag.
-        NotificationForm = New frmNotification(1, My.Resources.Task & ": " & dgvTasks.CurrentRow.Cells("colName").Value.ToString & vbNewLine & My.Resources.DeleteTaskQuestion, 1, False, Nothing)
+        NotificationForm = New frmNotification(NotificationType.question, My.Resources.Task & ": " & dgvTasks.CurrentRow.Cells("colName").Value.ToString & vbNewLine & My.Resources.DeleteTaskQuestion, NotificationDialogType.Yes_No, False, Nothing)
 
         If NotificationForm.ShowDialog = DialogResult.Yes Then
 
@@ -732,7 +732,7 @@ Public Class frmTasks
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
 
-                    NotificationForm = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    NotificationForm = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     NotificationForm.Show()
 
                 End If
@@ -758,13 +758,13 @@ Public Class frmTasks
             If frmKomunikacija.fnSendCommandToServer() Then
 
                 Dim NotificationForm As frmNotification
-                NotificationForm = New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                NotificationForm = New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                 NotificationForm.Show()
 
             Else
 
                 Dim NotificationForm As frmNotification
-                NotificationForm = New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                NotificationForm = New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 NotificationForm.Show()
 
             End If
@@ -795,7 +795,7 @@ Public Class frmTasks
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "scheduledtasks.html")
 
         Catch ex As Exception
-            Dim objNotification As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim objNotification As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             objNotification.Show()
 
         End Try

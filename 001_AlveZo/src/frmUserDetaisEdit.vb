@@ -56,7 +56,7 @@ Public Class frmUserDetaisEdit
                 glistMessageForServer.AddRange(byMessage)
 
                 If Not (frmKomunikacija.fnSendCommandToServer()) Then
-                    Dim frmNotifi As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmNotifi As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmNotifi.Show()
                 End If
             End If

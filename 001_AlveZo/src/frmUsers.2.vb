@@ -533,8 +533,8 @@ Partial Public Class frmUsers
         Catch ex As Exception
             ' Any failure during load is only shown as a notification. The form stays open with
             ' whatever was set up before the error.
-            Dim frmN As New frmNotification(2, System.Reflection.MethodInfo.GetCurrentMethod.Name & vbNewLine &
-                                            "Exception: " & ex.Message, 3, False, Nothing)
+            Dim frmN As New frmNotification(NotificationType.information, System.Reflection.MethodInfo.GetCurrentMethod.Name & vbNewLine &
+                                            "Exception: " & ex.Message, NotificationDialogType.OK, False, Nothing)
             frmN.Show()
         End Try
     End Sub

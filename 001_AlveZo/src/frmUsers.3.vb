@@ -385,10 +385,10 @@ Partial Public Class frmUsers
             glistMessageForServer.AddRange(arrMessageRaw)
 
             If frmKomunikacija.fnSendCommandToServer() = True Then
-                Dim frmNotificationTmp As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+                Dim frmNotificationTmp As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
                 frmNotificationTmp.Show()
             Else
-                Dim frmNotificationTmp As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmNotificationTmp As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmNotificationTmp.Show()
             End If
         End If

@@ -25,7 +25,7 @@ Partial Public Class frmUsers
                 txtID.SelectionLength = txtID.Text.Length
                 txtID1.SelectionStart = 0
                 txtID1.SelectionLength = txtID1.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID
                 tabUsers.SelectedTab = Me.tabID
@@ -38,7 +38,7 @@ Partial Public Class frmUsers
                 txtID.SelectionLength = txtID.Text.Length
                 txtID2.SelectionStart = 0
                 txtID2.SelectionLength = txtID2.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID
                 tabUsers.SelectedTab = Me.tabID
@@ -51,7 +51,7 @@ Partial Public Class frmUsers
                 txtID.SelectionLength = txtID.Text.Length
                 txtID3.SelectionStart = 0
                 txtID3.SelectionLength = txtID3.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID
                 tabUsers.SelectedTab = Me.tabID
@@ -64,7 +64,7 @@ Partial Public Class frmUsers
                 txtID1.SelectionLength = txtID1.Text.Length
                 txtID2.SelectionStart = 0
                 txtID2.SelectionLength = txtID2.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID1
                 tabUsers.SelectedTab = Me.tabID
@@ -78,7 +78,7 @@ Partial Public Class frmUsers
                 txtID1.SelectionLength = txtID1.Text.Length
                 txtID3.SelectionStart = 0
                 txtID3.SelectionLength = txtID3.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID1
                 tabUsers.SelectedTab = Me.tabID
@@ -91,7 +91,7 @@ Partial Public Class frmUsers
                 txtID2.SelectionLength = txtID2.Text.Length
                 txtID3.SelectionStart = 0
                 txtID3.SelectionLength = txtID3.Text.Length
-                Dim frmNotif As New frmNotification(0, My.Resources.IDExist, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.IDExist, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show(Me)
                 Me.ActiveControl = txtID2
                 tabUsers.SelectedTab = Me.tabID
@@ -127,7 +127,7 @@ Partial Public Class frmUsers
                     'If keycode exists in table allow user to change it or cancel
                     If IsNothing(gdtUsers.Select("Key_Code = " & CInt(txtKeycode.Text)).FirstOrDefault) = False Then
 
-                        Dim frmNotif As New frmNotification(1, My.Resources.KeycodeExistsWarning, 1, False, Nothing)
+                        Dim frmNotif As New frmNotification(NotificationType.question, My.Resources.KeycodeExistsWarning, NotificationDialogType.Yes_No, False, Nothing)
 
                         If frmNotif.ShowDialog = DialogResult.Yes Then
                             Return True
@@ -141,7 +141,7 @@ Partial Public Class frmUsers
                     'If keycode exists in table and not belong to current user allow cancel or change it
                     If IsNothing(gdtUsers.Select("RedBr <> " & rowUserSelected("RedBr").ToString & " AND Key_Code = " & CInt(txtKeycode.Text)).FirstOrDefault) = False Then
 
-                        Dim frmNotif As New frmNotification(1, My.Resources.KeycodeExistsWarning, 1, False, Nothing)
+                        Dim frmNotif As New frmNotification(NotificationType.question, My.Resources.KeycodeExistsWarning, NotificationDialogType.Yes_No, False, Nothing)
 
                         If frmNotif.ShowDialog <> DialogResult.Yes Then
                             Me.ActiveControl = txtKeycode

@@ -54,7 +54,7 @@ Partial Public Class frmUsers
             ' This is an exact string compare, so spaces or leading zeros in a stored ID prevent a
             ' match. Empty ID fields never match a read ID.
             If Not ids.Exists(Function(q) q = ID) Then
-                Dim ff As New frmNotification(0, My.Resources.CardIsNoUser & vbCrLf & My.Resources.SaveTheChangesMade, 3, False, Nothing)
+                Dim ff As New frmNotification(NotificationType.error, My.Resources.CardIsNoUser & vbCrLf & My.Resources.SaveTheChangesMade, NotificationDialogType.OK, False, Nothing)
                 ff.Show()
                 Return False
             Else

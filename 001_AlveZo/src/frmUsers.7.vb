@@ -260,7 +260,7 @@ Partial Public Class frmUsers
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Try
             If rowUserSelected Is Nothing OrElse dgvUsers.RowCount = 0 Then Return
-            Dim frmQuestion As New frmNotification(1, My.Resources.strUserDeleteWarning & vbCrLf & rowUserSelected("Name").ToString, 1, False, Nothing)
+            Dim frmQuestion As New frmNotification(NotificationType.question, My.Resources.strUserDeleteWarning & vbCrLf & rowUserSelected("Name").ToString, NotificationDialogType.Yes_No, False, Nothing)
             If frmQuestion.ShowDialog(Me) <> DialogResult.Yes Then Return
 
             glistMessageForServer.Clear()
@@ -270,7 +270,7 @@ Partial Public Class frmUsers
             If frmKomunikacija.fnSendCommandToServer() Then
                 subButtonsVisibility(stButtonPressed.DeleteUser)
             Else
-                Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 frmNotif.Show()
             End If
         Catch ex As Exception
@@ -285,7 +285,7 @@ Partial Public Class frmUsers
     Private Function fnCheckUserValues(ByVal blnNewUser As Boolean) As Boolean
         Dim strName As String = txtName.Text.Trim
         If strName = "" Then
-            Dim frmNotif As New frmNotification(0, My.Resources.EnterUserName, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.EnterUserName, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show(Me)
             tabUsers.SelectedTab = tabBasic
             Me.ActiveControl = txtName
@@ -293,7 +293,7 @@ Partial Public Class frmUsers
         End If
         Dim strOther As String = If(blnNewUser OrElse rowUserSelected Is Nothing, "", " AND RedBr <> " & rowUserSelected("RedBr").ToString)
         If gdtUsers.Select("Name = '" & strName.Replace("'", "''") & "'" & strOther).Length > 0 Then
-            Dim frmNotif As New frmNotification(0, My.Resources.NameExists, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.NameExists, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show(Me)
             tabUsers.SelectedTab = tabBasic
             Me.ActiveControl = txtName
@@ -318,7 +318,7 @@ Partial Public Class frmUsers
         glistMessageForServer.Add(CByte((arrRow.Length >> 8) And &HFF))
         glistMessageForServer.AddRange(arrRow)
         If frmKomunikacija.fnSendCommandToServer() Then Return True
-        Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+        Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
         frmNotif.Show()
         Return False
     End Function
@@ -463,7 +463,7 @@ Partial Public Class frmUsers
     Private Sub Detail3_Leave(sender As Object, e As EventArgs) Handles Detail3.Leave
         ' The work e-mail: an address that is not one is pointed out.
         If Detail3.TextLength > 0 AndAlso Not fnEmailAddressCheck(Detail3.Text) Then
-            Dim frmNotif As New frmNotification(0, My.Resources.EmailDetailWrong, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.EmailDetailWrong, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -478,7 +478,7 @@ Partial Public Class frmUsers
             Dim txtRow As Control = tlpID.Controls.Find("txtID" & CType(sender, Button).Name.Substring(6), False)(0)
             Dim strWrong As String = If(Not fnEmailAddressCheck(Detail3.Text), My.Resources.EmailDetailWrong, If(Val(txtRow.Text) = 0, My.Resources.Suprema118, ""))
             If strWrong.Length > 0 Then
-                Dim frmNotif As New frmNotification(0, strWrong, 3, True, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, strWrong, NotificationDialogType.OK, True, Nothing)
                 frmNotif.Show()
                 Return
             End If
@@ -488,11 +488,11 @@ Partial Public Class frmUsers
                                         gdtSistem.Select("Parameter = 'QRMailBody1'").First()("Value1").ToString,
                                         QRCoder.PngByteQRCodeHelper.GetQRCode(txtRow.Text, QRCoder.QRCodeGenerator.ECCLevel.Q, intModule),
                                         gdtSistem.Select("Parameter = 'QRMailBody2'").First()("Value1").ToString)
-            Dim frmSent As New frmNotification(3, My.Resources.QRMailSent & " " & Detail3.Text, 3, True, Nothing)
+            Dim frmSent As New frmNotification(NotificationType.success, My.Resources.QRMailSent & " " & Detail3.Text, NotificationDialogType.OK, True, Nothing)
             frmSent.Show()
         Catch ex As Exception
             subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
-            Dim frmFailed As New frmNotification(0, My.Resources.QRMailFailed & ": " & ex.Message, 3, False, Nothing)
+            Dim frmFailed As New frmNotification(NotificationType.error, My.Resources.QRMailFailed & ": " & ex.Message, NotificationDialogType.OK, False, Nothing)
             frmFailed.Show()
         End Try
     End Sub
@@ -504,17 +504,17 @@ Partial Public Class frmUsers
 
     Private Sub btnResetRollingCode_Click(sender As Object, e As EventArgs) Handles btnResetRollingCode.Click
         If rowUserSelected Is Nothing Then Return
-        Dim frmQuestion As New frmNotification(1, My.Resources.ResetRollinCodeQuestion, 1, False, Nothing)
+        Dim frmQuestion As New frmNotification(NotificationType.question, My.Resources.ResetRollinCodeQuestion, NotificationDialogType.Yes_No, False, Nothing)
         If frmQuestion.ShowDialog(Me) <> DialogResult.Yes Then Return
         glistMessageForServer.Clear()
         glistMessageForServer.Add(CByte(115))
         glistMessageForServer.Add(CByte(&H83))
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowUserSelected("RedBr"))))
         If frmKomunikacija.fnSendCommandToServer() Then
-            Dim frmNotif As New frmNotification(2, My.Resources.RequestSent, 0, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
             frmNotif.Show()
         Else
-            Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -561,7 +561,7 @@ Partial Public Class frmUsers
         If frmKomunikacija.fnSendCommandToServer() Then
             pbLoading.Image = ilIkoni.Images("WaitTime")
         Else
-            Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -583,7 +583,7 @@ Partial Public Class frmUsers
             txtAddToLog.Clear()
             btnLoadTextLog_Click(btnLoadTextLog, EventArgs.Empty)
         Else
-            Dim frmNotif As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
             frmNotif.Show()
         End If
     End Sub
@@ -748,13 +748,13 @@ Partial Public Class frmUsers
                 Case Else : txtTarget = txtID
             End Select
             If USBReader.AttachedDevice = ConstantsUSB.Devices.NONE Then
-                Dim frmNotif As New frmNotification(0, My.Resources.DesktopReaderNotFound, 3, True, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.DesktopReaderNotFound, NotificationDialogType.OK, True, Nothing)
                 frmNotif.Show()
                 Return
             End If
             Dim r = USBReader.ReadCardID(CByte(ComboCardType.SelectedValue))
             If r.ErrorCode <> ConstantsUSB.ErrorCodes.OK Then
-                Dim frmNotif As New frmNotification(0, If(My.Resources.ResourceManager.GetString($"USBError{r.ErrorCode}"), My.Resources.CardNotDetected), 3, True, Nothing)
+                Dim frmNotif As New frmNotification(NotificationType.error, If(My.Resources.ResourceManager.GetString($"USBError{r.ErrorCode}"), My.Resources.CardNotDetected), NotificationDialogType.OK, True, Nothing)
                 frmNotif.Show()
                 Return
             End If
@@ -776,7 +776,7 @@ Partial Public Class frmUsers
 
     Private Sub btnFirmwareUpdate_Click(sender As Object, e As EventArgs) Handles btnFirmwareUpdate.Click
         If USBReader.AttachedDevice = ConstantsUSB.Devices.NONE Then
-            Dim frmNotif As New frmNotification(0, My.Resources.DesktopReaderNotFound, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.DesktopReaderNotFound, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
             Return
         End If
@@ -792,7 +792,7 @@ Partial Public Class frmUsers
     ''' </summary>
     Private Sub btnConfigXSReader_Click(sender As Object, e As EventArgs) Handles btnConfigXSReader.Click
         If Not PROXUSBXSDetected Then
-            Dim frmNotif As New frmNotification(0, My.Resources.DesktopReaderNotFound, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.DesktopReaderNotFound, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
             Return
         End If
@@ -803,7 +803,7 @@ Partial Public Class frmUsers
     Private Sub pbDesktopReader_Click(sender As Object, e As EventArgs) Handles pbDesktopReader.Click
         DesktopReaderIN_OUT()
         If USBReader.AttachedDevice = ConstantsUSB.Devices.NONE AndAlso Not PROXUSBXSDetected Then
-            Dim frmNotif As New frmNotification(0, My.Resources.DesktopReaderNotFound, 3, True, Nothing)
+            Dim frmNotif As New frmNotification(NotificationType.error, My.Resources.DesktopReaderNotFound, NotificationDialogType.OK, True, Nothing)
             frmNotif.Show()
         End If
     End Sub

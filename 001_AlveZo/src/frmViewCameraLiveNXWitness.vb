@@ -38,7 +38,7 @@ Public Class frmViewCameraLiveNXWitness
             Me.Text = If(rwCamera Is Nothing, "", rwCamera("Name").ToString) & " - " & If(blnLive, My.Resources.ViewLiveVideo, datPlayPosition.ToString)
             Dim strAddress As String = fnStreamAddress()
             If strAddress = "" Then
-                Dim frmNot As New frmNotification(2, My.Resources.NoCameraForItem, 3, True)
+                Dim frmNot As New frmNotification(NotificationType.information, My.Resources.NoCameraForItem, NotificationDialogType.OK, True)
                 frmNot.Show()
                 Me.Close()
                 Exit Sub

@@ -409,7 +409,7 @@ Public Class frmWiegand
                 glistMessageForServer.AddRange(compressedData)
 
                 If Not frmKomunikacija.fnSendCommandToServer() Then
-                    Dim frmNot As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                    Dim frmNot As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                     frmNot.Show()
                 End If
             End If
@@ -439,7 +439,7 @@ Public Class frmWiegand
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "wiegandconfiguration.html")
 
         Catch ex As Exception
-            Dim frmNot As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim frmNot As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             frmNot.Show()
         End Try
     End Sub

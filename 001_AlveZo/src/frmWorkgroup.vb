@@ -67,7 +67,7 @@ Public Class frmWorkGroup
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         On Error Resume Next
         If Me.txtName.TextLength = 0 Then
-            Dim notf As New frmNotification(0, My.Resources.Poraka119, 3, False, Nothing)
+            Dim notf As New frmNotification(NotificationType.error, My.Resources.Poraka119, NotificationDialogType.OK, False, Nothing)
             notf.Show()
             ActiveControl = Me.txtName
         Else
@@ -118,7 +118,7 @@ Public Class frmWorkGroup
                     glistMessageForServer.AddRange(byteX)
                     If Not frmKomunikacija.fnSendCommandToServer() Then
                         ' SHOW NOTIFICATION ABOUT SERVER CONNECTION 
-                        Dim notf As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                        Dim notf As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                         notf.Show()
                     End If
                 End If
@@ -135,12 +135,12 @@ Public Class frmWorkGroup
                         glistMessageForServer.AddRange(byteX)
                         If Not frmKomunikacija.fnSendCommandToServer() Then
                             ' SHOW NOTIFICATION ABOUT SERVER CONNECTION 
-                            Dim notf As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                            Dim notf As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                             notf.Show()
                         End If
                     End If
                 Else
-                    Dim notf As New frmNotification(2, My.Resources.NoChangesDone, 0, True, Nothing)
+                    Dim notf As New frmNotification(NotificationType.information, My.Resources.NoChangesDone, NotificationDialogType.None, True, Nothing)
                     notf.Show()
                 End If
             End If
@@ -162,7 +162,7 @@ Public Class frmWorkGroup
         Try
             Help.ShowHelp(Me, gstrHelpFile, HelpNavigator.Topic, "workgroups.html")
         Catch ex As Exception
-            Dim notf As New frmNotification(2, ex.Message, 3, True, Nothing)
+            Dim notf As New frmNotification(NotificationType.information, ex.Message, NotificationDialogType.OK, True, Nothing)
             notf.Show()
         End Try
     End Sub

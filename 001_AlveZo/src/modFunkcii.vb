@@ -59,7 +59,7 @@ Module modFunkcii
     Public Function fnCheckMailAddresses(ByVal mailaddresses As String) As Boolean
         Try
             If mailaddresses.Length = 0 Then
-                Dim ffrmMEssage As New frmNotification(0, My.Resources.Poraka121, NotificationDialogType.OK, False, Nothing)
+                Dim ffrmMEssage As New frmNotification(NotificationType.error, My.Resources.Poraka121, NotificationDialogType.OK, False, Nothing)
                 ffrmMEssage.Show()
                 Return False
             End If
@@ -67,7 +67,7 @@ Module modFunkcii
             Dim mailAddress As String() = Split(mailaddresses, ",")
             For Each address In mailAddress
                 If Not fnEmailAddressCheck(address) Then
-                    Dim ffrmMEssage As New frmNotification(0, My.Resources.Poraka121 & ": " & address, NotificationDialogType.OK, False, Nothing)
+                    Dim ffrmMEssage As New frmNotification(NotificationType.error, My.Resources.Poraka121 & ": " & address, NotificationDialogType.OK, False, Nothing)
                     ffrmMEssage.Show()
                     Return False
                 End If
@@ -326,7 +326,7 @@ Module modFunkcii
             gdtIniFile.AcceptChanges()
             gdtIniFile.WriteXml(strPath)
         Catch ex As Exception
-            Dim ffrm As New frmNotification(0, My.Resources.IniFile_SaveError, NotificationDialogType.OK, False, Nothing)
+            Dim ffrm As New frmNotification(NotificationType.error, My.Resources.IniFile_SaveError, NotificationDialogType.OK, False, Nothing)
             ffrm.Show()
         End Try
     End Sub

@@ -1986,15 +1986,15 @@ Module modReportsClient
             glistMessageForServer.AddRange(arrReport)
             ' Shows a disconnected notice when the send fails, otherwise a request-sent notice.
             If Not frmKomunikacija.fnSendCommandToServer() Then
-                Dim Notifik As New frmNotification(0, My.Resources.ServerConnection_DisconectedFromServer, 3, False, Nothing)
+                Dim Notifik As New frmNotification(NotificationType.error, My.Resources.ServerConnection_DisconectedFromServer, NotificationDialogType.OK, False, Nothing)
                 Notifik.Show()
             Else
-                Dim notiff As New frmNotification(3, My.Resources.ReportRequestSent, 0, True, Nothing)
+                Dim notiff As New frmNotification(NotificationType.success, My.Resources.ReportRequestSent, NotificationDialogType.None, True, Nothing)
                 notiff.Show()
             End If
         Catch ex As Exception
             ' Errors show as a notification and do not propagate.
-            Dim notiff As New frmNotification(3, My.Resources.strError & vbNewLine & ex.Message, 0, False, Nothing)
+            Dim notiff As New frmNotification(NotificationType.success, My.Resources.strError & vbNewLine & ex.Message, NotificationDialogType.None, False, Nothing)
             notiff.Show()
         End Try
     End Sub

@@ -39,7 +39,7 @@ Module modVideo
                             Case 2, 1, 3, 4 'NX Witness, Hikvision, Dahua, Herox
 
                                 If gdirinfoVLCDirectory = "" Then
-                                    Dim frmNot As New frmNotification(0, My.Resources.InstallVLC, 3)
+                                    Dim frmNot As New frmNotification(NotificationType.error, My.Resources.InstallVLC, NotificationDialogType.OK)
                                     frmNot.Show()
                                 Else
                                     Dim frmVideo As New frmViewCameraLiveNXWitness(intCamera, Live, PlayPosition)
@@ -49,15 +49,15 @@ Module modVideo
 
                         End Select
                     Else
-                        Dim frmNot As New frmNotification(2, My.Resources.NoCameraForItem, 3, True)
+                        Dim frmNot As New frmNotification(NotificationType.information, My.Resources.NoCameraForItem, NotificationDialogType.OK, True)
                         frmNot.Show()
                     End If
                 Else
-                    Dim frmNot As New frmNotification(2, My.Resources.NoCameraForItem, 3, True)
+                    Dim frmNot As New frmNotification(NotificationType.information, My.Resources.NoCameraForItem, NotificationDialogType.OK, True)
                     frmNot.Show()
                 End If
             Else
-                Dim frmNot As New frmNotification(2, My.Resources.NoCameraForItem, 3, True)
+                Dim frmNot As New frmNotification(NotificationType.information, My.Resources.NoCameraForItem, NotificationDialogType.OK, True)
                 frmNot.Show()
             End If
 

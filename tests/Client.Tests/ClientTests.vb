@@ -517,7 +517,7 @@ Public Class ClientTests
     <Fact>
     Public Sub Notification_QuestionOffersYesAndNo()
         subStartClient()
-        Using frmQ As New frmNotification(1, "Delete?", 1, False, Nothing), frmI As New frmNotification(2, "Saved", 3, False, Nothing)
+        Using frmQ As New frmNotification(NotificationType.question, "Delete?", NotificationDialogType.Yes_No, False, Nothing), frmI As New frmNotification(NotificationType.information, "Saved", NotificationDialogType.OK, False, Nothing)
             frmQ.Show()
             frmI.Show()
             Assert.True(frmQ.btnYes.Visible AndAlso frmQ.btnNo.Visible AndAlso Not frmQ.btnOK.Visible)

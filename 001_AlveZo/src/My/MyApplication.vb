@@ -12,7 +12,7 @@ Namespace My
             Dim strInfoPath As String = My.Application.Info.DirectoryPath & "\Info.txt"
             If Not System.IO.File.Exists(strInfoPath) Then
                 ' Info.txt is required: after the notice, End stops the process at once.
-                Dim frmNotification As New frmNotification(0, My.Resources.InfoFile_Missing, 3, False, Nothing)
+                Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.InfoFile_Missing, NotificationDialogType.OK, False, Nothing)
                 frmNotification.ShowDialog()
                 End
             End If
@@ -52,7 +52,7 @@ Namespace My
 
             strInfoPath = My.Application.Info.DirectoryPath & "\inifile.xml"
             If Not System.IO.File.Exists(strInfoPath) Then
-                Dim frmNotification As New frmNotification(0, My.Resources.InfoFile_Missing, 3, False, Nothing)
+                Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.InfoFile_Missing, NotificationDialogType.OK, False, Nothing)
                 frmNotification.ShowDialog()
                 gdtIniFile.Rows.Add({"Language", gstrLanguageNumber})
                 gdtIniFile.Rows.Add({"MaxEvents", gintDgvEventsMax.ToString})
@@ -140,7 +140,7 @@ Namespace My
                 Catch ex As Exception
                     ' Show rather than ShowDialog, so startup carries on while the notice is open.
                     ' The file is rewritten with the current global values.
-                    Dim frmNotification As New frmNotification(0, My.Resources.IniFile_Bad, 3, False, Nothing)
+                    Dim frmNotification As New frmNotification(NotificationType.error, My.Resources.IniFile_Bad, NotificationDialogType.OK, False, Nothing)
                     frmNotification.Show()
                     gdtIniFile.Rows.Clear()
                     gdtIniFile.Rows.Add({"Language", gstrLanguageNumber})
