@@ -1,4 +1,0 @@
-Partial Class frmImport
-    Inherits System.Windows.Forms.Form
-
-End Class
