@@ -101,7 +101,7 @@ Partial Public Class frmMain
             tvUsers.Nodes(0).Expand()
             subReadOperators()
             ' "Run scenarios" holds the enabled scenarios that list this login (gintLogin, set just above),
-            ' under the licence that takes the server's scenario messages (frmKomunikacija.3, type 56).
+            ' under the licence that takes the server's scenario messages (frmKomunikacija.ReceiveAndSend, type 56).
             tsmiRunScenarios.DropDownItems.Clear()
             If MELNEZOLicense <> LicenseTypes.AccessControl Then
                 For Each drScenario As DataRow In gdtScenarios.Rows

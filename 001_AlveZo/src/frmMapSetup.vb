@@ -4,7 +4,7 @@ Imports System.IO
 ''' Map setup: the map's name and image and the items placed on it (doors, readers, inputs,
 ''' outputs, cameras). New(0) makes a new map, New(RedBr) edits one. Save sends 60/1 (new) or 60/2
 ''' (edit): the map row, then the table of its items, each block after its 4-byte length; the server
-''' answers every client with the map and its items (frmKomunikacija.14). Items keep their place as
+''' answers every client with the map and its items (frmKomunikacija.MapsAndGAPB). Items keep their place as
 ''' fractions of the map's size (PosX, PosY), as frmMap reads them.
 ''' </summary>
 Public Class frmMapSetup

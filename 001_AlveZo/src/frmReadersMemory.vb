@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Users enrolled in the memory of every reader: Read asks the server (4/49 with reader 0); the
-''' answer (frmKomunikacija.9, 49) fills dgvReaders while lblTimeOut is shown and tags it
+''' answer (frmKomunikacija.ReadersIOAndSites, 49) fills dgvReaders while lblTimeOut is shown and tags it
 ''' "Stopped". With no answer the wait ends after intTimeOutSekundi.
 ''' </summary>
 Public Class frmReadersMemory

@@ -280,7 +280,7 @@ Partial Public Class frmUsers
 
     ''' <summary>
     ''' The checks before a user is sent: a name, no name already held by another user, the same
-    ''' card twice in one user (frmUsers.5), the key code (frmUsers.5).
+    ''' card twice in one user (frmUsers.ChecksAndButtons), the key code (frmUsers.ChecksAndButtons).
     ''' </summary>
     Private Function fnCheckUserValues(ByVal blnNewUser As Boolean) As Boolean
         Dim strName As String = txtName.Text.Trim

@@ -47,7 +47,7 @@ Public Class ScreenJobTests
         Return s.Server.Query(s.NSistem, strSQL, arrValues)
     End Function
 
-    ''' <summary>Hands a server frame to the client's handler, as frmKomunikacija.3's dispatcher does.</summary>
+    ''' <summary>Hands a server frame to the client's handler, as frmKomunikacija.ReceiveAndSend's dispatcher does.</summary>
     Private Shared Sub Answer(ByVal strHandler As String, ByVal arr As Byte())
         Dim frmK As frmKomunikacija = AlveZo.My.MyProject.Forms.frmKomunikacija
         GetType(frmKomunikacija).GetField("arrEventFromServer", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frmK, arr)
