@@ -9,7 +9,7 @@ Imports AlveZo
 Public Class ClientTests
 
     ''' <summary>
-    ''' C1: what the start loads - the events from the AlveZo.Resources resx (English), the live
+    ''' What the start loads - the events from the AlveZo.Resources resx (English), the live
     ''' events table the grid shows, and a log line with the short argument list the
     ''' communication code uses (the tail takes the info colours).
     ''' </summary>
@@ -30,7 +30,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C1: an inifile.xml whose MaxEvents is no number is written again with the defaults at the
+    ''' An inifile.xml whose MaxEvents is no number is written again with the defaults at the
     ''' start (after its notice), and the start goes on.
     ''' </summary>
     <Fact>
@@ -70,7 +70,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C2: a server added, shown with its fields when the list opens again, edited, made default
+    ''' A server added, shown with its fields when the list opens again, edited, made default
     ''' and saved to srv.txt (compressed table), its cache folder cleared after the question, then
     ''' deleted.
     ''' </summary>
@@ -119,7 +119,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C2: a server renamed in the list to the name of another is refused with a notice, and both
+    ''' A server renamed in the list to the name of another is refused with a notice, and both
     ''' servers keep their names.
     ''' </summary>
     <Fact>
@@ -163,7 +163,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C3 cache: a table as received (compressed bytes and the trailing byte of the frame) is
+    ''' Cache: a table as received (compressed bytes and the trailing byte of the frame) is
     ''' written to Servers\name\i.tla and read back into its global table on the next login.
     ''' </summary>
     <Fact>
@@ -188,7 +188,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C3 rights: the logged-in operator's Dozvoli bytes (nonzero = right) become
+    ''' Rights: the logged-in operator's Dozvoli bytes (nonzero = right) become
     ''' gblnLoginDozvoli, its RedBr gintLogin, its hide lists the hidden doors, and the menus follow.
     ''' </summary>
     <Fact>
@@ -219,7 +219,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C4 toolbars: a site dragged to a toolbar is saved in Toolbars\server.txt as strip, node
+    ''' Toolbars: a site dragged to a toolbar is saved in Toolbars\server.txt as strip, node
     ''' type (10 = site) and RedBr, and comes back on the next load; a deleted site does not; the
     ''' button's Delete item removes it from the toolbar and the file.
     ''' </summary>
@@ -265,7 +265,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C3 against the real server on loopback, the client (AlveZo.exe) run from the same install
+    ''' Login against the real server on loopback, the client (AlveZo.exe) run from the same install
     ''' folder with its default server set to log on by itself: a wrong password is refused
     ''' (nothing cached); the right one caches the tables (28; 20-22 are not cached) as Servers\Local\i.tla and Tables.tmr;
     ''' the next login takes the unchanged tables from that cache.
@@ -293,7 +293,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C3 cache against the real server: a department added through the server after the client's
+    ''' Cache against the real server: a department added through the server after the client's
     ''' login moves the table's change date, so the next login of AlveZo.exe receives the table
     ''' again (3.tla holds the new row) and still takes the unchanged Sites (15.tla) from the cache.
     ''' </summary>
@@ -326,7 +326,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C3 disconnect and reconnect from the main menu against the real server: Connect To logs in
+    ''' Disconnect and reconnect from the main menu against the real server: Connect To logs in
     ''' (licence Free: no T&amp;A or GAPB in the trees), Disconnect (after the question) ends the
     ''' session and empties the window, Connect To again logs in a second time.
     ''' </summary>
@@ -349,7 +349,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C4 main menu commands to the server: hardware communication is switched off and on (the
+    ''' Main menu commands to the server: hardware communication is switched off and on (the
     ''' server's answer turns the caption), and Restart server (after the question) makes the server
     ''' log 20004 and end (ServerRestartTests waits for its end); the client is told and disconnects.
     ''' </summary>
@@ -370,7 +370,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C4 main menu items of the client itself: a language is written to inifile.xml and taken as
+    ''' Main menu items of the client itself: a language is written to inifile.xml and taken as
     ''' the UI culture, with the restart notice; an event filter saved from the grid comes back
     ''' through Load events filter; About opens.
     ''' </summary>
@@ -419,7 +419,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C1: the settings saved as the client closes read back as they were on the next start (the
+    ''' The settings saved as the client closes read back as they were on the next start (the
     ''' update check takes the period as a number).
     ''' </summary>
     <Fact>
@@ -446,7 +446,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C29, behind the licence check (Free greys both items): the Web report manager and the Card
+    ''' Behind the licence check (Free greys both items): the Web report manager and the Card
     ''' designer start from the client's folder as programs of that folder and stay open.
     ''' </summary>
     <Fact>
@@ -527,7 +527,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C18 "Run scenarios" (main menu) against the real server: a scenario another client saved while this one
+    ''' "Run scenarios" (main menu) against the real server: a scenario another client saved while this one
     ''' was away, enabled and listing the operator among its TriggerOperators, is in the menu at the next login,
     ''' and a click on it (Yes) has the server run it (56004); disabled and enabled again by the other client's
     ''' edits, the item the edit puts back runs it too; under Free, which takes no scenario messages, the menu stays empty.
@@ -616,7 +616,7 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>
-    ''' C30: AlveZo.exe.config maps ROCKEY2.DLL to the key stand-in of the install folder, so the
+    ''' AlveZo.exe.config maps ROCKEY2.DLL to the key stand-in of the install folder, so the
     ''' dongle search answers "no key" (the client runs Free) instead of failing to load the library.
     ''' </summary>
     <Fact>

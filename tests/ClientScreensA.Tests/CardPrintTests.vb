@@ -4,7 +4,7 @@ Imports Xunit
 Imports AlveZo
 
 ''' <summary>
-''' C27: a layout saved by the Card designer (its own save) in Card designs\ is listed by frmCardPrint,
+''' A layout saved by the Card designer (its own save) in Card designs\ is listed by frmCardPrint,
 ''' and a user's card is printed from it (the PrintDocument run through a preview controller, as no
 ''' card printer is here).
 ''' </summary>

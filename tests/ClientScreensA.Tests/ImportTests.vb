@@ -4,7 +4,7 @@ Imports AlveZo
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>
-''' C25 through frmImport as the main window opens it (the file path set, the form shown): a
+''' Import through frmImport as the main window opens it (the file path set, the form shown): a
 ''' workbook made from the install's template.xls is checked and imported; the server stores the
 ''' users (115/1 per row, each answered before the next).
 ''' </summary>

@@ -2,7 +2,7 @@ Imports Xunit
 Imports AlveZo
 
 ''' <summary>
-''' C4 through frmUsers as the main window opens it, with the client logged in to the real server:
+''' The users screen through frmUsers as the main window opens it, with the client logged in to the real server:
 ''' what the screen sends and what the server stores and sends back. Needs a display (Xvfb).
 ''' </summary>
 <Collection("ScreensA")>

@@ -2,7 +2,7 @@ Imports Xunit
 Imports AlveZo
 
 ''' <summary>
-''' C11/C12 through the screens as the system tree's menus open them, with the client logged in
+''' Portals and controllers through the screens as the system tree's menus open them, with the client logged in
 ''' to the real server: what each screen sends and what the server stores. Needs a display (Xvfb).
 ''' </summary>
 <Collection("Hardware")>

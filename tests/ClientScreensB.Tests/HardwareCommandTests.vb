@@ -46,7 +46,7 @@ Public Class HardwareCommandTests
         GetType(frmMain).GetMethod(strHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frmM, {tsmi, EventArgs.Empty})
     End Sub
 
-    ''' <summary>C3 trees and main window: the right-click menus, the toolbar and the events grid's headers show their texts, not their control names (frmMain_Load translates them).</summary>
+    ''' <summary>Trees and main window: the right-click menus, the toolbar and the events grid's headers show their texts, not their control names (frmMain_Load translates them).</summary>
     <Fact>
     Public Sub TreeMenusToolbarAndEventsGrid_ShowTheirTexts()
         Dim frmM As frmMain = AlveZo.My.MyProject.Forms.frmMain
@@ -56,7 +56,7 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
-    ''' C4/C5/C12/C14/C16/C18/C21/C24/C28 screens as they open (system parameters, users and function cards, access
+    ''' Screens as they open (system parameters, users and function cards, access
     ''' level, controller, reader, Gen2 reader setup, PROX USB XS desk reader, I/O and T&amp;A reports, firmware update,
     ''' GAPB, scenarios, QR settings) and the door, reader, T&amp;A holiday and GAPB tree menus: no label, box, option,
     ''' tab or item shows a bare control or resource name ("Label 6", "Group box 1", "Lbl ...", "lblSerialPort", "Door
@@ -123,7 +123,7 @@ Public Class HardwareCommandTests
     End Function
 
     ''' <summary>
-    ''' C18 the PROX USB XS window opens on its Basic page (no reader answers on its port here; the message is
+    ''' The PROX USB XS window opens on its Basic page (no reader answers on its port here; the message is
     ''' closed): no label on it has a transparent fore colour, which .NET paints white and Mono not at all.
     ''' </summary>
     <Fact>
@@ -226,7 +226,7 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
-    ''' C13/C15 an operator's "not controlled" door 2 and output 2 (glistNoControlDoors/glistNoControlOutpus, read at login):
+    ''' An operator's "not controlled" door 2 and output 2 (glistNoControlDoors/glistNoControlOutpus, read at login):
     ''' their tree and toolbar menus offer none of the door's or output's commands, while door 1 and output 1, opened before and
     ''' after them, offer all of them (every opening follows the lists and the operator's rights).
     ''' </summary>
@@ -427,7 +427,7 @@ Public Class HardwareCommandTests
     End Sub
 
     ''' <summary>
-    ''' C22 hardware toolbar: door 1, reader 1 and output 1 of the controller dropped from the tree stand whole, a word
+    ''' Hardware toolbar: door 1, reader 1 and output 1 of the controller dropped from the tree stand whole, a word
     ''' a line under the image, side by side on the bottom strip and one under another on the left and the right strip
     ''' (under Mono the bottom strip stayed one line high: each showed only its last line, "100101001"; the side strips
     ''' laid them side by side, the first filling the strip, the others in its overflow).

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' C17 live map, with the client logged in to the real server and a controller stand-in
+''' The live map, with the client logged in to the real server and a controller stand-in
 ''' ("Kontroler Map" behind "Portal Map") whose events come from a file. Needs a display.
 ''' </summary>
 <Collection("Hardware")>

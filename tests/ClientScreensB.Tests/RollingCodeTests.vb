@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' C4 rolling code reset from frmUsers (115/&amp;H83) with the client logged in to the real server
+''' Rolling code reset from frmUsers (115/&amp;H83) with the client logged in to the real server
 ''' and the controller stand-in serving "Kontroler HW" (HardwareCommandTests).
 ''' </summary>
 <Collection("Hardware")>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' C3 live events and C19 video from the main window, with the client logged in to the real server
+''' Live events and video from the main window, with the client logged in to the real server
 ''' and a controller stand-in ("Kontroler Live" behind "Portal Live") whose events come from a file.
 ''' Needs a display.
 ''' </summary>
@@ -28,7 +28,7 @@ Public Class VideoAndEventsTests
     End Function
 
     ''' <summary>
-    ''' C3 live events: the controller's clock-set event (1) shows with its time and the time before
+    ''' Live events: the controller's clock-set event (1) shows with its time and the time before
     ''' the setting, which the server passes on in its six bytes at 40.
     ''' </summary>
     <Fact>
@@ -40,7 +40,7 @@ Public Class VideoAndEventsTests
     End Sub
 
     ''' <summary>
-    ''' C19 video from the main window: a click on the camera cell of an event at a reader with a
+    ''' Video from the main window: a click on the camera cell of an event at a reader with a
     ''' camera plays that camera's recording from 5 seconds before the event (a click elsewhere in the
     ''' row does not); the camera's toolbar button drops down its menu, whose live video plays it live.
     ''' </summary>

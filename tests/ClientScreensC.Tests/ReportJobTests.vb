@@ -95,7 +95,7 @@ Public Class ReportJobTests
         s.Server.Query(s.Server.MonthFile, "INSERT INTO Nastani (Vreme, Nastan, " & strPolinja & ") VALUES (?, ?" & String.Concat(arrVrednosti.Select(Function(o) ", ?")) & ")", {Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss"), intNastan}.Concat(arrVrednosti).ToArray)
     End Sub
 
-    ''' <summary>C22 access: all users' events to the viewer (names looked up), exported from it as CSV.</summary>
+    ''' <summary>Access: all users' events to the viewer (names looked up), exported from it as CSV.</summary>
     <Fact>
     Public Sub AccessReport_ViewerAndExport()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
@@ -120,7 +120,7 @@ Public Class ReportJobTests
         Return strText.Split(ChrW(10)).Count(Function(l) l.TrimEnd() = strTitle)
     End Function
 
-    ''' <summary>C22 system: the system events of the last month (the server's start, this login, a portal connected, a purge of old months: 10301) to the viewer, titled once, each column headed by the client's caption; the purge named in report and event filter as the deletion it is.</summary>
+    ''' <summary>System: the system events of the last month (the server's start, this login, a portal connected, a purge of old months: 10301) to the viewer, titled once, each column headed by the client's caption; the purge named in report and event filter as the deletion it is.</summary>
     <Fact>
     Public Sub SystemReport_Viewer()
         s.Server.Query(s.Server.MonthFile, "INSERT INTO SystemEvents (Vreme, Event, Detail1, OperatorName) VALUES (?, 10301, 'February 2024', 'Admin')", {Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss")})
@@ -136,7 +136,7 @@ Public Class ReportJobTests
         Assert.Equal({AlveZo.My.Resources.repTime, AlveZo.My.Resources.repEvent, AlveZo.My.Resources.repItem, AlveZo.My.Resources.repDetailOne, AlveZo.My.Resources.repOperator}, Heads(strText))
     End Sub
 
-    ''' <summary>C22 IO: a door's events of one controller to the viewer, the door named.</summary>
+    ''' <summary>IO: a door's events of one controller to the viewer, the door named.</summary>
     <Fact>
     Public Sub IOReport_DoorEvents()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
@@ -152,7 +152,7 @@ Public Class ReportJobTests
         Assert.Matches("Back door +Door locked \(153\)", strText)
     End Sub
 
-    ''' <summary>C22 IO: the inputs and the outputs report are each titled with what it lists.</summary>
+    ''' <summary>IO: the inputs and the outputs report are each titled with what it lists.</summary>
     <Fact>
     Public Sub IOReport_InputsAndOutputsTitles()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
@@ -163,7 +163,7 @@ Public Class ReportJobTests
         Next
     End Sub
 
-    ''' <summary>C22 hardware: one controller's reader events to the viewer, the reader named.</summary>
+    ''' <summary>Hardware: one controller's reader events to the viewer, the reader named.</summary>
     <Fact>
     Public Sub HardwareReport_Viewer()
         AddRow(gdtControlers, "RedBr", 3, "Name", "Ctrl A")
@@ -175,7 +175,7 @@ Public Class ReportJobTests
         Assert.Matches("Gate in +Controller event 3", strText)
     End Sub
 
-    ''' <summary>C22 evacuation: the site's users with their last area (from the server's answer), to the viewer.</summary>
+    ''' <summary>Evacuation: the site's users with their last area (from the server's answer), to the viewer.</summary>
     <Fact>
     Public Sub EvacuationReport_Viewer()
         AddRow(gdtSites, "RedBr", 8, "Name", "HQ")
@@ -195,7 +195,7 @@ Public Class ReportJobTests
                       AlveZo.My.Resources.frmUsers_lblWorkMobile_Text, AlveZo.My.Resources.frmUsers_lblBlood_Text, AlveZo.My.Resources.frmUsers_lblHomePhone_Text, AlveZo.My.Resources.frmUsers_lblPrivateMobile_Text}, Heads(strText))
     End Sub
 
-    ''' <summary>C24 T&amp;A detailed: each item of the server's Raboteno rows named from the T&amp;A texts (worked time and leave alike).</summary>
+    ''' <summary>T&amp;A detailed: each item of the server's Raboteno rows named from the T&amp;A texts (worked time and leave alike).</summary>
     <Fact>
     Public Sub TADetailedReport_ItemNames()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana")
@@ -205,7 +205,7 @@ Public Class ReportJobTests
         Assert.Matches("Ana +" & gdtTAEvents.Rows.Find(31)("Description").ToString & " +1", strText)
     End Sub
 
-    ''' <summary>C24 T&amp;A short: the server's sums headed by the client's text of each code (TAWorked).</summary>
+    ''' <summary>T&amp;A short: the server's sums headed by the client's text of each code (TAWorked).</summary>
     <Fact>
     Public Sub TAShortReport_CodeCaptions()
         Dim strText = TAReport(Function(frm) frm.btnShort)
@@ -213,14 +213,14 @@ Public Class ReportJobTests
         Assert.Equal({AlveZo.My.Resources.repUser, AlveZo.My.Resources.repDay}.Concat(listKodovi), Heads(strText))
     End Sub
 
-    ''' <summary>C24 T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>
+    ''' <summary>T&amp;A summary: the caption counts the period's days (1st to today) as its total.</summary>
     <Fact>
     Public Sub TASummaryReport_DayCounts()
         Dim strText = TAReport(Function(frm) frm.btnSummary)
         Assert.Contains(AlveZo.My.Resources.frmTAReport_rb2_Text & " : Total = " & Today.Day & " |", strText)
     End Sub
 
-    ''' <summary>C22 ID: the users' IDs with access level, made in the client, titled once, the user's fields under the users screen's captions; the authorisations report of the same screen titled once.</summary>
+    ''' <summary>ID: the users' IDs with access level, made in the client, titled once, the user's fields under the users screen's captions; the authorisations report of the same screen titled once.</summary>
     <Fact>
     Public Sub IDReport_Viewer()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "AccessLevel", 1)
@@ -234,7 +234,7 @@ Public Class ReportJobTests
         Assert.Equal(1, TitleLines(Report(frm, frm.btnAuthorisations, strKanal:=Nothing), AlveZo.My.Resources.frmIDReports_btnAuthorisations_Text))
     End Sub
 
-    ''' <summary>C22 muster: a user who entered an area outside the site after the incident is safe; shown in the viewer and printed from it (the CUPS PDF queue writes it to ~/PDF).</summary>
+    ''' <summary>Muster: a user who entered an area outside the site after the incident is safe; shown in the viewer and printed from it (the CUPS PDF queue writes it to ~/PDF).</summary>
     <Fact>
     Public Sub MusterReport_Viewer()
         AddRow(gdtSites, "RedBr", 8, "Name", "HQ", "MusterReaders", "")
@@ -263,7 +263,7 @@ Public Class ReportJobTests
         Assert.NotEmpty(arrNovi)
         Array.ForEach(arrNovi, AddressOf File.Delete)
     End Sub
-    ''' <summary>C22 templates: an access report's settings saved under a name come back to the screen's list; loaded, they set the filter; deleted, they leave list and database.</summary>
+    ''' <summary>Templates: an access report's settings saved under a name come back to the screen's list; loaded, they set the filter; deleted, they leave list and database.</summary>
     <Fact>
     Public Sub AccessTemplate_SavedLoadedDeleted()
         Dim frm As New frmReportAccess
@@ -288,7 +288,7 @@ Public Class ReportJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C22 templates: the system report's chosen events saved under a name (Tip 200) come back to its list.</summary>
+    ''' <summary>Templates: the system report's chosen events saved under a name (Tip 200) come back to its list.</summary>
     <Fact>
     Public Sub SystemTemplate_Saved()
         Dim frm As frmSystemReports = AlveZo.My.MyProject.Forms.frmSystemReports
@@ -303,7 +303,7 @@ Public Class ReportJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C22 fire-report printers: opened from the main menu, the server's printers listed; the PDF queue chosen and saved is stored for fire reports.</summary>
+    ''' <summary>Fire-report printers: opened from the main menu, the server's printers listed; the PDF queue chosen and saved is stored for fire reports.</summary>
     <Fact>
     Public Sub FirePrinters_ListedAndSaved()
         AlveZo.My.MyProject.Forms.frmMain.tsmiAutomaticFireReportPrinting.PerformClick()
@@ -320,7 +320,7 @@ Public Class ReportJobTests
         Assert.Equal({"True"}, s.Server.Query(s.NSistem, "SELECT Value1 FROM Sistem WHERE Parameter = 'ShowFireReport'").ToArray)
     End Sub
 
-    ''' <summary>C23 backup (Access): from the main menu, NSistem and the monthly files of the install folder zipped into the chosen folder.</summary>
+    ''' <summary>Backup (Access): from the main menu, NSistem and the monthly files of the install folder zipped into the chosen folder.</summary>
     <Fact>
     Public Sub Backup_ZipOfNSistemAndMonths()
         gstrDBType = gdtSistem.Select("Parameter = 'DBType'").First()("Value1").ToString
@@ -342,7 +342,7 @@ Public Class ReportJobTests
         Assert.Empty(Directory.GetDirectories(strBackup))
     End Sub
 
-    ''' <summary>C23 delete events: from the main menu, twice confirmed, events older than the chosen 24 months go (their monthly files); this month's stay.</summary>
+    ''' <summary>Delete events: from the main menu, twice confirmed, events older than the chosen 24 months go (their monthly files); this month's stay.</summary>
     <Fact>
     Public Sub DeleteEvents_OlderThanPeriod()
         Dim strOld As String = Path.Combine(s.Server.Folder, "Database", "2020 01.accdb")
@@ -401,7 +401,7 @@ Public Class ReportJobTests
         Return strFolder
     End Function
 
-    ''' <summary>C25 export: from the main menu into a chosen folder, the users (not function cards) written to a copy of the Excel template.</summary>
+    ''' <summary>Export: from the main menu into a chosen folder, the users (not function cards) written to a copy of the Excel template.</summary>
     <Fact>
     Public Sub ExportUsers_ToExcel()
         AddRow(gdtUsers, "RedBr", 1, "Name", "Ana", "ID", 123456, "Detail2", "Welder", "FCard", 0)
@@ -422,7 +422,7 @@ Public Class ReportJobTests
         Assert.Equal("Welder", row.GetCell(header.IndexOf("Job Title")).StringCellValue)
     End Sub
 
-    ''' <summary>C25 template: from the main menu, the Excel template copied into the chosen folder.</summary>
+    ''' <summary>Template: from the main menu, the Excel template copied into the chosen folder.</summary>
     <Fact>
     Public Sub ExcelTemplate_Copied()
         Dim strFolder As String = fnExportFolder()
@@ -449,7 +449,7 @@ Public Class ReportJobTests
         Return strText
     End Function
 
-    ''' <summary>C26 check for updates: with nothing at the install's update address (Info.txt) the check fails through its own handling, quickly.</summary>
+    ''' <summary>Check for updates: with nothing at the install's update address (Info.txt) the check fails through its own handling, quickly.</summary>
     <Fact>
     Public Sub CheckForUpdates_NoServer_FailsQuietly()
         Dim sw As Stopwatch = Stopwatch.StartNew

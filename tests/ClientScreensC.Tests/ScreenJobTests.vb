@@ -20,7 +20,7 @@ Public Class ScreenJobTests
         Return s.Server.Query(s.NSistem, strSQL, arrValues)
     End Function
 
-    ''' <summary>C18: a new scenario (access-granted trigger, door unlock action) is stored and reopens with its own event; deleting it removes it.</summary>
+    ''' <summary>A new scenario (access-granted trigger, door unlock action) is stored and reopens with its own event; deleting it removes it.</summary>
     <Fact>
     Public Sub Scenario_SavedThenDeleted()
         Dim frm As New frmScenarios
@@ -64,7 +64,7 @@ Public Class ScreenJobTests
         frm.Dispose()
     End Sub
 
-    ''' <summary>C17: a map with a door placed on it is stored with its item; an edit sends the new name and keeps the item.</summary>
+    ''' <summary>A map with a door placed on it is stored with its item; an edit sends the new name and keeps the item.</summary>
     <Fact>
     Public Sub Map_SetupSavedAndEdited()
         gdtDoors.Rows.Add(gdtDoors.NewRow.ItemArray.Select(Function(o, i) If(gdtDoors.Columns(i).ColumnName = "RedBr", CObj(41), If(gdtDoors.Columns(i).ColumnName = "Name", "Main door", If(gdtDoors.Columns(i).DataType Is GetType(String), "", CObj(0))))).ToArray)
@@ -102,7 +102,7 @@ Public Class ScreenJobTests
         frm.Dispose()
     End Sub
 
-    ''' <summary>C19: a video system's address needs a port from 1 to 65535.</summary>
+    ''' <summary>A video system's address needs a port from 1 to 65535.</summary>
     <Fact>
     Public Sub VideoSystem_PortChecked()
         Dim frm As New frmVideoSystem(0)
@@ -118,7 +118,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C19 video: a camera's recorded video plays its stream from the given time.</summary>
+    ''' <summary>Video: a camera's recorded video plays its stream from the given time.</summary>
     <Fact>
     Public Sub CameraVideo_StreamAddress()
         Dim rowVS As DataRow = gdtVideoSystems.NewRow
@@ -134,7 +134,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C5: a new access level is stored.</summary>
+    ''' <summary>A new access level is stored.</summary>
     <Fact>
     Public Sub AccessLevel_Saved()
         Dim frm As New frmAccessLevel(True)
@@ -145,7 +145,7 @@ Public Class ScreenJobTests
         Assert.Contains("Night shift", Stored("SELECT Name FROM AccessLevels"))
     End Sub
 
-    ''' <summary>C5: a reader with time zones shows each zone as its name, hours and days; dashes only for a zone without days.</summary>
+    ''' <summary>A reader with time zones shows each zone as its name, hours and days; dashes only for a zone without days.</summary>
     <Fact>
     Public Sub AccessLevel_TimeZoneHeaders()
         Dim rowC As DataRow = gdtControlers.NewRow
@@ -175,7 +175,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C21: system parameters saved: the company details are stored.</summary>
+    ''' <summary>System parameters saved: the company details are stored.</summary>
     <Fact>
     Public Sub SystemParameters_Saved()
         Dim frm As New frmSistemParameters
@@ -190,7 +190,7 @@ Public Class ScreenJobTests
         Assert.Equal({"Acme" & vbCrLf & "Main street 1" & vbCrLf}, Stored("SELECT Value1 FROM Sistem WHERE Parameter = 'CompanyDetails'").ToArray)
     End Sub
 
-    ''' <summary>C24 T&amp;A: a report button asks for its report; the server answers with the settings and the data.</summary>
+    ''' <summary>T&amp;A: a report button asks for its report; the server answers with the settings and the data.</summary>
     <Fact>
     Public Sub TAReport_RequestedAndAnswered()
         Dim frm As New frmTAReport
@@ -206,7 +206,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C24 templates: T&amp;A settings saved under a name from the report window (Tip 100 detailed).</summary>
+    ''' <summary>Templates: T&amp;A settings saved under a name from the report window (Tip 100 detailed).</summary>
     <Fact>
     Public Sub TAReport_SettingsSaved()
         Dim frm As New frmTAReport
@@ -221,7 +221,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C24 T&amp;A: all 13 report buttons lie inside the report panel and the window.</summary>
+    ''' <summary>T&amp;A: all 13 report buttons lie inside the report panel and the window.</summary>
     <Fact>
     Public Sub TAReport_EveryButtonShown()
         Dim frm As New frmTAReport
@@ -247,7 +247,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>C26 delete events: the date's year stepped by keys (posted to the picker as the keyboard does) past its limit (six months back) and past 2000 stops at each, the screen open.</summary>
+    ''' <summary>Delete events: the date's year stepped by keys (posted to the picker as the keyboard does) past its limit (six months back) and past 2000 stops at each, the screen open.</summary>
     <Fact>
     Public Sub DeleteEvents_YearKeysStopAtTheLimits()
         Dim frm As New frmDeleteEvents
