@@ -6,7 +6,7 @@ Imports Xunit
 Public Class ServerCollection
 End Class
 
-''' <summary>Jobs 1-3 of the server on the blank databases: start, client session, configuration change.</summary>
+''' <summary>The server on the blank databases: start, client session, configuration change.</summary>
 <Collection("Server")>
 Public Class ServerJobTests
     Implements IClassFixture(Of ServerProcess)

@@ -13,7 +13,7 @@ Public Class BiometricReaderTests
     End Sub
 
     ''' <summary>
-    ''' S5: reader 1 set to "Biometric reader 3" (4/2, serial 000000000, as the reader screen saves it) gets every
+    ''' Reader 1 set to "Biometric reader 3" (4/2, serial 000000000, as the reader screen saves it) gets every
     ''' user as a pending update; with no reader answering, the update fails and is tried again after the 30 s wait.
     ''' </summary>
     <Fact>

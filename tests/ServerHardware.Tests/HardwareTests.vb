@@ -83,7 +83,7 @@ Public Class HardwareJobTests
         Assert.Equal("1|1|1|12345", srv.WaitForRow("SELECT Korisnik || '|' || Vrata || '|' || Citac || '|' || ID FROM Nastani WHERE Nastan = 45"))
     End Sub
 
-    ''' <summary>S9: a scenario stored as the client stores it (56/1) with input 1 off (135) as its trigger:
+    ''' <summary>A scenario stored as the client stores it (56/1) with input 1 off (135) as its trigger:
     ''' the live event releases door 1 and activates output 1 at the controller and pops the scenario at the clients (56/130).</summary>
     <Fact>
     Public Sub Job_ScenarioTriggeredByEvent_OpensDoorSwitchesOutputPopsAtClients()
@@ -108,7 +108,7 @@ Public Class HardwareJobTests
     End Sub
 
     ''' <summary>
-    ''' S2/S5: a swipe (40, Ana at the front door's reader) leaves the change dates of Doors, FI and FO as they were
+    ''' A swipe (40, Ana at the front door's reader) leaves the change dates of Doors, FI and FO as they were
     ''' (a client's next login keeps its cache); door open (128), output on (139) and input on (134) move them
     ''' (the login takes the tables from the server), which hold those states.
     ''' </summary>

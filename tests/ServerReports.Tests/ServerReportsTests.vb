@@ -93,7 +93,7 @@ Public Class ServerReportsTests
         End Using
     End Sub
 
-    ''' <summary>S7 job 3: an enabled daily automatic T&amp;A task (Tip 1) last done on Wed 5 March. The hourly tick can only be
+    ''' <summary>An enabled daily automatic T&amp;A task (Tip 1) last done on Wed 5 March. The hourly tick can only be
     ''' waited for, so it is called here as the timer calls it, on the server's tables: that day is calculated into Raboteno
     ''' and LastPerformed moves on a day.</summary>
     <Fact>

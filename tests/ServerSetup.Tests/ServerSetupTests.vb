@@ -81,7 +81,7 @@ Public Class ServerSetupTests
         fnAnswering(Sub() subInvoke(frm, "frmServerSetup_Load"), "admin")
     End Sub
 
-    ' Job 1: the start asks for an administrator, refuses a wrong password and shows the stored settings.
+    ' The start asks for an administrator, refuses a wrong password and shows the stored settings.
     <Fact>
     Public Sub StartRefusesWrongPasswordThenShowsStoredSettings()
         Dim strDir As String = fnNewInstall()
@@ -98,7 +98,7 @@ Public Class ServerSetupTests
         End Using
     End Sub
 
-    ' Job 2: SQL with custom settings is saved into the Sistem rows, read back on the next start and
+    ' SQL with custom settings is saved into the Sistem rows, read back on the next start and
     ' joined into the connection string; the test connection reports failure when nothing listens.
     ' The window at its opening size shows Save Settings with SQL chosen, and Start, Stop and Remove
     ' with every word of their captions.
@@ -156,7 +156,7 @@ Public Class ServerSetupTests
         End Using
     End Sub
 
-    ' Job 3: start (installing the service first), stop and remove the server service from the form.
+    ' Start (installing the service first), stop and remove the server service from the form.
     <Fact>
     Public Sub ServerServiceStartsStopsAndIsRemoved()
         fnNewInstall()
@@ -188,7 +188,7 @@ Public Class ServerSetupTests
         End Using
     End Sub
 
-    ' Job 4: compact and repair a monthly file (its freed space given back) and NSistem; a damaged
+    ' Compact and repair a monthly file (its freed space given back) and NSistem; a damaged
     ' file is reported as not repaired.
     <Fact>
     Public Sub CompactAndRepairGivesSpaceBackAndReportsADamagedFile()
@@ -214,7 +214,7 @@ Public Class ServerSetupTests
         End Using
     End Sub
 
-    ' Job 4: a client's Access backup zip is restored: NSistem.accdb and the "yyyy MM.accdb" files
+    ' A client's Access backup zip is restored: NSistem.accdb and the "yyyy MM.accdb" files
     ' only, and the restored settings are shown.
     <Fact>
     Public Sub RestoreTakesNSistemAndMonthlyFilesFromTheBackupZip()

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports ServerSetup
 Imports Xunit
 
-''' <summary>ServerSetup in SQL mode (jobs Q1/SS2/SS4): settings, connection test, restore of a backup.</summary>
+''' <summary>ServerSetup in SQL mode: settings, connection test, restore of a backup.</summary>
 Public Class ServerSetupSqlTests
 
     ''' <summary>The form's SQL settings, "custom server" at the stand-in's address and port, as Sistem rows.</summary>

@@ -165,7 +165,7 @@ Public Class ServerSqlTests
     End Sub
 
     ''' <summary>
-    ''' Job Q1/C26 from the client (AlveZo) beside the SQL-mode server: the backup screen writes the
+    ''' Backup and delete events from the client (AlveZo) beside the SQL-mode server: the backup screen writes the
     ''' .bak through the stand-in; the delete-events screen (system log and shrink ticked) sends
     ''' 21/136 and the server deletes the old events and shrinks, answering 21/138, 139, 140.
     ''' </summary>

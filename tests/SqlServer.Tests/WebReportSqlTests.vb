@@ -10,7 +10,7 @@ Public Class WebTablesProbe
     End Function
 End Class
 
-''' <summary>The web report in SQL mode (job Q1/W4): its tables come from the SQL database.</summary>
+''' <summary>The web report in SQL mode: its tables come from the SQL database.</summary>
 Public Class WebReportSqlTests
 
     <Fact>
@@ -44,7 +44,7 @@ Public Class WebReportSqlTests
         End Using
     End Sub
 
-    ''' <summary>Job Q1/W1-W2: the hosted web report, its Sistem saying SQL, logs the operator in and shows an access report read from the SQL database.</summary>
+    ''' <summary>The hosted web report, its Sistem saying SQL, logs the operator in and shows an access report read from the SQL database.</summary>
     <Fact>
     Public Sub HostedWebReport_SqlMode_LogsInAndShowsAReport()
         Using sql As New StandIn, site As New WebReportSite

@@ -161,7 +161,7 @@ Public Class WebReportTests
         Assert.Contains("Door opened with ID", strPage)
     End Sub
 
-    ''' <summary>W2: the short T&amp;A report heads each code's column with the code's text, as the filter page's periods name them, and names the day kind.</summary>
+    ''' <summary>The short T&amp;A report heads each code's column with the code's text, as the filter page's periods name them, and names the day kind.</summary>
     <Fact>
     Public Sub TAShortReportHeadsEachCodeWithItsText()
         Dim browser As Browser = fnOperator()

@@ -4,7 +4,7 @@ Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports Xunit
 
-''' <summary>WM1: WebServerManager.exe started from its Main in the test's folder (beside it "Web report", the
+''' <summary>WebServerManager.exe started from its Main in the test's folder (beside it "Web report", the
 ''' web report the build installs), its window driven as a user would.</summary>
 Public Class WebServerManagerTests
 
