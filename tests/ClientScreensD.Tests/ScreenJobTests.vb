@@ -87,7 +87,7 @@ Public Class ScreenJobTests
         Main.tvUsers.SelectedNode = node
     End Sub
 
-    ''' <summary>D1: a department added from the tree, then renamed; the tree follows the server's answers.</summary>
+    ''' <summary>A department added from the tree, then renamed; the tree follows the server's answers.</summary>
     <Fact>
     Public Sub Department_AddedAndRenamed()
         gblnNew = True
@@ -121,7 +121,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D2: a new operator is stored with its password and shows in the tree.</summary>
+    ''' <summary>A new operator is stored with its password and shows in the tree.</summary>
     <Fact>
     Public Sub Operator_Added()
         gblnNew = True
@@ -145,7 +145,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D3: the logged-in operator's password changed from the weak first one.</summary>
+    ''' <summary>The logged-in operator's password changed from the weak first one.</summary>
     <Fact>
     Public Sub OperatorPassword_Changed()
         gstrLoginPassword = "admin"
@@ -162,7 +162,7 @@ Public Class ScreenJobTests
         Assert.False(frm.Visible)
     End Sub
 
-    ''' <summary>D4: a workgroup, then a shift under it (Monday to Friday), stored and put in the tree.</summary>
+    ''' <summary>A workgroup, then a shift under it (Monday to Friday), stored and put in the tree.</summary>
     <Fact>
     Public Sub WorkgroupAndShift_Added()
         gblnNew = True
@@ -309,7 +309,7 @@ Public Class ScreenJobTests
         frmW.Close()
     End Sub
 
-    ''' <summary>D5: a T&amp;A holiday for a workgroup is stored with its day and month.</summary>
+    ''' <summary>A T&amp;A holiday for a workgroup is stored with its day and month.</summary>
     <Fact>
     Public Sub HolidayTA_Added()
         gblnNew = True
@@ -376,7 +376,7 @@ Public Class ScreenJobTests
         Return CInt(row("RedBr"))
     End Function
 
-    ''' <summary>D6: the month's all-day absences loaded for the users, a vacation day marked and saved.</summary>
+    ''' <summary>The month's all-day absences loaded for the users, a vacation day marked and saved.</summary>
     <Fact>
     Public Sub Leaves_LoadedAndSaved()
         Dim intUser As Integer = fnUser()
@@ -408,7 +408,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D7: a manual punch for a user's day is stored and comes back in the day's list.</summary>
+    ''' <summary>A manual punch for a user's day is stored and comes back in the day's list.</summary>
     <Fact>
     Public Sub ManualPunch_Added()
         Dim intUser As Integer = fnUser()
@@ -436,7 +436,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D8: a T&amp;A calculation asked for the month so far; the server reports it started and finished.</summary>
+    ''' <summary>A T&amp;A calculation asked for the month so far; the server reports it started and finished.</summary>
     <Fact>
     Public Sub TACalculation_RequestedAndFinished()
         Dim frm As New frmTACalculate
@@ -448,7 +448,7 @@ Public Class ScreenJobTests
         Assert.False(frm.Visible)
     End Sub
 
-    ''' <summary>D9: client parameters are taken and kept in the client's ini file.</summary>
+    ''' <summary>Client parameters are taken and kept in the client's ini file.</summary>
     <Fact>
     Public Sub ClientParameters_Saved()
         ' the ini table as the client's start makes it when there is no file yet
@@ -470,7 +470,7 @@ Public Class ScreenJobTests
         Assert.Equal("900", xml.Descendants("Parameter").Single(Function(x) x.Element("Name").Value = "MaxEvents").Element("Value").Value)
     End Sub
 
-    ''' <summary>D10: user detail captions edited from the users screen are stored per language.</summary>
+    ''' <summary>User detail captions edited from the users screen are stored per language.</summary>
     <Fact>
     Public Sub UserDetailCaptions_Saved()
         Dim frmU As New frmUsers(0, Nothing, Nothing)
@@ -496,7 +496,7 @@ Public Class ScreenJobTests
         Return frm
     End Function
 
-    ''' <summary>D11: mail settings saved; a test mail asked for and its result answered (no mail server here: failed).</summary>
+    ''' <summary>Mail settings saved; a test mail asked for and its result answered (no mail server here: failed).</summary>
     <Fact>
     Public Sub MailSettings_SavedAndTested()
         Dim frm As frmMailSettings = fnMailSettings()
@@ -532,7 +532,7 @@ Public Class ScreenJobTests
         frm.Close()
     End Sub
 
-    ''' <summary>D12: QR settings stored, the screen opened from the Settings menu as the settings right shows it.</summary>
+    ''' <summary>QR settings stored, the screen opened from the Settings menu as the settings right shows it.</summary>
     <Fact>
     Public Sub QRSettings_Saved()
         ' Admin's rights, every one, as the login gives them (the tree's Delete items follow them too)
@@ -549,7 +549,7 @@ Public Class ScreenJobTests
         Assert.Equal("348", gdtSistem.Select("Parameter = 'QRSize'").First()("Value1").ToString)
     End Sub
 
-    ''' <summary>D13: the encryption settings saved with the system parameters.</summary>
+    ''' <summary>The encryption settings saved with the system parameters.</summary>
     <Fact>
     Public Sub EncryptionSettings_Saved()
         Dim frm As New frmSistemParameters
