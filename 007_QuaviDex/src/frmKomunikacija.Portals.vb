@@ -85,7 +85,7 @@ Partial Public Class frmKomunikacija
             fnSetdaPortals()
             Dim tblDB_update As New DataTable
             subDatabaseFill(tblDB_update, gaccdaPortals, gsqldaPortals)
-            tblDB_update.TableName = garrTableNames(9)
+            tblDB_update.TableName = garrTableNames(enumTableNames.Portals)
             Dim NewDbRow = tblDB_update.NewRow
             NewDbRow("Name") = stPortalTMP.Name
             NewDbRow("Network") = stPortalTMP.Network
@@ -261,7 +261,7 @@ Partial Public Class frmKomunikacija
             fnSetdaPortals()
             Dim tblDB_update As New DataTable
             subDatabaseFill(tblDB_update, gaccdaPortals, gsqldaPortals)
-            tblDB_update.TableName = garrTableNames(9)
+            tblDB_update.TableName = garrTableNames(enumTableNames.Portals)
             ' If no row has this RedBr, neither the database nor glistPortals is changed.
             Dim changeDbRow = tblDB_update.Select("RedBr = '" & stPortalTMP.strRedBr & "'").FirstOrDefault
             If Not IsNothing(changeDbRow) Then
@@ -380,7 +380,7 @@ Partial Public Class frmKomunikacija
                 Dim tblDB_update As New DataTable
                 fnSetdaPortals()
                 subDatabaseFill(tblDB_update, gaccdaPortals, gsqldaPortals)
-                tblDB_update.TableName = garrTableNames(9)
+                tblDB_update.TableName = garrTableNames(enumTableNames.Portals)
 
                 Dim deleteDbRow = tblDB_update.Select("RedBr = " & intPortalX.ToString).FirstOrDefault
                 If Not IsNothing(deleteDbRow) Then

@@ -113,7 +113,7 @@ Partial Public Class frmKomunikacija
 
                             End If
 
-                            garrTablesDate(17) = dblNow
+                            garrTablesDate(enumTableNames.Users) = dblNow
                             fnWriteTableChangeDateToFile()
 
                             TUser = drUser("RedBr")
@@ -266,7 +266,7 @@ Partial Public Class frmKomunikacija
 
                             subDatabaseUpdate(gdtUsers, gaccdaUsers, gsqldaUsers)
 
-                            garrTablesDate(17) = dblNow
+                            garrTablesDate(enumTableNames.Users) = dblNow
                             fnWriteTableChangeDateToFile()
 
                             rowUser = gdtUsers.Select("Name = '" & strUserName.Replace("'", "''") & "'").FirstOrDefault

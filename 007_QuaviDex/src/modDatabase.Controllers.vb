@@ -221,7 +221,7 @@ Partial Module modDatabase
             End Select
 
             'controllers
-            gdtControlers.TableName = garrTableNames(2)
+            gdtControlers.TableName = garrTableNames(enumTableNames.Controllers)
 
             'additional runtime columns
             gdtControlers.Columns.Add("Network", Type.GetType("System.Boolean"))

@@ -70,7 +70,7 @@ Partial Module modDatabase
             End Select
             ' gdtDepartments must already exist; if it is Nothing, this throws and the call
             ' returns False through the Catch.
-            gdtDepartments.TableName = garrTableNames(3)
+            gdtDepartments.TableName = garrTableNames(enumTableNames.Department)
             ' Both adapters are passed, and only the one for the current database type was built
             ' in this call. If the fill fails, we return False before the primary key is set.
             If Not fnDatabaseFill_With_UTC_DateTime(gdtDepartments, gaccdaDepartment, gsqldaDepartment) Then Return False
@@ -205,7 +205,7 @@ Partial Module modDatabase
             End Select
             ' The table name comes from the shared name array, index 4 for doors, 3 for
             ' departments and 5 for fire inputs. Changing the array order renames these tables.
-            gdtDoors.TableName = garrTableNames(4)
+            gdtDoors.TableName = garrTableNames(enumTableNames.Doors)
             If Not fnDatabaseFill_With_UTC_DateTime(gdtDoors, gaccdaDoors, gsqldaDoors) Then Return False
             'Set primary key
             gdtDoors.PrimaryKey = New DataColumn() {gdtDoors.Columns("RedBr")}
@@ -332,7 +332,7 @@ Partial Module modDatabase
                     gsqldaFI.InsertCommand.Parameters.Add("@Enable", SqlDbType.Bit, 1, "Enable")
                     gsqldaFI.InsertCommand.Parameters.Add("@Delay", SqlDbType.SmallInt, 2, "Delay")
             End Select
-            gdtFI.TableName = garrTableNames(5)
+            gdtFI.TableName = garrTableNames(enumTableNames.FI)
             If Not fnDatabaseFill_With_UTC_DateTime(gdtFI, gaccdaFI, gsqldaFI) Then Return False
             ' Status is in none of the FI commands, so the input state stays in memory only.
             gdtFI.Columns.Add("Status", Type.GetType("System.Byte"))

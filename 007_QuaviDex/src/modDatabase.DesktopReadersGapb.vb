@@ -24,7 +24,7 @@ Partial Module modDatabase
         Dim strSplitReaders() As String
 
         ' gdtDesktopRType must already exist. This sub only names it and adds its columns.
-        gdtDesktopRType.TableName = garrTableNames(26)
+        gdtDesktopRType.TableName = garrTableNames(enumTableNames.DesktopRType)
         gdtDesktopRType.Columns.Add("RedBr", Type.GetType("System.Int32"))
         gdtDesktopRType.Columns.Add("Name", Type.GetType("System.String"))
         gdtDesktopRType.Columns.Add("PCode", Type.GetType("System.Int32"))
@@ -173,7 +173,7 @@ Partial Module modDatabase
                     End With
             End Select
 
-            gdtGAPB.TableName = garrTableNames(27)
+            gdtGAPB.TableName = garrTableNames(enumTableNames.GAPB)
             ' Active and LastOnlineTime exist only in memory. They are added before the fill, and
             ' no command above writes them back.
             gdtGAPB.Columns.Add("Active", Type.GetType("System.Boolean"))

@@ -137,7 +137,7 @@ Partial Module modDatabase
                     gsqldaPrinters.InsertCommand.Parameters.Add("@Fire", SqlDbType.Bit, 1, "Fire")
             End Select
             ' The table name comes from slot 10 of garrTableNames.
-            gdtPrinters.TableName = garrTableNames(10)
+            gdtPrinters.TableName = garrTableNames(enumTableNames.Printers)
             ' Both adapters are passed. The one for the backend not in use was not built here and
             ' may be Nothing. A failed fill returns False.
             If Not fnDatabaseFill_With_UTC_DateTime(gdtPrinters, gaccdaPrinters, gsqldaPrinters) Then Return False

@@ -198,7 +198,7 @@ Partial Module modDatabase
                     gsqldaReaders.InsertCommand.Parameters.Add("@PINLength", SqlDbType.TinyInt, 1, "PINLength")
             End Select
             ' The name is set before filling, so the filled table carries it.
-            gdtReaders.TableName = garrTableNames(11)
+            gdtReaders.TableName = garrTableNames(enumTableNames.Readers)
             ' Both adapters are passed, but only the one chosen by gstrDBType was built in this
             ' call. If gstrDBType is neither "Access" nor "SQL", no adapter or command was created
             ' above.

@@ -216,7 +216,7 @@ Partial Module modDatabase
 
             ' When gstrDBType is neither "Access" nor "SQL", neither branch runs and no adapter is
             ' built here. The fill below then gets whatever adapters were left from earlier calls.
-            gdtScenarios.TableName = garrTableNames(28)
+            gdtScenarios.TableName = garrTableNames(enumTableNames.Scenarios)
 
             ' Both adapters are passed and only one of them was set up in this call, so
             ' subDatabaseFill has to choose by the same database type.

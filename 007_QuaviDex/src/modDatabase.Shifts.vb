@@ -168,7 +168,7 @@ Partial Module modDatabase
 
             ' gdtShifts must already exist before this call. If it is Nothing, this line throws,
             ' the Catch logs it, and the function returns False.
-            gdtShifts.TableName = garrTableNames(13)
+            gdtShifts.TableName = garrTableNames(enumTableNames.Shifts)
 
             'Zemi gi slogovite od bazata (Fill gi so nivnata originalna vrednost)
             'GMT vremeto da go konvertira vo Local Time:
@@ -216,7 +216,7 @@ Partial Module modDatabase
         ' The key is set after the fill, so duplicate RedBr values in TAEvents throw here instead
         ' of at load time.
         gdtTAEvents.PrimaryKey = New DataColumn() {gdtTAEvents.Columns("RedBr")}
-        gdtTAEvents.TableName = garrTableNames(21)
+        gdtTAEvents.TableName = garrTableNames(enumTableNames.TAEvents)
 
         conNEvents = Nothing
 

@@ -67,7 +67,7 @@ Partial Module modDatabase
                     gsqldaSites.InsertCommand.Parameters.Add("@MusterReaders", SqlDbType.NVarChar, -1, "MusterReaders")
             End Select
 
-            gdtSites.TableName = garrTableNames(15)
+            gdtSites.TableName = garrTableNames(enumTableNames.Sites)
             ' On failure the table has no primary key and no FireState column.
             If Not fnDatabaseFill_With_UTC_DateTime(gdtSites, gaccdaSites, gsqldaSites) Then
                 Return False

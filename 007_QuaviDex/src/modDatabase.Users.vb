@@ -273,7 +273,7 @@ Partial Module modDatabase
             End Select
             ' The table is renamed before the fill so the loaded data carries the name from the
             ' shared table list.
-            gdtUsers.TableName = garrTableNames(17)
+            gdtUsers.TableName = garrTableNames(enumTableNames.Users)
 
             ' The helper receives both adapters and gets the one for the active backend from them.
             ' A False result ends here without a log line from this function, and gdtUsers is left

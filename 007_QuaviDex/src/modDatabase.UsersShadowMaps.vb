@@ -208,7 +208,7 @@ Partial Module modDatabase
 
             ' The table takes its name from slot 23 of garrTableNames, so reordering that array
             ' renames this table.
-            gdtMaps.TableName = garrTableNames(23)
+            gdtMaps.TableName = garrTableNames(enumTableNames.Maps)
             subDatabaseFill(gdtMaps, gaccdaMaps, gsqldaMaps)
             ' Set after the fill so the RedBr column is present. Duplicate RedBr values would make
             ' this line throw and the function return False. With the key set, Rows.Find by RedBr
@@ -302,7 +302,7 @@ Partial Module modDatabase
             End Select
 
             ' The name comes from slot 24 of garrTableNames.
-            gdtMapDetails.TableName = garrTableNames(24)
+            gdtMapDetails.TableName = garrTableNames(enumTableNames.MapDetails)
             subDatabaseFill(gdtMapDetails, gaccdaMapDetails, gsqldaMapDetails)
             ' Duplicate RedBr values in the loaded rows would make this throw and the function
             ' return False.

@@ -125,7 +125,7 @@ Partial Module modDatabase
 
             ' gdtVideoSystems must already exist. If it is Nothing, this line throws, and the
             ' catch returns False.
-            gdtVideoSystems.TableName = garrTableNames(29)
+            gdtVideoSystems.TableName = garrTableNames(enumTableNames.VideoSystems)
             subDatabaseFill(gdtVideoSystems, gaccdaVideoSystems, gsqldaVideoSystems)
             ' The key is set after the fill, so the loaded rows must have unique, non-null RedBr
             ' values. A duplicate or null key throws, and the method logs it and returns False.
@@ -208,7 +208,7 @@ Partial Module modDatabase
                     Exit Select
             End Select
 
-            gdtCameras.TableName = garrTableNames(30)
+            gdtCameras.TableName = garrTableNames(enumTableNames.Cameras)
             subDatabaseFill(gdtCameras, gaccdaCameras, gsqldaCameras)
             ' Cameras must have unique, non-null RedBr values after the fill, or this line throws
             ' and False is returned.
@@ -300,7 +300,7 @@ Partial Module modDatabase
 
             End Select
 
-            gdtWorkgroups.TableName = garrTableNames(19)
+            gdtWorkgroups.TableName = garrTableNames(enumTableNames.Workgroups)
             ' Unlike the other two tables, this fill reports failure. A failed fill returns False
             ' before any primary key is set.
             If Not fnDatabaseFill_With_UTC_DateTime(gdtWorkgroups, gaccdaWorkgroups, gsqldaWorkgroups) Then

@@ -64,7 +64,7 @@ Partial Module modDatabase
 
             ' Index 18 must stay in step with the order of garrTableNames, or the table takes
             ' another table's name.
-            gdtWiegand.TableName = garrTableNames(18) 'Wiegand
+            gdtWiegand.TableName = garrTableNames(enumTableNames.Wiegand) 'Wiegand
 
             ' Both adapters are passed on, but only the one built above is current for this run.
             ' If gstrDBType matches neither case, no adapter is built here.
@@ -204,7 +204,7 @@ Partial Module modDatabase
             End Select
 
             ' Index 16 must match the position of Tasks in garrTableNames.
-            gdtTasks.TableName = garrTableNames(16) 'Tasks
+            gdtTasks.TableName = garrTableNames(enumTableNames.Tasks) 'Tasks
 
             ' A False from the fill returns at once, before the primary key is set.
             If Not fnDatabaseFill_With_UTC_DateTime(gdtTasks, gaccdaTasks, gsqldaTasks) Then Return False
@@ -288,7 +288,7 @@ Partial Module modDatabase
             End Select
 
             ' Index 12 must match the position of Reports in garrTableNames.
-            gdtReports.TableName = garrTableNames(12) 'Reports
+            gdtReports.TableName = garrTableNames(enumTableNames.Reports) 'Reports
 
             If Not fnDatabaseFill_With_UTC_DateTime(gdtReports, gaccdaReports, gsqldaReports) Then Return False
 

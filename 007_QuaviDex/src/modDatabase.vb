@@ -269,7 +269,7 @@ Partial Module modDatabase
 
             ' Index 0 belongs to access levels; fnSetdaAreas uses index 1. Changing the order of
             ' garrTableNames changes these names.
-            gdtAL.TableName = garrTableNames(0)
+            gdtAL.TableName = garrTableNames(enumTableNames.AL)
 
             ' Both adapters are passed, but only the one for gstrDBType is created above.
             If fnDatabaseFill_With_UTC_DateTime(gdtAL, gaccdaAccessLevels, gsqldaAccessLevels) = False Then
@@ -374,7 +374,7 @@ Partial Module modDatabase
 
             End Select
 
-            gdtAreas.TableName = garrTableNames(1)
+            gdtAreas.TableName = garrTableNames(enumTableNames.Areas)
 
             If fnDatabaseFill_With_UTC_DateTime(gdtAreas, gaccdaAreas, gsqldaAreas) = False Then
                 Return False
