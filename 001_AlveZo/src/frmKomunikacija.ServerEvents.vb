@@ -74,12 +74,12 @@ Partial Public Class frmKomunikacija
                             ' Replayed events (NewEvent False) only go into the table and never
                             ' change map state.
                             If Not NewEvent Then Exit Select
-                            subWriteEventOnMap(dtEventTime, 4, intReaderO, intEventO, strUser, Nothing)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Reader, intReaderO, intEventO, strUser, Nothing)
                             Select Case intEventO
                             Case 40 To 50
                                 strDoorState = fnSetDoorStatus(drRDoor, intPortalO, intControllerO, 3, 2, 4)
                                 gdicImageList.TryGetValue(strDoorState, imgO)
-                                subWriteEventOnMap(dtEventTime, 3, intDoorO, enumEventLiveDesignator.Unlock, "", imgO)
+                                subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Door, intDoorO, enumEventLiveDesignator.Unlock, "", imgO)
                             End Select
                             Exit Select
                         End If
@@ -98,7 +98,7 @@ Partial Public Class frmKomunikacija
                                 $"{My.Resources.Door}: " & drRDoor("Name").ToString() & vbCrLf &
                                 $"{My.Resources.frmMain_EventsLeft_HeaderText}: " & strCardID, intUserO, If(My.Settings.ShowUserEventIcon AndAlso Not IsDBNull(drUser("Foto")), drUser("Foto"), Nothing), drReader("Camera"))
                             If NewEvent Then
-                                subWriteEventOnMap(dtEventTime, 4, intReaderO, intEventO, strUser, imgO)
+                                subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Reader, intReaderO, intEventO, strUser, imgO)
                                 ' Errors from the door-state update are swallowed so the last-area
                                 ' bookkeeping after it still runs.
                                 Try
@@ -106,7 +106,7 @@ Partial Public Class frmKomunikacija
                                         Case 40 To 50
                                             strDoorState = fnSetDoorStatus(drRDoor, intPortalO, intControllerO, 3, 2, 4)
                                             gdicImageList.TryGetValue(strDoorState, imgO)
-                                            subWriteEventOnMap(dtEventTime, 3, intDoorO, enumEventLiveDesignator.Unlock, "", imgO)
+                                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Door, intDoorO, enumEventLiveDesignator.Unlock, "", imgO)
                                     End Select
                                 Catch excError As Exception
                                 End Try
@@ -262,7 +262,7 @@ Partial Public Class frmKomunikacija
                             ' event's image. Codes 132 and 84 differ here: 132 skips the map write
                             ' on a miss, and 84 also clears imgO.
                             gdicImageList.TryGetValue(strDoorState, imgO)
-                            subWriteEventOnMap(dtEventTime, 3, intDoorO, intEventO, "", imgO)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Door, intDoorO, intEventO, "", imgO)
                         End If
 
                         ' The icon needs ShowHardwareEventIcon and a computed state, and its key
@@ -281,7 +281,7 @@ Partial Public Class frmKomunikacija
                             ' The map is written only when an image exists for the returned state
                             ' key.
                             If gdicImageList.TryGetValue(strDoorState, imgO) Then
-                                subWriteEventOnMap(dtEventTime, 3, intDoorO, intEventO, "", imgO)
+                                subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Door, intDoorO, intEventO, "", imgO)
                             End If
                         End If
                         ' A text colour of -1 is ARGB &HFFFFFFFF, the same value as
@@ -321,7 +321,7 @@ Partial Public Class frmKomunikacija
                             End Select
                             strInput = fnSetFIStatus(drFI, intPortalO, intControllerO, intInputState)
                             gdicImageList.TryGetValue(strInput, imgO)
-                            subWriteEventOnMap(dtEventTime, 5, intFIO, intEventO, "", imgO)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Input, intFIO, intEventO, "", imgO)
                         End If
                         subAddEventToTable(dtEventTime, $"{My.Resources.Inputs}: " & drFI("Name").ToString(), My.Resources.ResourceManager.GetString("EventX" & intEventO.ToString()), intEventO, "", "", intARGBText, intARGBBack, $"{My.Resources.Portal}: " & drControler("PortalName").ToString() & vbCrLf &
                             $"{My.Resources.Controller}: " & drControler("Name").ToString() & vbCrLf &
@@ -364,7 +364,7 @@ Partial Public Class frmKomunikacija
                             $"{My.Resources.frmMain_Event1_HeaderText}: " & strCardID, , If(My.Settings.ShowHardwareEventIcon AndAlso Not strInput.Length = 0, fnImageToBytesPNG(ilIkoni.Images(strInput)), Nothing))
 
                         gdicImageList.TryGetValue(strInput, imgO)
-                        subWriteEventOnMap(dtEventTime, 5, intFIO, intEventO, "", imgO)
+                        subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Input, intFIO, intEventO, "", imgO)
                     Case 149, 139 To 143
                         If glistHideControllers.Contains(intControllerO) OrElse glistHideOutputs.Contains(intFOO) Then Exit Sub
                         drOutput = gdtFO.Rows.Find(intFOO)
@@ -390,7 +390,7 @@ Partial Public Class frmKomunikacija
                             End Select
                             strOutput = fnSetFOStatus(drOutput, intPortalO, intControllerO, intOutputState)
                             If gdicImageList.TryGetValue(strOutput, imgO) Then
-                                subWriteEventOnMap(dtEventTime, 6, intFOO, intEventO, "", imgO)
+                                subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Output, intFOO, intEventO, "", imgO)
                             End If
                         End If
 
@@ -421,7 +421,7 @@ Partial Public Class frmKomunikacija
                             $"{My.Resources.Controller}: " & drControler("Name").ToString() & vbCrLf &
                             $"{My.Resources.frmMain_Event1_HeaderText}: " & strCardID, , If(My.Settings.ShowHardwareEventIcon, fnImageToBytesPNG(ilIkoni.Images("RestartServer")), Nothing), drReader("Camera"))
                         If NewEvent Then
-                            subWriteEventOnMap(dtEventTime, 4, intReaderO, intEventO, "", Nothing)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Reader, intReaderO, intEventO, "", Nothing)
                         End If
                     Case 182, 183, 201, 202
                         If glistHideControllers.Contains(intControllerO) OrElse glistHideReaders.Contains(intReaderO) Then Exit Sub
@@ -432,7 +432,7 @@ Partial Public Class frmKomunikacija
                             $"{My.Resources.Controller}: " & drControler("Name").ToString() & vbCrLf &
                             $"{My.Resources.frmMain_Event1_HeaderText}: " & strCardID, , If(My.Settings.ShowHardwareEventIcon, fnImageToBytesPNG(ilIkoni.Images("Reader1")), Nothing), drReader("Camera"))
                         If NewEvent Then
-                            subWriteEventOnMap(dtEventTime, 4, intReaderO, intEventO, "", Nothing)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Reader, intReaderO, intEventO, "", Nothing)
                         End If
                     Case 144 To 148, 155 To 160, 184, 185, 190 To 193, 200, 203, 204, 209, 210, 236 To 255
                         If glistHideControllers.Contains(intControllerO) Then Exit Sub
@@ -489,7 +489,7 @@ Partial Public Class frmKomunikacija
                             ' Byte 40 of the event is passed directly as the output state.
                             strOutput = fnSetFOStatus(drOutput, intPortalO, intControllerO, arrEventFromServer(40))
                             gdicImageList.TryGetValue(strOutput, imgO)
-                            subWriteEventOnMap(dtEventTime, 6, intFOO, intEventO, strUser, imgO)
+                            subWriteEventOnMap(dtEventTime, TCPTreeViewImageType.Output, intFOO, intEventO, strUser, imgO)
                         End If
 
                         subAddEventToTable(dtEventTime, $"{My.Resources.Outputs}: " & drOutput("Name").ToString(), My.Resources.ResourceManager.GetString("EventX" & intEventO.ToString()), intEventO, strUser, "", -1, Color.Black.ToArgb(), $"{My.Resources.Portal}: " & drControler("PortalName").ToString() & vbCrLf &

@@ -38,7 +38,7 @@ Partial Public Class frmKomunikacija
                     ' written into the door row.
                     strImageKey = fnSetDoorStatus(rowDrzac, intPortal, intController, 0, 0, 0) 'dstatus,lstatus,astatus
                     gdicImageList.TryGetValue(strImageKey, img)
-                    subWriteEventOnMap(Now, 3, CInt(rowDrzac.Item("RedBr")), 0, "", img)
+                    subWriteEventOnMap(Now, TCPTreeViewImageType.Door, CInt(rowDrzac.Item("RedBr")), 0, "", img)
                 End If
             Next
 
@@ -47,7 +47,7 @@ Partial Public Class frmKomunikacija
                 If Not glistHideInputs.Contains(CInt(rowDrzac.Item("RedBr"))) Then
                     strImageKey = fnSetFIStatus(rowDrzac, intPortal, intController, 0)
                     gdicImageList.TryGetValue(strImageKey, img)
-                    subWriteEventOnMap(Now, 5, CInt(rowDrzac.Item("RedBr")), 0, "", img)
+                    subWriteEventOnMap(Now, TCPTreeViewImageType.Input, CInt(rowDrzac.Item("RedBr")), 0, "", img)
                 End If
             Next
 
@@ -56,7 +56,7 @@ Partial Public Class frmKomunikacija
                 If Not glistHideOutputs.Contains(CInt(rowDrzac.Item("RedBr"))) Then
                     strImageKey = fnSetFOStatus(rowDrzac, intPortal, intController, 0)
                     gdicImageList.TryGetValue(strImageKey, img)
-                    subWriteEventOnMap(Now, 6, CInt(rowDrzac.Item("RedBr")), 0, "", img)
+                    subWriteEventOnMap(Now, TCPTreeViewImageType.Output, CInt(rowDrzac.Item("RedBr")), 0, "", img)
                 End If
             Next
 
