@@ -285,7 +285,7 @@ Public Class frmDoor
         ' on Name; in both cases the bits follow the checkbox, not its place in the panel.
         For Each chBoxDisableByFI As CheckBox In flpDisableDoorByInput.Controls
             If chBoxDisableByFI.Checked Then
-                X += CInt(2 ^ (CInt(chBoxDisableByFI.Text.ToString) - 1))
+                X += CInt(2 ^ (CInt(chBoxDisableByFI.Text) - 1))
             End If
         Next
 

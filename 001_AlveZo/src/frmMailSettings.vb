@@ -212,7 +212,7 @@ Public Class frmMailSettings
 
         If chbAutomatic.Checked = True Then
 
-            Dim strEmail As String = txtMELNEZOEmail.Text.ToString
+            Dim strEmail As String = txtMELNEZOEmail.Text
 
             Select Case True
 

@@ -314,7 +314,7 @@ Public Class frmTasks
             cbTask.Text = My.Resources.Tasks1
         End If
 
-        If cbRepeat.Text.ToString = My.Resources.Repeat3 Then
+        If cbRepeat.Text = My.Resources.Repeat3 Then
             cbRepeat_SelectedIndexChanged(Nothing, Nothing)
         Else
             cbRepeat.Text = My.Resources.Repeat3

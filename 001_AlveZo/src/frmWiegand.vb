@@ -287,7 +287,7 @@ Public Class frmWiegand
 
         ' Any non-zero entry becomes 1, so packing the mask never shifts a value wider than one
         ' bit.
-        If tempValue.ToString <> "0" Then
+        If tempValue <> "0" Then
             tempValue = "1"
             dgvMaska(e.ColumnIndex, e.RowIndex).Value = tempValue
         End If

@@ -176,7 +176,7 @@ Partial Public Class frmKomunikacija
                     If Not IsNothing(drTempSistemData) Then
                         drTempSistemData("Value1") = blnUse_UsersShadow.ToString
                     Else
-                        gdtSistem.Rows.Add(0, "Use_UsersShadow", blnUse_UsersShadow.ToString.ToString)
+                        gdtSistem.Rows.Add(0, "Use_UsersShadow", blnUse_UsersShadow.ToString)
                     End If
                     If blnUse_UsersShadow Then
                         fnSetdaUsersShadow()
