@@ -235,12 +235,12 @@ Partial Public Class frmEWS
         'Counters reset
         rowShadow("CounterResetTime") = dtpCounterResetTime.Text
 
-        Dim XX As Byte = 0
+        Dim byteCounterResetDays As Byte = 0
         For Each cbX As CheckBox In flpCounterResetDays.Controls.OfType(Of CheckBox)
             ' Each box's Tag holds its own day bit, and the checked ones are ORed together.
-            If cbX.Checked = True Then XX = XX Or CByte(cbX.Tag)
+            If cbX.Checked = True Then byteCounterResetDays = byteCounterResetDays Or CByte(cbX.Tag)
         Next
-        rowShadow("CounterResetDays") = XX
+        rowShadow("CounterResetDays") = byteCounterResetDays
 
         iTmp = 0
         If checkCounterResetByInput.Checked = True Then

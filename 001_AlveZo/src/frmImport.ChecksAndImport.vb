@@ -108,14 +108,14 @@ Partial Public Class frmImport
                         Try
                             ' CInt on a non-numeric quality, or an unconvertible byte, throws into
                             ' the inner Catch and clears the cell.
-                            Dim intQuality As String = arrTemplate(0)
+                            Dim strQuality As String = arrTemplate(0)
                             Dim strCRC As String = arrTemplate(1)
                             Dim arrFinger() As Byte = Array.ConvertAll(Split(arrTemplate(2), "|"), AddressOf ConvertStringToByte)
                             If strCRC = CRC.fnCRC_Finger(arrFinger) Then
                                 ' On a matching CRC, the parsed values go to the Quality and
                                 ' Finger columns named after strColName, while the template cell
                                 ' itself is kept.
-                                rowExcel("Quality" & strColName) = CInt(intQuality)
+                                rowExcel("Quality" & strColName) = CInt(strQuality)
                                 rowExcel("Finger" & strColName) = arrFinger
                             Else
                                 rowExcel(strColName) = DBNull.Value
