@@ -102,7 +102,7 @@ Public Class TreeNodeHardware
                     strImage = "Camera" : cms = frmMain.cmsCamera
             End Select
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, "TreeNodeHardware", 0, Nothing, 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, "TreeNodeHardware", 0, Nothing, 0)
         End Try
         ImageKey = strImage
         SelectedImageKey = strImage

@@ -24,7 +24,7 @@ Public Class frmCamera
             lblCamera.Text = If(objCameraChoice.Devices.Count > 0, objCameraChoice.Devices(0), My.Resources.NoCameraForItem)
         Catch ex As Exception
             btnTake.Enabled = False
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -35,7 +35,7 @@ Public Class frmCamera
             frmOwnerUsers.subInsertImageToUser(bmp)
             Me.Close()
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Me.Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 

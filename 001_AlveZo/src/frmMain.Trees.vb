@@ -39,7 +39,7 @@ Partial Public Class frmMain
                 End If
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -64,7 +64,7 @@ Partial Public Class frmMain
                 tvSystem.Nodes("Portals").Nodes.Add(New TreeNodeHardware(stPortalX.strRedBr, TreeHardware.PortalNode, 0, stPortalX.RedBr, stPortalX.Name))
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class frmMain
                 glistControllerTypes.Add(stCT)
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -134,7 +134,7 @@ Partial Public Class frmMain
                 End If
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -153,7 +153,7 @@ Partial Public Class frmMain
                 tnParent.Nodes(dr("RedBr").ToString).ContextMenuStrip = cms
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -170,7 +170,7 @@ Partial Public Class frmMain
                 tnWorkgroups.Nodes(dr("WorkGroup").ToString).Nodes(dr("RedBr").ToString).ContextMenuStrip = cmsShift
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -187,7 +187,7 @@ Partial Public Class frmMain
                 tvSystem.Nodes("Sites").Nodes(dr("Site").ToString).Nodes.Add(New TreeNodeHardware(dr("RedBr").ToString, TreeHardware.AreaNode, 0, CInt(dr("RedBr")), dr("Name").ToString))
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -211,7 +211,7 @@ Partial Public Class frmMain
                 tvSystem.Nodes("VideoSystems").Nodes(dr("VideoSystem").ToString).Nodes.Add(New TreeNodeHardware(dr("RedBr").ToString, TreeHardware.NetworkObjectCameraNode, 0, CInt(dr("RedBr")), dr("Name").ToString))
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 
@@ -222,7 +222,7 @@ Partial Public Class frmMain
                 tvSystem.Nodes(strRoot).Nodes.Add(New TreeNodeHardware(dr("RedBr").ToString, intNodeType, 0, CInt(dr("RedBr")), dr("Name").ToString))
             Next
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images("Exception")), 0)
         End Try
     End Sub
 

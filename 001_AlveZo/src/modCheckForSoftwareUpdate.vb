@@ -14,7 +14,7 @@ Module modCheckForSoftwareUpdate
                 Return wc.DownloadString(OEM.UpdateURL).Replace(vbCr, "")
             End Using
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, "", 0, Nothing, 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, "", 0, Nothing, 0)
             Return Nothing
         End Try
     End Function

@@ -13,7 +13,7 @@ Module modControls
             Dim pi As Reflection.PropertyInfo = GetType(Control).GetProperty("DoubleBuffered", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             pi.SetValue(ctrl, blnEnable, Nothing)
         Catch ex As Exception
-            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", -3730043, -1, ctrl.Name, 0, Nothing, 0)
+            subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod().Name, ex.Message, 0, "", "", LogType.Error_, -1, ctrl.Name, 0, Nothing, 0)
         End Try
     End Sub
 
