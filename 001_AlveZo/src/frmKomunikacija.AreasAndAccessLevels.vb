@@ -26,7 +26,7 @@ Partial Public Class frmKomunikacija
                         gdtAreas.Rows.Add(drNewArea)
                         ' The node key is RedBr as text. The update and delete branches find the
                         ' node by that key, so the two must stay in step.
-                        frmMain.tvSystem.Nodes.Item("Sites").Nodes.Item(drNewArea.Item("Site").ToString()).Nodes.Add(New TreeNodeHardware(drNewArea.Item("RedBr").ToString, 11, 0, CInt(drNewArea.Item("RedBr")), drNewArea.Item("Name").ToString))
+                        frmMain.tvSystem.Nodes.Item("Sites").Nodes.Item(drNewArea.Item("Site").ToString()).Nodes.Add(New TreeNodeHardware(drNewArea.Item("RedBr").ToString, TreeHardware.AreaNode, 0, CInt(drNewArea.Item("RedBr")), drNewArea.Item("Name").ToString))
                         subAddEventToTable(Now, My.Resources.frmFindUser_Area_HeaderText & ": " & drNewArea.Item("Name").ToString, My.Resources.ServerMessage_51001, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                     End If
                     Exit Select

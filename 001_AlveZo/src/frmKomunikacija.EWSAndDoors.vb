@@ -39,7 +39,7 @@ Partial Public Class frmKomunikacija
                     If (glistHidePortals.Contains(gintPortal)) Then
                         Dim stPortalItem As New stPortal
                         stPortalItem = glistPortals(inPortalIndex)
-                        frmMain.tvSystem.Nodes("Portals").Nodes.Add(New TreeNodeHardware(stPortalItem.strRedBr, 1, 0, stPortalItem.RedBr, stPortalItem.Name))
+                        frmMain.tvSystem.Nodes("Portals").Nodes.Add(New TreeNodeHardware(stPortalItem.strRedBr, TreeHardware.PortalNode, 0, stPortalItem.RedBr, stPortalItem.Name))
                         glistHidePortals.Remove(gintPortal)
                     End If
 
@@ -217,35 +217,35 @@ Partial Public Class frmKomunikacija
                     End If
 
                     Dim tnPortal As TreeNode = frmMain.tvSystem.Nodes("Portals").Nodes(drNew("Portal").ToString)
-                    tnPortal.Nodes.Add(New TreeNodeHardware(drNew("RedBr").ToString, 2, CInt(drNew("Type")), CInt(drNew("RedBr")), drNew("Name").ToString))
+                    tnPortal.Nodes.Add(New TreeNodeHardware(drNew("RedBr").ToString, TreeHardware.ControllerNode, CInt(drNew("Type")), CInt(drNew("RedBr")), drNew("Name").ToString))
                     tnPortal = tnPortal.Nodes(drNew("RedBr").ToString)
 
                     Dim drDoors() As DataRow = gdtDoors.Select("Controller = " & drNew("RedBr").ToString)
                     For Each drDoor In drDoors
-                        tnPortal.Nodes.Add(New TreeNodeHardware(drDoor("RedBr").ToString, 3, CInt(drDoor("Type")), CInt(drDoor("RedBr")), drDoor("Name").ToString))
+                        tnPortal.Nodes.Add(New TreeNodeHardware(drDoor("RedBr").ToString, TreeHardware.DoorNode, CInt(drDoor("Type")), CInt(drDoor("RedBr")), drDoor("Name").ToString))
                     Next
 
                     Dim drReaders() As DataRow = gdtReaders.Select("Controller = " & drNew("RedBr").ToString)
                     For Each drReader In drReaders
                         inIndexIN = CInt(drReader("Door")) - 1
                         strPoraka = drReader("RedBr").ToString
-                        tnPortal.Nodes(inIndexIN).Nodes.Add(New TreeNodeHardware(strPoraka, 4, CInt(drReader("Type")), CInt(drReader("RedBr")), drReader("Name").ToString))
+                        tnPortal.Nodes(inIndexIN).Nodes.Add(New TreeNodeHardware(strPoraka, TreeHardware.ReaderNode, CInt(drReader("Type")), CInt(drReader("RedBr")), drReader("Name").ToString))
                         tnPortal.Nodes(inIndexIN).Nodes(strPoraka).Tag = drReader("Type").ToString
                     Next
 
                     If (x.FI > 0) Then
-                        tnPortal.Nodes.Add(New TreeNodeHardware("FI", 5, 0, 0, My.Resources.Inputs))
+                        tnPortal.Nodes.Add(New TreeNodeHardware("FI", TreeHardware.InputsNode, 0, 0, My.Resources.Inputs))
                         Dim drFIs() As DataRow = gdtFI.Select("Controller = " & drNew("RedBr").ToString)
                         For Each drFI In drFIs
-                            tnPortal.Nodes("FI").Nodes.Add(New TreeNodeHardware(drFI("RedBr").ToString, 6, 0, CInt(drFI("RedBr")), drFI("Name").ToString))
+                            tnPortal.Nodes("FI").Nodes.Add(New TreeNodeHardware(drFI("RedBr").ToString, TreeHardware.RelayNode, 0, CInt(drFI("RedBr")), drFI("Name").ToString))
                         Next
                     End If
 
                     If (x.FO > 0) Then
-                        tnPortal.Nodes.Add(New TreeNodeHardware("FO", 7, 0, 0, My.Resources.Outputs))
+                        tnPortal.Nodes.Add(New TreeNodeHardware("FO", TreeHardware.OutputsNode, 0, 0, My.Resources.Outputs))
                         Dim drFOs() As DataRow = gdtFO.Select("Controller = " & drNew("RedBr").ToString)
                         For Each drFO In drFOs
-                            tnPortal.Nodes("FO").Nodes.Add(New TreeNodeHardware(drFO("RedBr").ToString, 8, 0, CInt(drFO("RedBr")), drFO("Name").ToString))
+                            tnPortal.Nodes("FO").Nodes.Add(New TreeNodeHardware(drFO("RedBr").ToString, TreeHardware.OutputNode, 0, CInt(drFO("RedBr")), drFO("Name").ToString))
                         Next
 
                     End If

@@ -68,7 +68,7 @@ Partial Public Class frmKomunikacija
                             gdtMapDetails.AcceptChanges()
 
                             'INSERTING TO TREEVIEW
-                            frmMain.tvSystem.Nodes("Maps").Nodes.Add(New TreeNodeHardware(drRow("RedBr").ToString, 15, 0, drRow("RedBr"), drRow("Name").ToString))
+                            frmMain.tvSystem.Nodes("Maps").Nodes.Add(New TreeNodeHardware(drRow("RedBr").ToString, TreeHardware.MapNode, 0, drRow("RedBr"), drRow("Name").ToString))
 
                             'INSERTING IN EVENT TABLE
                             subAddEventToTable(Now, drRow("Name").ToString, My.Resources.MapAdded, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)

@@ -92,7 +92,7 @@ Partial Public Class frmKomunikacija
                         glistPortals.Add(stPortalX)
 
                         '------------- Dodavanje portala u tree
-                        frmMain.tvSystem.Nodes.Item("Portals").Nodes.Add(New TreeNodeHardware(stPortalX.strRedBr, 1, 0, stPortalX.RedBr, stPortalX.Name))
+                        frmMain.tvSystem.Nodes.Item("Portals").Nodes.Add(New TreeNodeHardware(stPortalX.strRedBr, TreeHardware.PortalNode, 0, stPortalX.RedBr, stPortalX.Name))
 
                         subAddEventToTable(Now, My.Resources.Portal & ": " & stPortalX.Name, My.Resources.Portal_Added, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         '------------- Dodavanje portala u tree KRAJ

@@ -341,7 +341,7 @@ Partial Public Class frmKomunikacija
                         ' exists throws. In that case no tree node or event is added.
                         gdtSites.Rows.Add(drAddDataRow)
                         'Add new Site in MainForm
-                        Dim tnNode As New TreeNodeHardware(drAddDataRow("RedBr").ToString, 10, 0, drAddDataRow("RedBr"), drAddDataRow("Name").ToString)
+                        Dim tnNode As New TreeNodeHardware(drAddDataRow("RedBr").ToString, TreeHardware.SiteNode, 0, drAddDataRow("RedBr"), drAddDataRow("Name").ToString)
                         frmMain.tvSystem.Nodes("Sites").Nodes.Add(tnNode)
                         subAddEventToTable(Now, My.Resources.Sites & ": " & drAddDataRow("Name").ToString, My.Resources.ServerMessage_50001, 0, gstrClientWhoSentCommandToServer_Operator)
                     End If

@@ -297,7 +297,7 @@ Partial Public Class frmKomunikacija
                         gdtVideoSystems.Rows.Add(drResult)
                         ' The node key is the RedBr text. The edit and delete branches, and the
                         ' camera nodes, find this node by that key.
-                        frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes.Add(New TreeNodeHardware(drResult("RedBr").ToString, 24, 0, drResult("RedBr"), drResult("Name").ToString))
+                        frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes.Add(New TreeNodeHardware(drResult("RedBr").ToString, TreeHardware.VideoSystemNode, 0, drResult("RedBr"), drResult("Name").ToString))
                         subAddEventToTable(Now, drResult("Name").ToString, My.Resources.ServerMessage_57001, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                     End If
 
@@ -375,7 +375,7 @@ Partial Public Class frmKomunikacija
                         gdtCameras.Rows.Add(drResult)
                         ' The camera node goes under the node keyed by its VideoSystem id, so that
                         ' video system's node must already be in the tree.
-                        frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes(drResult("VideoSystem").ToString).Nodes.Add(New TreeNodeHardware(drResult("RedBr").ToString, 25, 0, drResult("RedBr"), drResult("Name").ToString))
+                        frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes(drResult("VideoSystem").ToString).Nodes.Add(New TreeNodeHardware(drResult("RedBr").ToString, TreeHardware.NetworkObjectCameraNode, 0, drResult("RedBr"), drResult("Name").ToString))
                         subAddEventToTable(Now, drResult("Name").ToString, My.Resources.ServerMessage_58001, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                     End If
 
