@@ -177,7 +177,7 @@ Partial Public Class frmKomunikacija
                             ' Tree nodes are keyed by the portal number text. A missing key yields
                             ' Nothing, and the resulting exception is caught and logged below.
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes(stPortalX.strRedBr).Text = stPortalX.Name
-                            subEditToolstripButtonText(1, stPortalX.RedBr, stPortalX.Name)
+                            subEditToolstripButtonText(TreeHardware.PortalNode, stPortalX.RedBr, stPortalX.Name)
 
                             subAddEventToTable(Now, My.Resources.Portal & ": " & stPortalX.Name, My.Resources.Portal_Changed, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         End If
@@ -212,7 +212,7 @@ Partial Public Class frmKomunikacija
 
                         If Not glistHidePortals.Contains(gintPortal) Then
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes.Item(gintPortal.ToString).Remove()
-                            subDeleteToolstripButton(1, gintPortal)
+                            subDeleteToolstripButton(TreeHardware.PortalNode, gintPortal)
                             subAddEventToTable(Now, My.Resources.Portal & ": " & glistPortals(intIndex).Name, My.Resources.Portal_Deleted, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         End If
 
@@ -234,7 +234,7 @@ Partial Public Class frmKomunikacija
                         frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).ImageKey = "Network"
                         frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).SelectedImageKey = "Network"
                         subAddEventToTable(Now, My.Resources.Portal & ": " & glistPortals(intIndex).Name, My.Resources.PortalOnline, 0, "", "", -32, -16777216, "", 0, Nothing, 0)
-                        subSetToolstripButtonImage(1, gintPortal, "Network")
+                        subSetToolstripButtonImage(TreeHardware.PortalNode, gintPortal, "Network")
                     End If
 
                 Case 33
@@ -246,7 +246,7 @@ Partial Public Class frmKomunikacija
                         frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).ImageKey = "NetworkX"
                         frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).SelectedImageKey = "NetworkX"
                         subAddEventToTable(Now, My.Resources.Portal & ": " & glistPortals(intIndex).Name, My.Resources.PortalOffline, 0, "", "", -1015680, -16777216, "", 0, Nothing, 0)
-                        subSetToolstripButtonImage(1, gintPortal, "NetworkX")
+                        subSetToolstripButtonImage(TreeHardware.PortalNode, gintPortal, "NetworkX")
 
                         ' Going offline also marks every controller of the portal offline, using
                         ' the "X" image suffix, in both the tree and the toolbar. Their children
@@ -255,7 +255,7 @@ Partial Public Class frmKomunikacija
                             If Not glistHideControllers.Contains(CInt(drKontroler.Item("RedBr"))) Then
                                 frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).ImageKey = drKontroler.Item("Image").ToString & "X"
                                 frmMain.tvSystem.Nodes.Item("Portals").Nodes(glistPortals(intIndex).strRedBr).Nodes(drKontroler.Item("RedBr").ToString).SelectedImageKey = drKontroler.Item("Image").ToString & "X"
-                                subSetToolstripButtonImage(2, drKontroler.Item("RedBr"), drKontroler.Item("Image").ToString & "X")
+                                subSetToolstripButtonImage(TreeHardware.ControllerNode, drKontroler.Item("RedBr"), drKontroler.Item("Image").ToString & "X")
 
                                 subSetControllerChildsOffline(gintPortal, drKontroler.Item("RedBr"))
                             End If
@@ -371,7 +371,7 @@ Partial Public Class frmKomunikacija
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes(dr.Item("Portal").ToString).Nodes(dr.Item("RedBr").ToString).ImageKey = dr.Item("Image").ToString
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes(dr.Item("Portal").ToString).Nodes(dr.Item("RedBr").ToString).SelectedImageKey = dr.Item("Image").ToString
                             subAddEventToTable(Now, My.Resources.Controller & ": " & dr.Item("Name").ToString, My.Resources.ControlerOnline, 0, "", "", -7278960, -16777216, My.Resources.Portal & ": " & dr.Item("PortalName").ToString, 0, Nothing, 0)
-                            subSetToolstripButtonImage(2, intEWS, dr.Item("Image").ToString)
+                            subSetToolstripButtonImage(TreeHardware.ControllerNode, intEWS, dr.Item("Image").ToString)
                         End If
                     End If
 
@@ -384,7 +384,7 @@ Partial Public Class frmKomunikacija
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes(dr.Item("Portal").ToString).Nodes(dr.Item("RedBr").ToString).ImageKey = dr.Item("Image").ToString & "X"
                             frmMain.tvSystem.Nodes.Item("Portals").Nodes(dr.Item("Portal").ToString).Nodes(dr.Item("RedBr").ToString).SelectedImageKey = dr.Item("Image").ToString & "X"
                             subAddEventToTable(Now, My.Resources.Controller & ": " & dr.Item("Name").ToString, My.Resources.ControlerOffline, 0, "", "", -3730043, -1, My.Resources.Portal & ": " & dr.Item("PortalName").ToString, 0, Nothing, 0)
-                            subSetToolstripButtonImage(2, intEWS, dr.Item("Image").ToString & "X")
+                            subSetToolstripButtonImage(TreeHardware.ControllerNode, intEWS, dr.Item("Image").ToString & "X")
 
                             ' The children of this controller are set offline along with it.
                             subSetControllerChildsOffline(dr.Item("Portal"), intEWS)
@@ -478,7 +478,7 @@ Partial Public Class frmKomunikacija
             Dim strFilter As String
 
             ' The toolbar button is removed even when the controller row is no longer found.
-            subDeleteToolstripButton(2, intControllerX)
+            subDeleteToolstripButton(TreeHardware.ControllerNode, intControllerX)
 
             strFilter = "Controller = " & intControllerX.ToString
             'Delete Readers

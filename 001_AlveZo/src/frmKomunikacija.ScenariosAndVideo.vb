@@ -97,9 +97,9 @@ Partial Public Class frmKomunikacija
                                 If tsmiRunScenarios.DropDownItems.ContainsKey(strIndex) = True Then
                                     tsmiRunScenarios.DropDownItems.Item(strIndex).Text = drSelected("Name").ToString
                                 End If
-                                ' Uses the same kind 21 as the delete branch, so both act on the
+                                ' Uses the same kind, ScenarioNode, as the delete branch, so both act on the
                                 ' same toolbar buttons.
-                                subEditToolstripButtonText(21, intRedBr, drSelected("Name").ToString)
+                                subEditToolstripButtonText(TreeHardware.ScenarioNode, intRedBr, drSelected("Name").ToString)
                             End If
 
                         End If
@@ -137,7 +137,7 @@ Partial Public Class frmKomunikacija
                     ' Commits the Delete, so the row is actually removed from gdtScenarios rather
                     ' than left marked Deleted.
                     gdtScenarios.AcceptChanges()
-                    subDeleteToolstripButton(21, intRedBr)
+                    subDeleteToolstripButton(TreeHardware.ScenarioNode, intRedBr)
 
                 Case 130
                     ' Layout of event 130, all little-endian Int32: bytes 2-5 scenario, 6-9
@@ -320,7 +320,7 @@ Partial Public Class frmKomunikacija
                                     frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes(drEditedClient("RedBr").ToString).Text = drEditedClient("Name").ToString
 
                                     subAddEventToTable(Now, drEditedClient("Name").ToString, My.Resources.ServerMessage_57002, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
-                                    subEditToolstripButtonText(24, drEditedClient("RedBr"), drEditedClient("Name").ToString)
+                                    subEditToolstripButtonText(TreeHardware.VideoSystemNode, drEditedClient("RedBr"), drEditedClient("Name").ToString)
                                 End If
                             End If
 
@@ -343,7 +343,7 @@ Partial Public Class frmKomunikacija
                         frmMain.tvSystem.Nodes.Item("VideoSystems").Nodes.Item(intRedBr.ToString).Remove()
                         subAddEventToTable(Now, drSelected("Name").ToString, My.Resources.ServerMessage_57003, 0, gstrClientWhoSentCommandToServer_Operator, "", -32, -16777216, "", 0, Nothing, 0)
                         drSelected.Delete()
-                        subDeleteToolstripButton(24, intRedBr)
+                        subDeleteToolstripButton(TreeHardware.VideoSystemNode, intRedBr)
                     End If
 
                 Case Else

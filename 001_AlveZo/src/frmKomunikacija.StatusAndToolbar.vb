@@ -102,7 +102,7 @@ Partial Public Class frmKomunikacija
 
             'postavljanje statusa alarm i statusa za dugme
             'dugme vrata
-            subSetToolstripButtonImage(3, CInt(rowDoor.Item("RedBr")), strImageKey)
+            subSetToolstripButtonImage(TreeHardware.DoorNode, CInt(rowDoor.Item("RedBr")), strImageKey)
 
             fnSetDoorStatus = strImageKey
 
@@ -135,7 +135,7 @@ Partial Public Class frmKomunikacija
 
             ' Toolbar button types are 3 for doors, 6 for inputs and 8 for outputs. The map uses
             ' other numbers for the same items.
-            subSetToolstripButtonImage(6, CInt(rowFI.Item("RedBr")), strImageKey)
+            subSetToolstripButtonImage(TreeHardware.RelayNode, CInt(rowFI.Item("RedBr")), strImageKey)
 
             fnSetFIStatus = strImageKey
 
@@ -157,7 +157,7 @@ Partial Public Class frmKomunikacija
                 nodeFO.SelectedImageKey = strImageKey
             End If
 
-            subSetToolstripButtonImage(8, CInt(rowFO.Item("RedBr")), strImageKey)
+            subSetToolstripButtonImage(TreeHardware.OutputNode, CInt(rowFO.Item("RedBr")), strImageKey)
 
             Return strImageKey
 
