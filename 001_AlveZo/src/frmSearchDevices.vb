@@ -25,12 +25,12 @@ Public Class frmSearchDevices
         dgvDevices.Rows.Clear()
         glistMessageForServer.Clear()
         If rbControllers.Checked = True Then
-            glistMessageForServer.Add(CByte(2))
+            glistMessageForServer.Add(2)
         Else
-            glistMessageForServer.Add(CByte(4))
+            glistMessageForServer.Add(4)
             Call glistBimertyIDScanned.Clear()
         End If
-        glistMessageForServer.Add(CByte(48))
+        glistMessageForServer.Add(48)
         ' Message layout: a device-kind byte (2 for controllers, 4 for readers), then 48, then the
         ' four bytes of the selected node's name read as an integer.
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(frmMain.tvSystem.SelectedNode.Name)))

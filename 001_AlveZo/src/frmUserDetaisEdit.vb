@@ -40,8 +40,8 @@ Public Class frmUserDetaisEdit
 
             If (blnChange = True) Then
                 glistMessageForServer.Clear()
-                glistMessageForServer.Add(CByte(221))
-                glistMessageForServer.Add(CByte(93))
+                glistMessageForServer.Add(221)
+                glistMessageForServer.Add(93)
                 glistMessageForServer.Add(CByte(gstrLanguageNumber))
                 Dim dialog As String = dgvDescription.Item(1, 0).Value.ToString
                 Dim byMessage() As Byte

@@ -264,8 +264,8 @@ Partial Public Class frmUsers
             If frmQuestion.ShowDialog(Me) <> DialogResult.Yes Then Return
 
             glistMessageForServer.Clear()
-            glistMessageForServer.Add(CByte(115))
-            glistMessageForServer.Add(CByte(3))
+            glistMessageForServer.Add(115)
+            glistMessageForServer.Add(3)
             glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowUserSelected("RedBr"))))
             If frmKomunikacija.fnSendCommandToServer() Then
                 subButtonsVisibility(stButtonPressed.DeleteUser)
@@ -312,7 +312,7 @@ Partial Public Class frmUsers
         Dim arrRow() As Byte = fnSerializeAndCompressDATAROW(row)
         If arrRow Is Nothing Then Return False
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(CByte(115))
+        glistMessageForServer.Add(115)
         glistMessageForServer.Add(bytAction)
         glistMessageForServer.Add(CByte(arrRow.Length And &HFF))
         glistMessageForServer.Add(CByte((arrRow.Length >> 8) And &HFF))
@@ -507,8 +507,8 @@ Partial Public Class frmUsers
         Dim frmQuestion As New frmNotification(NotificationType.question, My.Resources.ResetRollinCodeQuestion, NotificationDialogType.Yes_No, False, Nothing)
         If frmQuestion.ShowDialog(Me) <> DialogResult.Yes Then Return
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(CByte(115))
-        glistMessageForServer.Add(CByte(&H83))
+        glistMessageForServer.Add(115)
+        glistMessageForServer.Add(&H83)
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowUserSelected("RedBr"))))
         If frmKomunikacija.fnSendCommandToServer() Then
             Dim frmNotif As New frmNotification(NotificationType.information, My.Resources.RequestSent, NotificationDialogType.None, True, Nothing)
@@ -555,8 +555,8 @@ Partial Public Class frmUsers
     Private Sub btnLoadTextLog_Click(sender As Object, e As EventArgs) Handles btnLoadTextLog.Click
         If rowUserSelected Is Nothing Then Return
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(CByte(115))
-        glistMessageForServer.Add(CByte(&H57))
+        glistMessageForServer.Add(115)
+        glistMessageForServer.Add(&H57)
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowUserSelected("RedBr"))))
         If frmKomunikacija.fnSendCommandToServer() Then
             pbLoading.Image = ilIkoni.Images("WaitTime")
@@ -574,8 +574,8 @@ Partial Public Class frmUsers
         If rowUserSelected Is Nothing OrElse txtAddToLog.Text.Trim = "" OrElse txtAddToLog.Text = My.Resources.frmUsers_btnAddToTextLog_Text Then Return
         Dim arrText() As Byte = System.Text.Encoding.UTF8.GetBytes(txtAddToLog.Text)
         glistMessageForServer.Clear()
-        glistMessageForServer.Add(CByte(115))
-        glistMessageForServer.Add(CByte(&H58))
+        glistMessageForServer.Add(115)
+        glistMessageForServer.Add(&H58)
         glistMessageForServer.AddRange(BitConverter.GetBytes(CInt(rowUserSelected("RedBr"))))
         glistMessageForServer.AddRange(BitConverter.GetBytes(arrText.Length))
         glistMessageForServer.AddRange(arrText)

@@ -359,8 +359,8 @@ Partial Public Class frmUsers
         glistMessageForServer.Clear()
         ' Message layout is 115, 2, payload length as low byte then high byte, then the compressed
         ' row.
-        glistMessageForServer.Add(CByte(115))
-        glistMessageForServer.Add(CByte(2))
+        glistMessageForServer.Add(115)
+        glistMessageForServer.Add(2)
 
         ' rowShadow is replaced by a fresh row that carries only RedBr and AccessLevel, with every
         ' other column DBNull. The next CellEnter copies the selected row into it again.
