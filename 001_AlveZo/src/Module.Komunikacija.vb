@@ -439,12 +439,12 @@ Partial Public Class frmKomunikacija
                 Case ServerMessageType.TACalculationStatus
                     ' Byte 2 is the progress percentage. A value of 0 logs the start message, and
                     ' any other value logs the title plus, for example, " = 45%".
-                    Select Case CType(arrEventFromServer(2), Byte)
+                    Select Case arrEventFromServer(2)
                         Case 0
                             subAddEventToTable(Now, My.Resources.Server, My.Resources.TACalculationStarted, 0, "", "", -32, -16777216, My.Resources.frmTACalculate_this_Text, 0, Nothing, 0)
 
                         Case Else
-                            subAddEventToTable(Now, My.Resources.Server, My.Resources.frmTACalculate_this_Text & " = " & CType(arrEventFromServer(2), Byte).ToString & "%", 0, "", "", -32, -16777216, My.Resources.frmTACalculate_this_Text, 0, Nothing, 0)
+                            subAddEventToTable(Now, My.Resources.Server, My.Resources.frmTACalculate_this_Text & " = " & arrEventFromServer(2).ToString & "%", 0, "", "", -32, -16777216, My.Resources.frmTACalculate_this_Text, 0, Nothing, 0)
                     End Select
 
                 Case ServerMessageType.TACalculationScreenWriter
