@@ -153,7 +153,7 @@ Partial Public Class frmMain
 		Dim fbDialog As New FolderBrowserDialog
 		fbDialog.Description = My.Resources.frmMain_tsmiExport_Text & ":" & vbCrLf & My.Resources.export_poraka1
 		If fbDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-			Dim PathDestination As String = fbDialog.SelectedPath.ToString & "\Export_" & CInt(Now.Day).ToString & "_" & CInt(Now.Month).ToString & "_" & CInt(Now.Year).ToString & " - " & CInt(Now.Hour).ToString & "h" & CInt(Now.Minute).ToString & "m" & CInt(Now.Second).ToString & "s.xls"
+			Dim PathDestination As String = fbDialog.SelectedPath & "\Export_" & Now.Day.ToString & "_" & Now.Month.ToString & "_" & Now.Year.ToString & " - " & Now.Hour.ToString & "h" & Now.Minute.ToString & "m" & Now.Second.ToString & "s.xls"
 			Try
 				System.IO.File.Copy(PathSource, PathDestination)
 			Catch ex As Exception

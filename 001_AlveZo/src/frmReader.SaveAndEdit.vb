@@ -619,7 +619,7 @@ Partial Public Class frmReader
         ' Input shorter than two bytes returns 16 zero bytes.
         If arrIn.Length > 1 Then
 
-            For i As Integer = 0 To CInt(arrIn.Length) - 1 Step 2
+            For i As Integer = 0 To arrIn.Length - 1 Step 2
 
                 ' The division is floating-point, but i is always even, so the index is exact.
                 arrReturn(i / 2) = arrIn(i)

@@ -79,7 +79,7 @@ Partial Module modFunkcii
             Using msDecrypt As New MemoryStream(data)
                 Using csDecrypt As New CryptoStream(msDecrypt, aesAlg.CreateDecryptor(key, AES_IV), CryptoStreamMode.Read)
                     Using br As New BinaryReader(csDecrypt)
-                        data = br.ReadBytes(CType(data.Length, Integer))
+                        data = br.ReadBytes(data.Length)
                     End Using
                 End Using
             End Using

@@ -296,8 +296,8 @@ Partial Public Class frmMain
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
-                            dataGavaAutomaticTACalc.Add(CInt(rowAutomaticTACalc.Count) And &HFF)
-                            dataGavaAutomaticTACalc.Add((CInt(rowAutomaticTACalc.Count) >> 8) And &HFF)
+                            dataGavaAutomaticTACalc.Add(rowAutomaticTACalc.Count And &HFF)
+                            dataGavaAutomaticTACalc.Add((rowAutomaticTACalc.Count >> 8) And &HFF)
                             dataGavaAutomaticTACalc.AddRange(rowAutomaticTACalc)
                             glistThreadMessages.Add(dataGavaAutomaticTACalc)
                         End If
@@ -392,8 +392,8 @@ Partial Public Class frmMain
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
-                            dataGavaAutomaticTACalc.Add(CInt(rowAutomaticTACalc.Count) And &HFF)
-                            dataGavaAutomaticTACalc.Add((CInt(rowAutomaticTACalc.Count) >> 8) And &HFF)
+                            dataGavaAutomaticTACalc.Add(rowAutomaticTACalc.Count And &HFF)
+                            dataGavaAutomaticTACalc.Add((rowAutomaticTACalc.Count >> 8) And &HFF)
                             dataGavaAutomaticTACalc.AddRange(rowAutomaticTACalc)
                             glistThreadMessages.Add(dataGavaAutomaticTACalc)
                         End If
@@ -441,8 +441,8 @@ Partial Public Class frmMain
                                 dataGavaAutomaticTACalc.Add(&HDF)
                                 dataGavaAutomaticTACalc.Add(2)
                                 dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
-                                dataGavaAutomaticTACalc.Add(CInt(rowAutomaticTACalc.Count) And &HFF)
-                                dataGavaAutomaticTACalc.Add((CInt(rowAutomaticTACalc.Count) >> 8) And &HFF)
+                                dataGavaAutomaticTACalc.Add(rowAutomaticTACalc.Count And &HFF)
+                                dataGavaAutomaticTACalc.Add((rowAutomaticTACalc.Count >> 8) And &HFF)
                                 dataGavaAutomaticTACalc.AddRange(rowAutomaticTACalc)
                                 glistThreadMessages.Add(dataGavaAutomaticTACalc)
                             End If
@@ -595,8 +595,8 @@ Partial Public Class frmMain
                             dataGavaAutomaticTACalc.Add(&HDF)
                             dataGavaAutomaticTACalc.Add(2)
                             dataGavaAutomaticTACalc.AddRange(New Byte(3) {})
-                            dataGavaAutomaticTACalc.Add(CInt(rowAutomaticTACalc.Count) And &HFF)
-                            dataGavaAutomaticTACalc.Add((CInt(rowAutomaticTACalc.Count) >> 8) And &HFF)
+                            dataGavaAutomaticTACalc.Add(rowAutomaticTACalc.Count And &HFF)
+                            dataGavaAutomaticTACalc.Add((rowAutomaticTACalc.Count >> 8) And &HFF)
                             dataGavaAutomaticTACalc.AddRange(rowAutomaticTACalc)
                             glistThreadMessages.Add(dataGavaAutomaticTACalc)
                         End If

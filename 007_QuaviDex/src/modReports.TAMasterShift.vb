@@ -246,7 +246,7 @@ Partial Module modReports
                     gsqldaNastani.Fill(dtRab)
                     For Each drSelected As DataRow In gdsReport.Tables("MasterDetails").Rows
                         Dim currentDate As Date = CDate(drSelected("Datum"))
-                        drNastani = dtRab.Select("(Korisnik = " & CInt(drSelected("Korisnik")).ToString & ") AND (Godina = " & CInt(currentDate.Year).ToString & ") AND (Mesec = " & CInt(currentDate.Month).ToString & ")").FirstOrDefault
+                        drNastani = dtRab.Select("(Korisnik = " & CInt(drSelected("Korisnik")).ToString & ") AND (Godina = " & currentDate.Year.ToString & ") AND (Mesec = " & currentDate.Month.ToString & ")").FirstOrDefault
                         If IsNothing(drNastani) Then
                             drSelected("RealWork") = 0
                         Else
