@@ -29,7 +29,7 @@ Partial Public Class frmKomunikacija
             Dim arrDE(inIndexIN - 1) As Byte
             Array.ConstrainedCopy(arrData, 40, arrDE, 0, inIndexIN)
             Dim inPortalIndex As Integer
-            Dim strPoraka As String = ""
+            Dim strReaderRedBr As String = ""
             Dim drNew As DataRow
             drNew = fnDeSerializeAndDeCompressDATAROW(arrDE, gdtControlers)
             If (Not IsNothing(drNew)) Then
@@ -228,9 +228,9 @@ Partial Public Class frmKomunikacija
                     Dim drReaders() As DataRow = gdtReaders.Select("Controller = " & drNew("RedBr").ToString)
                     For Each drReader In drReaders
                         inIndexIN = CInt(drReader("Door")) - 1
-                        strPoraka = drReader("RedBr").ToString
-                        tnPortal.Nodes(inIndexIN).Nodes.Add(New TreeNodeHardware(strPoraka, TreeHardware.ReaderNode, CInt(drReader("Type")), CInt(drReader("RedBr")), drReader("Name").ToString))
-                        tnPortal.Nodes(inIndexIN).Nodes(strPoraka).Tag = drReader("Type").ToString
+                        strReaderRedBr = drReader("RedBr").ToString
+                        tnPortal.Nodes(inIndexIN).Nodes.Add(New TreeNodeHardware(strReaderRedBr, TreeHardware.ReaderNode, CInt(drReader("Type")), CInt(drReader("RedBr")), drReader("Name").ToString))
+                        tnPortal.Nodes(inIndexIN).Nodes(strReaderRedBr).Tag = drReader("Type").ToString
                     Next
 
                     If (x.FI > 0) Then

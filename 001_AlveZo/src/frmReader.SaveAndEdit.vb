@@ -164,13 +164,13 @@ Partial Public Class frmReader
 
         End Select
 
-        Dim lngBackLight As Byte = 0
-        If cbBacklight.Checked Then lngBackLight = 1
+        Dim byteBackLight As Byte = 0
+        If cbBacklight.Checked Then byteBackLight = 1
         ' Bit 0 is the display backlight and bit 1 is the keypad backlight, so both checked gives
         ' 3.
-        If cbBacklightKeypad.Checked Then lngBackLight = lngBackLight Or 2
+        If cbBacklightKeypad.Checked Then byteBackLight = byteBackLight Or 2
 
-        rowNewReader.Item("Backlight") = lngBackLight
+        rowNewReader.Item("Backlight") = byteBackLight
         rowNewReader.Item("UsersRequired") = CInt(cboxUsersRequired.Text)
 
         ' Areas are matched by display name, and a later duplicate name overwrites an earlier one.

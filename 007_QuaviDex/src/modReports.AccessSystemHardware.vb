@@ -8,14 +8,14 @@ Partial Module modReports
     Friend Function fnAccessReportForClient(ByVal strReport As String) As DataTable
         'vo ovaa funkcija se prakjaat podatocite za access izvestai sto se printaat od server i istite go vrakjaat datatable-ot
         Try
-            'intReportTypeGrupa se koristi za na koja strana ke bide napraven izvestajot Users, Readers, Doors, Areas, Sites
-            'intReportTypeEvents se koristi za grupiranje na drugo nivo EventGroups ili detalni nastani
+            'strReportTypeGrupa se koristi za na koja strana ke bide napraven izvestajot Users, Readers, Doors, Areas, Sites
+            'strReportTypeEvents se koristi za grupiranje na drugo nivo EventGroups ili detalni nastani
 
             Dim myarrParameters() As String = Split(strReport, "|")
             ' Grouping and event-level choices are matched as exact, case-sensitive strings in the
             ' Select Case blocks below. An unmatched value falls to Case Else or adds no filter.
-            Dim intReportTypeGrupa As String = myarrParameters(0)
-            Dim intReportTypeEvents As String = myarrParameters(1)
+            Dim strReportTypeGrupa As String = myarrParameters(0)
+            Dim strReportTypeEvents As String = myarrParameters(1)
 
             ' The string is converted to Boolean implicitly. Only "True"/"False" in any case, or
             ' numeric text, convert. Anything else throws and the function returns Nothing.
@@ -54,7 +54,7 @@ Partial Module modReports
 
             ' Only the fragment matching the event level gets filled. The others stay empty, so
             ' concatenating the chosen one later adds nothing for "None".
-            Select Case intReportTypeEvents
+            Select Case strReportTypeEvents
                 Case "Readers"
                     strAllReaders = myarrParameters(6)
                     If strAllReaders.Length > 0 Then
@@ -183,10 +183,10 @@ Partial Module modReports
 
             ' Only "Users" grouping looks at the users list and the unknown-access flag. Every
             ' other grouping takes the Case Else queries.
-            Select Case intReportTypeGrupa
+            Select Case strReportTypeGrupa
                 Case "Users"
                     Dim strEvents_Readers_Doors_Areas_Sites As String = ""  'citacot/vrata/areata/region vo koi se nastanzi vo bazata na site istorija
-                    Select Case intReportTypeEvents
+                    Select Case strReportTypeEvents
                         Case "None"
                             'ne se printaat nastani
                         Case "Readers"
@@ -327,7 +327,7 @@ Partial Module modReports
 
                 Case Else
                     Dim strNoEvents As String = ""  'citacot/vrata/areata/region vo koi se nastanzi vo bazata na site istorija
-                    Select Case intReportTypeEvents
+                    Select Case strReportTypeEvents
                         Case "None"
                             'ne se printaat nastani
                         Case "Readers"
@@ -443,7 +443,7 @@ Partial Module modReports
         dtNastani.TableName = "SystemEvents"
 
         Dim myarrParameters() As String = Split(strReport, "|")
-        Dim intReportTypeGrupa As String = myarrParameters(0)
+        Dim strReportTypeGrupa As String = myarrParameters(0)
         Dim boolFilterAllAccess As Boolean = myarrParameters(2)
         ' Here elements 3 and 4 are read as "HH:mm" times. They only feed the title text.
         Dim dateTimeTimeFrom As Date = Date.ParseExact(myarrParameters(3), "HH:mm", System.Globalization.CultureInfo.InvariantCulture)
@@ -464,12 +464,12 @@ Partial Module modReports
         ' yields Nothing, and the title then starts with the time range.
         gstrReportTitle = My.Resources.ResourceManager.GetString("SystemEvents" & Jazik) & vbNewLine & fnAddTimeTitle(dateFrom, dateTo, dateTimeTimeFrom, dateTimeTimeTo, boolFilterAllAccess, Jazik)
 
-        If intReportTypeGrupa = "0" Then
+        If strReportTypeGrupa = "0" Then
             'nema filter po EventGroups
         Else
             ' Event group ids must be separated by ", " with a space. "3,5" would stay one item,
             ' and CInt would fail on it.
-            Dim arrEventsGroups() As String = Split(intReportTypeGrupa, ", ")
+            Dim arrEventsGroups() As String = Split(strReportTypeGrupa, ", ")
             For Each eventGroupid In arrEventsGroups
                 ' Rows.Find needs Events1 to have a primary key; without one it throws. Ids not
                 ' found are skipped, so gstrRepFilter lists only the known descriptions, for
