@@ -334,7 +334,7 @@ Partial Public Class frmUserEvents
                                 For Each strValue In lstMonths
                                     'Konekcija so bazata
                                     accConnectionNastani.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + strValue + ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
-                                    subSetdaNastani("SELECT Nastani.Vreme, Nastani.Korisnik, Nastani.Citac, Nastani.Nastan FROM Nastani WHERE Nastani.Korisnik = " + CInt(listUsers.SelectedValue).ToString + " AND " + fnAddTimeFilter() + " AND Nastani.Citac = " + CInt(ddlReaders.SelectedValue).ToString + " ORDER BY Nastani.Vreme")
+                                    subSetdaNastani("SELECT Nastani.Vreme, Nastani.Korisnik, Nastani.Citac, Nastani.Nastan FROM Nastani WHERE Nastani.Korisnik = " + CInt(listUsers.SelectedValue).ToString + " AND (Nastani.Nastan BETWEEN 30 AND 71) AND " + fnAddTimeFilter() + " AND Nastani.Citac = " + CInt(ddlReaders.SelectedValue).ToString + " ORDER BY Nastani.Vreme")
                                     accdaNastani.Fill(gdsReport, "Nastani")
                                 Next
                             Case Else

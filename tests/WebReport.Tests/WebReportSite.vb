@@ -47,6 +47,7 @@ Public Class WebReportSite
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/3/2026 16:05:00#, 30, 1, 4, 1002, 1234, 1)",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/4/2026 22:30:00#, 30, 2, 3, 1001, 5678, 1)",
             "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/5/2026 03:10:00#, 31, 0, 3, 0, 999, 1)",
+            "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac, TAEvent, ID, Vrata) VALUES (#12/10/2026 12:40:00#, 5, 1, 3, 0, 1234, 1)",
             "INSERT INTO MasterDetails (Korisnik, Datum, InTime, OutTime, TotalWork) VALUES (1, #12/3/2026#, #12/3/2026 07:55:00#, #12/3/2026 16:05:00#, 490)",
             "INSERT INTO Raboteno (Korisnik, Den, Kod, D3) VALUES (1, 32, 1, 490)")
         subExecute("2027 01.accdb",

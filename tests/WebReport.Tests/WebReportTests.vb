@@ -93,6 +93,8 @@ Public Class WebReportTests
         Next
         ' The access reports list the events found: Ana's two at the chosen reader and door.
         Assert.Contains("07:55", fnReport(browser, "lbAccessBasicFilter", "chkUseAccFilter=on", "TabContainer1=1"))
+        ' Only access events (30 to 71) are listed: Ana's controller event at the reader is not.
+        Assert.DoesNotContain("12:40", fnReport(browser, "lbAccessBasicFilter", "chkUseAccFilter=on"))
     End Sub
 
     <Fact>
