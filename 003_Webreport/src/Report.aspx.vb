@@ -75,6 +75,8 @@ Public Class Report
                 If IsNothing(strRepFilter) Then strRepFilter = ""
                 crSource.Report.FileName = strSource
                 crSource.ReportDocument.Load(strSource, CrystalDecisions.Shared.OpenReportMethod.OpenReportByDefault)
+                ' A report that fails to load says why; with no report type (no login) the page stays empty.
+                If Err.Number <> 0 And strReport <> "" Then lblNoData.Text = Err.Description
 
                 Dim ArrDays(31) As String
                 Select Case strReport

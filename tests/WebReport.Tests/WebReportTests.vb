@@ -95,6 +95,13 @@ Public Class WebReportTests
         Assert.Contains("07:55", fnReport(browser, "lbAccessBasicFilter", "chkUseAccFilter=on", "TabContainer1=1"))
         ' Only access events (30 to 71) are listed: Ana's controller event at the reader is not.
         Assert.DoesNotContain("12:40", fnReport(browser, "lbAccessBasicFilter", "chkUseAccFilter=on"))
+        ' A report whose file is missing says so instead of showing an empty page.
+        Directory.Move(Path.Combine(site.strRoot, "Reports"), Path.Combine(site.strRoot, "Reports.away"))
+        Try
+            Assert.Contains("crSingleUserEvents.rpt", fnReport(browser, "lbAccessBasicFilter"))
+        Finally
+            Directory.Move(Path.Combine(site.strRoot, "Reports.away"), Path.Combine(site.strRoot, "Reports"))
+        End Try
     End Sub
 
     <Fact>
