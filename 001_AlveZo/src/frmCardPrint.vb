@@ -431,7 +431,7 @@ Public Class frmCardPrint
             dtDesign = Nothing
 
             Using fStream As New IO.FileStream(My.Application.Info.DirectoryPath & "\Card designs\" & tscomboDesign.Text & ".idcard", IO.FileMode.Open, IO.FileAccess.Read)
-                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New DataTableBinder}
                 dtDesign = CType(bf.Deserialize(fStream), DataTable)
                 bf = Nothing
             End Using

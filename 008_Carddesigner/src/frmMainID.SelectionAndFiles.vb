@@ -445,7 +445,7 @@ Partial Public Class frmMainID
             Dim tblX As DataTable
 
             Using fs As FileStream = New FileStream(strFullPathFileName, FileMode.Open, FileAccess.Read)
-                Dim bf As New BinaryFormatter
+                Dim bf As New BinaryFormatter With {.Binder = New DataTableBinder}
                 tblX = DirectCast(bf.Deserialize(fs), DataTable)
             End Using
 

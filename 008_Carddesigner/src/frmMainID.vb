@@ -74,7 +74,7 @@ Partial Public Class frmMainID
 
             Dim dt As DataTable
             Using stream As FileStream = New FileStream(My.Application.Info.DirectoryPath & "\CardDesign.ini", FileMode.Open, FileAccess.Read)
-                Dim formatter As BinaryFormatter = New BinaryFormatter()
+                Dim formatter As BinaryFormatter = New BinaryFormatter() With {.Binder = New DataTableBinder}
                 dt = formatter.Deserialize(stream)
             End Using
 

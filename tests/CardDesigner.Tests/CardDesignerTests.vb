@@ -173,6 +173,28 @@ Public Class CardDesignerTests
             End Sub)
     End Sub
 
+    ' a type of the tests' own, noting when a file gives it back
+    <Serializable> Public Class NotADesign
+        Public Shared blnRead As Boolean
+        <Runtime.Serialization.OnDeserialized> Private Sub subRead(ByVal ctx As Runtime.Serialization.StreamingContext)
+            blnRead = True
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub OpenProject_FileOfAnotherType_IsNotRead()
+        subWithCardFile(
+            Sub(strFile)
+            Using fs As New FileStream(strFile, FileMode.Create)
+                Call New BinaryFormatter().Serialize(fs, New NotADesign)
+            End Using
+            Using frm As frmMainID = fnNewDesigner()
+                Assert.False(CBool(fnCall(frm, "fnOpenProject", strFile)))
+            End Using
+            Assert.False(NotADesign.blnRead)
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub Sides_AndLandscape_SwapThePanelsAndTheBackTab()
         Using frm As frmMainID = fnNewDesigner()
