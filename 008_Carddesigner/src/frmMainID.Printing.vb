@@ -17,6 +17,7 @@ Partial Public Class frmMainID
             If tsButtonBold.Checked Then fs = fs Or FontStyle.Bold
             If tsbuttonItalic.Checked Then fs = fs Or FontStyle.Italic
             If tsButtonUnderline.Checked Then fs = fs Or FontStyle.Underline
+            Dim fntNew As New Font(tscomboboxFontName.Text, CSng(tscomboboxFontSize.Text), fs)
 
             Select Case SelectedControlType
                 Case 2  'DataField FieldType = 2
@@ -24,7 +25,7 @@ Partial Public Class frmMainID
                     ' the new font. The old width is then restored and both sizes are fixed.
                     Dim currWidth As Integer = SelectedDataLabel.Width
                     SelectedDataLabel.AutoSize = True
-                    SelectedDataLabel.Font = New Font(tscomboboxFontName.Text, CSng(tscomboboxFontSize.Text), fs)
+                    SelectedDataLabel.Font = fntNew
                     Dim currHeight As Integer = SelectedDataLabel.Height
                     SelectedDataLabel.AutoSize = False
                     SelectedDataLabel.Width = currWidth
@@ -32,7 +33,7 @@ Partial Public Class frmMainID
                 Case 3  'DateTime FieldType = 3
                     Dim currWidth As Integer = SelectedDateTimeLabel.Width
                     SelectedDateTimeLabel.AutoSize = True
-                    SelectedDateTimeLabel.Font = New Font(tscomboboxFontName.Text, CSng(tscomboboxFontSize.Text), fs)
+                    SelectedDateTimeLabel.Font = fntNew
                     Dim currHeight As Integer = SelectedDateTimeLabel.Height
                     SelectedDateTimeLabel.AutoSize = False
                     SelectedDateTimeLabel.Width = currWidth
@@ -40,7 +41,7 @@ Partial Public Class frmMainID
                 Case 5 'TextLabel FieldType = 5
                     Dim currWidth As Integer = SelectedTextLabel.Width
                     SelectedTextLabel.AutoSize = True
-                    SelectedTextLabel.Font = New Font(tscomboboxFontName.Text, CSng(tscomboboxFontSize.Text), fs)
+                    SelectedTextLabel.Font = fntNew
                     Dim currHeight As Integer = SelectedTextLabel.Height
                     SelectedTextLabel.AutoSize = False
                     SelectedTextLabel.Width = currWidth

@@ -232,6 +232,19 @@ Public Class CardDesignerTests
     End Sub
 
     <Fact>
+    Public Sub FontSize_NotANumber_LeavesTheItemsSize()
+        Using frm As frmMainID = fnNewDesigner()
+            frm.tsbuttonfreetext.PerformClick()
+            Dim lbl As Label = DirectCast(frm.spanelFront.Controls("FreeText_tabFront0"), Label)
+            lbl.Width = 300
+            frm.tscomboboxFontSize.Text = "abc"
+            frm.tsButtonBold.PerformClick()
+            Assert.False(lbl.AutoSize)
+            Assert.Equal(300, lbl.Width)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PrintPages_FrontThenBack_DrawTheDesign()
         Using frm As frmMainID = fnNewDesigner()
             subDesignEveryKind(frm)
