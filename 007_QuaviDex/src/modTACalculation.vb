@@ -487,7 +487,7 @@ Module modTACalculation
             ' Reads this user's events after the start swipe up to OvertimeMax, from every loaded
             ' reader. The one-second offset drops the start swipe and any repeat within that
             ' second: for a start at 08:00:00 the filter is Vreme > 08:00:01.
-            Q = "(Korisnik = " & intUserX.ToString & ") AND (Vreme <= #" & stTodayShift.OvertimeMax.ToString("M/d/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#) AND (Vreme > #" & CDate(rowsNastani(i)("Vreme")).AddSeconds(1).ToString("M/d/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#)"
+            Q = "(Korisnik = " & intUserX.ToString & ") AND (Vreme <= #" & stTodayShift.OvertimeMax.ToString("M/d/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#) AND (Vreme > #" & .InTime(intDayX).AddSeconds(1).ToString("M/d/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#)"
             rowsNastani = dtMNastani.Select(Q)
             intAllRowsForDay = rowsNastani.Count - 1
             ' i starts at -1 because the loop increments before reading. With no rows after the

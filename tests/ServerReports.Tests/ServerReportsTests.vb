@@ -93,6 +93,41 @@ Public Class ServerReportsTests
         End Using
     End Sub
 
+    ''' <summary>Cvete's night workgroup in June 2025 (in reader 8, out 9): a midnight shift accepted from 23:00 the evening
+    ''' before, and an 18:00-02:00 shift with a break from 22:00; the events before and after June are in their own monthly files.</summary>
+    <Fact>
+    Public Sub TACalculation_NightShifts_EventsInTheMonthFilesAround()
+        For Each strMesec In {"2025 05", "2025 06", "2025 07"}
+            File.Copy(srv.Db("Nastani"), srv.Db(strMesec))
+        Next
+        srv.Exec("NSistem", "INSERT INTO Workgroups (RedBr, Name, ReadersIn, ReadersOut, TACodes) VALUES (2, 'Night', '8', '9', 0)",
+                 "INSERT INTO Users (RedBr, Name, Workgroup, Department, Start, Stop) VALUES (3, 'Cvete', 2, 0, '2020-01-01 00:00:00', '2099-01-01 00:00:00')",
+                 "INSERT INTO Shifts (RedBr, Workgroup, Name, WD, AcceptFrom, Start, AllowedLate, RefusedAfter, BreakStart, BreakStop, BreakTime, EarlyLeave, Stop, OvertimeAfter, OvertimeMax, AbsentLimit, HalfDayLimit) VALUES " &
+                 "(2, 2, 'Midnight', 254, '1899-12-30 23:00:00', '1899-12-30 00:00:00', '1899-12-30 00:05:00', '1899-12-30 01:00:00', '1899-12-30 03:00:00', '1899-12-30 03:30:00', '1899-12-30 00:00:00', '1899-12-30 07:45:00', '1899-12-30 08:00:00', '1899-12-30 08:30:00', '1899-12-30 10:00:00', '1899-12-30 02:00:00', '1899-12-30 04:00:00'), " &
+                 "(3, 2, 'Late', 254, '1899-12-30 17:00:00', '1899-12-30 18:00:00', '1899-12-30 18:05:00', '1899-12-30 20:00:00', '1899-12-30 22:00:00', '1899-12-30 22:30:00', '1899-12-30 00:30:00', '1899-12-30 01:45:00', '1899-12-30 02:00:00', '1899-12-30 02:30:00', '1899-12-30 04:00:00', '1899-12-30 02:00:00', '1899-12-30 04:00:00')")
+        Try
+            ' in on 31 May at 23:50 for the midnight shift of 1 June, no out
+            srv.Exec("2025 05", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac) VALUES ('2025-05-31 23:50:00', 32, 3, 8)")
+            ' 10 June: in 18:00, out on private leave (46) at 20:00, out again at 01:50 after the early-leave time
+            ' 30 June: in 18:00, break 22:00-22:20, out at 02:00 on 1 July
+            srv.Exec("2025 06", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac) VALUES ('2025-06-10 18:00:00', 32, 3, 8), ('2025-06-10 20:00:00', 46, 3, 9), ('2025-06-11 01:50:00', 32, 3, 9), " &
+                     "('2025-06-30 18:00:00', 32, 3, 8), ('2025-06-30 22:00:00', 32, 3, 9), ('2025-06-30 22:20:00', 32, 3, 8)")
+            srv.Exec("2025 07", "INSERT INTO Nastani (Vreme, Nastan, Korisnik, Citac) VALUES ('2025-07-01 02:00:00', 32, 3, 9)")
+            Using cl As New ServerClient
+                Assert.Equal(10, cl.Login("Admin", "admin")(1))
+                Dim payload = Framed(11, 0, "6/1/2025|6/30/2025")
+                payload.RemoveAt(1)
+                cl.Send(payload)
+                cl.ReceiveEvent(11, 83)
+            End Using
+            Dim Den = Function(strDen As String) srv.Rows("2025 06", "SELECT Kod, " & strDen & " FROM Raboteno WHERE Korisnik = 3 AND " & strDen & " <> 0 ORDER BY Kod")
+            ' 1 June, started by the 31 May swipe: early 10, no out up to the shift end (missing out 480)
+            Assert.Equal({"2|10", "7|480"}, Den("D1"))
+        Finally
+            srv.Exec("NSistem", "DELETE FROM Users WHERE RedBr = 3", "DELETE FROM Shifts WHERE Workgroup = 2", "DELETE FROM Workgroups WHERE RedBr = 2")
+        End Try
+    End Sub
+
     ''' <summary>An enabled daily automatic T&amp;A task (Tip 1) last done on Wed 5 March. The hourly tick can only be
     ''' waited for, so it is called here as the timer calls it, on the server's tables: that day is calculated into Raboteno
     ''' and LastPerformed moves on a day.</summary>
