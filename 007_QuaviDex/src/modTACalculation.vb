@@ -829,7 +829,7 @@ Module modTACalculation
                         rowsNastani = dtNextMonth.Select("(Korisnik = " & intUserX.ToString & ") AND (Vreme <= #" & stTodayShift.OvertimeMax.ToString("M/d/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#)")
                         blnNextMonth = True
                         intAllRowsForDay = rowsNastani.Count - 1
-                        i = 0
+                        i = -1
                   End Select
                End If
             Loop While i < intAllRowsForDay AndAlso intState <> Sostojba.KRAJ

@@ -123,6 +123,8 @@ Public Class ServerReportsTests
             Dim Den = Function(strDen As String) srv.Rows("2025 06", "SELECT Kod, " & strDen & " FROM Raboteno WHERE Korisnik = 3 AND " & strDen & " <> 0 ORDER BY Kod")
             ' 1 June, started by the 31 May swipe: early 10, no out up to the shift end (missing out 480)
             Assert.Equal({"2|10", "7|480"}, Den("D1"))
+            ' 30 June: worked 18:00-22:00 and 22:20-02:00, break 20
+            Assert.Equal({"1|460", "13|20"}, Den("D30"))
         Finally
             srv.Exec("NSistem", "DELETE FROM Users WHERE RedBr = 3", "DELETE FROM Shifts WHERE Workgroup = 2", "DELETE FROM Workgroups WHERE RedBr = 2")
         End Try
