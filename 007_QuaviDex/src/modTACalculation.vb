@@ -653,7 +653,7 @@ Module modTACalculation
                               .OfficialLeave(intDayX) += CInt(Fix(stTodayShift.Kraj.Subtract(dateNastanPreth).TotalMinutes))
                               rowsNastani(i)("TAEvent") = TAEExitNoEnter
                            Case Sostojba.PRIVATNO_IZLEGOL
-                              .OfficialLeave(intDayX) += CInt(Fix(stTodayShift.Kraj.Subtract(dateNastanPreth).TotalMinutes))
+                              .PrivateLeave(intDayX) += CInt(Fix(stTodayShift.Kraj.Subtract(dateNastanPreth).TotalMinutes))
                               rowsNastani(i)("TAEvent") = TAEExitNoEnter
                            Case Sostojba.NEOPRAVDANO_IZLEGOL
                               .Missing(intDayX) += CInt(Fix(stTodayShift.Kraj.Subtract(dateNastanPreth).TotalMinutes))

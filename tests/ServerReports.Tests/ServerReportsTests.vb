@@ -125,6 +125,8 @@ Public Class ServerReportsTests
             Assert.Equal({"2|10", "7|480"}, Den("D1"))
             ' 30 June: worked 18:00-22:00 and 22:20-02:00, break 20
             Assert.Equal({"1|460", "13|20"}, Den("D30"))
+            ' 10 June: worked 120, then on private leave up to the shift end
+            Assert.Equal({"1|120", "11|360"}, Den("D10"))
         Finally
             srv.Exec("NSistem", "DELETE FROM Users WHERE RedBr = 3", "DELETE FROM Shifts WHERE Workgroup = 2", "DELETE FROM Workgroups WHERE RedBr = 2")
         End Try
