@@ -8,7 +8,7 @@ Partial Module modReports
     ''' department ids and 6 the day codes.
     ''' </summary>
     Friend Sub subTAShort(ByVal intDestination As Integer, ByVal strReport As String, ByVal dateFrom As Date, ByVal dateTo As Date, ByVal strFolder As String, ByVal intFileType As Integer, ByVal Jazik As String)
-        On Error Resume Next
+        On Error GoTo ErrTAShort
         Dim intBrZapisi As Integer
         Dim strReportDetails() As String = Split(strReport, "|")
         Dim strReportType As String = strReportDetails(0)
@@ -210,6 +210,9 @@ Partial Module modReports
         Next
         dtTAShort = Nothing
         Call subShowReport(intDestination, intFileType, strFolder, Jazik, dateFrom, dateTo)
+        Exit Sub
+ErrTAShort:
+        subWriteLog(System.Reflection.MethodInfo.GetCurrentMethod.Name & ", Exception: ," & Err.Description)
     End Sub
 
     ''' <summary>

@@ -50,6 +50,8 @@ Public Class ReportServer
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (5, 'SavedMonthly', 3, 0, 3, 6, '', 1, 10, 1)",
              "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (3, 'UnknownIDs', 'Users|None|False|True|0|0|||||00:00|23:59', 1)",
              "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (6, 'SavedUnknown', 3, 0, 1, 6, '', 3, 10, 1)",
+             "INSERT INTO Reports (RedBr, Name, Podatoci, Tip) VALUES (4, 'NoUser', 'User|False|False||0||||00:00|23:59', 101)",
+             "INSERT INTO Tasks (RedBr, Name, Tip, EnableTask, Repeat, Saat, Informacii, Report, FileType, Jazik) VALUES (7, 'MailedNoUser', 2, 0, 1, 6, 'boss@test.local', 4, 10, 1)",
              "INSERT INTO Sites (RedBr, Name) VALUES (1, 'HQ')",
              "UPDATE Sistem SET Value1 = 'server@test.local' WHERE Parameter = 'mail_Address'",
              "UPDATE Sistem SET Value1 = '127.0.0.1' WHERE Parameter = 'mail_SMTP_Server'")

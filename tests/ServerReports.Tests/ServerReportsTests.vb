@@ -310,6 +310,17 @@ Public Class ServerReportsTests
         End Using
     End Sub
 
+    ''' <summary>A mailed T&amp;A short report whose user list came out empty: the report fails, and the mail says that its
+    ''' file is missing instead of carrying an empty report.</summary>
+    <Fact>
+    Public Sub TaskRunNow_TAShortWithNoUser_MailSaysTheReportIsMissing()
+        Using cl As New ServerClient
+            Assert.Equal(10, cl.Login("Admin", "admin")(1))
+            cl.Send(Framed(223, 58, 7))
+            Assert.Contains("The attachment file was not found.", srv.Mail.WaitForMessage("Subject: NoUser_", 30))
+        End Using
+    End Sub
+
     ''' <summary>A monthly task run now covers the month that ends yesterday, as the hourly run's monthly period does (no extra day).</summary>
     <Fact>
     Public Sub TaskRunNow_Monthly_CoversTheMonthEndingYesterday()
