@@ -413,7 +413,7 @@ Partial Public Class frmKomunikacija
                     End If
             End Select
 
-            gdtAreas.AcceptChanges()
+            gdtCameras.AcceptChanges()
         Catch ex As Exception
             subAddEventToTable(Now, System.Reflection.MethodBase.GetCurrentMethod.Name, ex.Message, 0, "", "", -3730043, -1, Name, 0, fnImageToBytesPNG(ilIkoni.Images.Item("Exception")), 0)
         End Try

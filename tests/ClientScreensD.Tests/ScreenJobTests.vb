@@ -572,4 +572,15 @@ Public Class ScreenJobTests
         Assert.Equal(2, CInt(fn.Invoke(Nothing, {#12/30/2025#, #1/2/2026#})))
     End Sub
 
+    ''' <summary>A camera the server deletes leaves the cached cameras, which the door and reader screens list by name.</summary>
+    <Fact>
+    Public Sub Camera_DeletedFromCache()
+        Dim rowCam As DataRow = gdtCameras.NewRow
+        rowCam("RedBr") = 95 : rowCam("ID") = "cam-5" : rowCam("VideoSystem") = 94 : rowCam("Name") = "Yard"
+        gdtCameras.Rows.Add(rowCam) : gdtCameras.AcceptChanges()
+        Main.tvSystem.Nodes.Add("VideoSystems", "VideoSystems").Nodes.Add("94", "NVR").Nodes.Add("95", "Yard")
+        Answer("subObrabotiCamera", {8, 3, 0, 0, 0, 0, 95, 0, 0, 0})
+        Assert.DoesNotContain("Yard", gdtCameras.Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
+    End Sub
+
 End Class
