@@ -44,7 +44,8 @@ Partial Public Class frmKomunikacija
                     End If
 
                     Dim x As New stControllerType
-                    x = glistControllerTypes(0)
+                    gintCT = CInt(drNew("Type"))
+                    x = glistControllerTypes.Find(AddressOf FindControllerType_By_RedBr)
                     Dim inReaders(0) As Integer
                     If (x.Readers > 0) Then ReDim inReaders(x.Readers - 1)
                     Dim inDoors(0) As Integer

@@ -63,9 +63,10 @@ Partial Public Class frmKomunikacija
 
                 If intPortalIndex >= 0 Then
                     stTemp2 = New stControllerType
-                    ' The reader, door, input and output counts always come from the first
-                    ' controller type in the list, whatever the row's Type is.
-                    stTemp2 = glistControllerTypes(0)
+                    ' The reader, door, input and output counts come from the row's controller
+                    ' type.
+                    gintCT = drIrrTemp("Type")
+                    stTemp2 = glistControllerTypes.Find(AddressOf FindControllerType_By_RedBr)
 
                     ' Single quotes are doubled so the name stays one literal inside the Select
                     ' filter.
