@@ -18,6 +18,7 @@ Public Class frmHardwareReport
 
     Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         On Error Resume Next
+        If dgvControllers.SelectedRows.Count = 0 Then Exit Sub
         Dim strMessage As String
         ' Fields are pipe-separated: the selected row's RedBr value, from date, to date, start and
         ' end times, then the repeat flag. Invariant culture keeps the M/d/yyyy order fixed

@@ -175,6 +175,17 @@ Public Class ReportJobTests
         Assert.Matches("Gate in +Controller event 3", strText)
     End Sub
 
+    ''' <summary>Hardware: Show with no controller to select sends no request.</summary>
+    <Fact>
+    Public Sub HardwareReport_NoControllerNothingSent()
+        Dim frm As New frmHardwareReport
+        frm.Show()
+        glistMessageForServer.Clear()
+        frm.btnShow.PerformClick()
+        Assert.Empty(glistMessageForServer)
+        frm.Close()
+    End Sub
+
     ''' <summary>Evacuation: the site's users with their last area (from the server's answer), to the viewer.</summary>
     <Fact>
     Public Sub EvacuationReport_Viewer()
