@@ -283,7 +283,8 @@ Partial Public Class frmMain
     End Sub
     Private Sub sfdgvEvents_QueryCellStyle(sender As Object, e As QueryCellStyleEventArgs) Handles sfdgvEvents.QueryCellStyle
         ' Captured rows are drawn gold until subClearEventDetailsTable resets their marker to 0.
-        If CInt(TryCast(e.DataRow.RowData, DataRowView).Row.Item("colAddedToUserEvents")) <> 0 Then
+        Dim rowView As DataRowView = TryCast(e.DataRow.RowData, DataRowView)
+        If rowView IsNot Nothing AndAlso CInt(rowView.Row.Item("colAddedToUserEvents")) <> 0 Then
             e.Style.BackColor = Color.Gold
         End If
     End Sub
