@@ -356,7 +356,7 @@ Partial Public Class frmScenarios
         If frm.ShowDialog = DialogResult.Yes Then
 
             ' The list is global, so it is locked while being rebuilt. It is cleared first so it
-            ' holds only this message. Layout: Scenario, then FillTable, then the scenario RedBr
+            ' holds only this message. Layout: Scenario (56), then delete (3), then the scenario RedBr
             ' as 4 bytes from BitConverter, which is little-endian on Windows x86/x64.
             SyncLock glistMessageForServer
                 glistMessageForServer.Clear()
